@@ -1,0 +1,54 @@
+Partial Class frmLanneRo
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents BtnDialPadNo As System.Windows.Forms.Button
+    Friend WithEvents BtnDialPad0 As System.Windows.Forms.Button
+    Friend WithEvents BtnDialPadStar As System.Windows.Forms.Button
+    Friend WithEvents BnThreeWay As System.Windows.Forms.Button
+    Friend WithEvents cmdHold As System.Windows.Forms.Button
+    Friend WithEvents BtnDialPad9 As System.Windows.Forms.Button
+    Friend WithEvents BtnDialPad8 As System.Windows.Forms.Button
+    Friend WithEvents BtnDialPad7 As System.Windows.Forms.Button
+    Friend WithEvents BnForwardTo As System.Windows.Forms.Button
+    Friend WithEvents Cancel As System.Windows.Forms.Button
+    Friend WithEvents BtnDialPad6 As System.Windows.Forms.Button
+    Friend WithEvents BtnDialPad5 As System.Windows.Forms.Button
+    Friend WithEvents BtnDialPad4 As System.Windows.Forms.Button
+    Friend WithEvents DialDirect As System.Windows.Forms.Button
+    Friend WithEvents BtnDialPad2 As System.Windows.Forms.Button
+    Friend WithEvents BnTransferDial As System.Windows.Forms.Button
+    Friend WithEvents BtnDialPad3 As System.Windows.Forms.Button
+    Friend WithEvents BtnDialPad1 As System.Windows.Forms.Button
+    Friend WithEvents dgrdGrdIncomingCall As System.Windows.Forms.DataGridView
+    Friend WithEvents CallerID As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Callername As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents callid As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents lblExtension As System.Windows.Forms.Label
+    Friend WithEvents PictureBox2 As System.Windows.Forms.PictureBox
+    Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
+    Friend WithEvents Panel9 As System.Windows.Forms.Panel
+    Friend WithEvents lblCampaign As System.Windows.Forms.Label
+    Friend WithEvents pictOffLine As System.Windows.Forms.PictureBox
+    Friend WithEvents lblimgmuteon As System.Windows.Forms.Label
+    Friend WithEvents PanelSpk As System.Windows.Forms.Panel
+    Friend WithEvents tbSpeaker As System.Windows.Forms.TrackBar
+    Friend WithEvents chkMuteSpk As System.Windows.Forms.CheckBox
+    Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents Panel10 As System.Windows.Forms.Panel
+    Friend WithEvents Panel11 As System.Windows.Forms.Panel
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents chkMuteRecording As System.Windows.Forms.CheckBox
+    Friend WithEvents TrackBarRecording As System.Windows.Forms.TrackBar
+    Friend WithEvents tbBalanceRec As System.Windows.Forms.TrackBar
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents chkMutePlayBack As System.Windows.Forms.CheckBox
+    Friend WithEvents TrackBarPlayback As System.Windows.Forms.TrackBar
+    Friend WithEvents tbBalancePlayB As System.Windows.Forms.TrackBar
+    Friend WithEvents tlpQueueOffLine As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents Panel14 As System.Windows.Forms.Panel
+    Friend WithEvents TableLayoutPanel7 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents lblPauseAgent As System.Windows.Forms.Label
+    Friend WithEvents btnRestartQOff As System.Windows.Forms.Button
+    Friend WithEvents lblQueueOffTimer As System.Windows.Forms.Label
+End Class

@@ -1,0 +1,6 @@
+Partial Class frmLanneRo
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Price As System.Windows.Forms.DataGridViewTextBoxColumn
+
+End Class

@@ -1,0 +1,49 @@
+Partial Class frmSipServerSettings
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents txtCallRecordPath As System.Windows.Forms.TextBox
+    Friend WithEvents Label22 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox15 As System.Windows.Forms.GroupBox
+    Friend WithEvents chkUseGeneralSipProxy As System.Windows.Forms.CheckBox
+    Friend WithEvents chkCheckRegisterToProxy As System.Windows.Forms.CheckBox
+    Friend WithEvents txtEditOutBoundProxy As System.Windows.Forms.TextBox
+    Friend WithEvents Label33 As System.Windows.Forms.Label
+    Friend WithEvents txtEditSIPProxy As System.Windows.Forms.TextBox
+    Friend WithEvents Label30 As System.Windows.Forms.Label
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents chkAnswerMachineOn As System.Windows.Forms.CheckBox
+    Friend WithEvents chkHangupOnDisconnect As System.Windows.Forms.CheckBox
+    Friend WithEvents txtTotalLines As System.Windows.Forms.TextBox
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents txtTotalRingsToHangupOutb As System.Windows.Forms.TextBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents chkEnabledHangupByRings As System.Windows.Forms.CheckBox
+    Friend WithEvents chkPbxEnabled As System.Windows.Forms.CheckBox
+    Friend WithEvents GroupBox5 As System.Windows.Forms.GroupBox
+    Friend WithEvents btnNewDialPlan As System.Windows.Forms.Button
+    Friend WithEvents btnEditDialPlan As System.Windows.Forms.Button
+    Friend WithEvents txtDialPlan As System.Windows.Forms.TextBox
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents btnSetSipDefault As System.Windows.Forms.Button
+    Friend WithEvents txtSipAccount As System.Windows.Forms.TextBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox13 As System.Windows.Forms.GroupBox
+    Friend WithEvents cmbDomainBackup As System.Windows.Forms.ComboBox
+    Friend WithEvents Label35 As System.Windows.Forms.Label
+    Friend WithEvents TabControl1 As System.Windows.Forms.TabControl
+    Friend WithEvents TabPage10 As System.Windows.Forms.TabPage
+    Friend WithEvents chkUseGeneralDisplayName As System.Windows.Forms.CheckBox
+    Friend WithEvents chkUseGeneralSipInfo As System.Windows.Forms.CheckBox
+    Friend WithEvents txtAuthenticateID As System.Windows.Forms.TextBox
+    Friend WithEvents Label32 As System.Windows.Forms.Label
+    Friend WithEvents txtEditDisplayName As System.Windows.Forms.TextBox
+    Friend WithEvents Label34 As System.Windows.Forms.Label
+    Friend WithEvents txtEditLoginPwd As System.Windows.Forms.TextBox
+    Friend WithEvents Label29 As System.Windows.Forms.Label
+    Friend WithEvents txtEditLoginId As System.Windows.Forms.TextBox
+    Friend WithEvents Label31 As System.Windows.Forms.Label
+    Friend WithEvents TabPage2 As System.Windows.Forms.TabPage
+    Friend WithEvents TabControl2 As System.Windows.Forms.TabControl
+End Class

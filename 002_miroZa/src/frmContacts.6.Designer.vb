@@ -1,0 +1,56 @@
+Partial Class frmContacts
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Label78 As System.Windows.Forms.Label
+    Friend WithEvents txtUserDefined2 As System.Windows.Forms.TextBox
+    Friend WithEvents Label79 As System.Windows.Forms.Label
+    Friend WithEvents txtUserDefined4 As System.Windows.Forms.TextBox
+    Friend WithEvents txtUserDefined1 As System.Windows.Forms.TextBox
+    Friend WithEvents Label80 As System.Windows.Forms.Label
+    Friend WithEvents txtCustomerPhoto As System.Windows.Forms.TextBox
+    Friend WithEvents btnFind As System.Windows.Forms.Button
+    Friend WithEvents Label63 As System.Windows.Forms.Label
+    Friend WithEvents lblAddPicture As System.Windows.Forms.Label
+    Friend WithEvents TableLayoutPanel2 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents pictContactImg As System.Windows.Forms.PictureBox
+    Friend WithEvents dtpDateCustomer As System.Windows.Forms.DateTimePicker
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents dtpDobPs As System.Windows.Forms.DateTimePicker
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents txtWeight As System.Windows.Forms.TextBox
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents cmbSexPs As System.Windows.Forms.ComboBox
+    Friend WithEvents txtHeight As System.Windows.Forms.TextBox
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents txtCustomerName As System.Windows.Forms.TextBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents cmbSalutation As System.Windows.Forms.ComboBox
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents txtCustomerPhone As System.Windows.Forms.TextBox
+    Friend WithEvents Label23 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents txtSecurityIdPs As System.Windows.Forms.TextBox
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents txtIdentificationPs As System.Windows.Forms.TextBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents dgvGridQuery As System.Windows.Forms.DataGridView
+    Friend WithEvents TableLayoutPanelDebtPage2 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents TableLayoutPanelPreference As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents TableLayoutPanelPreference2 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents TableLayoutPanelMainAddress As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents PanelMainAddr1 As System.Windows.Forms.Panel
+    Friend WithEvents PanelMainAddr2 As System.Windows.Forms.Panel
+    Friend WithEvents TableLayoutPanelDebtPage1 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents PanelDebtTerritory As System.Windows.Forms.Panel
+    Friend WithEvents TableLayoutPanelDetails As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents TableLayoutPanelContactInfo As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox4 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox14 As System.Windows.Forms.GroupBox
+    Friend WithEvents TableLayoutPanelDetailsB As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents TableLayoutPanelDetailsC As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents TableLayoutPanelCustomerInfoPhoto As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents PanelPhoto As System.Windows.Forms.Panel
+End Class
