@@ -99,3 +99,9 @@ Public Class ClassJsonOrderDRD
 
 
 End Class
+
+''' <summary>
+''' An order line of ClassJsonOrderDRD.items.
+''' </summary>
+Public Class Item
+End Class

@@ -714,3 +714,139 @@ Public Class Category
     End Property
 
 End Class
+
+Public Class Item_as
+
+    Private _item_id As Integer
+    Public Property item_id() As Integer
+        Get
+            Return _item_id
+        End Get
+        Set(ByVal value As Integer)
+            _item_id = value
+        End Set
+    End Property
+
+    Private _count As Integer
+    Public Property count() As Integer
+        Get
+            Return _count
+        End Get
+        Set(ByVal value As Integer)
+            _count = value
+        End Set
+    End Property
+
+    Private _price As Single
+    Public Property price() As Single
+        Get
+            Return _price
+        End Get
+        Set(ByVal value As Single)
+            _price = value
+        End Set
+    End Property
+
+    Private _title As String
+    Public Property title() As String
+        Get
+            Return _title
+        End Get
+        Set(ByVal value As String)
+            _title = value
+        End Set
+    End Property
+
+    Private _comment As String
+    Public Property comment() As String
+        Get
+            Return _comment
+        End Get
+        Set(ByVal value As String)
+            _comment = value
+        End Set
+    End Property
+
+    Private _addons As Addon()
+    Public Property addons() As Addon()
+        Get
+            Return _addons
+        End Get
+        Set(ByVal value As Addon())
+            _addons = value
+        End Set
+    End Property
+
+    Private _is_delivery_fee As Boolean
+    Public Property is_delivery_fee() As Boolean
+        Get
+            Return _is_delivery_fee
+        End Get
+        Set(ByVal value As Boolean)
+            _is_delivery_fee = value
+        End Set
+    End Property
+End Class
+
+Public Class ClassAddressAS
+
+    Private _label As String
+    Public Property label() As String
+        Get
+            Return _label
+        End Get
+        Set(ByVal value As String)
+            _label = value
+        End Set
+    End Property
+
+    Private _address As String
+    Public Property address() As String
+        Get
+            Return _address
+        End Get
+        Set(ByVal value As String)
+            _address = value
+        End Set
+    End Property
+
+    Private _city As String
+    Public Property city() As String
+        Get
+            Return _city
+        End Get
+        Set(ByVal value As String)
+            _city = value
+        End Set
+    End Property
+
+    Private _state As String
+    Public Property state() As String
+        Get
+            Return _state
+        End Get
+        Set(ByVal value As String)
+            _state = value
+        End Set
+    End Property
+
+    Private _zip As String
+    Public Property zip() As String
+        Get
+            Return _zip
+        End Get
+        Set(ByVal value As String)
+            _zip = value
+        End Set
+    End Property
+
+    Private _c2k_address_id As String
+    Public Property c2k_address_id() As String
+        Get
+            Return _c2k_address_id
+        End Get
+        Set(ByVal value As String)
+            _c2k_address_id = value
+        End Set
+    End Property
+End Class

@@ -404,3 +404,15 @@ Public Class User_Info
         End Set
     End Property
 End Class
+
+''' <summary>
+''' Gift cards of a web order's payment; the order builders send it empty.
+''' </summary>
+Public Class gift_cards
+End Class
+
+''' <summary>
+''' The web member that an Rnc record belongs to.
+''' </summary>
+Public Class Frontend_User
+End Class

@@ -12,7 +12,6 @@ Partial Public Class frmLanneRo
 
     Friend WithEvents lblimgspk As System.Windows.Forms.Label
 
-    Private DevCol As NAudio.CoreAudioApi.MMDeviceCollection
 
     Private m_vdteAgentOffLineQueueTimeStart As DateTime
 

@@ -33,7 +33,6 @@ Partial Public Class frmLanneRo
     ''' <summary>
     ''' Used as the size of the duration string parameters.
     ''' </summary>
-    Private Const ncbReset As Integer = 50
 
 #Region "Methods"
     ''' <summary>

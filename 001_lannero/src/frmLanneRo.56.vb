@@ -15,7 +15,6 @@ Imports Microsoft.DirectX.AudioVideoPlayback
 Partial Public Class frmLanneRo
     Inherits System.Windows.Forms.Form
 
-    Private Const NCBRESET As Integer = &H32
     ''' <summary>
     ''' Copies one order's response record into the point-of-sale alert table. Type 1 uses SQL
     ''' Server stored procedures over ODBC, and any other type uses the local Access database

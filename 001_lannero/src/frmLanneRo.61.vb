@@ -1497,7 +1497,7 @@ Partial Public Class frmLanneRo
                                                             ' part is converted to an integer, and anything that
                                                             ' is not a number becomes 0 before the name lookup;
                                                             ' other interfaces show the part as it is.
-                                                            aPos = InStr(sqlConsultOdbcEtDtl09.Item("MODGRPID").ToString.Trim(), "-", 1)
+                                                            aPos = InStr(sqlConsultOdbcEtDtl09.Item("MODGRPID").ToString.Trim(), "-", CompareMethod.Text)
 
                                                             If aPos > 0 Then
                                                                 strModIdPart = Microsoft.VisualBasic.Left(sqlConsultOdbcEtDtl09.Item("MODGRPID").ToString.Trim(), aPos - 1)
@@ -1857,7 +1857,7 @@ Partial Public Class frmLanneRo
 
                                                                     vintCaller = 116
                                                                     If Not String.IsNullOrEmpty(sqlConsultDtl0109POS.Item("MODGRPID").ToString) And sqlConsultDtl0109POS.Item("MODGRPID").ToString.Trim() <> "" Then
-                                                                        aPos = InStr(sqlConsultOdbcEtDtl09.Item("MODGRPID").ToString.Trim(), "-", 1)
+                                                                        aPos = InStr(sqlConsultOdbcEtDtl09.Item("MODGRPID").ToString.Trim(), "-", CompareMethod.Text)
 
                                                                         If aPos > 0 Then
                                                                             strModIdPart = Microsoft.VisualBasic.Left(sqlConsultOdbcEtDtl09.Item("MODGRPID").ToString.Trim(), aPos - 1)
@@ -2712,7 +2712,7 @@ Partial Public Class frmLanneRo
                                             vintCaller = 196
                                             If Not String.IsNullOrEmpty(oleDbConsultDtl0109OleDb.Item("MODGRPID").ToString) And oleDbConsultDtl0109OleDb.Item("MODGRPID").ToString.Trim() <> "" Then
                                                 vintCaller = 197
-                                                aPos = InStr(oleDbConsultDtl0109OleDb.Item("MODGRPID").ToString.Trim(), "-", 1)
+                                                aPos = InStr(oleDbConsultDtl0109OleDb.Item("MODGRPID").ToString.Trim(), "-", CompareMethod.Text)
 
                                                 If aPos > 0 Then
                                                     strModIdPart = Microsoft.VisualBasic.Left(oleDbConsultDtl0109OleDb.Item("MODGRPID").ToString.Trim(), aPos - 1)
@@ -2967,7 +2967,7 @@ Partial Public Class frmLanneRo
                                                             vintCaller = 116
 
                                                             If Not String.IsNullOrEmpty(oleDbConsultDtl0117OleDb.Item("MODGRPID").ToString) And oleDbConsultDtl0117OleDb.Item("MODGRPID").ToString.Trim() <> "" Then
-                                                                aPos = InStr(oleDbConsultDtl0109OleDb.Item("MODGRPID").ToString.Trim(), "-", 1)
+                                                                aPos = InStr(oleDbConsultDtl0109OleDb.Item("MODGRPID").ToString.Trim(), "-", CompareMethod.Text)
 
                                                                 If aPos > 0 Then
                                                                     strModIdPart = Microsoft.VisualBasic.Left(oleDbConsultDtl0109OleDb.Item("MODGRPID").ToString.Trim(), aPos - 1)

@@ -21,7 +21,6 @@ Partial Public Class frmLanneRo
     Friend WithEvents tbMicphone As System.Windows.Forms.TrackBar
     Friend WithEvents rdbOrderModeDraft As System.Windows.Forms.RadioButton
 
-    Private DevCol As MMDeviceCollection
     Private dev As MMDevice
 
 #Region "propiedades del formulario de pricipal"

@@ -127,7 +127,7 @@ Partial Public Class frmLanneRo
                     End If
 
                     Dim myCommandSerch As New OdbcCommand(strSQLQuerySortFormat, sqlConncnConEvviTix)
-                    myCommandSerch.CommandType = CommandType.StoredProcedure
+                    myCommandSerch.CommandType = Data.CommandType.StoredProcedure
                     Try
                         ' ODBC binds "?" markers by position, not by name, so the Add order
                         ' KeyOpt, Rtp, cpnyID must match the procedure's parameter order.
@@ -220,7 +220,7 @@ Partial Public Class frmLanneRo
                     End Try
 
                     Dim myCommandSerchOleDb As New OleDbCommand(strSQLQueryNoSortFormat, OledbConnEvviTix1)
-                    myCommandSerchOleDb.CommandType = CommandType.Text
+                    myCommandSerchOleDb.CommandType = Data.CommandType.Text
                     ' OLE DB also binds by position, here to the single "?" in the WHERE clause;
                     ' the name is only a label.
                     myCommandSerchOleDb.Parameters.AddWithValue("@KeyOpt", dlvGroupOptions.Trim())
