@@ -10,7 +10,7 @@ if ! mysqladmin --no-defaults --socket="$RUN/mysqld.sock" -uroot status >/dev/nu
         mysql_install_db --no-defaults --datadir="$RUN/data" --user=root >"$RUN/install.log" 2>&1
     fi
     mysqld --no-defaults --datadir="$RUN/data" --socket="$RUN/mysqld.sock" --port="$DB_PORT" \
-        --bind-address=127.0.0.1 --user=root --pid-file="$RUN/mysqld.pid" >"$RUN/mysqld.log" 2>&1 &
+        --bind-address=127.0.0.1 --lower-case-table-names=1 --user=root --pid-file="$RUN/mysqld.pid" >"$RUN/mysqld.log" 2>&1 &
     for i in $(seq 60); do
         mysqladmin --no-defaults --socket="$RUN/mysqld.sock" -uroot status >/dev/null 2>&1 && break
         sleep 1

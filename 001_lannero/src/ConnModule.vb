@@ -1,5 +1,5 @@
 Imports System.IO
-Module ConnModule
+Public Module ConnModule
     ''' <summary>
     ''' Returns the data folder path that callers put directly in front of database file names. It
     ''' always returns a non-empty value: either the converted path from ccdbInit.ini or the working
@@ -343,6 +343,13 @@ Module ConnModule
         Dim retTime As TimeSpan
         retTime = pdate2.Subtract(pdate1)
         ElapsedTimeMS = retTime.ToString
+    End Function
+    ''' <summary>
+    ''' True on a 64-bit operating system. SetConnectionString then reads CnStrFo64.ini instead of
+    ''' CnStrFo.ini and uses the ACE provider instead of Jet.
+    ''' </summary>
+    Public Function CheckIf64BitOS() As Boolean
+        Return Environment.Is64BitOperatingSystem
     End Function
     Public Function getElapsedTime(pdate1 As DateTime, pdate2 As DateTime) As String
         Dim retTime As TimeSpan

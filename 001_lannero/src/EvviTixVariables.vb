@@ -11,7 +11,7 @@ Imports System.Data.SqlClient
 ''' such as As Integer = False compile here. It does not decide how other files convert the values
 ''' they assign into these fields.
 ''' </summary>
-Module EvviTixVariables
+Public Module EvviTixVariables
 
     ''' <summary>
     ''' Each of these tables is Nothing until it is loaded, and a read before loading throws
@@ -169,6 +169,55 @@ Module EvviTixVariables
     Public gArrayRingingStartIncomingCallListSelectedQueue() As Date
     Public gArrayRingingEndIncomingCallListSelectedQueue() As Date
     Public gArrayResultIncomingCallListSelectedQueue() As String
+
+    ''' <summary>
+    ''' Per-line call state, sized to the line count by ReDim when the lines are set up and read at
+    ''' the line number.
+    ''' </summary>
+    Public m_vboolShowCallDurationEnabledArray() As Boolean
+    Public m_vdteOutboundCallAgentStartTime() As DateTime
+    Public m_vdteOutboundCallAgentEndTime() As DateTime
+    Public m_vdteIncomingCallAdbandoneStartTime() As DateTime
+    Public m_vdteIncomingCallAdbandoneEndTime() As DateTime
+    Public m_vintSelectedCallCpnyID() As Integer
+    Public m_vstrSelectedCallCpnyName() As String
+    Public m_vintSelectedCallPOStP() As Integer
+    Public m_vstrSelectedCallScrptId() As String
+    Public varStation() As String
+    Public varAgentName() As String
+    Public varPathDir() As String
+    Public varClientToRecord() As String
+    Public vStrEdFileNameRecordwaveOnInBoundCall() As String
+    Public vStrEdFileNameRecordwaveOnOutBoundCall() As String
+    Public vstrSkillSetBasedExtensionRoutingTo() As String
+    Public vboolAnswerOnIncomingCallSkillSetBased() As Boolean
+    Public vboolAnswerOnIncomingCallInQueue() As Boolean
+    Public vstrCallIDAnswerOnIncomingCallInQueue() As String
+    Public vstrCallerIdAnswerOnIncomingCallInQueue() As String
+    Public vstrCallerNameAnswerOnIncomingCallInQueue() As String
+    Public varNameClientDialAttempt() As String
+    Public varStatusClientDialAttempt() As String
+    Public varGroupClientDialAttempt() As String
+    Public vArrayVoiceMessagesRingingStart() As String
+    Public vArrayVoiceMessagesOnHold() As String
+    Public vArrayboolCustomerDisconnectedCall() As Boolean
+    Public vArrayStartDialAttempt() As Date
+    Public vArrayEndDialAttempt() As Date
+    Public varPDAddressClientCallingNow() As String
+    Public varPDStateClientCallingNow() As String
+    Public varPDCityClientCallingNow() As String
+    Public varPDZipCodeClientCallingNow() As String
+    Public varPDNextDateToCallClientCallingNow() As String
+    Public varPDLastDateToCallClientCallingNow() As String
+    Public varPDLastDateOrderClientCallingNow() As String
+    Public varPDLastItemOrderClientCallingNow() As String
+    Public varPDLastRxOrderClientCallingNow() As String
+    Public varPDLastStoreOrderClientCallingNow() As String
+    Public varPDLastTrackIdOrderClientCallingNow() As String
+    Public vvarPDClientEmailCallingNow() As String
+    Public vvarPDClientFaxCallingNow() As String
+    Public vvarPDClientContactCallingNow() As String
+    Public vstrArrayEmailAtachment() As String
 
     Public vgDateTimeAppointment As Date
     ''' <summary>
@@ -550,6 +599,15 @@ Module EvviTixVariables
     Public vboolActivateAutoCampaignThreadRunning As Boolean = False
     Public m_vboolEnabledSQLAzureDbCloud As Boolean = False
     Public m_vboolEnabledSQLAzureDbLocal As Boolean = False
+    Public m_vboolEnabledShowAllACD As Boolean = False
+    Public m_vboolEnabledShowACDInsteadOfNameMonitoring As Boolean = False
+    Public m_vboolEnabledVoidPOSOrderOnCancellation As Boolean = False
+    'Local SIP account of [CustomSIPAccount], used instead of the agent's account when enabled
+    Public m_gboolEnabledUseLocalSIPCustomAccount As Boolean = False
+    Public m_gstrLocalCustomVoIpSipLoginUserId As String = ""
+    Public m_gstrLocalCustomVoIpSipPassword As String = ""
+    Public m_gstrLocalCustomVoIpSipAuthorizedUserId As String = ""
+    Public m_gstrLocalCustomVoIpSipDisplayName As String = ""
     Public m_gvstrGoogleApiKey As String = ""
 
     Public v_gintPixelFiscalSalesTypeDelivery As Integer = 0
@@ -742,6 +800,11 @@ Module EvviTixVariables
     Public m_gvstrAlohaPOSMunchAwayOnlineInterfaceWsOrderPath As String = ""
     Public m_gvBoolAlohaPOSMunchAwayOnlineInterfaceSendByWebservices As Boolean = False
     Public m_gvstrAlohaPOSMunchAwayOnlineInterfaceUrlWebServices As String = ""
+    Public m_gvBoolAlohaPOSSyreRioOnlineInterface As Boolean = False
+    Public m_gvstrAlohaPOSSyreRioOnlineInterfaceXmlPath As String = ""
+    Public m_gvstrAlohaPOSSyreRioOnlineInterfaceWsOrderPath As String = ""
+    Public m_gvBoolAlohaPOSSyreRioOnlineInterfaceSendByWebservices As Boolean = False
+    Public m_gvstrAlohaPOSSyreRioOnlineInterfaceUrlWebServices As String = ""
 
     Public m_gvboolEnabledUpdatedAgentStatusLiveMonitoring As Boolean = False
     ''' <summary>
@@ -754,6 +817,8 @@ Module EvviTixVariables
     Public m_gvstrPixelPaymentMethodCreditCardSelectedPOSOnline As String = ""
     Public m_gvstrPixelPaymentMethodSelectedPOSOnline As String = ""
     Public m_gvstrPixelPaymentMethodCreditCardTypeLinkPOSOnline As String = ""
+    'CreditCardLink split at its commas
+    Public m_ArraystrSelectedPaymentMethodCreditCardTypeLinkPOSOnline() As String
     Public m_gvstrPixelPaymentMethodCashTypeLinkPOSOnline As String = ""
     Public m_gvintSendCreditCardInformationPOSOnline As Integer = 0
     Public m_gvintUpdateAnswerDurationCallStation As Integer = 0
@@ -1638,6 +1703,26 @@ Module EvviTixVariables
     Public BoolvarStatusFromDialerAuto As Boolean = False
     Public varStrStatusUserAccionFromDialerAuto As String = ""
     Public varStrStatusCampaingFromDialerAuto As String = ""
+    Public varStrStatusCampaingFromDispositioning As String = ""
+    Public vboolStatusCampaingFromDispositioningDone As Boolean = False
+    Public m_vstrSkillSetNameDialedOnIVR As String = ""
+    Public m_vstrSkillSetNameSelectedAuxTemp As String = ""
+    Public m_vstrSScriptIDFromkillSetDialedOnIVR As String = ""
+    'Campaign options read from dtcfCmpg35100
+    Public vboolEncalbedCheckIfPhoneDialedToday As Boolean = False
+    Public vboolEnabledTimeZoneDialingCampaign As Boolean = False
+    Public vboolcampngEnabledDetailTotalizedColumn1 As Boolean = False
+    Public vboolcampngEnabledDetailTotalizedColumn2 As Boolean = False
+    Public vboolcampngEnabledDetailTotalizedColumn3 As Boolean = False
+    Public vboolcampngEnabledCustomFilterDetails As Boolean = False
+    Public vboolcampngEnabledCustomListFilter As Boolean = False
+    Public vboolcampngEnabledVoiceMailCampaign As Boolean = False
+    Public vboolcampngEnabledPredictiveCampaign As Boolean = False
+    Public vboolcampngEnabledStatementOptions As Boolean = False
+    Public vboolcampngShowStatementAccountsColumns As Boolean = False
+    Public vboolcampngEnabledStatementbyEmail As Boolean = False
+    Public vboolcampngEnabledStatementbyFax As Boolean = False
+    Public vboolcampngEnabledBindingDisposition As Boolean = False
     Public vstrFindingCaseNoSelected As String = ""
     Public boolvarFindindCaseNoSelected As Boolean = False
 
@@ -1828,6 +1913,14 @@ Module EvviTixVariables
 
     'FOR CRYPTO SECURITY STRING
     Public m_gstrVarCryptSecurityString As String = "YOUR_SECURITY_STRING"
+
+    'Activation form and the log of actions that needed a supervisor's authorization
+    Public vboolShowAuthorizationKeyForm As Boolean = False
+    Public g_vstrUserWhoAutorizedTheAction As String = ""
+    Public g_vstrUserAgentAuthorized As String = ""
+    Public g_vstrActionRequiringAuthorization As String = ""
+    Public g_vStrPathToRecordCallToSaveLog As String = ""
+    Public gvstrTextMsgLogAuthorizationFileName As String = ""
 
     'lock EVENTS
     Public ilock As Boolean = False

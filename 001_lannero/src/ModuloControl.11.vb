@@ -256,7 +256,7 @@ Partial Module ModuloControl
                                 ' Check boxes ignore the type code and always end unchecked.
                                 ' Setting Checked to False also moves a three-state box out of
                                 ' Indeterminate.
-                                CType(cfdControlSelected, CheckBox).Checked = False
+                                CType(cfdControlSelected, Windows.Forms.CheckBox).Checked = False
                                 cfdControlSelected.Refresh()
                                 ClearControlsFieldsCtrlDetail = True
                                 cfdNomcampo = ""
@@ -289,7 +289,7 @@ Partial Module ModuloControl
                             If cfdNomTabla.ToUpper = cfdNombreTabla.ToUpper And cfdNomcampo.ToUpper = cfdNombreCampo.ToUpper Then
                                 ' Unchecking a radio button does not check another button in its
                                 ' group, so the group can be left with none selected.
-                                CType(cfdControlSelected, RadioButton).Checked = False
+                                CType(cfdControlSelected, Windows.Forms.RadioButton).Checked = False
                                 cfdControlSelected.Refresh()
                                 ClearControlsFieldsCtrlDetail = True
                                 cfdNomcampo = ""

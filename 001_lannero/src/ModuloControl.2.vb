@@ -58,7 +58,7 @@ Partial Module ModuloControl
                                     ' "PEDIDOS@FECHA" has 13 characters and the table part
                                     ' "PEDIDOS" has 7. Right(tail, 6) gives "@FECHA". A match
                                     ' therefore needs abcStrNombreCampoSelected to begin with "@".
-                                    lvStrCampoAuxiliar = Right(lvStrTagAuxiliar, Len(lvStrTagAuxiliar) - Len(lvStrTablaAuxiliar))
+                                    lvStrCampoAuxiliar = Strings.Right(lvStrTagAuxiliar, Len(lvStrTagAuxiliar) - Len(lvStrTablaAuxiliar))
                                     Exit For
                                 End If
                                 lvStrTablaAuxiliar = lvStrTablaAuxiliar & chrAux
@@ -93,7 +93,7 @@ Partial Module ModuloControl
                             lvStrTagAuxiliar = Microsoft.VisualBasic.Strings.Right(abcControlSelected.Tag, Len(abcControlSelected.Tag) - 10)
                             For Each chrAux As Char In lvStrTagAuxiliar
                                 If chrAux = "@" Then
-                                    lvStrCampoAuxiliar = Right(lvStrTagAuxiliar, Len(lvStrTagAuxiliar) - Len(lvStrTablaAuxiliar))
+                                    lvStrCampoAuxiliar = Strings.Right(lvStrTagAuxiliar, Len(lvStrTagAuxiliar) - Len(lvStrTablaAuxiliar))
                                     Exit For
                                 End If
                                 lvStrTablaAuxiliar = lvStrTablaAuxiliar & chrAux
@@ -117,7 +117,7 @@ Partial Module ModuloControl
                             lvStrTagAuxiliar = Microsoft.VisualBasic.Strings.Right(Microsoft.VisualBasic.Strings.Trim(abcControlSelected.Tag), Len(abcControlSelected.Tag) - 10)
                             For Each chrAux As Char In lvStrTagAuxiliar
                                 If chrAux = "@" Then
-                                    lvStrCampoAuxiliar = Right(lvStrTagAuxiliar, Len(lvStrTagAuxiliar) - Len(lvStrTablaAuxiliar))
+                                    lvStrCampoAuxiliar = Strings.Right(lvStrTagAuxiliar, Len(lvStrTagAuxiliar) - Len(lvStrTablaAuxiliar))
                                     Exit For
                                 End If
                                 lvStrTablaAuxiliar = lvStrTablaAuxiliar & chrAux
@@ -145,7 +145,7 @@ Partial Module ModuloControl
                             lvStrTagAuxiliar = Microsoft.VisualBasic.Strings.Right(abcControlSelected.Tag, Len(abcControlSelected.Tag) - 10)
                             For Each chrAux As Char In lvStrTagAuxiliar
                                 If chrAux = "@" Then
-                                    lvStrCampoAuxiliar = Right(lvStrTagAuxiliar, Len(lvStrTagAuxiliar) - Len(lvStrTablaAuxiliar))
+                                    lvStrCampoAuxiliar = Strings.Right(lvStrTagAuxiliar, Len(lvStrTagAuxiliar) - Len(lvStrTablaAuxiliar))
                                     Exit For
                                 End If
                                 lvStrTablaAuxiliar = lvStrTablaAuxiliar & chrAux
@@ -168,7 +168,7 @@ Partial Module ModuloControl
                             lvStrTagAuxiliar = Microsoft.VisualBasic.Strings.Right(abcControlSelected.Tag, Len(abcControlSelected.Tag) - 10)
                             For Each chrAux As Char In lvStrTagAuxiliar
                                 If chrAux = "@" Then
-                                    lvStrCampoAuxiliar = Right(lvStrTagAuxiliar, Len(lvStrTagAuxiliar) - Len(lvStrTablaAuxiliar))
+                                    lvStrCampoAuxiliar = Strings.Right(lvStrTagAuxiliar, Len(lvStrTagAuxiliar) - Len(lvStrTablaAuxiliar))
                                     Exit For
                                 End If
                                 lvStrTablaAuxiliar = lvStrTablaAuxiliar & chrAux
@@ -191,7 +191,7 @@ Partial Module ModuloControl
                             lvStrTagAuxiliar = Microsoft.VisualBasic.Strings.Right(abcControlSelected.Tag, Len(abcControlSelected.Tag) - 10)
                             For Each chrAux As Char In lvStrTagAuxiliar
                                 If chrAux = "@" Then
-                                    lvStrCampoAuxiliar = Right(lvStrTagAuxiliar, Len(lvStrTagAuxiliar) - Len(lvStrTablaAuxiliar))
+                                    lvStrCampoAuxiliar = Strings.Right(lvStrTagAuxiliar, Len(lvStrTagAuxiliar) - Len(lvStrTablaAuxiliar))
                                     Exit For
                                 End If
                                 lvStrTablaAuxiliar = lvStrTablaAuxiliar & chrAux
@@ -215,7 +215,7 @@ Partial Module ModuloControl
                             lvStrTagAuxiliar = Microsoft.VisualBasic.Strings.Right(Microsoft.VisualBasic.Strings.Trim(abcControlSelected.Tag), Len(abcControlSelected.Tag) - 10)
                             For Each chrAux As Char In lvStrTagAuxiliar
                                 If chrAux = "@" Then
-                                    lvStrCampoAuxiliar = Right(lvStrTagAuxiliar, Len(lvStrTagAuxiliar) - Len(lvStrTablaAuxiliar))
+                                    lvStrCampoAuxiliar = Strings.Right(lvStrTagAuxiliar, Len(lvStrTagAuxiliar) - Len(lvStrTablaAuxiliar))
                                     Exit For
                                 End If
                                 lvStrTablaAuxiliar = lvStrTablaAuxiliar & chrAux
@@ -239,7 +239,7 @@ Partial Module ModuloControl
                             lvStrTagAuxiliar = Microsoft.VisualBasic.Strings.Right(Microsoft.VisualBasic.Strings.Trim(abcControlSelected.Tag), Len(abcControlSelected.Tag) - 10)
                             For Each chrAux As Char In lvStrTagAuxiliar
                                 If chrAux = "@" Then
-                                    lvStrCampoAuxiliar = Right(lvStrTagAuxiliar, Len(lvStrTagAuxiliar) - Len(lvStrTablaAuxiliar))
+                                    lvStrCampoAuxiliar = Strings.Right(lvStrTagAuxiliar, Len(lvStrTagAuxiliar) - Len(lvStrTablaAuxiliar))
                                     Exit For
                                 End If
                                 lvStrTablaAuxiliar = lvStrTablaAuxiliar & chrAux
@@ -263,7 +263,7 @@ Partial Module ModuloControl
                             lvStrTagAuxiliar = Microsoft.VisualBasic.Strings.Right(Microsoft.VisualBasic.Strings.Trim(abcControlSelected.Tag), Len(abcControlSelected.Tag) - 10)
                             For Each chrAux As Char In lvStrTagAuxiliar
                                 If chrAux = "@" Then
-                                    lvStrCampoAuxiliar = Right(lvStrTagAuxiliar, Len(lvStrTagAuxiliar) - Len(lvStrTablaAuxiliar))
+                                    lvStrCampoAuxiliar = Strings.Right(lvStrTagAuxiliar, Len(lvStrTagAuxiliar) - Len(lvStrTablaAuxiliar))
                                     Exit For
                                 End If
                                 lvStrTablaAuxiliar = lvStrTablaAuxiliar & chrAux
@@ -287,7 +287,7 @@ Partial Module ModuloControl
                             lvStrTagAuxiliar = Microsoft.VisualBasic.Strings.Right(Microsoft.VisualBasic.Strings.Trim(abcControlSelected.Tag), Len(abcControlSelected.Tag) - 10)
                             For Each chrAux As Char In lvStrTagAuxiliar
                                 If chrAux = "@" Then
-                                    lvStrCampoAuxiliar = Right(lvStrTagAuxiliar, Len(lvStrTagAuxiliar) - Len(lvStrTablaAuxiliar))
+                                    lvStrCampoAuxiliar = Strings.Right(lvStrTagAuxiliar, Len(lvStrTagAuxiliar) - Len(lvStrTablaAuxiliar))
                                     Exit For
                                 End If
                                 lvStrTablaAuxiliar = lvStrTablaAuxiliar & chrAux
@@ -311,7 +311,7 @@ Partial Module ModuloControl
                             lvStrTagAuxiliar = Microsoft.VisualBasic.Strings.Right(Microsoft.VisualBasic.Strings.Trim(abcControlSelected.Tag), Len(abcControlSelected.Tag) - 10)
                             For Each chrAux As Char In lvStrTagAuxiliar
                                 If chrAux = "@" Then
-                                    lvStrCampoAuxiliar = Right(lvStrTagAuxiliar, Len(lvStrTagAuxiliar) - Len(lvStrTablaAuxiliar))
+                                    lvStrCampoAuxiliar = Strings.Right(lvStrTagAuxiliar, Len(lvStrTagAuxiliar) - Len(lvStrTablaAuxiliar))
                                     Exit For
                                 End If
                                 lvStrTablaAuxiliar = lvStrTablaAuxiliar & chrAux
@@ -334,7 +334,7 @@ Partial Module ModuloControl
                             lvStrTagAuxiliar = Microsoft.VisualBasic.Strings.Right(abcControlSelected.Tag, Len(abcControlSelected.Tag) - 10)
                             For Each chrAux As Char In lvStrTagAuxiliar
                                 If chrAux = "@" Then
-                                    lvStrCampoAuxiliar = Right(lvStrTagAuxiliar, Len(lvStrTagAuxiliar) - Len(lvStrTablaAuxiliar))
+                                    lvStrCampoAuxiliar = Strings.Right(lvStrTagAuxiliar, Len(lvStrTagAuxiliar) - Len(lvStrTablaAuxiliar))
                                     Exit For
                                 End If
                                 lvStrTablaAuxiliar = lvStrTablaAuxiliar & chrAux
@@ -357,7 +357,7 @@ Partial Module ModuloControl
                             lvStrTagAuxiliar = Microsoft.VisualBasic.Strings.Right(abcControlSelected.Tag, Len(abcControlSelected.Tag) - 10)
                             For Each chrAux As Char In lvStrTagAuxiliar
                                 If chrAux = "@" Then
-                                    lvStrCampoAuxiliar = Right(lvStrTagAuxiliar, Len(lvStrTagAuxiliar) - Len(lvStrTablaAuxiliar))
+                                    lvStrCampoAuxiliar = Strings.Right(lvStrTagAuxiliar, Len(lvStrTagAuxiliar) - Len(lvStrTablaAuxiliar))
                                     Exit For
                                 End If
                                 lvStrTablaAuxiliar = lvStrTablaAuxiliar & chrAux
@@ -380,7 +380,7 @@ Partial Module ModuloControl
                             lvStrTagAuxiliar = Microsoft.VisualBasic.Strings.Right(abcControlSelected.Tag, Len(abcControlSelected.Tag) - 10)
                             For Each chrAux As Char In lvStrTagAuxiliar
                                 If chrAux = "@" Then
-                                    lvStrCampoAuxiliar = Right(lvStrTagAuxiliar, Len(lvStrTagAuxiliar) - Len(lvStrTablaAuxiliar))
+                                    lvStrCampoAuxiliar = Strings.Right(lvStrTagAuxiliar, Len(lvStrTagAuxiliar) - Len(lvStrTablaAuxiliar))
                                     Exit For
                                 End If
                                 lvStrTablaAuxiliar = lvStrTablaAuxiliar & chrAux
@@ -403,7 +403,7 @@ Partial Module ModuloControl
                             lvStrTagAuxiliar = Microsoft.VisualBasic.Strings.Right(abcControlSelected.Tag, Len(abcControlSelected.Tag) - 10)
                             For Each chrAux As Char In lvStrTagAuxiliar
                                 If chrAux = "@" Then
-                                    lvStrCampoAuxiliar = Right(lvStrTagAuxiliar, Len(lvStrTagAuxiliar) - Len(lvStrTablaAuxiliar))
+                                    lvStrCampoAuxiliar = Strings.Right(lvStrTagAuxiliar, Len(lvStrTagAuxiliar) - Len(lvStrTablaAuxiliar))
                                     Exit For
                                 End If
                                 lvStrTablaAuxiliar = lvStrTablaAuxiliar & chrAux
@@ -426,7 +426,7 @@ Partial Module ModuloControl
                             lvStrTagAuxiliar = Microsoft.VisualBasic.Strings.Right(abcControlSelected.Tag, Len(abcControlSelected.Tag) - 10)
                             For Each chrAux As Char In lvStrTagAuxiliar
                                 If chrAux = "@" Then
-                                    lvStrCampoAuxiliar = Right(lvStrTagAuxiliar, Len(lvStrTagAuxiliar) - Len(lvStrTablaAuxiliar))
+                                    lvStrCampoAuxiliar = Strings.Right(lvStrTagAuxiliar, Len(lvStrTagAuxiliar) - Len(lvStrTablaAuxiliar))
                                     Exit For
                                 End If
                                 lvStrTablaAuxiliar = lvStrTablaAuxiliar & chrAux
@@ -450,7 +450,7 @@ Partial Module ModuloControl
                             lvStrTagAuxiliar = Microsoft.VisualBasic.Strings.Right(abcControlSelected.Tag, Len(abcControlSelected.Tag) - 10)
                             For Each chrAux As Char In lvStrTagAuxiliar
                                 If chrAux = "@" Then
-                                    lvStrCampoAuxiliar = Right(lvStrTagAuxiliar, Len(lvStrTagAuxiliar) - Len(lvStrTablaAuxiliar))
+                                    lvStrCampoAuxiliar = Strings.Right(lvStrTagAuxiliar, Len(lvStrTagAuxiliar) - Len(lvStrTablaAuxiliar))
                                     Exit For
                                 End If
                                 lvStrTablaAuxiliar = lvStrTablaAuxiliar & chrAux
@@ -473,7 +473,7 @@ Partial Module ModuloControl
                             lvStrTagAuxiliar = Microsoft.VisualBasic.Strings.Right(abcControlSelected.Tag, Len(abcControlSelected.Tag) - 10)
                             For Each chrAux As Char In lvStrTagAuxiliar
                                 If chrAux = "@" Then
-                                    lvStrCampoAuxiliar = Right(lvStrTagAuxiliar, Len(lvStrTagAuxiliar) - Len(lvStrTablaAuxiliar))
+                                    lvStrCampoAuxiliar = Strings.Right(lvStrTagAuxiliar, Len(lvStrTagAuxiliar) - Len(lvStrTablaAuxiliar))
                                     Exit For
                                 End If
                                 lvStrTablaAuxiliar = lvStrTablaAuxiliar & chrAux
@@ -496,7 +496,7 @@ Partial Module ModuloControl
                             lvStrTagAuxiliar = Microsoft.VisualBasic.Strings.Right(abcControlSelected.Tag, Len(abcControlSelected.Tag) - 10)
                             For Each chrAux As Char In lvStrTagAuxiliar
                                 If chrAux = "@" Then
-                                    lvStrCampoAuxiliar = Right(lvStrTagAuxiliar, Len(lvStrTagAuxiliar) - Len(lvStrTablaAuxiliar))
+                                    lvStrCampoAuxiliar = Strings.Right(lvStrTagAuxiliar, Len(lvStrTagAuxiliar) - Len(lvStrTablaAuxiliar))
                                     Exit For
                                 End If
                                 lvStrTablaAuxiliar = lvStrTablaAuxiliar & chrAux
@@ -519,7 +519,7 @@ Partial Module ModuloControl
                             lvStrTagAuxiliar = Microsoft.VisualBasic.Strings.Right(abcControlSelected.Tag, Len(abcControlSelected.Tag) - 10)
                             For Each chrAux As Char In lvStrTagAuxiliar
                                 If chrAux = "@" Then
-                                    lvStrCampoAuxiliar = Right(lvStrTagAuxiliar, Len(lvStrTagAuxiliar) - Len(lvStrTablaAuxiliar))
+                                    lvStrCampoAuxiliar = Strings.Right(lvStrTagAuxiliar, Len(lvStrTagAuxiliar) - Len(lvStrTablaAuxiliar))
                                     Exit For
                                 End If
                                 lvStrTablaAuxiliar = lvStrTablaAuxiliar & chrAux
@@ -543,7 +543,7 @@ Partial Module ModuloControl
                             lvStrTagAuxiliar = Microsoft.VisualBasic.Strings.Right(abcControlSelected.Tag, Len(abcControlSelected.Tag) - 10)
                             For Each chrAux As Char In lvStrTagAuxiliar
                                 If chrAux = "@" Then
-                                    lvStrCampoAuxiliar = Right(lvStrTagAuxiliar, Len(lvStrTagAuxiliar) - Len(lvStrTablaAuxiliar))
+                                    lvStrCampoAuxiliar = Strings.Right(lvStrTagAuxiliar, Len(lvStrTagAuxiliar) - Len(lvStrTablaAuxiliar))
                                     Exit For
                                 End If
                                 lvStrTablaAuxiliar = lvStrTablaAuxiliar & chrAux
@@ -566,7 +566,7 @@ Partial Module ModuloControl
                             lvStrTagAuxiliar = Microsoft.VisualBasic.Strings.Right(abcControlSelected.Tag, Len(abcControlSelected.Tag) - 10)
                             For Each chrAux As Char In lvStrTagAuxiliar
                                 If chrAux = "@" Then
-                                    lvStrCampoAuxiliar = Right(lvStrTagAuxiliar, Len(lvStrTagAuxiliar) - Len(lvStrTablaAuxiliar))
+                                    lvStrCampoAuxiliar = Strings.Right(lvStrTagAuxiliar, Len(lvStrTagAuxiliar) - Len(lvStrTablaAuxiliar))
                                     Exit For
                                 End If
                                 lvStrTablaAuxiliar = lvStrTablaAuxiliar & chrAux
@@ -589,7 +589,7 @@ Partial Module ModuloControl
                             lvStrTagAuxiliar = Microsoft.VisualBasic.Strings.Right(abcControlSelected.Tag, Len(abcControlSelected.Tag) - 10)
                             For Each chrAux As Char In lvStrTagAuxiliar
                                 If chrAux = "@" Then
-                                    lvStrCampoAuxiliar = Right(lvStrTagAuxiliar, Len(lvStrTagAuxiliar) - Len(lvStrTablaAuxiliar))
+                                    lvStrCampoAuxiliar = Strings.Right(lvStrTagAuxiliar, Len(lvStrTagAuxiliar) - Len(lvStrTablaAuxiliar))
                                     Exit For
                                 End If
                                 lvStrTablaAuxiliar = lvStrTablaAuxiliar & chrAux
@@ -612,7 +612,7 @@ Partial Module ModuloControl
                             lvStrTagAuxiliar = Microsoft.VisualBasic.Strings.Right(abcControlSelected.Tag, Len(abcControlSelected.Tag) - 10)
                             For Each chrAux As Char In lvStrTagAuxiliar
                                 If chrAux = "@" Then
-                                    lvStrCampoAuxiliar = Right(lvStrTagAuxiliar, Len(lvStrTagAuxiliar) - Len(lvStrTablaAuxiliar))
+                                    lvStrCampoAuxiliar = Strings.Right(lvStrTagAuxiliar, Len(lvStrTagAuxiliar) - Len(lvStrTablaAuxiliar))
                                     Exit For
                                 End If
                                 lvStrTablaAuxiliar = lvStrTablaAuxiliar & chrAux
@@ -635,7 +635,7 @@ Partial Module ModuloControl
                             lvStrTagAuxiliar = Microsoft.VisualBasic.Strings.Right(abcControlSelected.Tag, Len(abcControlSelected.Tag) - 10)
                             For Each chrAux As Char In lvStrTagAuxiliar
                                 If chrAux = "@" Then
-                                    lvStrCampoAuxiliar = Right(lvStrTagAuxiliar, Len(lvStrTagAuxiliar) - Len(lvStrTablaAuxiliar))
+                                    lvStrCampoAuxiliar = Strings.Right(lvStrTagAuxiliar, Len(lvStrTagAuxiliar) - Len(lvStrTablaAuxiliar))
                                     Exit For
                                 End If
                                 lvStrTablaAuxiliar = lvStrTablaAuxiliar & chrAux
@@ -658,7 +658,7 @@ Partial Module ModuloControl
                             lvStrTagAuxiliar = Microsoft.VisualBasic.Strings.Right(abcControlSelected.Tag, Len(abcControlSelected.Tag) - 10)
                             For Each chrAux As Char In lvStrTagAuxiliar
                                 If chrAux = "@" Then
-                                    lvStrCampoAuxiliar = Right(lvStrTagAuxiliar, Len(lvStrTagAuxiliar) - Len(lvStrTablaAuxiliar))
+                                    lvStrCampoAuxiliar = Strings.Right(lvStrTagAuxiliar, Len(lvStrTagAuxiliar) - Len(lvStrTablaAuxiliar))
                                     Exit For
                                 End If
                                 lvStrTablaAuxiliar = lvStrTablaAuxiliar & chrAux
@@ -681,7 +681,7 @@ Partial Module ModuloControl
                             lvStrTagAuxiliar = Microsoft.VisualBasic.Strings.Right(abcControlSelected.Tag, Len(abcControlSelected.Tag) - 10)
                             For Each chrAux As Char In lvStrTagAuxiliar
                                 If chrAux = "@" Then
-                                    lvStrCampoAuxiliar = Right(lvStrTagAuxiliar, Len(lvStrTagAuxiliar) - Len(lvStrTablaAuxiliar))
+                                    lvStrCampoAuxiliar = Strings.Right(lvStrTagAuxiliar, Len(lvStrTagAuxiliar) - Len(lvStrTablaAuxiliar))
                                     Exit For
                                 End If
                                 lvStrTablaAuxiliar = lvStrTablaAuxiliar & chrAux

@@ -18,6 +18,29 @@ Partial Module ModuloControl
             varComboBox.Refresh()
         End If
     End Sub
+
+    ''' <summary>
+    ''' Returns the index of the first item whose text matches, ignoring case and surrounding
+    ''' spaces, or -1 when none matches. Each item is selected to read its text, so
+    ''' vBoolNoExecuteWhileSearchInCombo is True during the search for the selection handlers.
+    ''' </summary>
+    Public Function BuscarIndiceCombo(ByVal bicCombo As ComboBox, ByVal bicTextoBuscar As String) As Integer
+        Dim vbicResultado As Integer = -1
+        Try
+            vBoolNoExecuteWhileSearchInCombo = True
+            For lngCont As Integer = 0 To bicCombo.Items.Count - 1
+                bicCombo.SelectedIndex = lngCont
+                If bicCombo.Text.Trim.ToLower = bicTextoBuscar.Trim.ToLower Then
+                    vbicResultado = lngCont
+                    Exit For
+                End If
+            Next
+        Catch ex As Exception
+            UpdateLog("Error 92116 " & ex.Message, CurDir.Trim() & "\Logfile.txt")
+        End Try
+        vBoolNoExecuteWhileSearchInCombo = False
+        Return vbicResultado
+    End Function
     Public Sub xxSetearToolBarPrincipal(ByVal stbpToolbar As ToolBar, ByVal stbpBotones As String, _
                                                          ByVal stbpComparacion As Int32) 'Toma de que botones está autorizado
         Dim stbpCantidadBotones As Int32
@@ -33,14 +56,14 @@ Partial Module ModuloControl
                         ' InStr with compare 1 is case-insensitive and matches substrings, so a
                         ' button is enabled when its text appears anywhere in the list. An empty
                         ' button text always matches.
-                        If InStr(stbpBotones, stbpToolbar.Buttons(stbpIndice).Text.ToUpper, 1) <> 0 Then
+                        If InStr(stbpBotones, stbpToolbar.Buttons(stbpIndice).Text.ToUpper, CompareMethod.Text) <> 0 Then
                             stbpToolbar.Buttons(stbpIndice).Enabled = True
                         Else
                             stbpToolbar.Buttons(stbpIndice).Enabled = False
                         End If
                     ElseIf stbpComparacion = 2 Then
                         ' The image index is matched as text, so index 1 also matches inside "12".
-                        If InStr(stbpBotones, stbpToolbar.Buttons(stbpIndice).ImageIndex.ToString.Trim, 1) <> 0 Then
+                        If InStr(stbpBotones, stbpToolbar.Buttons(stbpIndice).ImageIndex.ToString.Trim, CompareMethod.Text) <> 0 Then
                             stbpToolbar.Buttons(stbpIndice).Enabled = True
                         Else
                             stbpToolbar.Buttons(stbpIndice).Enabled = False
@@ -61,13 +84,13 @@ Partial Module ModuloControl
             If stbpCantidadBotones > 0 Then
                 For stbpIndice = 0 To stbpCantidadBotones - 1
                     If stbpComparacion = 1 Then
-                        If InStr(stbpBotones, gpxpPanelToolBar.Items(stbpIndice).Text.ToUpper, 1) <> 0 Then
+                        If InStr(stbpBotones, gpxpPanelToolBar.Items(stbpIndice).Text.ToUpper, CompareMethod.Text) <> 0 Then
                             gpxpPanelToolBar.Items(stbpIndice).Enabled = True
                         Else
                             gpxpPanelToolBar.Items(stbpIndice).Enabled = False
                         End If
                     ElseIf stbpComparacion = 2 Then
-                        If InStr(stbpBotones, gpxpPanelToolBar.Items(stbpIndice).Name.ToUpper, 1) <> 0 Then
+                        If InStr(stbpBotones, gpxpPanelToolBar.Items(stbpIndice).Name.ToUpper, CompareMethod.Text) <> 0 Then
                             gpxpPanelToolBar.Items(stbpIndice).Enabled = True
                         Else
                             gpxpPanelToolBar.Items(stbpIndice).Enabled = False
@@ -227,7 +250,7 @@ Partial Module ModuloControl
             cantOpciones = smiMenuItem.MenuItems.Count
             If cantOpciones > 0 Then
                 For Indice = 0 To cantOpciones - 1
-                    If InStr(smiMenuItems, smiMenuItem.MenuItems.Item(Indice).Text.ToUpper, 1) <> 0 Then
+                    If InStr(smiMenuItems, smiMenuItem.MenuItems.Item(Indice).Text.ToUpper, CompareMethod.Text) <> 0 Then
                         smiMenuItem.MenuItems.Item(Indice).Enabled = True
                     Else
                         smiMenuItem.MenuItems.Item(Indice).Enabled = False

@@ -2,7 +2,7 @@
 ''' Module members are shared by the whole process. Every form reads and writes the same copy,
 ''' nothing synchronizes access, and a value stays set until some code overwrites it.
 ''' </summary>
-Module ModuloVariables
+Public Module ModuloVariables
 
     ''' <summary>
     ''' Const values are copied into each caller when it compiles, so after changing any constant
@@ -136,6 +136,54 @@ Module ModuloVariables
     Public m_vintCustomNoteAddOrInsert As Integer = 0
     Public m_vstrParentItemSelectedToApplyCustomNote As String = ""
     Public m_vstrParentKeyOptSelectedToApplyCustomNote As String = ""
+
+    ''' <summary>
+    ''' Maximum and free modifier rules of the item being built, parallel arrays read at the same
+    ''' index like the minimum rules of frmLanneRo, and resized with ReDim Preserve as rules are
+    ''' added.
+    ''' </summary>
+    Public vlngModifiersMaximumItem() As Long
+    Public vlngModifiersMaximumItemAdded() As Long
+    Public vlngModifiersMaximumItemCompleted() As Boolean
+    Public vlngModifiersRequiredModNameMax() As String
+    Public vlngModifiersRequiredItemIdMax() As String
+    Public vstrModifiersRequiredRndDocMax() As String
+    Public vlngModifiersRequiredGroupIdMax() As String
+    Public vlngModifiersRowCountItemSelMax() As Long
+    Public vboolModifierRequiredDisplayedMax() As Boolean
+    Public vboolModifierRequiredDeletedMax() As Boolean
+    Public vlngComboModTypeRequiredItemIdMax() As Integer
+    Public vlngModifiersFreeItem() As Long
+    Public vlngModifiersFreeItemAdded() As Long
+    Public vlngModifiersRequiredModNameFree() As String
+    Public vlngModifiersRequiredItemIdFree() As String
+    Public vstrModifiersRequiredRndDocFree() As String
+    Public vlngModifiersRequiredGroupIdFree() As String
+    Public vlngModifiersRowCountItemSelFree() As Long
+    Public vlngComboModTypeRequiredItemIdFree() As Integer
+    Public vlngModifiersRequiredItemDs() As String
+
+    ''' <summary>
+    ''' The forced-question queue split in two while it is reworked: the part up to the current
+    ''' question (_Ini) and the part after it (_End).
+    ''' </summary>
+    Public vSTRArrayItemIDForceQuestion_TEMP_Ini() As String
+    Public vSTRArrayParentIDForceQuestion_TEMP_Ini() As String
+    Public vdblArrayPriceModeForceQuestion_TEMP_Ini() As Double
+    Public vSTRArrayItemChIDForceQuestion_TEMP_Ini() As String
+    Public vLngArrayUniqIDForceQuestion_TEMP_Ini() As Long
+    Public vSTRArrayItemIDForceQuestion_TEMP_End() As String
+    Public vSTRArrayParentIDForceQuestion_TEMP_End() As String
+    Public vdblArrayPriceModeForceQuestion_TEMP_End() As Double
+    Public vSTRArrayItemChIDForceQuestion_TEMP_End() As String
+    Public vLngArrayUniqIDForceQuestion_TEMP_End() As Long
+
+    'Next products offered on the promotions panel
+    Public vstrNextOffersProductIDToShow() As String
+    Public vstrNextOffersProductDescToShow() As String
+    Public vstrNextOffersProductPathToShow() As String
+    Public vstrNextOffersProductMenuToShow() As String
+    Public vstrNextOffersProductKeyOptToShow() As String
 
     Public mvarNotaIdx As Int64
     Public mvarNotaText As String

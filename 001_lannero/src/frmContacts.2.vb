@@ -13,7 +13,7 @@ Partial Public Class frmContacts
     ''' before any list is filled, and the phone number in Tag decides whether a contact loads at
     ''' once. An empty data path ends the whole application with End, not just this form.
     ''' </summary>
-    Private Sub frmSipServerSettings_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub frmSipServerSettings_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
 
         'Inicializamos variables de ruta
         varRutaDatos = vLoadRuta()
@@ -160,7 +160,7 @@ Partial Public Class frmContacts
     ''' Clears and enables the record fields and sets the add flag. The phone box gets focus because
     ''' a new contact starts with its number.
     ''' </summary>
-    Private Sub tstbNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tstbNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tstbNew.Click, NewToolStripMenuItem.Click
         SetearToolBarPrincipal(Me.tstGeneral, "SAVE;CANCEL;EXIT", 1)
         SetearMenuStripItems(Me.MenuStrip1, "CONTACT", "SAVE;CANCEL;EXIT")
         fnSetEnabledDisableControlsTableRecursive(Me, True, "dtctMstr10101")
@@ -178,7 +178,7 @@ Partial Public Class frmContacts
     ''' The phone box is locked while editing, so the number shown stays the one that was loaded.
     ''' The add flag is cleared.
     ''' </summary>
-    Private Sub tstbEdit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tstbEdit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tstbEdit.Click, EditToolStripMenuItem.Click
         SetearToolBarPrincipal(Me.tstGeneral, "SAVE;CANCEL;EXIT;DELETE", 1)
         SetearMenuStripItems(Me.MenuStrip1, "CONTACT", "SAVE;CANCEL;EXIT;DELETE")
         fnSetEnabledDisableControlsTableRecursive(Me, True, "dtctMstr10101")
@@ -193,7 +193,7 @@ Partial Public Class frmContacts
     ''' Sets the cancel flag, which nothing here resets, and returns to browse mode with EDIT
     ''' offered. Field values stay on screen, only disabled.
     ''' </summary>
-    Private Sub tstbCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tstbCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tstbCancel.Click, CancelToolStripMenuItem.Click
 
         vboolCancelingAction = True
 

@@ -128,17 +128,16 @@ Partial Public Class frmContacts
 
 #Region "Instaciar vectores"
     ''' <summary>
-    ''' These arrays are declared with no bounds, so each one stays Nothing until a ReDim or an
-    ''' assignment. Reading Length or an element before that raises a NullReferenceException.
+    ''' These arrays hold four slots, 0 to 3. Every slot is Nothing until it is assigned.
     ''' </summary>
-    Dim strTabla() As String
-    Dim strIndiceTabla() As String
-    Dim strCamposTabla() As String
-    Dim strCamposTablaSelect() As String
-    Dim strTitulosColumnasTabla() As String
-    Dim strSizeColumnasTabla() As String
-    Dim strFormatoColumnasTabla() As String
-    Dim strPositionColumnasTabla() As String
+    Dim strTabla(3) As String
+    Dim strIndiceTabla(3) As String
+    Dim strCamposTabla(3) As String
+    Dim strCamposTablaSelect(3) As String
+    Dim strTitulosColumnasTabla(3) As String
+    Dim strSizeColumnasTabla(3) As String
+    Dim strFormatoColumnasTabla(3) As String
+    Dim strPositionColumnasTabla(3) As String
     ''' <summary>
     ''' Class-level Boolean fields start False and the Integer below starts at 0, so a fresh form
     ''' begins with none of these flags set.
@@ -149,14 +148,13 @@ Partial Public Class frmContacts
     Dim vstrHostNameQuery As String
 
     ''' <summary>
-    ''' These Public arrays are declared without bounds, so they start as Nothing. Even after a
-    ''' ReDim, every element is Nothing until a DataSet, DataView or DataTable is stored in it, so
-    ''' callers must check both the array and the slot. Being Public, any other code can also
-    ''' replace a whole array.
+    ''' These Public arrays hold four slots, 0 to 3. Every element is Nothing until a DataSet,
+    ''' DataView or DataTable is stored in it, so callers must check the slot. Being Public, any
+    ''' other code can also replace a whole array.
     ''' </summary>
-    Public ds() As DataSet
-    Public dv() As DataView
-    Public dtb() As DataTable
+    Public ds(3) As DataSet
+    Public dv(3) As DataView
+    Public dtb(3) As DataTable
 
     ''' <summary>
     ''' These ComboBox arrays are not WithEvents, so no Handles clause can bind to the controls they

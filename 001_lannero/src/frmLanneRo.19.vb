@@ -76,10 +76,10 @@ Partial Public Class frmLanneRo
             cmbStores.SelectedIndex = -1
             ctCmbDeliveryZone.SelectedIndex = -1
             ctCmbDeliveryZoneID.SelectedIndex = -1
-            vComboDeliveryZoneUniqueID.Item(0).SelectedIndex = -1
+            vComboDeliveryZoneUniqueID(0).SelectedIndex = -1
             cmbDeliveryZoneReadyTime.SelectedIndex = -1
-            vComboDeliveryZoneTimeStart.Item(0).SelectedIndex = -1
-            vComboDeliveryZoneTimeEnd.Item(0).SelectedIndex = -1
+            vComboDeliveryZoneTimeStart(0).SelectedIndex = -1
+            vComboDeliveryZoneTimeEnd(0).SelectedIndex = -1
 
             lintcursp = 0
             lblCustomerUpdated.BackColor = Color.White
@@ -604,26 +604,26 @@ Partial Public Class frmLanneRo
 
                                             End Try
                                             Try
-                                                vComboStoreLocationUniqueID.Item(0).SelectedIndex = cmbStores.SelectedIndex
+                                                vComboStoreLocationUniqueID(0).SelectedIndex = cmbStores.SelectedIndex
                                             Catch Exparams020 As Exception
 
                                             End Try
                                             Try
-                                                vComboStoreLocationGeoCode.Item(0).SelectedIndex = cmbStores.SelectedIndex
+                                                vComboStoreLocationGeoCode(0).SelectedIndex = cmbStores.SelectedIndex
                                             Catch Exparams021 As Exception
 
                                             End Try
 
                                             Try
-                                                vComboStoreFutureOrder.Item(0).SelectedIndex = cmbStores.SelectedIndex
+                                                vComboStoreFutureOrder(0).SelectedIndex = cmbStores.SelectedIndex
                                             Catch exParam1626 As Exception
                                             End Try
                                             Try
-                                                vComboStoreCustomSettingStoreAsApi.Item(0).SelectedIndex = cmbStores.SelectedIndex
+                                                vComboStoreCustomSettingStoreAsApi(0).SelectedIndex = cmbStores.SelectedIndex
                                             Catch exParam1626_ As Exception
                                             End Try
                                             Try
-                                                vComboStoreCustomTaxPlan.Item(0).SelectedIndex = cmbStores.SelectedIndex
+                                                vComboStoreCustomTaxPlan(0).SelectedIndex = cmbStores.SelectedIndex
                                             Catch exParam1626_1 As Exception
                                             End Try
 
@@ -633,16 +633,16 @@ Partial Public Class frmLanneRo
                                                 cmbStoreMerchantID.SelectedIndex = cmbStores.SelectedIndex
 
                                                 cmbStoreMerchantNo.SelectedIndex = cmbStores.SelectedIndex
-                                                vComboBranchLocationMenuDef.Item(0).SelectedIndex = cmbStores.SelectedIndex
-                                                vComboBranchLocationMenuPrdID.Item(0).SelectedIndex = cmbStores.SelectedIndex
-                                                vComboBranchLocationMenuCompanyID.Item(0).SelectedIndex = cmbStores.SelectedIndex
+                                                vComboBranchLocationMenuDef(0).SelectedIndex = cmbStores.SelectedIndex
+                                                vComboBranchLocationMenuPrdID(0).SelectedIndex = cmbStores.SelectedIndex
+                                                vComboBranchLocationMenuCompanyID(0).SelectedIndex = cmbStores.SelectedIndex
                                             Catch ExParam1626 As Exception
                                             End Try
 
                                             Try
-                                                vComboStoreCustomUserDef.Item(0).SelectedIndex = cmbStores.SelectedIndex
-                                                vComboStoreCustomUserDef.Item(1).SelectedIndex = cmbStores.SelectedIndex
-                                                vComboStoreCustomUserDef.Item(2).SelectedIndex = cmbStores.SelectedIndex
+                                                vComboStoreCustomUserDef(0).SelectedIndex = cmbStores.SelectedIndex
+                                                vComboStoreCustomUserDef(1).SelectedIndex = cmbStores.SelectedIndex
+                                                vComboStoreCustomUserDef(2).SelectedIndex = cmbStores.SelectedIndex
 
                                             Catch ExParam1626 As Exception
                                             End Try
@@ -659,7 +659,7 @@ Partial Public Class frmLanneRo
                                                     ' non-numeric value throws, and the Catch below then
                                                     ' skips the whole company switch, including the
                                                     ' order-type and menu reload.
-                                                    intSelectedComId = vComboBranchLocationMenuCompanyID.Item(0).Text
+                                                    intSelectedComId = vComboBranchLocationMenuCompanyID(0).Text
 
                                                     vintSelectedCallCpnyID = intSelectedComId
 
@@ -682,15 +682,15 @@ Partial Public Class frmLanneRo
 
                                                     If _vboolEnabledMenuFilterByStore Then
 
-                                                        If vComboBranchLocationMenuDef.Item(0).Text.Trim <> "" Then
-                                                            DisplayMenuCompanyBased(intSelectedComId, vComboBranchLocationMenuDef.Item(0).Text.Trim, False)
+                                                        If vComboBranchLocationMenuDef(0).Text.Trim <> "" Then
+                                                            DisplayMenuCompanyBased(intSelectedComId, vComboBranchLocationMenuDef(0).Text.Trim, False)
                                                         End If
-                                                        If vComboBranchLocationMenuPrdID.Item(0).Text.Trim <> "" Then
+                                                        If vComboBranchLocationMenuPrdID(0).Text.Trim <> "" Then
                                                             ' The branch's product ID becomes the company
                                                             ' default only when it is set and differs from the
                                                             ' current one.
-                                                            If vComboBranchLocationMenuPrdID.Item(0).Text.Trim <> m_gvstrCompanyDefaultProdID.Trim Then
-                                                                m_gvstrCompanyDefaultProdID = vComboBranchLocationMenuPrdID.Item(0).Text.Trim
+                                                            If vComboBranchLocationMenuPrdID(0).Text.Trim <> m_gvstrCompanyDefaultProdID.Trim Then
+                                                                m_gvstrCompanyDefaultProdID = vComboBranchLocationMenuPrdID(0).Text.Trim
                                                             End If
                                                         End If
 
@@ -732,22 +732,22 @@ Partial Public Class frmLanneRo
                                                 cmbctCustomerProfileInf8StorePwdCe.SelectedIndex = cmbStores.SelectedIndex
                                                 cmbctCustomerProfileInf4StorePH.SelectedIndex = cmbStores.SelectedIndex
                                                 cmbStoreReadyTime.SelectedIndex = cmbStores.SelectedIndex
-                                                vComboStoreLocationUniqueID.Item(0).SelectedIndex = cmbStores.SelectedIndex
+                                                vComboStoreLocationUniqueID(0).SelectedIndex = cmbStores.SelectedIndex
                                                 cmbStoreMerchantID.SelectedIndex = cmbStores.SelectedIndex
                                                 cmbStoreMerchantNo.SelectedIndex = cmbStores.SelectedIndex
-                                                vComboBranchLocationMenuDef.Item(0).SelectedIndex = cmbStores.SelectedIndex
-                                                vComboBranchLocationMenuPrdID.Item(0).SelectedIndex = cmbStores.SelectedIndex
-                                                vComboBranchLocationMenuCompanyID.Item(0).SelectedIndex = cmbStores.SelectedIndex
-                                                vComboStoreLocationGeoCode.Item(0).SelectedIndex = cmbStores.SelectedIndex
-                                                vComboStoreFutureOrder.Item(0).SelectedIndex = cmbStores.SelectedIndex
-                                                vComboStoreCustomSettingStoreAsApi.Item(0).SelectedIndex = cmbStores.SelectedIndex
-                                                vComboStoreCustomTaxPlan.Item(0).SelectedIndex = cmbStores.SelectedIndex
+                                                vComboBranchLocationMenuDef(0).SelectedIndex = cmbStores.SelectedIndex
+                                                vComboBranchLocationMenuPrdID(0).SelectedIndex = cmbStores.SelectedIndex
+                                                vComboBranchLocationMenuCompanyID(0).SelectedIndex = cmbStores.SelectedIndex
+                                                vComboStoreLocationGeoCode(0).SelectedIndex = cmbStores.SelectedIndex
+                                                vComboStoreFutureOrder(0).SelectedIndex = cmbStores.SelectedIndex
+                                                vComboStoreCustomSettingStoreAsApi(0).SelectedIndex = cmbStores.SelectedIndex
+                                                vComboStoreCustomTaxPlan(0).SelectedIndex = cmbStores.SelectedIndex
                                             Catch ExParam1626 As Exception
                                             End Try
                                             Try
-                                                vComboStoreCustomUserDef.Item(0).SelectedIndex = cmbStores.SelectedIndex
-                                                vComboStoreCustomUserDef.Item(1).SelectedIndex = cmbStores.SelectedIndex
-                                                vComboStoreCustomUserDef.Item(2).SelectedIndex = cmbStores.SelectedIndex
+                                                vComboStoreCustomUserDef(0).SelectedIndex = cmbStores.SelectedIndex
+                                                vComboStoreCustomUserDef(1).SelectedIndex = cmbStores.SelectedIndex
+                                                vComboStoreCustomUserDef(2).SelectedIndex = cmbStores.SelectedIndex
                                             Catch ExParam1626 As Exception
                                             End Try
 
@@ -755,7 +755,7 @@ Partial Public Class frmLanneRo
 
                                                 If m_vboolEnabledCompanyID And Not m_gvboolEnabledStoreFilterByCompany Then
 
-                                                    intSelectedComId = vComboBranchLocationMenuCompanyID.Item(0).Text
+                                                    intSelectedComId = vComboBranchLocationMenuCompanyID(0).Text
 
                                                     vintSelectedCallCpnyID = intSelectedComId
                                                     lintSelectedCid = 1
@@ -774,12 +774,12 @@ Partial Public Class frmLanneRo
 
                                                     If _vboolEnabledMenuFilterByStore Then
 
-                                                        If vComboBranchLocationMenuDef.Item(0).Text.Trim <> "" Then
-                                                            DisplayMenuCompanyBased(intSelectedComId, vComboBranchLocationMenuDef.Item(0).Text.Trim, False)
+                                                        If vComboBranchLocationMenuDef(0).Text.Trim <> "" Then
+                                                            DisplayMenuCompanyBased(intSelectedComId, vComboBranchLocationMenuDef(0).Text.Trim, False)
                                                         End If
-                                                        If vComboBranchLocationMenuPrdID.Item(0).Text.Trim <> "" Then
-                                                            If vComboBranchLocationMenuPrdID.Item(0).Text.Trim <> m_gvstrCompanyDefaultProdID.Trim Then
-                                                                m_gvstrCompanyDefaultProdID = vComboBranchLocationMenuPrdID.Item(0).Text.Trim
+                                                        If vComboBranchLocationMenuPrdID(0).Text.Trim <> "" Then
+                                                            If vComboBranchLocationMenuPrdID(0).Text.Trim <> m_gvstrCompanyDefaultProdID.Trim Then
+                                                                m_gvstrCompanyDefaultProdID = vComboBranchLocationMenuPrdID(0).Text.Trim
                                                             End If
                                                         End If
 
@@ -825,7 +825,7 @@ Partial Public Class frmLanneRo
 
                                                         cmbComboProfileinf0OrdertpPymAthzd.SelectedIndex = cmbOrderType.SelectedIndex
                                                         cmbComboProfileinf1OrderTpDlvryTp.SelectedIndex = cmbOrderType.SelectedIndex
-                                                        vComboOrderTypeUniqueID.Item(0).SelectedIndex = cmbOrderType.SelectedIndex
+                                                        vComboOrderTypeUniqueID(0).SelectedIndex = cmbOrderType.SelectedIndex
 
                                                         vboolSelectingOrderTypeNoRefresh = False
                                                     End If
@@ -912,9 +912,9 @@ Partial Public Class frmLanneRo
                                                     vboolSelectingDeliveryZoneNoRefresh = False
                                                     ' These three resets happen after the no-refresh
                                                     ' flag has been lowered.
-                                                    vComboDeliveryZoneTimeStart.Item(0).SelectedIndex = -1
-                                                    vComboDeliveryZoneTimeEnd.Item(0).SelectedIndex = -1
-                                                    vComboDeliveryZoneEnabledTime.Item(0).SelectedIndex = -1
+                                                    vComboDeliveryZoneTimeStart(0).SelectedIndex = -1
+                                                    vComboDeliveryZoneTimeEnd(0).SelectedIndex = -1
+                                                    vComboDeliveryZoneEnabledTime(0).SelectedIndex = -1
 
                                                 End If
 
@@ -1648,16 +1648,16 @@ Partial Public Class frmLanneRo
                                             cmbctCustomerProfileInf8StorePwdCe.SelectedIndex = cmbStores.SelectedIndex
                                             cmbctCustomerProfileInf4StorePH.SelectedIndex = cmbStores.SelectedIndex
                                             cmbStoreReadyTime.SelectedIndex = cmbStores.SelectedIndex
-                                            vComboStoreLocationUniqueID.Item(0).SelectedIndex = cmbStores.SelectedIndex
+                                            vComboStoreLocationUniqueID(0).SelectedIndex = cmbStores.SelectedIndex
                                             cmbStoreMerchantID.SelectedIndex = cmbStores.SelectedIndex
                                             cmbStoreMerchantNo.SelectedIndex = cmbStores.SelectedIndex
-                                            vComboBranchLocationMenuDef.Item(0).SelectedIndex = cmbStores.SelectedIndex
-                                            vComboBranchLocationMenuPrdID.Item(0).SelectedIndex = cmbStores.SelectedIndex
-                                            vComboBranchLocationMenuCompanyID.Item(0).SelectedIndex = cmbStores.SelectedIndex
-                                            vComboStoreLocationGeoCode.Item(0).SelectedIndex = cmbStores.SelectedIndex
-                                            vComboStoreFutureOrder.Item(0).SelectedIndex = cmbStores.SelectedIndex
-                                            vComboStoreCustomSettingStoreAsApi.Item(0).SelectedIndex = cmbStores.SelectedIndex
-                                            vComboStoreCustomTaxPlan.Item(0).SelectedIndex = cmbStores.SelectedIndex
+                                            vComboBranchLocationMenuDef(0).SelectedIndex = cmbStores.SelectedIndex
+                                            vComboBranchLocationMenuPrdID(0).SelectedIndex = cmbStores.SelectedIndex
+                                            vComboBranchLocationMenuCompanyID(0).SelectedIndex = cmbStores.SelectedIndex
+                                            vComboStoreLocationGeoCode(0).SelectedIndex = cmbStores.SelectedIndex
+                                            vComboStoreFutureOrder(0).SelectedIndex = cmbStores.SelectedIndex
+                                            vComboStoreCustomSettingStoreAsApi(0).SelectedIndex = cmbStores.SelectedIndex
+                                            vComboStoreCustomTaxPlan(0).SelectedIndex = cmbStores.SelectedIndex
 
 
                                         Catch ExParam2 As Exception
@@ -1665,9 +1665,9 @@ Partial Public Class frmLanneRo
                                         End Try
 
                                         Try
-                                            vComboStoreCustomUserDef.Item(0).SelectedIndex = cmbStores.SelectedIndex
-                                            vComboStoreCustomUserDef.Item(1).SelectedIndex = cmbStores.SelectedIndex
-                                            vComboStoreCustomUserDef.Item(2).SelectedIndex = cmbStores.SelectedIndex
+                                            vComboStoreCustomUserDef(0).SelectedIndex = cmbStores.SelectedIndex
+                                            vComboStoreCustomUserDef(1).SelectedIndex = cmbStores.SelectedIndex
+                                            vComboStoreCustomUserDef(2).SelectedIndex = cmbStores.SelectedIndex
 
                                         Catch ExParam3 As Exception
 
@@ -1693,21 +1693,21 @@ Partial Public Class frmLanneRo
                                                 cmbctCustomerProfileInf8StorePwdCe.SelectedIndex = cmbStores.SelectedIndex
                                                 cmbctCustomerProfileInf4StorePH.SelectedIndex = cmbStores.SelectedIndex
                                                 cmbStoreReadyTime.SelectedIndex = cmbStores.SelectedIndex
-                                                vComboStoreLocationUniqueID.Item(0).SelectedIndex = cmbStores.SelectedIndex
+                                                vComboStoreLocationUniqueID(0).SelectedIndex = cmbStores.SelectedIndex
                                                 cmbStoreMerchantID.SelectedIndex = cmbStores.SelectedIndex
                                                 cmbStoreMerchantNo.SelectedIndex = cmbStores.SelectedIndex
-                                                vComboBranchLocationMenuDef.Item(0).SelectedIndex = cmbStores.SelectedIndex
-                                                vComboBranchLocationMenuPrdID.Item(0).SelectedIndex = cmbStores.SelectedIndex
-                                                vComboBranchLocationMenuCompanyID.Item(0).SelectedIndex = cmbStores.SelectedIndex
-                                                vComboStoreLocationGeoCode.Item(0).SelectedIndex = cmbStores.SelectedIndex
-                                                vComboStoreFutureOrder.Item(0).SelectedIndex = cmbStores.SelectedIndex
-                                                vComboStoreCustomSettingStoreAsApi.Item(0).SelectedIndex = cmbStores.SelectedIndex
-                                                vComboStoreCustomTaxPlan.Item(0).SelectedIndex = cmbStores.SelectedIndex
+                                                vComboBranchLocationMenuDef(0).SelectedIndex = cmbStores.SelectedIndex
+                                                vComboBranchLocationMenuPrdID(0).SelectedIndex = cmbStores.SelectedIndex
+                                                vComboBranchLocationMenuCompanyID(0).SelectedIndex = cmbStores.SelectedIndex
+                                                vComboStoreLocationGeoCode(0).SelectedIndex = cmbStores.SelectedIndex
+                                                vComboStoreFutureOrder(0).SelectedIndex = cmbStores.SelectedIndex
+                                                vComboStoreCustomSettingStoreAsApi(0).SelectedIndex = cmbStores.SelectedIndex
+                                                vComboStoreCustomTaxPlan(0).SelectedIndex = cmbStores.SelectedIndex
 
                                                 Try
-                                                    vComboStoreCustomUserDef.Item(0).SelectedIndex = cmbStores.SelectedIndex
-                                                    vComboStoreCustomUserDef.Item(1).SelectedIndex = cmbStores.SelectedIndex
-                                                    vComboStoreCustomUserDef.Item(2).SelectedIndex = cmbStores.SelectedIndex
+                                                    vComboStoreCustomUserDef(0).SelectedIndex = cmbStores.SelectedIndex
+                                                    vComboStoreCustomUserDef(1).SelectedIndex = cmbStores.SelectedIndex
+                                                    vComboStoreCustomUserDef(2).SelectedIndex = cmbStores.SelectedIndex
 
                                                 Catch ExParam3 As Exception
 
@@ -1741,7 +1741,7 @@ Partial Public Class frmLanneRo
 
                                             cmbComboProfileinf0OrdertpPymAthzd.SelectedIndex = cmbOrderType.SelectedIndex
                                             cmbComboProfileinf1OrderTpDlvryTp.SelectedIndex = cmbOrderType.SelectedIndex
-                                            vComboOrderTypeUniqueID.Item(0).SelectedIndex = cmbOrderType.SelectedIndex
+                                            vComboOrderTypeUniqueID(0).SelectedIndex = cmbOrderType.SelectedIndex
 
                                         End If
                                     End If

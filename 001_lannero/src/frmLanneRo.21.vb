@@ -258,7 +258,7 @@ Partial Public Class frmLanneRo
     ''' Polls flags that the lookup dialogs raise. Each flag is cleared before its choice is
     ''' applied, so one raise applies a selection only once.
     ''' </summary>
-    Private Sub TimerQuery_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TimerQuery_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TimerQuery.Tick
         Dim cn As New ClassDataControles
         Dim intExtMode As Integer = 0
         ' Here intExtMode is not an error marker. It is 1 only when company IDs are enabled, and

@@ -128,17 +128,15 @@ Partial Public Class frmSipServerSettings
     Private FormInstanceType As System.Type
     Private selectQuery As String
     ''' <summary>
-    ''' Arrays declared with empty parentheses start as Nothing. Reading Length or indexing before a
-    ''' ReDim or an assignment throws NullReferenceException, not IndexOutOfRangeException, so a
-    ''' check for an empty list has to test for Nothing first.
+    ''' These arrays hold four slots, 0 to 3. Each slot is Nothing until it is assigned.
     ''' </summary>
-    Private strTabla() As String
-    Private strIndiceTabla() As String
-    Private strCamposTabla() As String
-    Private strCamposTablaSelect() As String
-    Private strTitulosColumnasTabla() As String
-    Private strSizeColumnasTabla() As String
-    Private strFormatoColumnasTabla() As String
+    Private strTabla(3) As String
+    Private strIndiceTabla(3) As String
+    Private strCamposTabla(3) As String
+    Private strCamposTablaSelect(3) As String
+    Private strTitulosColumnasTabla(3) As String
+    Private strSizeColumnasTabla(3) As String
+    Private strFormatoColumnasTabla(3) As String
     ''' <summary>
     ''' Both flags start as False for each new instance of the form.
     ''' </summary>
@@ -147,20 +145,19 @@ Partial Public Class frmSipServerSettings
     Private vstrTempSelectedSipAccountServer As String
     Private vboolTempvExecutingChangeInSIPAccount As Boolean
     ''' <summary>
-    ''' These arrays are Public and also start as Nothing. Any other form can replace or resize
-    ''' them, so a length read earlier may no longer hold after other code runs.
+    ''' These arrays are Public and also hold four slots, 0 to 3. Any other form can replace or
+    ''' resize them, so a length read earlier may no longer hold after other code runs.
     ''' </summary>
-    Public ds() As DataSet
-    Public dv() As DataView
-    Public dtb() As DataTable
+    Public ds(3) As DataSet
+    Public dv(3) As DataView
+    Public dtb(3) As DataTable
     ''' <summary>
-    ''' These combo box arrays also begin as Nothing. After a ReDim each element is Nothing until a
-    ''' ComboBox is assigned, and a ComboBox stored here is not shown unless it is added to a
-    ''' Controls collection.
+    ''' Each element of these combo box arrays is Nothing until a ComboBox is assigned, and a
+    ''' ComboBox stored here is not shown unless it is added to a Controls collection.
     ''' </summary>
-    Public varComboIndicesReales() As ComboBox
-    Public varComboIndicesFieldType() As ComboBox
-    Public varComboIndicesFieldSize() As ComboBox
+    Public varComboIndicesReales(3) As ComboBox
+    Public varComboIndicesFieldType(3) As ComboBox
+    Public varComboIndicesFieldSize(3) As ComboBox
     Public dsSpSrvr92101 As DataSet
     ''' <summary>
     ''' Dim at class level declares a Private field, the same as writing Private.
@@ -170,6 +167,6 @@ Partial Public Class frmSipServerSettings
     Private vboolRefreshAfterSipUserEdit As Boolean
 
     'PUBLIC CONTROLS
-    Public vCtrlTextboxtxtSipAccountDefault As TextBox
+    Public vCtrlTextboxtxtSipAccountDefault As New TextBox
 
 End Class

@@ -2,7 +2,7 @@ Imports System.Data.OleDb
 Partial Public Class frmSipServerSettings
     Inherits System.Windows.Forms.Form
 
-    Private Sub frmSipServerSettings_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub frmSipServerSettings_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         varRutaDatos = vLoadRuta()
         ' An empty data path ends the whole application through End, not just this form.
         If varRutaDatos = "" Then
@@ -203,7 +203,7 @@ Partial Public Class frmSipServerSettings
     ''' <summary>
     ''' Switches to the new-record state, in which Delete is not offered.
     ''' </summary>
-    Private Sub tstbNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tstbNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tstbNew.Click, NewToolStripMenuItem.Click
         Call SetearToolBarPrincipal(tstGeneral, "SAVE;CANCEL;EXIT", 1)
         Call SetearMenuStripItems(MenuStrip1, "SIP DOMAIN", "SAVE;CANCEL;EXIT")
 
@@ -224,7 +224,7 @@ Partial Public Class frmSipServerSettings
     ''' <summary>
     ''' Switches to the edit state, where Delete is offered and the tree is locked.
     ''' </summary>
-    Private Sub tstbEdit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tstbEdit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tstbEdit.Click, EditToolStripMenuItem.Click
         Call SetearToolBarPrincipal(tstGeneral, "SAVE;CANCEL;EXIT;DELETE", 1)
         Call SetearMenuStripItems(MenuStrip1, "SIP DOMAIN", "SAVE;CANCEL;EXIT;DELETE")
 
@@ -236,7 +236,7 @@ Partial Public Class frmSipServerSettings
         twSipAccount.Enabled = False
     End Sub
 
-    Private Sub tstbCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tstbCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tstbCancel.Click, CancelToolStripMenuItem.Click
         vboolCancelingAction = True
         ' After a cancel, Edit and Delete are offered as well, unlike the New and Exit state shown
         ' at load when no domain is selected.

@@ -145,7 +145,7 @@ Partial Public Class frmSipServerSettings
     ''' <summary>
     ''' Cancelling the dialog leaves the current path unchanged.
     ''' </summary>
-    Private Sub btnSelectPathRec_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnSelectPathRec_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSelectPathRec.Click
         If FolderBrowserDialog1.ShowDialog = DialogResult.OK Then
             ' The stored path always ends with a backslash, so a file name can be appended
             ' directly. A drive root such as "C:\" already ends with one and becomes "C:\\".
@@ -157,7 +157,7 @@ Partial Public Class frmSipServerSettings
     ''' A details window is opened for the account in column 0 of the current grid row. A blank cell
     ''' opens it with an empty Tag, just as btnNewSipUser_Click does for a new account.
     ''' </summary>
-    Private Sub dgrdSipUsers_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub dgrdSipUsers_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgrdSipUsers.DoubleClick
 
         ' The flags and the timer are set before Show, because Show is modeless and returns at
         ' once. Nothing after it waits for the details window to close.
@@ -186,7 +186,7 @@ Partial Public Class frmSipServerSettings
     ''' Opens an empty details window. The empty Tag is what distinguishes a new account from one
     ''' opened from the grid.
     ''' </summary>
-    Private Sub btnNewSipUser_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btnNewSipUser_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnNewSipUser.Click
 
         vboolRefreshAfterSipUserEdit = True
         vboolRetorningRefreshAfterSipUserEdit = False

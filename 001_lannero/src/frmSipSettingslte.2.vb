@@ -4,7 +4,7 @@ Imports System.Data.SqlClient
 Partial Public Class frmSipSettingslte
     Inherits System.Windows.Forms.Form
 
-    Private Sub tstbSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tstbSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tstbSave.Click
 
         Dim vLnstrFrmAct As System.Windows.Forms.Control = Me
         ' Any control still not ready stops the save, and nothing is written.
@@ -74,7 +74,7 @@ Partial Public Class frmSipSettingslte
 
     End Sub
 
-    Private Sub twSipAccount_AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs)
+    Private Sub twSipAccount_AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles twSipAccount.AfterSelect
         Try
             ' Empty nodes and the "SIP Domain" root node are ignored. The root label must match
             ' the one passed to the tree fill calls.
@@ -105,14 +105,14 @@ Partial Public Class frmSipSettingslte
     Private Sub twSipAccount_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
     End Sub
 
-    Private Sub tstbExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tstbExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tstbExit.Click
         ' Only here is the session flag copied to the shared flag, so the caller learns on exit
         ' whether any account was saved while the screen was open.
         vboolExecutingChangeInSIPAccount = vboolTempvExecutingChangeInSIPAccount
         Me.Close()
     End Sub
 
-    Private Sub tstbDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tstbDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tstbDelete.Click
         ' Any answer other than No goes ahead, and with Yes/No buttons that means only Yes.
         If MsgBox("Are you sure to delete the selected record. Please confirm. ", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "Deleting record.") <> MsgBoxResult.No Then
             clctrl = New ClassDataControles
@@ -136,35 +136,35 @@ Partial Public Class frmSipSettingslte
         End If
     End Sub
 
-    Private Sub NewToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub NewToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NewToolStripMenuItem.Click
         tstbNew_Click(sender, e)
     End Sub
 
-    Private Sub EditToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub EditToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EditToolStripMenuItem.Click
         tstbEdit_Click(sender, e)
     End Sub
 
-    Private Sub SaveToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SaveToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveToolStripMenuItem.Click
         tstbSave_Click(sender, e)
     End Sub
 
-    Private Sub CancelToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CancelToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CancelToolStripMenuItem.Click
         tstbCancel_Click(sender, e)
     End Sub
 
-    Private Sub DeleteToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub DeleteToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DeleteToolStripMenuItem.Click
         tstbDelete_Click(sender, e)
     End Sub
 
-    Private Sub ExitToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ExitToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExitToolStripMenuItem1.Click
         tstbExit_Click(sender, e)
     End Sub
 
-    Private Sub ExitToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ExitToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExitToolStripMenuItem.Click
         tstbExit_Click(sender, e)
     End Sub
 
-    Private Sub btnSetSipDefault_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnSetSipDefault_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSetSipDefault.Click
         clctrl = New ClassDataControles
         If m_gvintWorkingDatabaseType_SQLServer_Access = 1 Then
             clctrl.UpdateAnyTableCtrlDataTableSp(Me, "dtSpSrvr92101", "P", dsSpSrvr92101, "SpUpdateSQLSetSpccNmDefdtCfCfgn35001", sqlConncnConEvviTix2)
@@ -182,12 +182,12 @@ Partial Public Class frmSipSettingslte
 
     End Sub
 
-    Private Sub btnEditDialPlan_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnEditDialPlan_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEditDialPlan.Click
         txtDialPlan.Enabled = True
         txtDialPlan.Focus()
     End Sub
 
-    Private Sub btnNewDialPlan_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnNewDialPlan_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNewDialPlan.Click
         ' Marks the dial plan as new. The text is cleared so the user starts from an empty plan.
         vboolNewDialPlan = True
         txtDialPlan.Enabled = True
