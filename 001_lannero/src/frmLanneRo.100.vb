@@ -283,4 +283,296 @@ Partial Public Class frmLanneRo
 
 #End Region
 
+#Region "Web ordering members and BluePay payment link"
+
+    ''' <summary>
+    ''' Sends one request to the web ordering service: the integration URL from the settings
+    ''' joined with pCommand. pJsonBody, when given, is posted as JSON; otherwise the request is a
+    ''' GET. Returns the answer text, or "" when the call fails; the failure text is kept in
+    ''' m_vStrCancelSendingNewOrderByNoMemberASReasons.
+    ''' </summary>
+    Private Function SendWebOrderingRequest(ByVal pCommand As String, ByVal pJsonBody As String) As String
+        Try
+            Using wcWebOrdering As New System.Net.WebClient
+                wcWebOrdering.Encoding = System.Text.Encoding.UTF8
+                wcWebOrdering.Headers.Add("Content-Type", "application/json")
+                If m_vstrWebOrderIntegrationUserToken.Trim <> "" Then
+                    wcWebOrdering.Headers.Add("Authorization", "Token " & m_vstrWebOrderIntegrationUserToken.Trim)
+                End If
+                If m_vstrWebOrderIntegrationUserID.Trim <> "" Then
+                    wcWebOrdering.Credentials = New System.Net.NetworkCredential(m_vstrWebOrderIntegrationUserID.Trim, m_vstrWebOrderIntegrationUserPWD.Trim)
+                End If
+                Dim vstrUrl As String = m_vstrWebOrderIntegrationURL.Trim.TrimEnd("/"c) & "/" & pCommand.Trim.TrimStart("/"c)
+                If pJsonBody.Trim = "" Then
+                    Return wcWebOrdering.DownloadString(vstrUrl)
+                End If
+                Return wcWebOrdering.UploadString(vstrUrl, "POST", pJsonBody.Trim)
+            End Using
+        Catch ex As Exception
+            m_vStrCancelSendingNewOrderByNoMemberASReasons = ex.Message
+            UpdateLog("Error #1000201 " & ex.Message & " " & pCommand, CurDir.Trim & "\Logfile.txt")
+            Return ""
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' Reads the members in a web ordering answer: a list of members, an object holding the list
+    ''' in "objects" or "results", or a single member.
+    ''' </summary>
+    Private Function WebMembersFromAnswer(ByVal pAnswer As String) As List(Of Dictionary(Of String, Object))
+        Dim lstMembers As New List(Of Dictionary(Of String, Object))
+        Try
+            Dim objAnswer As Object = New System.Web.Script.Serialization.JavaScriptSerializer().DeserializeObject(pAnswer)
+            If TypeOf objAnswer Is Dictionary(Of String, Object) Then
+                Dim dicAnswer As Dictionary(Of String, Object) = objAnswer
+                If dicAnswer.ContainsKey("objects") Then
+                    objAnswer = dicAnswer("objects")
+                ElseIf dicAnswer.ContainsKey("results") Then
+                    objAnswer = dicAnswer("results")
+                ElseIf dicAnswer.ContainsKey("id") Then
+                    lstMembers.Add(dicAnswer)
+                End If
+            End If
+            If TypeOf objAnswer Is Object() Then
+                For Each objMember As Object In CType(objAnswer, Object())
+                    If TypeOf objMember Is Dictionary(Of String, Object) Then lstMembers.Add(objMember)
+                Next
+            End If
+        Catch ex As Exception
+        End Try
+        Return lstMembers
+    End Function
+
+    ''' <summary>
+    ''' Returns the text of one field of a web member, "" when it is missing or null.
+    ''' </summary>
+    Private Function WebMemberField(ByVal pMember As Dictionary(Of String, Object), ByVal pField As String) As String
+        If pMember.ContainsKey(pField) AndAlso pMember(pField) IsNot Nothing Then Return pMember(pField).ToString.Trim
+        Return ""
+    End Function
+
+    ''' <summary>
+    ''' Returns the web member id of the first member with this phone number, "" when none.
+    ''' </summary>
+    Public Function ProccessFindWebMemberIDByPhone(ByVal pPhone As String) As String
+        If pPhone.Trim = "" Then Return ""
+        Dim lstMembers As List(Of Dictionary(Of String, Object)) = WebMembersFromAnswer(SendWebOrderingRequest(m_vstrSearchWebMemberCommandByPhoneURL & Uri.EscapeDataString(pPhone.Trim), ""))
+        If lstMembers.Count = 0 Then Return ""
+        Return WebMemberField(lstMembers(0), "id")
+    End Function
+
+    ''' <summary>
+    ''' Creates the caller as a web member (name, birth date, email and phone of the form) and
+    ''' returns the new member id, "" when the service does not give one.
+    ''' </summary>
+    Public Function GetNewMemberIdASWebOrdering() As String
+        Dim vstrMemberJson As String = InitializeAppSuiteNewMemberParams(txtClientName.Text.Trim, dtpDateCustomer1.Value, Now, txtEmailClient.Text.Trim, 1, txtPhoneClient.Text.Trim, "")
+        If vstrMemberJson Is Nothing OrElse vstrMemberJson.Trim = "" Then Return ""
+        Dim lstMembers As List(Of Dictionary(Of String, Object)) = WebMembersFromAnswer(SendWebOrderingRequest(m_vstrWebMembersCommandURL, vstrMemberJson))
+        If lstMembers.Count = 0 Then Return ""
+        Return WebMemberField(lstMembers(0), "id")
+    End Function
+
+    ''' <summary>
+    ''' Registers one address (with its local address id) on the web member pMemberID.
+    ''' </summary>
+    Public Sub ProccessNewWebMemberAddress(ByVal pMemberID As String, ByVal pAddressLabel As String, ByVal pFullAddress As String, ByVal pAddressCity As String, ByVal pState As String, ByVal pZipCode As String, ByVal pAddressID As String)
+        Dim vstrAddressJson As String = InitializeAppSuiteMemberAddress(pAddressLabel, pFullAddress, pAddressCity, pState, pZipCode, pAddressID)
+        If vstrAddressJson.Trim = "" Then Exit Sub
+        SendWebOrderingRequest(m_vstrSearchWebListMemberAddressCommandURL & pMemberID.Trim & m_vstrWebListMemberAddressCommandComplementURL, vstrAddressJson)
+    End Sub
+
+    ''' <summary>
+    ''' Asks the web ordering service to send the customer the payment link for reference
+    ''' pReferenceNo and amount pAmount. Returns True when the service took the request.
+    ''' </summary>
+    Public Function ProccessPaymentLinkingNotification(ByVal pReferenceNo As String, ByVal pEmail As String, ByVal pIsOrderPayment As Boolean, ByVal pAmount As Double) As Boolean
+        Dim vstrNotificationJson As String = InitializeAppSuitePaymentNotificationParams(pReferenceNo, "Payment " & pReferenceNo.Trim, pIsOrderPayment, pAmount, pEmail, vintSelectedDefaultCpnyID)
+        If vstrNotificationJson.Trim = "" Then Return False
+        m_vStrCancelSendingNewOrderByNoMemberASReasons = ""
+        SendWebOrderingRequest(m_vstrWebOrderPaymentLinkURL, vstrNotificationJson)
+        Return m_vStrCancelSendingNewOrderByNoMemberASReasons.Trim = ""
+    End Function
+
+    ''' <summary>
+    ''' Opens the local BluePay payment page in the web navigator. Returns False when it cannot
+    ''' be opened.
+    ''' </summary>
+    Public Function ExecuteBluepayLocalUrl(ByVal pUrl As String) As Boolean
+        Try
+            tsttxtUrlAddress.Text = pUrl.Trim
+            WebBrowserStatus.Navigate(pUrl.Trim)
+            Return True
+        Catch ex As Exception
+            UpdateLog("Error #1000202 " & ex.Message, CurDir.Trim & "\Logfile.txt")
+            Return False
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' Returns the payment account BluePay gave for the order and token (invoice id).
+    ''' </summary>
+    Public Function FindBluePayLinkPaymentAccount(ByVal pOrderNo As String, ByVal pToken As String, ByVal pOdbcConnection As Odbc.OdbcConnection) As String
+        Dim dtFoundRows As DataTable = FindDataRowsSpOledb(pOdbcConnection, "{call spGetSQLTablesQrydtSoBlup20130SrcAcct(?,?)}", "SELECT * FROM dtSoBlup20130 WHERE IdOrd = ? AND INVOICE_ID = ?", pOrderNo.Trim, pToken.Trim)
+        If dtFoundRows.Rows.Count = 0 Then Return ""
+        Return dtFoundRows.Rows(dtFoundRows.Rows.Count - 1)("PAYMENT_ACCOUNT").ToString.Trim
+    End Function
+
+    ''' <summary>
+    ''' Makes pToken the payment token of the order on screen, with its payment account.
+    ''' </summary>
+    Private Sub SetBluePayTokenSelected(ByVal pToken As String, ByVal pPaymentAccount As String)
+        m_vstrBluePayLinkingProccessLinkNo = pToken.Trim
+        vTextBoxMemberLastTokenNo.Text = pToken.Trim
+        tstLbl4PaymentToken.Text = "Token: " & pToken.Trim
+        tstLabelBPToken.Text = "Token: " & pToken.Trim
+        m_vstrBluePayPaymentToken = pToken.Trim
+        m_vstrBluePayLinkingPayment_Account = pPaymentAccount.Trim
+        m_gvboolTokenSelectedFromCustomerList = pToken.Trim <> ""
+    End Sub
+
+    ''' <summary>
+    ''' Lists the BluePay tokens saved for this phone and name in the member token list, and makes
+    ''' the newest one the token of the order. Without a token the token fields are cleared.
+    ''' </summary>
+    Public Sub DisplayTokenNumberBluePayByPhoneAndName(ByVal pPhone As String, ByVal pName As String, ByVal pOdbcConnection As Odbc.OdbcConnection)
+        Dim dtFoundRows As DataTable = FindDataRowsSpOledb(pOdbcConnection, "{call spGetSQLTablesQrydtSoBlup20130SrcPhNm(?,?)}", "SELECT * FROM dtSoBlup20130 WHERE ph = ? AND nm = ? ORDER BY dt", pPhone.Trim, pName.Trim)
+        Dim vstrToken As String = ""
+        Dim vstrAccount As String = ""
+        dgrdMemberTokenList.Rows.Clear()
+        For Each rowToken As DataRow In dtFoundRows.Rows
+            If rowToken("INVOICE_ID").ToString.Trim <> "" Then
+                vstrToken = rowToken("INVOICE_ID").ToString.Trim
+                vstrAccount = rowToken("PAYMENT_ACCOUNT").ToString.Trim
+                dgrdMemberTokenList.Rows.Add(vstrToken, rowToken("MmbrID").ToString.Trim, rowToken("nm").ToString.Trim, vstrAccount, rowToken("ph").ToString.Trim, rowToken("IdOrd").ToString.Trim)
+            End If
+        Next
+        SetBluePayTokenSelected(vstrToken, vstrAccount)
+    End Sub
+
+    Private Sub tstBtnShowTokens_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tstBtnShowTokens.Click
+        DisplayTokenNumberBluePayByPhoneAndName(txtPhoneClient.Text.Trim, txtClientName.Text.Trim, sqlConnEvviTixOdbcUpdate19_4)
+        tlpMemberTokenList.BringToFront()
+        tlpMemberTokenList.Visible = True
+    End Sub
+
+    Private Sub btnSelectMemberTokenLst_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSelectMemberTokenLst.Click
+        If dgrdMemberTokenList.CurrentRow IsNot Nothing Then
+            SetBluePayTokenSelected(dgrdMemberTokenList.CurrentRow.Cells(0).FormattedValue.ToString, dgrdMemberTokenList.CurrentRow.Cells(3).FormattedValue.ToString)
+        End If
+        tlpMemberTokenList.Visible = False
+    End Sub
+
+    Private Sub btnCloseMemberTokenLst_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCloseMemberTokenLst.Click
+        tlpMemberTokenList.Visible = False
+    End Sub
+
+    Private Sub btnFindASMemberList_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFindASMemberList.Click
+        rdbSrcAs_CheckedChanged(sender, e)
+        tlpAppSSearch.BringToFront()
+        tlpAppSSearch.Visible = True
+    End Sub
+
+    ''' <summary>
+    ''' The search value starts with the caller's phone, email or member id, as the kind chosen.
+    ''' </summary>
+    Private Sub rdbSrcAs_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rdbSrcAsPhone.CheckedChanged, rdbSrcAsEmail.CheckedChanged, rdbSrcAsMemberID.CheckedChanged
+        If rdbSrcAsPhone.Checked Then
+            txtSearchValueAS.Text = txtPhoneClient.Text.Trim
+        ElseIf rdbSrcAsEmail.Checked Then
+            txtSearchValueAS.Text = txtSelectedEmail.Text.Trim
+        Else
+            txtSearchValueAS.Text = vTextBoxASMemberID.Text.Trim
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Looks the web members up by phone, email or member id and lists them.
+    ''' </summary>
+    Private Sub btnSearchASMembers_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSearchASMembers.Click
+        Dim vstrCommand As String
+        If txtSearchValueAS.Text.Trim = "" Then Exit Sub
+        If rdbSrcAsPhone.Checked Then
+            vstrCommand = m_vstrSearchWebMemberCommandByPhoneURL & Uri.EscapeDataString(txtSearchValueAS.Text.Trim)
+        ElseIf rdbSrcAsEmail.Checked Then
+            vstrCommand = m_vstrSearchWebMemberCommandByEmailURL & Uri.EscapeDataString(txtSearchValueAS.Text.Trim)
+        Else
+            vstrCommand = m_vstrWebMembersCommandURL & "/" & Uri.EscapeDataString(txtSearchValueAS.Text.Trim)
+        End If
+        dgrdListQueueTime.Rows.Clear()
+        For Each dicMember As Dictionary(Of String, Object) In WebMembersFromAnswer(SendWebOrderingRequest(vstrCommand, ""))
+            dgrdListQueueTime.Rows.Add(WebMemberField(dicMember, "id"), WebMemberField(dicMember, "first_name"), WebMemberField(dicMember, "last_name"), _
+                                       WebMemberField(dicMember, "phone"), WebMemberField(dicMember, "email"), WebMemberField(dicMember, "loyalty_cards_numbers"), _
+                                       WebMemberField(dicMember, "gift_card_number"), WebMemberField(dicMember, "id"))
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Takes the chosen web member as the member of the caller: id, email and, when the name box
+    ''' is empty, the name.
+    ''' </summary>
+    Private Sub btnSelectAsSrc_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSelectAsSrc.Click
+        If dgrdListQueueTime.CurrentRow IsNot Nothing Then
+            vTextBoxASMemberID.Text = dgrdListQueueTime.CurrentRow.Cells(0).FormattedValue.ToString.Trim
+            lblWebMemberID.Text = " " & vTextBoxASMemberID.Text.Trim
+            If dgrdListQueueTime.CurrentRow.Cells(4).FormattedValue.ToString.Trim <> "" Then
+                txtSelectedEmail.Text = dgrdListQueueTime.CurrentRow.Cells(4).FormattedValue.ToString.Trim
+                txtEmailClient.Text = txtSelectedEmail.Text
+            End If
+            If txtClientName.Text.Trim = "" Then
+                txtClientName.Text = (dgrdListQueueTime.CurrentRow.Cells(1).FormattedValue.ToString.Trim & " " & dgrdListQueueTime.CurrentRow.Cells(2).FormattedValue.ToString.Trim).Trim
+            End If
+        End If
+        tlpAppSSearch.Visible = False
+    End Sub
+
+    Private Sub btnCloseAsSrc_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCloseAsSrc.Click
+        tlpAppSSearch.Visible = False
+    End Sub
+
+#End Region
+
+#Region "Payment"
+
+    ''' <summary>
+    ''' The payment type buttons act as one choice: the one clicked stays checked.
+    ''' </summary>
+    Private Sub tsbPaymentType_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        tsbCreditCard.Checked = sender Is tsbCreditCard
+        tsbCash.Checked = sender Is tsbCash
+        tsbeCheck.Checked = sender Is tsbeCheck
+    End Sub
+
+    ''' <summary>
+    ''' Opens the card payment frame for the order total.
+    ''' </summary>
+    Private Sub btnMenu1Payment_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnMenu1Payment.Click
+        txtPaymentAmount.Text = ClearTexboxCommaValue(txtOrderGranTotal.Text).ToString("0.00")
+        tlpFramePayment.Enabled = True
+        tlpFramePayment.BringToFront()
+        tlpFramePayment.Visible = True
+    End Sub
+
+    ''' <summary>
+    ''' Starts the card payment: through the TCP gateway of cardnet.ini when it is enabled,
+    ''' otherwise through BluePay or the local card terminal.
+    ''' </summary>
+    Private Sub btnProccessPayment_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnProccessPayment.Click
+        If mvboolInterfaceTCPIPCreditCardEnabled Then
+            btnProccessPaymentTCP()
+        Else
+            fnProccessPaymentBluePay()
+        End If
+    End Sub
+
+    Private Sub btnMenu9OKCrdCardPymnt_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnMenu9OKCrdCardPymnt.Click
+        tlpFramePayment.Visible = False
+    End Sub
+
+    Private Sub btnCloseBpToken_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCloseBpToken.Click
+        tlpBluePayToken.Visible = False
+    End Sub
+
+#End Region
+
 End Class

@@ -10,7 +10,7 @@ Imports System.Runtime.InteropServices
 Partial Module Modgrl
 
 #Region "Public Module Subroutines & Functions"
-    Private Sub SaveCustomerOrderNameParams(pstrCustomerPhone As String, pstrCustomerName As String, pstrCustomerExtension As String, pstrCustomerDepto As String _
+    Public Sub SaveCustomerOrderNameParams(pstrCustomerPhone As String, pstrCustomerName As String, pstrCustomerExtension As String, pstrCustomerDepto As String _
                                             , pstrCelPhoneSMS As String, pboolEnableSMS As Boolean, _
                                             sconCdIntCt As String, sconCodeID As Integer, sqlConnParam1 As OdbcConnection, sqlConnParam2 As OdbcConnection)
         'Variable definitions
