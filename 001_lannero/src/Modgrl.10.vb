@@ -1,4 +1,4 @@
-Partial Module Modgrl
+Partial Public Module Modgrl
 
 #Region "Log files"
 

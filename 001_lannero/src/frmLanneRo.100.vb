@@ -575,4 +575,305 @@ Partial Public Class frmLanneRo
 
 #End Region
 
+#Region "Menus, offers and allowed modifiers"
+
+    ''' <summary>
+    ''' Reads the menu option pKeyOpt of the menu in use (dtRtOpGr75103). Returns True when it is a
+    ''' topping option (tppng set), and sets vboolOfferMenuOptionSelected when it is the offers
+    ''' option (ofrs set).
+    ''' </summary>
+    Public Function FindMenuOptionsType(ByVal pKeyOpt As String, ByVal pTypeMultiCpny As Integer, ByVal pCpnyID As Integer) As Boolean
+        Dim vdrOptions() As DataRow
+        Dim vstrFilter As String = "keyopt = '" & pKeyOpt.Trim.Replace("'", "''") & "' and grp = '" & vMenuGrp.Trim.Replace("'", "''") & "'"
+        If pTypeMultiCpny = 1 Then vstrFilter = vstrFilter & " and CpnyID = " & CStr(pCpnyID)
+        vboolOfferMenuOptionSelected = False
+        vdrOptions = FindRowsListTable(dtRtOpGr75103MenuOptions_DT, vstrFilter, "select * from dtRtOpGr75103 where keyopt = ?", pKeyOpt.Trim)
+        If vdrOptions.Length = 0 Then Return False
+        vboolOfferMenuOptionSelected = vdrOptions(0)("ofrs").ToString.Trim = "1" Or vdrOptions(0)("ofrs").ToString.Trim.ToUpper = "TRUE"
+        Return vdrOptions(0)("tppng").ToString.Trim = "1" Or vdrOptions(0)("tppng").ToString.Trim.ToUpper = "TRUE"
+    End Function
+
+    ''' <summary>
+    ''' Gives the buttons of menu option pKeyOpt of menu pMenuGrp their colours.
+    ''' </summary>
+    Public Sub FindColorsMenuIdOptions(ByVal pMenuGrp As String, ByVal pKeyOpt As String)
+        If m_vboolEnabledCompanyID Then
+            FindGeneralMenuIdOptionsv2(pKeyOpt, pMenuGrp, 1, vintSelectedCallCpnyID)
+        Else
+            FindGeneralMenuIdOptionsv2(pKeyOpt, pMenuGrp, 0, 0)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Returns the modifier group code of menu option number fmoId of menu fmoMenuGroup, "" for 0.
+    ''' </summary>
+    Public Function FindModifierCodeIdOptions(ByVal fmoId As Integer, ByVal fmoMenuGroup As String) As String
+        If fmoId = 0 Then Return ""
+        FindModifierMenuIdOptions(fmoId, fmoMenuGroup)
+        Return m_vstrOptionModifierGroupIdSelected
+    End Function
+
+    ''' <summary>
+    ''' Returns the short name of the modifier group pModGroupId (dtRtModL75106).
+    ''' </summary>
+    Public Function fFindModifierNameMaster(ByVal pModGroupId As String) As String
+        Dim vdrGroups() As DataRow = FindRowsListTable(dtRtModL75106ModifierList_DT, "MdId = '" & pModGroupId.Trim.Replace("'", "''") & "'", "select * from dtRtModL75106 where MdId = ?", pModGroupId.Trim)
+        If vdrGroups.Length = 0 Then Return ""
+        Return vdrGroups(0)("mdshnm").ToString.Trim
+    End Function
+
+    ''' <summary>
+    ''' Size rows (dtRtMSze75104) of menu option pKeyOpt of the menu in use; for the offers option
+    ''' these are its offer categories.
+    ''' </summary>
+    Private Function FindMenuSizeRows(ByVal pFilter As String, ByVal pOledbText As String, ByVal pOledbValue As Object) As DataRow()
+        Return FindRowsListTable(dtRtMSze75104SizeMenuList_DT, pFilter, pOledbText, pOledbValue)
+    End Function
+
+    ''' <summary>
+    ''' Shows the offer categories of the offers option pKeyOpt on the offers tool bar, each button
+    ''' tagged with its category id.
+    ''' </summary>
+    Public Sub DisplayMenuCategories(ByVal pKeyOpt As String)
+        Dim vstrFilter As String = "grp = '" & vMenuGrp.Trim.Replace("'", "''") & "' and keyopt = '" & pKeyOpt.Trim.Replace("'", "''") & "'"
+        If m_vboolEnabledCompanyID Then vstrFilter = vstrFilter & " and CpnyID = " & CStr(vintSelectedCallCpnyID)
+        Try
+            ctToolBarOfertas.Items.Clear()
+            For Each vdrCategory As DataRow In FindMenuSizeRows(vstrFilter, "select * from dtRtMSze75104 where keyopt = ?", pKeyOpt.Trim)
+                Dim vButton As New ToolStripButton(vdrCategory("sze").ToString.Trim)
+                vButton.Tag = CInt(vdrCategory("id"))
+                AddHandler vButton.Click, AddressOf ToolStripButtonBarOfertas_Click
+                ctToolBarOfertas.Items.Add(vButton)
+            Next
+        Catch ex As Exception
+            UpdateLog("Error #1000301 " & ex.Message, CurDir.Trim & "\Logfile.txt")
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Returns the category (size code) of offer category pCategoryId, and leaves its sale option
+    ''' in vstrCategorySalesIdOptions ("2" shows the offer's details first).
+    ''' </summary>
+    Public Function FindCategoryMenuIdOptions(ByVal pCategoryId As Integer) As String
+        Dim vdrCategories() As DataRow = FindMenuSizeRows("id = " & pCategoryId, "select * from dtRtMSze75104 where id = ?", pCategoryId)
+        vstrCategorySalesIdOptions = ""
+        If vdrCategories.Length = 0 Then Return ""
+        vstrCategorySalesIdOptions = vdrCategories(0)("slsopt").ToString.Trim
+        Return vdrCategories(0)("sze").ToString.Trim
+    End Function
+
+    ''' <summary>
+    ''' Reads entry Option(pMenuId) of an allowed-conditions XML file and returns its option key,
+    ''' "" when the file or the entry is missing.
+    ''' </summary>
+    Public Function GetMenuCondOptionsGrlDisplayed(ByVal pMenuId As Integer, ByVal pXMLFileName As String) As String
+        Try
+            Dim vxmlDoc As New System.Xml.XmlDocument
+            If IO.File.Exists(IO.Directory.GetCurrentDirectory + "\" + pXMLFileName.Trim) Then
+                vxmlDoc.Load(IO.Directory.GetCurrentDirectory + "\" + pXMLFileName.Trim)
+                Dim vxmlNode As System.Xml.XmlNode = vxmlDoc.SelectSingleNode("//Option" & pMenuId.ToString.Trim & "/keyopt")
+                If vxmlNode IsNot Nothing Then Return vxmlNode.InnerText.Trim
+            End If
+        Catch ex As Exception
+        End Try
+        Return ""
+    End Function
+
+    ''' <summary>
+    ''' Option key of choice pIdMnu of the allowed-conditions menu in use.
+    ''' </summary>
+    Public Function FindAllowedMenuIdModifierOptions(ByVal pIdMnu As Integer) As String
+        If m_vboolEnabledCompanyID Then
+            Return FindGeneralMenuIdOptions(pIdMnu, mgvstrMenuCondsAllowed.Trim, 1, vintSelectedCallCpnyID)
+        End If
+        Return FindGeneralMenuIdOptions(pIdMnu, mgvstrMenuCondsAllowed.Trim, 0, 0)
+    End Function
+
+    ''' <summary>
+    ''' Item code (itmcd) of choice pIdMnu of the allowed-conditions menu in use.
+    ''' </summary>
+    Public Function FindAllowedMenuIdModifierOptionItm(ByVal pIdMnu As Integer) As String
+        Dim vstrFilter As String = "IdMnu = " & pIdMnu & " and grp = '" & mgvstrMenuCondsAllowed.Trim.Replace("'", "''") & "'"
+        If m_vboolEnabledCompanyID Then vstrFilter = vstrFilter & " and CpnyID = " & CStr(vintSelectedCallCpnyID)
+        Dim vdrOptions() As DataRow = FindRowsListTable(dtRtOpGr75103MenuOptions_DT, vstrFilter, "select * from dtRtOpGr75103 where IdMnu = ?", pIdMnu)
+        If vdrOptions.Length = 0 Then Return ""
+        Return vdrOptions(0)("itmcd").ToString.Trim
+    End Function
+
+    ''' <summary>
+    ''' An allowed-modifier group (entry pAllowedId of modallow.xml) becomes the allowed-conditions
+    ''' menu in use, and its choices are shown.
+    ''' </summary>
+    Public Sub ClickAllowedModifiers(ByVal pAllowedId As Integer)
+        Dim vstrAllowedGroup As String = GetMenuModifierItemDisplayed(pAllowedId, "modallow.xml")
+        If vstrAllowedGroup.Trim = "" Then Exit Sub
+        mgvstrMenuCondsAllowed = vstrAllowedGroup.Trim
+        If m_vboolEnabledCompanyID Then
+            DisplaySubMenuCondimentsMicsFix(1, vintSelectedCallCpnyID)
+        Else
+            DisplaySubMenuCondimentsMicsFix(0, 0)
+        End If
+        ctToolBarGral5.Visible = True
+    End Sub
+
+    ''' <summary>
+    ''' Reads the Pixel report category of an item: whether it uses the item category
+    ''' (vintUseItemCategoryPixel) and its report number (vstrReportNoItemCatPixel).
+    ''' </summary>
+    Public Sub FindItemCatReportModifierPixel(ByVal pItemCode As String)
+        Dim dtFoundRows As DataTable = FindDataRowsSpOledb(Nothing, "{call spGetSQLdtRtlitm75101srcInfID (?)}", "SELECT * FROM dtRtLitm75101 WHERE itmcd = ?", pItemCode.Trim)
+        vintUseItemCategoryPixel = 0
+        vstrReportNoItemCatPixel = ""
+        If dtFoundRows.Rows.Count = 0 Then Exit Sub
+        vintUseItemCategoryPixel = CInt(Val(dtFoundRows.Rows(0)("UseItmCat").ToString))
+        vstrReportNoItemCatPixel = dtFoundRows.Rows(0)("RprtNo").ToString.Trim
+    End Sub
+
+    ''' <summary>
+    ''' Returns the allowed-modifier requirement id (MdreqAllwd) of an item.
+    ''' </summary>
+    Public Function FindItemsAllwedInfo(ByVal pItemCode As String) As String
+        Return FindItemsOrderInfo(pItemCode, "MdreqAllwd")
+    End Function
+
+    ''' <summary>
+    ''' Shows the name of the product under the mouse in the option display.
+    ''' </summary>
+    Private Sub FindItemMouseOver(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Try
+            Dim vButton As Button = DirectCast(sender, Button)
+            If vButton.Tag Is Nothing OrElse vButton.Tag.ToString.Trim = "" Then Exit Sub
+            lblHInfo17OptDisplay.Text = ">> " & FindItemNameInfo(vButton.Tag.ToString.Trim)
+        Catch ex As Exception
+        End Try
+    End Sub
+
+#End Region
+
+#Region "Forced questions"
+
+    ''' <summary>
+    ''' Answer rows (dtRtFcCh75208) of forced question pQuestionId.
+    ''' </summary>
+    Private Function FindForceQuestionAnswerRows(ByVal pQuestionId As String, ByVal pTypeMultiCpny As Integer, ByVal pCpnyID As Integer) As DataRow()
+        Dim vstrFilter As String = "QstnId = '" & pQuestionId.Trim.Replace("'", "''") & "'"
+        If pTypeMultiCpny = 1 Then vstrFilter = vstrFilter & " and CpnyID = " & CStr(pCpnyID)
+        Return FindRowsListTable(dtRtFcCh75208ForceChoiceItemList_DT, vstrFilter, "select * from dtRtFcCh75208 where QstnId = ? order by id", pQuestionId.Trim)
+    End Function
+
+    ''' <summary>
+    ''' True when forced question pQuestionId has answers to choose from.
+    ''' </summary>
+    Public Function ValidateCycleItemHasForceQuestion(ByVal pQuestionId As String, ByVal pTypeMultiCpny As Integer, ByVal pCpnyID As Integer) As Boolean
+        If pQuestionId.Trim = "" Or pQuestionId.Trim = "0" Then Return False
+        Return FindForceQuestionAnswerRows(pQuestionId, pTypeMultiCpny, pCpnyID).Length > 0
+    End Function
+
+    ''' <summary>
+    ''' Loads the definition of forced question pQuestionId (dtRtQstn75209): its name,
+    ''' description, number of choices, free choices and default choice.
+    ''' </summary>
+    Public Sub FindQuestionDefName(ByVal pQuestionId As String, ByVal pTypeMultiCpny As Integer, ByVal pCpnyID As Integer, ByVal pOdbcConnection As Odbc.OdbcConnection)
+        Dim vdrQuestion As DataRow
+        Dim dtFoundRows As DataTable
+        If pTypeMultiCpny = 1 Then
+            dtFoundRows = FindDataRowsSpOledb(pOdbcConnection, "{call spGetSQLItmFChdtRtQstn75209SrcCpny (?,?)}", "SELECT * FROM dtRtQstn75209 WHERE QstnId = ? AND CpnyID = ?", pQuestionId.Trim, pCpnyID)
+        Else
+            dtFoundRows = FindDataRowsSpOledb(pOdbcConnection, "{call spGetSQLItmFChdtRtQstn75209Src (?)}", "SELECT * FROM dtRtQstn75209 WHERE QstnId = ?", pQuestionId.Trim)
+        End If
+        If dtFoundRows.Rows.Count = 0 Then Exit Sub
+        vdrQuestion = dtFoundRows.Rows(0)
+        m_vSTRNameForceQuestion = vdrQuestion("QstnNm").ToString.Trim
+        m_vstrDescriptionForceQuestion = vdrQuestion("QstnDs").ToString.Trim
+        m_vintNumberChoiceForceQuestion = CInt(Val(vdrQuestion("NmbrChc").ToString))
+        m_vintFreeChoiceForceQuestion = CInt(Val(vdrQuestion("FrChc").ToString))
+        m_vintDefaultChoiceForceQuestion = CInt(Val(vdrQuestion("DfltChc").ToString))
+    End Sub
+
+    ''' <summary>
+    ''' Shows forced question pQuestionId of item pParentId in the forced choice frame: its name
+    ''' and counters in the header and its answers on the btnPrdFC buttons (answer item code as
+    ''' tag).
+    ''' </summary>
+    Public Sub CycleItemHasForceQuestion(ByVal pQuestionId As String, ByVal pPriceMode As Double, ByVal pParentId As String, ByVal pTypeMultiCpny As Integer, ByVal pCpnyID As Integer)
+        Dim ObjDataControl As New ClassDataControles
+        Dim vintButton As Integer = 1
+        Try
+            FindQuestionDefName(pQuestionId, pTypeMultiCpny, pCpnyID, Nothing)
+            vSTRItemIDForceQuestion = pQuestionId.Trim
+            vDBLItemPriceModeForceQuestion = pPriceMode
+            vstrCurrentQuestionNoProccessing = pQuestionId.Trim
+            vstrCurrentQuestionItemProccessing = pParentId.Trim
+            For vintButton = 1 To vintTotalProductButtonList
+                ObjDataControl.fnDisplayControlsInfoRecursive(Me, "btnPrdFC" & PADL(vintButton.ToString, "0", 2), "", "", "", ctrlToolTipPrdFC, vNewMenuOptionsButtonBackColor, vNewMenuOptionsButtonForeColor)
+            Next
+            vintButton = 1
+            For Each vdrAnswer As DataRow In FindForceQuestionAnswerRows(pQuestionId, pTypeMultiCpny, pCpnyID)
+                If vintButton > vintTotalProductButtonList Then Exit For
+                Dim vstrAnswerName As String = FindItemNameInfo(vdrAnswer("itmcd").ToString.Trim)
+                ObjDataControl.fnDisplayControlsInfoRecursive(Me, "btnPrdFC" & PADL(vintButton.ToString, "0", 2), vstrAnswerName, vdrAnswer("itmcd").ToString.Trim, vstrAnswerName, ctrlToolTipPrdFC, vNewMenuOptionsButtonBackColor, vNewMenuOptionsButtonForeColor)
+                vintButton = vintButton + 1
+            Next
+            grpCtFrame24FC.Visible = True
+            lblHInfo18ForceQuestion.Text = m_vSTRNameForceQuestion
+            lblHInfo19ForceQuestion.Text = m_vstrDescriptionForceQuestion
+            lblLabe268FCQuestionHdr.Text = "Question:  ( " & (vintForceQuestionQty + 1) & " From " & m_vintForceQtyForceQuestion & " )" & "  Choice ( " & vintNumberChoiceForceQuestionCounter & " From " & m_vintNumberChoiceForceQuestion & " )"
+        Catch ex As Exception
+            MsgBox("Error #1000401, " & Err.Description & ". Please contact your system manager. " & vintButton)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The forced question frame for the new POS interface, shown the same way.
+    ''' </summary>
+    Public Sub CycleItemHasForceQuestionNewPOS(ByVal pQuestionId As String, ByVal pPriceMode As Double, ByVal pParentId As String, ByVal pTypeMultiCpny As Integer, ByVal pCpnyID As Integer)
+        CycleItemHasForceQuestion(pQuestionId, pPriceMode, pParentId, pTypeMultiCpny, pCpnyID)
+    End Sub
+
+#End Region
+
+#Region "Notes"
+
+    ''' <summary>
+    ''' Adds a comment (item pCommentId with the text pCommentText) as its own line of the order,
+    ''' through the item entry of the interface in use.
+    ''' </summary>
+    Private Sub AddNewItemOrderPixelNote(ByVal pCommentId As String, ByVal pCommentText As String)
+        Dim vintRowsBefore As Integer = grdShoppingCar.Rows.Count
+        vstrItemCommentid = pCommentId.Trim
+        vstrItemCommentText = pCommentText.Trim
+        vboolItemisComment = True
+        Select Case m_gvintPOSOnlineInterfaceInUse
+            Case 1
+                AddNewItemOrderMicros(pCommentId.Trim)
+            Case 2
+                AddNewItemOrderPixel(pCommentId.Trim)
+            Case 3
+                AddNewItemOrderNewPOS(pCommentId.Trim)
+            Case Else
+                AddNewItemOrder(pCommentId.Trim)
+        End Select
+        vboolItemisComment = False
+        If grdShoppingCar.Rows.Count > vintRowsBefore Then
+            grdShoppingCar.Rows(grdShoppingCar.Rows.Count - 1).Cells(2).Value = pCommentText.Trim
+            grdShoppingCar.Rows(grdShoppingCar.Rows.Count - 1).Cells(15).Value = pCommentText.Trim
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Adds a fixed or custom comment to the order as its own line.
+    ''' </summary>
+    Private Sub ProccessFixedComments(ByVal pCommentId As String, ByVal pCommentText As String)
+        AddNewItemOrderPixelNote(pCommentId, pCommentText)
+    End Sub
+
+    ''' <summary>
+    ''' Micros: adds a fixed or custom comment as a note (modifier) of the selected item.
+    ''' </summary>
+    Private Sub ProccessFixedCommentsMicrosMod(ByVal pCommentId As String, ByVal pCommentText As String)
+        AddNewItemOrderMicrosNote(pCommentId.Trim, pCommentText.Trim)
+    End Sub
+
+#End Region
+
 End Class

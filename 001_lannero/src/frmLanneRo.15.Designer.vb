@@ -19,6 +19,7 @@ Partial Class frmLanneRo
     Friend WithEvents BnTransferDial As System.Windows.Forms.Button
     Friend WithEvents BtnDialPad3 As System.Windows.Forms.Button
     Friend WithEvents BtnDialPad1 As System.Windows.Forms.Button
+    Friend WithEvents lblMicSel As System.Windows.Forms.Label
     Friend WithEvents dgrdGrdIncomingCall As System.Windows.Forms.DataGridView
     Friend WithEvents CallerID As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents Callername As System.Windows.Forms.DataGridViewTextBoxColumn
@@ -27,6 +28,7 @@ Partial Class frmLanneRo
     Friend WithEvents PictureBox2 As System.Windows.Forms.PictureBox
     Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
     Friend WithEvents Panel9 As System.Windows.Forms.Panel
+    Friend WithEvents lblCallListInfo As System.Windows.Forms.Label
     Friend WithEvents lblCampaign As System.Windows.Forms.Label
     Friend WithEvents pictOffLine As System.Windows.Forms.PictureBox
     Friend WithEvents lblimgmuteon As System.Windows.Forms.Label

@@ -15,6 +15,7 @@ Partial Class frmLanneRo
     Friend WithEvents tlpWrapTime As System.Windows.Forms.TableLayoutPanel
     Friend WithEvents Panel18 As System.Windows.Forms.Panel
     Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents Label15 As System.Windows.Forms.Label
     Friend WithEvents btnRestartWrap As System.Windows.Forms.Button
     Friend WithEvents TableLayoutPanel9 As System.Windows.Forms.TableLayoutPanel
     Friend WithEvents lblWrapTime As System.Windows.Forms.Label
@@ -23,6 +24,12 @@ Partial Class frmLanneRo
     Friend WithEvents tstbtnFind As System.Windows.Forms.ToolStripButton
     Friend WithEvents tstbtnSave As System.Windows.Forms.ToolStripButton
     Friend WithEvents tstbtnAddimg As System.Windows.Forms.ToolStripButton
+    Friend WithEvents DataGridView1 As System.Windows.Forms.DataGridView
+    Friend WithEvents tbpMicSound As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents cmdCloseMic As System.Windows.Forms.Button
+    Friend WithEvents tlpSetNewLabel As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents txtCustomNewLabel As System.Windows.Forms.TextBox
+    Friend WithEvents txtCustomLabel As System.Windows.Forms.TextBox
     Friend WithEvents ToolStripButton1 As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolStripLabel1 As System.Windows.Forms.ToolStripLabel
     Friend WithEvents ToolStripLabel2 As System.Windows.Forms.ToolStripLabel
@@ -39,6 +46,8 @@ Partial Class frmLanneRo
     Friend WithEvents Label29 As System.Windows.Forms.Label
     Friend WithEvents tlpContactPhone As System.Windows.Forms.TableLayoutPanel
     Friend WithEvents Panel20 As System.Windows.Forms.Panel
+    Friend WithEvents txtOtherPhone4 As System.Windows.Forms.TextBox
+    Friend WithEvents txtOtherPhone3 As System.Windows.Forms.TextBox
     Friend WithEvents btnCloseContactPhone As System.Windows.Forms.Button
     Friend WithEvents Label36 As System.Windows.Forms.Label
     Friend WithEvents txtOfficePhone As System.Windows.Forms.TextBox
@@ -63,6 +72,9 @@ Partial Class frmLanneRo
     Friend WithEvents lblCustomLabel1 As System.Windows.Forms.Label
     Friend WithEvents txtUserdefined1 As System.Windows.Forms.TextBox
     Friend WithEvents btnMoreFields As System.Windows.Forms.Button
+    Friend WithEvents tlpCallDispositions As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents lstCallDisposition As System.Windows.Forms.ListBox
     Friend WithEvents lblCustomLabel5 As System.Windows.Forms.Label
+    Friend WithEvents lblCustomLabel6 As System.Windows.Forms.Label
     Friend WithEvents txtUserdefined5 As System.Windows.Forms.TextBox
 End Class

@@ -2,6 +2,11 @@ Partial Class frmLanneRo
     Inherits System.Windows.Forms.Form
 
     Public WithEvents GroupBoxBasePromo As System.Windows.Forms.GroupBox
+    Friend WithEvents btnAddProdImage As System.Windows.Forms.Button
+    Friend WithEvents btnForwardImage As System.Windows.Forms.Button
+    Friend WithEvents btnBackImage As System.Windows.Forms.Button
+    Friend WithEvents lblMarquee1 As System.Windows.Forms.Label
+    Friend WithEvents imgPictOffers As System.Windows.Forms.PictureBox
     Friend WithEvents Panel12 As System.Windows.Forms.Panel
     Friend WithEvents lblShowContainer As System.Windows.Forms.Label
     Friend WithEvents stbStatus As System.Windows.Forms.StatusStrip
@@ -11,16 +16,26 @@ Partial Class frmLanneRo
     Friend WithEvents TabPage6 As System.Windows.Forms.TabPage
     Public WithEvents GroupBoxMenuProduct As System.Windows.Forms.GroupBox
     Friend WithEvents Panel29 As System.Windows.Forms.Panel
+    Friend WithEvents Panel27 As System.Windows.Forms.Panel
+    Friend WithEvents Panel28 As System.Windows.Forms.Panel
+    Friend WithEvents Panel26 As System.Windows.Forms.Panel
     Friend WithEvents TabPage3 As System.Windows.Forms.TabPage
     Friend WithEvents GroupBox14 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox15 As System.Windows.Forms.GroupBox
     Friend WithEvents chkUseFilter As System.Windows.Forms.CheckBox
     Friend WithEvents btnFind As System.Windows.Forms.Button
     Friend WithEvents Label48 As System.Windows.Forms.Label
     Friend WithEvents cmbSearchParams As System.Windows.Forms.ComboBox
     Friend WithEvents Label49 As System.Windows.Forms.Label
+    Friend WithEvents Label50 As System.Windows.Forms.Label
     Friend WithEvents cmbSearchBy As System.Windows.Forms.ComboBox
     Public WithEvents GroupBox8 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox9 As System.Windows.Forms.GroupBox
+    Friend WithEvents dgrdCallList As System.Windows.Forms.DataGridView
     Friend WithEvents Panel22 As System.Windows.Forms.Panel
+    Friend WithEvents Panel23 As System.Windows.Forms.Panel
+    Friend WithEvents Panel24 As System.Windows.Forms.Panel
+    Friend WithEvents Panel25 As System.Windows.Forms.Panel
     Friend WithEvents Label47 As System.Windows.Forms.Label
     Friend WithEvents TabPage7 As System.Windows.Forms.TabPage
     Friend WithEvents TabControl1 As System.Windows.Forms.TabControl
@@ -40,6 +55,7 @@ Partial Class frmLanneRo
     Public WithEvents CheckGSM610 As System.Windows.Forms.CheckBox
     Friend WithEvents Panel4 As System.Windows.Forms.Panel
     Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents TabPage2 As System.Windows.Forms.TabPage
     Friend WithEvents Panel5 As System.Windows.Forms.Panel
     Public WithEvents GroupBox1 As System.Windows.Forms.GroupBox
@@ -48,6 +64,7 @@ Partial Class frmLanneRo
     Public WithEvents ListAudioIn As System.Windows.Forms.ListBox
     Friend WithEvents Panel6 As System.Windows.Forms.Panel
     Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
     Friend WithEvents tlpSettings As System.Windows.Forms.TableLayoutPanel
     Friend WithEvents Panel7 As System.Windows.Forms.Panel
     Friend WithEvents cmbCloseSettings As System.Windows.Forms.Button

@@ -15,6 +15,7 @@ Partial Class frmLanneRo
     Friend WithEvents cmbDisposition As System.Windows.Forms.ComboBox
     Friend WithEvents Label60 As System.Windows.Forms.Label
     Public WithEvents GroupBox10 As System.Windows.Forms.GroupBox
+    Friend WithEvents dgrdQueueCalls As System.Windows.Forms.DataGridView
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
     Friend WithEvents Label58 As System.Windows.Forms.Label
     Friend WithEvents GroupBox5 As System.Windows.Forms.GroupBox
@@ -24,6 +25,7 @@ Partial Class frmLanneRo
     Friend WithEvents Label22 As System.Windows.Forms.Label
     Friend WithEvents dtpInitTimeQ As System.Windows.Forms.DateTimePicker
     Friend WithEvents Label43 As System.Windows.Forms.Label
+    Friend WithEvents Label44 As System.Windows.Forms.Label
     Friend WithEvents dtpEndDateQ As System.Windows.Forms.DateTimePicker
     Friend WithEvents cmbUserFilterQ As System.Windows.Forms.ComboBox
     Friend WithEvents Label45 As System.Windows.Forms.Label
@@ -32,11 +34,15 @@ Partial Class frmLanneRo
     Friend WithEvents dtpInitDateQ As System.Windows.Forms.DateTimePicker
     Friend WithEvents cmdFilterCallsQ As System.Windows.Forms.Button
     Friend WithEvents Label51 As System.Windows.Forms.Label
+    Friend WithEvents Label52 As System.Windows.Forms.Label
+    Friend WithEvents Label53 As System.Windows.Forms.Label
     Friend WithEvents GroupBox7 As System.Windows.Forms.GroupBox
     Friend WithEvents chkAutoSearchQ As System.Windows.Forms.CheckBox
     Friend WithEvents chkUseFilterQ As System.Windows.Forms.CheckBox
     Friend WithEvents btnFindQ As System.Windows.Forms.Button
     Friend WithEvents Label56 As System.Windows.Forms.Label
+    Friend WithEvents Label54 As System.Windows.Forms.Label
+    Friend WithEvents Label55 As System.Windows.Forms.Label
     Friend WithEvents cmbSearchParamsQ As System.Windows.Forms.ComboBox
     Friend WithEvents Label57 As System.Windows.Forms.Label
     Friend WithEvents cmbSearchByQ As System.Windows.Forms.ComboBox

@@ -22,9 +22,11 @@ Partial Class frmLanneRo
     Friend WithEvents ToolStripLabel23 As System.Windows.Forms.ToolStripLabel
     Friend WithEvents ToolStripLabel24 As System.Windows.Forms.ToolStripLabel
     Public WithEvents GroupBox20 As System.Windows.Forms.GroupBox
+    Friend WithEvents dgrdMyOrders As System.Windows.Forms.DataGridView
     Friend WithEvents Panel34 As System.Windows.Forms.Panel
     Friend WithEvents Label84 As System.Windows.Forms.Label
     Friend WithEvents GroupBox21 As System.Windows.Forms.GroupBox
+    Friend WithEvents btnEditOrder As System.Windows.Forms.Button
     Friend WithEvents chkAutoSearchQV As System.Windows.Forms.CheckBox
     Friend WithEvents chkUseFilterQV As System.Windows.Forms.CheckBox
     Friend WithEvents btnFindQV As System.Windows.Forms.Button
@@ -51,9 +53,13 @@ Partial Class frmLanneRo
     Friend WithEvents tstbtnServerPROXY As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents tstbtnMnuExit As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CMSToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents tstmnuRegister As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents tstmnuSipAccount As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tstmnuSendPassword As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tstmnuShowLastNumber As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents tstmnuHelpAbout As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Panel8Promotions As System.Windows.Forms.Panel
     Friend WithEvents lblDuration As System.Windows.Forms.Label
     Friend WithEvents txtCustomerProfileInf57CmpnyRnc As System.Windows.Forms.TextBox
     Friend WithEvents txtOrderGranTotal As System.Windows.Forms.TextBox

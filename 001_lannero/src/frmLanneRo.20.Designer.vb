@@ -16,6 +16,7 @@ Partial Class frmLanneRo
     Friend WithEvents btnMoreProd As System.Windows.Forms.Button
     Friend WithEvents btnMenu1Payment As System.Windows.Forms.Button
     Friend WithEvents PanelButon1 As System.Windows.Forms.Panel
+    Friend WithEvents PanelButon2 As System.Windows.Forms.Panel
     Friend WithEvents btnPrd05 As System.Windows.Forms.Button
     Friend WithEvents btnPrd04 As System.Windows.Forms.Button
     Friend WithEvents btnPrd03 As System.Windows.Forms.Button
@@ -29,6 +30,8 @@ Partial Class frmLanneRo
     Friend WithEvents btnPrd07 As System.Windows.Forms.Button
     Friend WithEvents btnPrd06 As System.Windows.Forms.Button
     Friend WithEvents btnPrd24 As System.Windows.Forms.Button
+    Friend WithEvents btnPrd26 As System.Windows.Forms.Button
+    Friend WithEvents btnPrd25 As System.Windows.Forms.Button
     Friend WithEvents btnPrd23 As System.Windows.Forms.Button
     Friend WithEvents btnPrd22 As System.Windows.Forms.Button
     Friend WithEvents btnPrd21 As System.Windows.Forms.Button
@@ -41,7 +44,14 @@ Partial Class frmLanneRo
     Friend WithEvents btnPrd14 As System.Windows.Forms.Button
     Friend WithEvents btnPrd13 As System.Windows.Forms.Button
     Friend WithEvents btnPrd30 As System.Windows.Forms.Button
+    Friend WithEvents btnPrd36 As System.Windows.Forms.Button
+    Friend WithEvents btnPrd35 As System.Windows.Forms.Button
+    Friend WithEvents btnPrd34 As System.Windows.Forms.Button
+    Friend WithEvents btnPrd33 As System.Windows.Forms.Button
+    Friend WithEvents btnPrd32 As System.Windows.Forms.Button
+    Friend WithEvents btnPrd31 As System.Windows.Forms.Button
     Friend WithEvents btnPrd29 As System.Windows.Forms.Button
     Friend WithEvents btnPrd28 As System.Windows.Forms.Button
+    Friend WithEvents btnPrd27 As System.Windows.Forms.Button
 
 End Class

@@ -11,6 +11,8 @@ Partial Class frmLanneRo
     Friend WithEvents Panel35 As System.Windows.Forms.Panel
     Friend WithEvents ToolStrip4 As System.Windows.Forms.ToolStrip
     Friend WithEvents PanelTabGral4_5 As System.Windows.Forms.Panel
+    Friend WithEvents tstbtnSizeAllLevels As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripButton11 As System.Windows.Forms.ToolStripButton
     Friend WithEvents ctToolBarGral5 As System.Windows.Forms.ToolStrip
     Friend WithEvents ctToolBarGral4 As System.Windows.Forms.ToolStrip
     Friend WithEvents TabPage15 As System.Windows.Forms.TabPage
@@ -18,6 +20,9 @@ Partial Class frmLanneRo
     Friend WithEvents StatusStrip As System.Windows.Forms.StatusStrip
     Friend WithEvents ToolStripStatusLabel As System.Windows.Forms.ToolStripStatusLabel
     Friend WithEvents WebBrowserStatus As System.Windows.Forms.WebBrowser
+    Friend WithEvents tsbCreditCard As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbCash As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbeCheck As System.Windows.Forms.ToolStripButton
     Friend WithEvents BackToolStripButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents ForwardToolStripButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents RefreshToolStripButton As System.Windows.Forms.ToolStripButton
@@ -47,6 +52,7 @@ Partial Class frmLanneRo
     Friend WithEvents lstPaymentMethodPixel7 As System.Windows.Forms.ListBox
     Friend WithEvents lstPaymentMethodPixel6 As System.Windows.Forms.ListBox
     Friend WithEvents btnCancelDiscountList44 As System.Windows.Forms.Button
+    Friend WithEvents btnDeleteDiscount As System.Windows.Forms.Button
     Friend WithEvents Label103 As System.Windows.Forms.Label
     Friend WithEvents btnApplyDiscountList44 As System.Windows.Forms.Button
     Friend WithEvents TableLayoutPanel14 As System.Windows.Forms.TableLayoutPanel

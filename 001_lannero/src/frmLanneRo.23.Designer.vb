@@ -4,6 +4,8 @@ Partial Class frmLanneRo
     Friend WithEvents btnMenu19OkModifierGrids As System.Windows.Forms.Button
     Friend WithEvents TableLayoutPanel19 As System.Windows.Forms.TableLayoutPanel
     Friend WithEvents grdItemsMod0 As System.Windows.Forms.DataGridView
+    Friend WithEvents ItemCode As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents LongName As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents txtQtyPizza As System.Windows.Forms.NumericUpDown
     Friend WithEvents ctToolBarGral6AllowedCond As System.Windows.Forms.ToolStrip
     Friend WithEvents tlpFN4POSResponse As System.Windows.Forms.TableLayoutPanel

@@ -33,6 +33,9 @@ Partial Class frmLanneRo
     Friend WithEvents PictureBox7 As System.Windows.Forms.PictureBox
     Friend WithEvents Panel49 As System.Windows.Forms.Panel
     Friend WithEvents Button7 As System.Windows.Forms.Button
+    Friend WithEvents Button2 As System.Windows.Forms.Button
+    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents Button3 As System.Windows.Forms.Button
     Friend WithEvents Button28 As System.Windows.Forms.Button
     Friend WithEvents Button29 As System.Windows.Forms.Button
     Friend WithEvents Button30 As System.Windows.Forms.Button

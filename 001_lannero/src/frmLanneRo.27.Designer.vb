@@ -2,7 +2,9 @@ Partial Class frmLanneRo
     Inherits System.Windows.Forms.Form
 
     Friend WithEvents btnStopAutoDialer As System.Windows.Forms.Button
+    Friend WithEvents btnStartAutoDial As System.Windows.Forms.Button
     Friend WithEvents tstSipStatus As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents tstlabelTimer As System.Windows.Forms.ToolStripStatusLabel
     Friend WithEvents TimerEcri As System.Windows.Forms.Timer
     Friend WithEvents tlpPanelECRiWaitResponse As System.Windows.Forms.TableLayoutPanel
     Friend WithEvents lblWaitECRiResponse As System.Windows.Forms.Label
@@ -20,6 +22,7 @@ Partial Class frmLanneRo
     Friend WithEvents TableLayoutPanel2 As System.Windows.Forms.TableLayoutPanel
     Friend WithEvents txtQuestion As System.Windows.Forms.TextBox
     Friend WithEvents GoBreakToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents HelpToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents tlpFN17LocationOutofSales As System.Windows.Forms.TableLayoutPanel
     Friend WithEvents Panel62 As System.Windows.Forms.Panel
     Friend WithEvents TableLayoutPanel33 As System.Windows.Forms.TableLayoutPanel
@@ -57,6 +60,7 @@ Partial Class frmLanneRo
     Friend WithEvents Label63 As System.Windows.Forms.Label
     Friend WithEvents txtTotalPoints As System.Windows.Forms.TextBox
     Friend WithEvents cmdCreditLimit As System.Windows.Forms.Button
+    Friend WithEvents btnProccessCrd As System.Windows.Forms.Button
     Friend WithEvents tlpCustomerNoteInfo As System.Windows.Forms.TableLayoutPanel
     Friend WithEvents Panel64 As System.Windows.Forms.Panel
     Friend WithEvents Label71 As System.Windows.Forms.Label

@@ -3,21 +3,49 @@ Partial Class frmLanneRo
 
     Friend WithEvents Column3ComboItmType As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents DataGridViewTextBoxColumn4 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn1 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn2 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn3 As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents DataGridViewTextBoxColumn5 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn6 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn7 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn8 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn9 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn10 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn11 As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents DataGridViewTextBoxColumn148 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn142 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn143 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn144 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn145 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn146 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn147 As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents Column3ComboGroupItemDef As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents DataGridViewImageColumn4 As System.Windows.Forms.DataGridViewImageColumn
+    Friend WithEvents DataGridViewImageColumn5 As System.Windows.Forms.DataGridViewImageColumn
     Friend WithEvents DataGridViewTextBoxColumn159 As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents DataGridViewTextBoxColumn160 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn161 As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents lstPaymentUseDeal As System.Windows.Forms.ListBox
+    Friend WithEvents lstPaymentApplyEnabled As System.Windows.Forms.ListBox
+    Friend WithEvents lstPaymentApplyTo As System.Windows.Forms.ListBox
+    Friend WithEvents lstPaymentApplyBy As System.Windows.Forms.ListBox
     Friend WithEvents lstDealItemConditions As System.Windows.Forms.ListBox
     Friend WithEvents lstDealCategoryConditions As System.Windows.Forms.ListBox
     Friend WithEvents lstDiscountTypeID As System.Windows.Forms.ListBox
     Friend WithEvents lstDiscountTaxDisable As System.Windows.Forms.ListBox
     Friend WithEvents lblWebMemberID As System.Windows.Forms.Label
+    Friend WithEvents txtAddressGeoDur As System.Windows.Forms.TextBox
+    Friend WithEvents txtAddressGeoDistance As System.Windows.Forms.TextBox
+    Friend WithEvents txtAddressGeoString As System.Windows.Forms.TextBox
+    Friend WithEvents btnFindGeoLoc As System.Windows.Forms.Button
+    Friend WithEvents txtAddressGeoCode As System.Windows.Forms.TextBox
     Friend WithEvents btnCancel As System.Windows.Forms.Button
     Friend WithEvents tstLabelPaymentProgress As System.Windows.Forms.ToolStripLabel
     Friend WithEvents Label181 As System.Windows.Forms.Label
+    Friend WithEvents Label182 As System.Windows.Forms.Label
+    Friend WithEvents Label183 As System.Windows.Forms.Label
+    Friend WithEvents Label184 As System.Windows.Forms.Label
     Friend WithEvents btnFindASMemberList As System.Windows.Forms.Button
     Friend WithEvents tlpAppSSearch As System.Windows.Forms.TableLayoutPanel
     Friend WithEvents Panel75 As System.Windows.Forms.Panel
@@ -38,9 +66,12 @@ Partial Class frmLanneRo
     Friend WithEvents DataGridViewTextBoxColumn165 As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents Time As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents DataGridViewTextBoxColumn163 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn162 As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents cllid As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents intcall As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents Column3 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Column1 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Column2 As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents btnSelectAsSrc As System.Windows.Forms.Button
     Friend WithEvents Column4 As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents tlpAppSAddressSearch As System.Windows.Forms.TableLayoutPanel
@@ -60,6 +91,7 @@ Partial Class frmLanneRo
     Friend WithEvents DataGridViewTextBoxColumn166 As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents DataGridViewTextBoxColumn173 As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents tstLbl4PaymentToken As System.Windows.Forms.ToolStripLabel
     Friend WithEvents tstBtnShowTokens As System.Windows.Forms.ToolStripButton
     Friend WithEvents tstLabelBPToken As System.Windows.Forms.ToolStripLabel

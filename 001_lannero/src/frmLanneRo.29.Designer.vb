@@ -2,6 +2,7 @@ Partial Class frmLanneRo
     Inherits System.Windows.Forms.Form
 
     Friend WithEvents Label188 As System.Windows.Forms.Label
+    Friend WithEvents Label186 As System.Windows.Forms.Label
     Friend WithEvents btnSelectMemberTokenLst As System.Windows.Forms.Button
     Friend WithEvents btnCloseMemberTokenLst As System.Windows.Forms.Button
     Friend WithEvents Panel80 As System.Windows.Forms.Panel
@@ -33,6 +34,11 @@ Partial Class frmLanneRo
     Friend WithEvents Label203 As System.Windows.Forms.Label
     Friend WithEvents Label202 As System.Windows.Forms.Label
     Friend WithEvents Label200 As System.Windows.Forms.Label
+    Friend WithEvents txtOrderDriverID As System.Windows.Forms.TextBox
+    Friend WithEvents txtStoreGeoCode As System.Windows.Forms.TextBox
+    Friend WithEvents btnShowOrderMap As System.Windows.Forms.Button
+    Friend WithEvents txtOrderDriverGeoCode As System.Windows.Forms.TextBox
+    Friend WithEvents txtOrderGeoCode As System.Windows.Forms.TextBox
     Friend WithEvents txtAddressNoRef As System.Windows.Forms.TextBox
     Friend WithEvents txtStateRef As System.Windows.Forms.TextBox
     Friend WithEvents Label205 As System.Windows.Forms.Label

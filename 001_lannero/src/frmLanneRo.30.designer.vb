@@ -41,6 +41,7 @@ Partial Class frmLanneRo
     Friend WithEvents lblSalesNcfTypePixel As System.Windows.Forms.Label
     Friend WithEvents cmdEnabledSMS As System.Windows.Forms.Button
     Friend WithEvents Label170 As System.Windows.Forms.Label
+    Friend WithEvents Label169 As System.Windows.Forms.Label
     Friend WithEvents btnCustomerInfo As System.Windows.Forms.Button
     Friend WithEvents cmbDeliveryZoneReadyTime As System.Windows.Forms.ComboBox
     Friend WithEvents cmbStoreReadyTime As System.Windows.Forms.ComboBox

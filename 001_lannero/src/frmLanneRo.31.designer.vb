@@ -18,6 +18,7 @@ Partial Class frmLanneRo
     Friend WithEvents cmbOrderType As System.Windows.Forms.ComboBox
     Friend WithEvents Label87 As System.Windows.Forms.Label
     Friend WithEvents Panel33 As System.Windows.Forms.Panel
+    Friend WithEvents Panel32 As System.Windows.Forms.Panel
     Friend WithEvents cmbComboProfileinf1OrderTpDlvryTp As System.Windows.Forms.ComboBox
     Friend WithEvents cmbComboProfileinf0OrdertpPymAthzd As System.Windows.Forms.ComboBox
     Friend WithEvents cmbctCustomerProfileInf5StoreLocNo As System.Windows.Forms.ComboBox
@@ -36,12 +37,21 @@ Partial Class frmLanneRo
     Friend WithEvents ToolStripSeparator8 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents tstbtnSendReference As System.Windows.Forms.ToolStripButton
     Friend WithEvents Label177 As System.Windows.Forms.Label
+    Friend WithEvents Label175 As System.Windows.Forms.Label
     Friend WithEvents Label179 As System.Windows.Forms.Label
     Friend WithEvents Label168 As System.Windows.Forms.Label
+    Friend WithEvents Label166 As System.Windows.Forms.Label
+    Friend WithEvents Label167 As System.Windows.Forms.Label
     Friend WithEvents GroupBox26 As System.Windows.Forms.GroupBox
     Friend WithEvents GroupBox25 As System.Windows.Forms.GroupBox
     Friend WithEvents btnPrd62 As System.Windows.Forms.Button
     Friend WithEvents btnPrd61 As System.Windows.Forms.Button
+    Friend WithEvents btnPrd60 As System.Windows.Forms.Button
+    Friend WithEvents btnPrd59 As System.Windows.Forms.Button
+    Friend WithEvents btnPrd58 As System.Windows.Forms.Button
+    Friend WithEvents btnPrd57 As System.Windows.Forms.Button
+    Friend WithEvents btnPrd56 As System.Windows.Forms.Button
+    Friend WithEvents btnPrd55 As System.Windows.Forms.Button
     Friend WithEvents PanelClientInfo As System.Windows.Forms.Panel
     Friend WithEvents PictureBox9 As System.Windows.Forms.PictureBox
     Friend WithEvents TableLayoutPanel10 As System.Windows.Forms.TableLayoutPanel

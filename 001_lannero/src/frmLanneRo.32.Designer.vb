@@ -2,12 +2,17 @@ Partial Class frmLanneRo
     Inherits System.Windows.Forms.Form
 
     Friend WithEvents Panel30 As System.Windows.Forms.Panel
+    Friend WithEvents Panel31 As System.Windows.Forms.Panel
     Friend WithEvents Panel38 As System.Windows.Forms.Panel
     Friend WithEvents lblNoteLabel As System.Windows.Forms.Label
     Friend WithEvents ToolStripSeparator19 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents tsbtnCustomNote As System.Windows.Forms.ToolStripButton
     Friend WithEvents TableLayoutPanel40 As System.Windows.Forms.TableLayoutPanel
     Friend WithEvents Panel73 As System.Windows.Forms.Panel
+    Friend WithEvents Panel69 As System.Windows.Forms.Panel
+    Friend WithEvents Panel70 As System.Windows.Forms.Panel
+    Friend WithEvents Panel71 As System.Windows.Forms.Panel
+    Friend WithEvents Panel72 As System.Windows.Forms.Panel
     Friend WithEvents btnCloseChangeFor As System.Windows.Forms.Button
     Friend WithEvents TableLayoutPanel41 As System.Windows.Forms.TableLayoutPanel
     Friend WithEvents Panel74 As System.Windows.Forms.Panel
@@ -31,11 +36,31 @@ Partial Class frmLanneRo
     Friend WithEvents Panel88 As System.Windows.Forms.Panel
     Friend WithEvents TableLayoutPanel47 As System.Windows.Forms.TableLayoutPanel
     Friend WithEvents Panel61 As System.Windows.Forms.Panel
+    Friend WithEvents Panel60 As System.Windows.Forms.Panel
     Friend WithEvents txtProductInfo As System.Windows.Forms.TextBox
+    Friend WithEvents txtPrice As System.Windows.Forms.TextBox
     Friend WithEvents btnPrdFC31 As System.Windows.Forms.Button
     Friend WithEvents btnPrdFC32 As System.Windows.Forms.Button
     Friend WithEvents btnPrd64 As System.Windows.Forms.Button
     Friend WithEvents btnPrd63 As System.Windows.Forms.Button
+    Friend WithEvents btnPrd54 As System.Windows.Forms.Button
+    Friend WithEvents btnPrd53 As System.Windows.Forms.Button
+    Friend WithEvents btnPrd52 As System.Windows.Forms.Button
+    Friend WithEvents btnPrd51 As System.Windows.Forms.Button
+    Friend WithEvents btnPrd50 As System.Windows.Forms.Button
+    Friend WithEvents btnPrd49 As System.Windows.Forms.Button
+    Friend WithEvents btnPrd48 As System.Windows.Forms.Button
+    Friend WithEvents btnPrd47 As System.Windows.Forms.Button
+    Friend WithEvents btnPrd46 As System.Windows.Forms.Button
+    Friend WithEvents btnPrd45 As System.Windows.Forms.Button
+    Friend WithEvents btnPrd44 As System.Windows.Forms.Button
+    Friend WithEvents btnPrd43 As System.Windows.Forms.Button
+    Friend WithEvents btnPrd42 As System.Windows.Forms.Button
+    Friend WithEvents btnPrd41 As System.Windows.Forms.Button
+    Friend WithEvents btnPrd40 As System.Windows.Forms.Button
+    Friend WithEvents btnPrd39 As System.Windows.Forms.Button
+    Friend WithEvents btnPrd38 As System.Windows.Forms.Button
+    Friend WithEvents btnPrd37 As System.Windows.Forms.Button
     Friend WithEvents Panel90 As System.Windows.Forms.Panel
     Friend WithEvents Panel89 As System.Windows.Forms.Panel
     Friend WithEvents Panel91 As System.Windows.Forms.Panel
@@ -43,27 +68,59 @@ Partial Class frmLanneRo
     Friend WithEvents Panel92 As System.Windows.Forms.Panel
     Friend WithEvents Panel95 As System.Windows.Forms.Panel
     Friend WithEvents Panel94 As System.Windows.Forms.Panel
+    Friend WithEvents btnCloseDisposition As System.Windows.Forms.Button
     Friend WithEvents Panel97 As System.Windows.Forms.Panel
     Friend WithEvents Panel96 As System.Windows.Forms.Panel
     Friend WithEvents Panel98 As System.Windows.Forms.Panel
     Friend WithEvents Panel99 As System.Windows.Forms.Panel
     Friend WithEvents btnClosePhonebook As System.Windows.Forms.Button
+    Friend WithEvents tlpFN19PanelPassword As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents txtCPInfVoIPPassword As System.Windows.Forms.TextBox
     Friend WithEvents Panel100 As System.Windows.Forms.Panel
     Friend WithEvents Panel101 As System.Windows.Forms.Panel
     Friend WithEvents Panel102 As System.Windows.Forms.Panel
+    Friend WithEvents btnMenu62ClosePassword As System.Windows.Forms.Button
+    Friend WithEvents ctListPhones As System.Windows.Forms.ListBox
     Friend WithEvents Panel104 As System.Windows.Forms.Panel
     Friend WithEvents Panel103 As System.Windows.Forms.Panel
     Friend WithEvents Panel108 As System.Windows.Forms.Panel
     Friend WithEvents Panel110 As System.Windows.Forms.Panel
+    Friend WithEvents btnSaveNewLabel As System.Windows.Forms.Button
+    Friend WithEvents btnCancelNewLabel As System.Windows.Forms.Button
+    Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
+    Friend WithEvents FileToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents Panel109 As System.Windows.Forms.Panel
     Friend WithEvents Panel106 As System.Windows.Forms.Panel
+    Friend WithEvents tlpBrowser2 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents tlpProdutNoteNewPOS As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents cmdCloseBrowser2 As System.Windows.Forms.Button
+    Friend WithEvents WebBrowser1 As System.Windows.Forms.WebBrowser
+    Friend WithEvents txtNPNote6 As System.Windows.Forms.TextBox
+    Friend WithEvents txtNPNote5 As System.Windows.Forms.TextBox
+    Friend WithEvents txtNPNote4 As System.Windows.Forms.TextBox
+    Friend WithEvents txtNPNote3 As System.Windows.Forms.TextBox
+    Friend WithEvents txtNPNote2 As System.Windows.Forms.TextBox
+    Friend WithEvents txtNPNote1 As System.Windows.Forms.TextBox
     Friend WithEvents Panel107 As System.Windows.Forms.Panel
+    Friend WithEvents tlpDebutTimer As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents btnCloseNPNotes As System.Windows.Forms.Button
+    Friend WithEvents TextBox1 As System.Windows.Forms.TextBox
+    Friend WithEvents ListBox1 As System.Windows.Forms.ListBox
+    Friend WithEvents btnCloseDebutTimer As System.Windows.Forms.Button
+    Friend WithEvents rdbOrderModeFuture As System.Windows.Forms.RadioButton
+    Friend WithEvents rdbOrderModeSales As System.Windows.Forms.RadioButton
+    Friend WithEvents dtpFutureOrderDate As System.Windows.Forms.DateTimePicker
     Friend WithEvents Panel105 As System.Windows.Forms.Panel
     Friend WithEvents Panel115 As System.Windows.Forms.Panel
     Friend WithEvents Panel111 As System.Windows.Forms.Panel
     Friend WithEvents Panel116 As System.Windows.Forms.Panel
     Friend WithEvents Panel114 As System.Windows.Forms.Panel
     Friend WithEvents Panel112 As System.Windows.Forms.Panel
+    Friend WithEvents PanelTaxCompany As System.Windows.Forms.Panel
+    Friend WithEvents PanelFiscalList As System.Windows.Forms.Panel
+    Friend WithEvents SplitContainer1 As System.Windows.Forms.SplitContainer
+    Friend WithEvents txtTaxIDCompanyName As System.Windows.Forms.TextBox
+    Friend WithEvents chkFiscalTypeGOB As System.Windows.Forms.CheckBox
     Friend WithEvents Panel113 As System.Windows.Forms.Panel
     Friend WithEvents TableLayoutPanel48 As System.Windows.Forms.TableLayoutPanel
     Friend WithEvents TimerGoogleComplete As System.Windows.Forms.Timer

@@ -1118,13 +1118,6 @@ Partial Public Class frmLanneRo
 #Region "Station, SIP account and agent of this host"
 
     ''' <summary>
-    ''' Name of this computer, which keys its rows in the station tables.
-    ''' </summary>
-    Public Function FindHostName() As String
-        Return System.Net.Dns.GetHostName().Trim
-    End Function
-
-    ''' <summary>
     ''' Reads the rows of a list table: on ODBC from its cached DataTable (filtered), or from the
     ''' file database with one parameter.
     ''' </summary>
@@ -1240,32 +1233,6 @@ Partial Public Class frmLanneRo
             ExecuteCallStationMonCommand("", "Update dtLgnVopHstNm set slsmid = ?, slsmn = ?, cab = ? where hstnm = ?",
                 New Object() {varSalesmanId.Trim, varSalesmanName.Trim, varStationOnSales.Trim, varStrStationHostNameMonitoring.Trim})
         End If
-    End Sub
-
-    ''' <summary>
-    ''' Records the network card (MAC) address of this host in its station row.
-    ''' </summary>
-    Public Sub UpdateHostMacAddress(ByVal pMacAddress As String, ByVal pHostName As String, ByVal pOdbcConnection As Odbc.OdbcConnection)
-        Try
-            If m_gvintWorkingDatabaseType_SQLServer_Access = 1 Then
-                Dim cmdMac As New Odbc.OdbcCommand("{call spUpdateSQLSttnMacAddrdtLmSttn70101 (?,?)}", pOdbcConnection)
-                cmdMac.CommandType = CommandType.StoredProcedure
-                cmdMac.Parameters.Add("@hstnm", Odbc.OdbcType.NVarChar, 80).Value = pHostName.Trim
-                cmdMac.Parameters.Add("@MacAddr", Odbc.OdbcType.NVarChar, 40).Value = pMacAddress.Trim
-                Try
-                    pOdbcConnection.Open()
-                    cmdMac.ExecuteNonQuery()
-                    pOdbcConnection.Close()
-                Catch ex As Exception
-                    pOdbcConnection.Close()
-                    UpdateLog("Error 120002 " & ex.Message, CurDir.Trim & "\Logfile.txt")
-                End Try
-            Else
-                ExecuteCallStationMonCommand("", "Update dtLmSttn70101 set MacAddr = ? where hstnm = ?", New Object() {pMacAddress.Trim, pHostName.Trim})
-            End If
-        Catch ex As Exception
-            UpdateLog("Error 120003 " & ex.Message, CurDir.Trim & "\Logfile.txt")
-        End Try
     End Sub
 
     ''' <summary>
@@ -1534,6 +1501,317 @@ Partial Public Class frmLanneRo
         Catch ex As Exception
             UpdateLog("Error 2209438 " & ex.Message, CurDir.Trim & "\Logfile.txt")
         End Try
+    End Sub
+
+#End Region
+
+#Region "Lists of the order screen"
+
+    ''' <summary>
+    ''' Text of column pColumn of pRow, "" when the table has no such column or it is empty.
+    ''' </summary>
+    Private Function RowText(ByVal pRow As DataRow, ByVal pColumn As String) As String
+        If pRow.Table.Columns.Contains(pColumn) Then
+            Return pRow(pColumn).ToString.Trim
+        End If
+        Return ""
+    End Function
+
+    ''' <summary>
+    ''' Rows of a list table for the lists below: the cached DataTable on ODBC, the table itself on
+    ''' the file database (order column pOrder), only those of company pCpnyID when pTypeMultiCpny
+    ''' is not 0.
+    ''' </summary>
+    Private Function FindListRows(ByVal pCachedTable As DataTable, ByVal pTable As String, ByVal pOrder As String, ByVal pTypeMultiCpny As Integer, ByVal pCpnyID As Integer) As DataRow()
+        Dim vdtList As DataTable = pCachedTable
+        Try
+            If m_gvintWorkingDatabaseType_SQLServer_Access <> 1 Or vdtList Is Nothing Then
+                vdtList = New DataTable
+                If m_gvintWorkingDatabaseType_SQLServer_Access <> 1 Then
+                    OledbConnEvviTix6 = New OleDb.OleDbConnection(gStrConnectionStringDB1)
+                    Dim daListOle As New OleDb.OleDbDataAdapter("select * from " & pTable & " order by " & pOrder, OledbConnEvviTix6)
+                    daListOle.Fill(vdtList)
+                End If
+            End If
+            If pTypeMultiCpny <> 0 And vdtList.Columns.Contains("CpnyID") Then
+                Return vdtList.Select("CpnyID = " & CStr(pCpnyID))
+            End If
+            Return vdtList.Select()
+        Catch ex As Exception
+            UpdateLog("Error 2209440 " & ex.Message, CurDir.Trim & "\Logfile.txt")
+        End Try
+        Return New DataRow() {}
+    End Function
+
+    ''' <summary>
+    ''' Fills the store list (name in cmbStores, code in cmbStoresId) and the store lists kept in
+    ''' step with it (merchant, menus, company, unique id, geocode, future orders, API, tax plan,
+    ''' user fields); each store row keeps its position in idxIndex.
+    ''' </summary>
+    Public Sub FillStores(ByVal pTypeMultiCpny As Integer, ByVal pCpnyID As Integer)
+        Dim vCombos() As ComboBox = {vComboBranchLocationMerchantID(0), vComboBranchLocationMerchantnO(0), vComboBranchLocationMenuDef(0), vComboBranchLocationMenuPrdID(0),
+                                     vComboBranchLocationMenuCompanyID(0), vComboStoreLocationUniqueID(0), vComboStoreLocationGeoCode(0), vComboStoreFutureOrder(0),
+                                     vComboStoreCustomSettingStoreAsApi(0), vComboStoreCustomTaxPlan(0), vComboStoreCustomUserDef(0), vComboStoreCustomUserDef(1), vComboStoreCustomUserDef(2)}
+        Dim vColumns() As String = {"mrchntid", "mrchntNo", "grpMnuDf", "PrdID", "CpnyID", "codeID", "geocode", "ftrOrd", "StrAsApi", "txPln", "usrdf1", "usrdf2", "usrdf3"}
+        Dim vintIdx As Integer
+        Try
+            cmbStores.Items.Clear()
+            cmbStoresId.Items.Clear()
+            For Each vCombo As ComboBox In vCombos
+                vCombo.Items.Clear()
+            Next
+            If dtIvWhse15111StoreList_DT Is Nothing = False AndAlso dtIvWhse15111StoreList_DT.Columns.Contains("idxIndex") Then
+                For Each vdrStore As DataRow In dtIvWhse15111StoreList_DT.Rows
+                    vdrStore("idxIndex") = -1
+                Next
+            End If
+            For Each vdrStore As DataRow In FindListRows(dtIvWhse15111StoreList_DT, "dtIvWhse15111", "rxcd", pTypeMultiCpny, pCpnyID)
+                If RowText(vdrStore, "rxnm") = "" Then Continue For
+                If vdrStore.Table.Columns.Contains("idxIndex") Then vdrStore("idxIndex") = cmbStores.Items.Count
+                cmbStores.Items.Add(RowText(vdrStore, "rxnm"))
+                cmbStoresId.Items.Add(RowText(vdrStore, "rxcd"))
+                For vintIdx = 0 To vCombos.Length - 1
+                    vCombos(vintIdx).Items.Add(RowText(vdrStore, vColumns(vintIdx)))
+                Next
+            Next
+        Catch ex As Exception
+            UpdateLog("Error 2209441 " & ex.Message, CurDir.Trim & "\Logfile.txt")
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Fills the delivery zones of store pStoreID (all zones when it is blank) in ctCmbDeliveryZone,
+    ''' with their ids, unique ids and delivery hours in the lists kept in step; each zone row keeps
+    ''' its position in idxIndex.
+    ''' </summary>
+    Public Sub FillDeliveryZone(ByVal pStoreID As String, ByVal pTypeMultiCpny As Integer, ByVal pCpnyID As Integer)
+        Try
+            ctCmbDeliveryZone.Items.Clear()
+            ctCmbDeliveryZoneID.Items.Clear()
+            vComboDeliveryZoneUniqueID(0).Items.Clear()
+            vComboDeliveryZoneTimeStart(0).Items.Clear()
+            vComboDeliveryZoneTimeEnd(0).Items.Clear()
+            vComboDeliveryZoneEnabledTime(0).Items.Clear()
+            If dtIvDlzn15112DeliveryZoneList_DT Is Nothing = False AndAlso dtIvDlzn15112DeliveryZoneList_DT.Columns.Contains("idxIndex") Then
+                For Each vdrZone As DataRow In dtIvDlzn15112DeliveryZoneList_DT.Rows
+                    vdrZone("idxIndex") = -1
+                Next
+            End If
+            For Each vdrZone As DataRow In FindListRows(dtIvDlzn15112DeliveryZoneList_DT, "dtIvDlzn15112", "dzne", pTypeMultiCpny, pCpnyID)
+                If RowText(vdrZone, "dzne") = "" Then Continue For
+                If pStoreID.Trim <> "" And RowText(vdrZone, "rxcd") <> pStoreID.Trim Then Continue For
+                If vdrZone.Table.Columns.Contains("idxIndex") Then vdrZone("idxIndex") = ctCmbDeliveryZone.Items.Count
+                ctCmbDeliveryZone.Items.Add(RowText(vdrZone, "dzne"))
+                ctCmbDeliveryZoneID.Items.Add(RowText(vdrZone, "dzneID"))
+                vComboDeliveryZoneUniqueID(0).Items.Add(RowText(vdrZone, "CodeID"))
+                vComboDeliveryZoneTimeStart(0).Items.Add(RowText(vdrZone, "tmStrt"))
+                vComboDeliveryZoneTimeEnd(0).Items.Add(RowText(vdrZone, "tmEnd"))
+                vComboDeliveryZoneEnabledTime(0).Items.Add(RowText(vdrZone, "EnbldTm"))
+            Next
+        Catch ex As Exception
+            UpdateLog("Error 2209442 " & ex.Message, CurDir.Trim & "\Logfile.txt")
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Credit card types: names in cmbCreditCardType, codes in cmbCodCreditCardType.
+    ''' </summary>
+    Public Sub FillCreditCardCombo()
+        Try
+            cmbCreditCardType.Items.Clear()
+            cmbCodCreditCardType.Items.Clear()
+            For Each vdrCard As DataRow In FindListRows(dtCfCrTp35060CreditCardTypeList_DT, "dtCfCrTp35060", "id", 0, 0)
+                If RowText(vdrCard, "ds") = "" Then Continue For
+                cmbCreditCardType.Items.Add(RowText(vdrCard, "ds"))
+                cmbCodCreditCardType.Items.Add(RowText(vdrCard, "CodeId"))
+            Next
+        Catch ex As Exception
+            UpdateLog("Error 2209443 " & ex.Message, CurDir.Trim & "\Logfile.txt")
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Payment methods of the payment panel: names in lstPaymentMethodPixel0, with code, type and
+    ''' point-of-sale link in lists 1 to 3.
+    ''' </summary>
+    Public Sub FillPaymentMethodList()
+        Try
+            lstPaymentMethodPixel0.Items.Clear()
+            lstPaymentMethodPixel1.Items.Clear()
+            lstPaymentMethodPixel2.Items.Clear()
+            lstPaymentMethodPixel3.Items.Clear()
+            For Each vdrPayment As DataRow In FindListRows(dtCfMpPx35061PaymentMethodList_DT, "dtCfMpPx35061", "id", 0, 0)
+                If RowText(vdrPayment, "ds") = "" Then Continue For
+                lstPaymentMethodPixel0.Items.Add(RowText(vdrPayment, "ds"))
+                lstPaymentMethodPixel1.Items.Add(RowText(vdrPayment, "CodeId"))
+                lstPaymentMethodPixel2.Items.Add(RowText(vdrPayment, "tp"))
+                lstPaymentMethodPixel3.Items.Add(RowText(vdrPayment, "lnkPOS"))
+            Next
+        Catch ex As Exception
+            UpdateLog("Error 2209444 " & ex.Message, CurDir.Trim & "\Logfile.txt")
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The payment panel used for general discounts (Micros): the coupons and discounts (their name
+    ''' and code) take the place of the payment methods.
+    ''' </summary>
+    Public Sub FillPaymentMethodListMicrosGeneralDiscount()
+        Try
+            lstPaymentMethodPixel0.Items.Clear()
+            lstPaymentMethodPixel1.Items.Clear()
+            lstPaymentMethodPixel2.Items.Clear()
+            lstPaymentMethodPixel3.Items.Clear()
+            For Each vdrDiscount As DataRow In FindListRows(dtCfpxGr35006CouponDiscountList_DT, "dtCfpxGr35006", "itmcd", 0, 0)
+                If RowText(vdrDiscount, "ItmDs") = "" Then Continue For
+                lstPaymentMethodPixel0.Items.Add(RowText(vdrDiscount, "ItmDs"))
+                lstPaymentMethodPixel1.Items.Add(RowText(vdrDiscount, "itmcd"))
+                lstPaymentMethodPixel2.Items.Add(RowText(vdrDiscount, "tp"))
+                lstPaymentMethodPixel3.Items.Add(RowText(vdrDiscount, "amnt"))
+            Next
+        Catch ex As Exception
+            UpdateLog("Error 2209445 " & ex.Message, CurDir.Trim & "\Logfile.txt")
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Coupons and discounts of the discount panel: names in lstPaymentMethodPixel5, with code,
+    ''' amount, type and tax flag in the lists kept in step.
+    ''' </summary>
+    Public Sub FillCouponDiscountList()
+        Try
+            lstPaymentMethodPixel5.Items.Clear()
+            lstPaymentMethodPixel6.Items.Clear()
+            lstPaymentMethodPixel7.Items.Clear()
+            lstDiscountTypeID.Items.Clear()
+            lstDiscountTaxDisable.Items.Clear()
+            For Each vdrDiscount As DataRow In FindListRows(dtCfpxGr35006CouponDiscountList_DT, "dtCfpxGr35006", "itmcd", 0, 0)
+                If RowText(vdrDiscount, "ItmDs") = "" Then Continue For
+                lstPaymentMethodPixel5.Items.Add(RowText(vdrDiscount, "ItmDs"))
+                lstPaymentMethodPixel6.Items.Add(RowText(vdrDiscount, "itmcd"))
+                lstPaymentMethodPixel7.Items.Add(RowText(vdrDiscount, "amnt"))
+                lstDiscountTypeID.Items.Add(RowText(vdrDiscount, "tp"))
+                lstDiscountTaxDisable.Items.Add(RowText(vdrDiscount, "txDsbl"))
+            Next
+        Catch ex As Exception
+            UpdateLog("Error 2209446 " & ex.Message, CurDir.Trim & "\Logfile.txt")
+        End Try
+    End Sub
+
+    Private vstrLocalAreaCodeList() As String
+
+    ''' <summary>
+    ''' Local area codes of the SIP account (LocACde, "," separated).
+    ''' </summary>
+    Public Sub FillLocalAreaCodeList()
+        vstrLocalAreaCodeList = Split(varDialingRulesLocalAreaCode.Replace(" ", ""), ",")
+    End Sub
+
+    ''' <summary>
+    ''' The agent filter lists (name and id) of the three query tabs, from the query given.
+    ''' </summary>
+    Public Sub FillComboSqlOledbUsersInfLocal(ByVal pSqlQuery As String, ByVal psqlType As Integer, ByVal rgStrConexion As OleDb.OleDbConnection, ByVal pImgType As Integer)
+        Dim vDataControles As New ClassDataControles
+        rgStrConexion = New OleDb.OleDbConnection(gStrConnectionStringDB1)
+        vDataControles.Fill2ComboSqlOledb(cmbUserFilter, cmbUserIDFilter, "SlsmN", "SlsmId", "", "", pSqlQuery, psqlType, rgStrConexion, pImgType)
+        vDataControles.Fill2ComboSqlOledb(cmbUserFilterQ, cmbUserIDFilterQ, "SlsmN", "SlsmId", "", "", pSqlQuery, psqlType, rgStrConexion, pImgType)
+        vDataControles.Fill2ComboSqlOledb(cmbUserFilterQV, cmbUserIDFilterQV, "SlsmN", "SlsmId", "", "", pSqlQuery, psqlType, rgStrConexion, pImgType)
+    End Sub
+
+    ''' <summary>
+    ''' On ODBC, fills the lists the file database fills one by one at load: agents of the three
+    ''' query tabs, branches (with ALL), companies, cities and complaint reasons.
+    ''' </summary>
+    Public Sub FillMultiplesCombosSqlSpLocal(ByVal rgStrConexion As Odbc.OdbcConnection, ByVal pImgType As Integer)
+        Dim vDataControles As New ClassDataControles
+        vDataControles.Fill2ComboSqlSp(cmbUserFilter, cmbUserIDFilter, "SlsmN", "SlsmId", "", "", "", 2, "dtAgScty25100", rgStrConexion, pImgType)
+        vDataControles.Fill2ComboSqlSp(cmbUserFilterQ, cmbUserIDFilterQ, "SlsmN", "SlsmId", "", "", "", 2, "dtAgScty25100", rgStrConexion, pImgType)
+        vDataControles.Fill2ComboSqlSp(cmbUserFilterQV, cmbUserIDFilterQV, "SlsmN", "SlsmId", "", "", "", 2, "dtAgScty25100", rgStrConexion, pImgType)
+        vDataControles.Fill2ComboSqlSp(cmbOrderBranch, cmbcmbOrderBranchID, "rxnm", "rxcd", "ALL", "ALL", "", 2, "dtIvWhse15111", rgStrConexion, pImgType)
+        vDataControles.Fill2ComboSqlSp(cmbCompanySelected, cmbCompanySelectedID, "CpnyNm", "CpnyID", "", "", "", 2, "dtLCfgQu70215", rgStrConexion, pImgType)
+        vDataControles.FillComboSqlSp(cmbCityClient0, "nm", "", 2, "dtCrCty060203", rgStrConexion, pImgType)
+        vDataControles.FillComboSqlSp(cmbCPInf11CustomerComplian, "dsc", "", 2, "dtSoCmpl20510", rgStrConexion, pImgType)
+    End Sub
+
+    ''' <summary>
+    ''' Company connection: the cloud DSN of company pCpnyID from the company table already loaded,
+    ''' and the connection to it.
+    ''' </summary>
+    Public Sub FindCompanyConnectionsByCpnyID_DT(ByVal pCpnyID As Integer)
+        Try
+            Dim vdrCompany() As DataRow = dtcfgQu70215CompanyDT.Select("CpnyID = " & CStr(pCpnyID))
+            If vdrCompany.Length > 0 Then
+                m_gvSTRCompanyDBCloudDatabase_SQLServer_DSNname = RowText(vdrCompany(0), "DsnNm")
+                m_gvSTRCompanyDBCloudDatabase_SQLServer_DSNuid = RowText(vdrCompany(0), "DsnUsr")
+                m_gvSTRCompanyDBCloudDatabase_SQLServer_DSNpwd = RowText(vdrCompany(0), "DsnPwd")
+            End If
+        Catch ex As Exception
+            UpdateLog("Error 2209447 " & ex.Message, CurDir.Trim & "\Logfile.txt")
+        End Try
+        ModuloConexion.StartConEvviTixOnlineMSA(m_gvSTRCompanyDBCloudDatabase_SQLServer_DSNname.Trim, m_gvSTRCompanyDBCloudDatabase_SQLServer_DSNuid.Trim, m_gvSTRCompanyDBCloudDatabase_SQLServer_DSNpwd.Trim)
+    End Sub
+
+    ''' <summary>
+    ''' The same, reading the company from the file database (dtLCfgQu70215).
+    ''' </summary>
+    Public Sub FindCompanyConnectionsByCpnyID(ByVal pCpnyID As Integer)
+        Dim vdrCompany() As DataRow = FindRowsListTable(Nothing, "", "select * from dtLCfgQu70215 where CpnyID = ?", pCpnyID)
+        If vdrCompany.Length > 0 Then
+            m_gvSTRCompanyDBCloudDatabase_SQLServer_DSNname = RowText(vdrCompany(0), "DsnNm")
+            m_gvSTRCompanyDBCloudDatabase_SQLServer_DSNuid = RowText(vdrCompany(0), "DsnUsr")
+            m_gvSTRCompanyDBCloudDatabase_SQLServer_DSNpwd = RowText(vdrCompany(0), "DsnPwd")
+        End If
+        ModuloConexion.StartConEvviTixOnlineMSA(m_gvSTRCompanyDBCloudDatabase_SQLServer_DSNname.Trim, m_gvSTRCompanyDBCloudDatabase_SQLServer_DSNuid.Trim, m_gvSTRCompanyDBCloudDatabase_SQLServer_DSNpwd.Trim)
+    End Sub
+
+    ''' <summary>
+    ''' Name of sales type pSalesType (dtSotpPx20015, loaded with the settings), of company
+    ''' pCpnyID when pTypeMultiCpny is 1; also kept in strVarFindSalesType.
+    ''' </summary>
+    Public Function FindPixelSalesType(ByVal pSalesType As Integer, ByVal pTypeMultiCpny As Integer, ByVal pCpnyID As Integer) As String
+        Dim vdtSalesTypes As DataTable = Nothing
+        Try
+            If m_gvintWorkingDatabaseType_SQLServer_Access = 1 And Not dSConfigurationParams_DS Is Nothing Then
+                vdtSalesTypes = dSConfigurationParams_DS.Tables("dtSotpPx20015")
+            End If
+            For Each vdrType As DataRow In FindListRows(vdtSalesTypes, "dtSotpPx20015", "CodeId", pTypeMultiCpny, pCpnyID)
+                If RowText(vdrType, "CodeId") = CStr(pSalesType) Then
+                    strVarFindSalesType = RowText(vdrType, "ds")
+                    Return strVarFindSalesType
+                End If
+            Next
+        Catch ex As Exception
+            UpdateLog("Error 2209448 " & ex.Message, CurDir.Trim & "\Logfile.txt")
+        End Try
+        Return ""
+    End Function
+
+    ''' <summary>
+    ''' Clears the amounts charged by payment type (cash on delivery, credit, e-check, general)
+    ''' before an order starts.
+    ''' </summary>
+    Public Sub InitChargesVariables()
+        vdblAmountChargebyCod = 0
+        vboolEnabledAmountChargebyCod = False
+        vintTypeAmountChargebyCod = 0
+        vintTypeOperationChargebyCod = 0
+        vboolAmounChargedBycodOn = False
+        vdblAmountChargebyCrdt = 0
+        vboolEnabledAmountChargebyCrdt = False
+        vintTypeAmountChargebyCrdt = 0
+        vintTypeOperationChargebyCrdt = 0
+        vintAmountChargedTp = 0
+        vdblAmountChargedBy = 0
+        vboolAmounChargedByCrdtOn = False
+        vdblAmountChargebyeChk = 0
+        vboolEnabledAmountChargebyeChk = False
+        vintTypeAmountChargebyeChk = 0
+        vintTypeOperationChargebyeChk = 0
+        vboolAmounChargedByeChkOn = False
+        vdblAmountChargeGral = 0
+        vboolEnabledAmountChargeGral = False
+        vintTypeAmountChargeGral = 0
+        vstrTypeOperationChargeGral = ""
     End Sub
 
 #End Region

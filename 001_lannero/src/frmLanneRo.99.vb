@@ -271,4 +271,769 @@ Partial Public Class frmLanneRo
 
 #End Region
 
+
+#Region "Shopping cart lines"
+
+    ''' <summary>
+    ''' Recalculates the order totals from the cart: column 4 is the line total and column 5 its
+    ''' tax. Lines with a negative total (discounts and coupons) make up the discount box; the
+    ''' others the subtotal. The total due adds the tax, the service charge and the tip.
+    ''' </summary>
+    Public Sub RecalculateGranTotal()
+        Dim vdblSubTotal As Double = 0
+        Dim vdblDiscount As Double = 0
+        Dim vdblTax As Double = 0
+        Dim vdblLineTotal As Double = 0
+        Try
+            For Each rowLine As DataGridViewRow In grdShoppingCar.Rows
+                vdblLineTotal = ClearTexboxCommaValue(rowLine.Cells(4).FormattedValue.ToString)
+                If vdblLineTotal < 0 Then
+                    vdblDiscount = vdblDiscount - vdblLineTotal
+                Else
+                    vdblSubTotal = vdblSubTotal + vdblLineTotal
+                End If
+                vdblTax = vdblTax + ClearTexboxCommaValue(rowLine.Cells(5).FormattedValue.ToString)
+            Next
+            txtOrderGranSubTotal.Text = vdblSubTotal.ToString("#,##0.00")
+            txtOtherCharges1.Text = vdblDiscount.ToString("#,##0.00")
+            txtOrderGranTotalTax.Text = vdblTax.ToString("#,##0.00")
+            txtOrderGranTotal.Text = (vdblSubTotal - vdblDiscount + vdblTax + ClearTexboxCommaValue(txtOtherCharges2.Text) + ClearTexboxCommaValue(txtPropinaVoluntaria.Text)).ToString("#,##0.00")
+        Catch ex As Exception
+            MsgBox("Error #9901005, " & Err.Description & ". Please contact your system manager.")
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The product row of item pItemCode (dtRtLitm75101: ItmDs, ItmDsSh, prc to prc10, txPymnt,
+    ''' tx1...), from the product list loaded at start or else from the database, for the calling
+    ''' company when companies are enabled. Nothing when the item is not found.
+    ''' </summary>
+    Private Function FindItemOrderRow(ByVal pItemCode As String) As DataRow
+        Dim vstrFilter As String = "itmcd = '" & pItemCode.Trim.Replace("'", "''") & "'"
+        If m_vboolEnabledCompanyID Then vstrFilter = vstrFilter & " and CpnyID = " & vintSelectedCallCpnyID
+        Try
+            If m_gvintWorkingDatabaseType_SQLServer_Access = 1 Then
+                Dim rowsFound() As DataRow = EvviTixVariables.dtRtLitm75101Products_DT.Select(vstrFilter)
+                If rowsFound.Length > 0 Then Return rowsFound(0)
+            End If
+        Catch ex As Exception
+        End Try
+        Dim dtFoundRows As DataTable
+        If m_vboolEnabledCompanyID Then
+            dtFoundRows = FindDataRowsSpOledb(Nothing, "{call spGetSQLdtRtlitm75101srcInf2Cpny(?,?)}", "SELECT * FROM dtRtLitm75101 WHERE itmcd = ? AND CpnyID = ?", pItemCode.Trim, vintSelectedCallCpnyID)
+        Else
+            dtFoundRows = FindDataRowsSpOledb(Nothing, "{call spGetSQLdtRtlitm75101srcInf2(?)}", "SELECT * FROM dtRtLitm75101 WHERE itmcd = ?", pItemCode.Trim)
+        End If
+        If dtFoundRows.Rows.Count > 0 Then Return dtFoundRows.Rows(0)
+        Return Nothing
+    End Function
+
+    ''' <summary>
+    ''' Value of column pField of a product row, trimmed; "" when the row or the column is missing.
+    ''' </summary>
+    Private Function FindItemOrderRowField(ByVal pItemRow As DataRow, ByVal pField As String) As String
+        If pItemRow Is Nothing OrElse Not pItemRow.Table.Columns.Contains(pField) Then Return ""
+        Return pItemRow.Item(pField).ToString.Trim
+    End Function
+
+    ''' <summary>
+    ''' Unit price of a product for price mode pPriceMode: modes 2 to 10 take prc2 to prc10, modes
+    ''' 11 and 12 the fixed price of the selected answer or combo, any other mode prc.
+    ''' </summary>
+    Private Function FindItemPriceByMode(ByVal pItemRow As DataRow, ByVal pPriceMode As Double) As Double
+        Dim vstrPrice As String = ""
+        Select Case CInt(pPriceMode)
+            Case 2 To 10
+                vstrPrice = FindItemOrderRowField(pItemRow, "prc" & CInt(pPriceMode))
+            Case 11, 12
+                Return vdblFixedPriceValuePixelSelected
+        End Select
+        If vstrPrice = "" Then vstrPrice = FindItemOrderRowField(pItemRow, "prc")
+        Return Val(vstrPrice)
+    End Function
+
+    ''' <summary>
+    ''' The cart row the current row belongs to: the current row itself when it is an item (type 1),
+    ''' otherwise the nearest item row above it. Nothing when the cart is empty.
+    ''' </summary>
+    Private Function FindShoppingCarParentRow() As DataGridViewRow
+        Dim vintRow As Integer = -1
+        Try
+            If grdShoppingCar.CurrentRow IsNot Nothing Then vintRow = grdShoppingCar.CurrentRow.Index
+            If vintRow < 0 Then vintRow = grdShoppingCar.Rows.Count - 1
+            While vintRow >= 0
+                If grdShoppingCar.Rows(vintRow).Cells(16).Value.ToString.Trim = "1" Then Return grdShoppingCar.Rows(vintRow)
+                vintRow = vintRow - 1
+            End While
+        Catch ex As Exception
+        End Try
+        Return Nothing
+    End Function
+
+    ''' <summary>
+    ''' The cart row whose POS item id (column 29) is pPixelItemId; when there is none, the row the
+    ''' current row belongs to.
+    ''' </summary>
+    Private Function FindShoppingCarRowByPixelId(ByVal pPixelItemId As Long) As DataGridViewRow
+        For Each rowLine As DataGridViewRow In grdShoppingCar.Rows
+            If rowLine.Cells(29).Value IsNot Nothing AndAlso rowLine.Cells(29).Value.ToString.Trim = pPixelItemId.ToString Then Return rowLine
+        Next
+        Return FindShoppingCarParentRow()
+    End Function
+
+    ''' <summary>
+    ''' Adds one line to the cart and returns its grid index. pRowType "1" is an item (its code in
+    ''' column 6, quantity in 0), "2" a modifier of item pParentItemCode (its code in column 20,
+    ''' quantity in 21, indented name). The name comes from the product unless pDescription is
+    ''' given, the unit price from the product by pPriceMode unless pFixedPrice is 0 or more; a "no"
+    ''' modifier (pModCode 2) costs nothing. The tax is the product's tx1 percent when it pays tax
+    ''' (txPymnt). The line takes the current POS item id (m_vlngItemIdCounterPixel) in column 29
+    ''' and pParentPixelId, or its own id, as parent in column 30. The totals are recalculated.
+    ''' </summary>
+    Private Function AddPizzaItemsGridRow(ByVal pRowType As String, ByVal pItemCode As String, ByVal pParentItemCode As String,
+                                         ByVal pDescription As String, ByVal pQty As Double, ByVal pPriceMode As Double,
+                                         ByVal pFixedPrice As Double, ByVal pModCode As Integer, ByVal pModGroup As String,
+                                         ByVal pCategory As String, ByVal pGroupFound As Integer, ByVal pKeyOpt As String,
+                                         ByVal pItmModId As String, ByVal pModModId As String, ByVal pParentPixelId As Long) As Long
+        Dim vintStep As Integer = 0
+        Dim vintRowIndex As Integer = -1
+        Try
+            vintStep = 1
+            Dim rowItem As DataRow = FindItemOrderRow(pItemCode)
+            Dim vstrDescription As String = pDescription.Trim
+            If vstrDescription = "" Then
+                If m_gvintPOSOnlineInterfaceInUse = 1 Then vstrDescription = FindItemOrderRowField(rowItem, "ItmDs")
+                If vstrDescription = "" Then vstrDescription = FindItemOrderRowField(rowItem, "ItmDsSh")
+                If vstrDescription = "" Then vstrDescription = FindItemOrderRowField(rowItem, "ItmDs")
+                If vstrDescription = "" Then vstrDescription = pItemCode.Trim
+            End If
+            If pQty = 0 Then pQty = 1
+            Dim vdblPrice As Double = 0
+            If pFixedPrice >= 0 Then
+                vdblPrice = pFixedPrice
+            ElseIf pModCode <> 2 Then
+                vdblPrice = FindItemPriceByMode(rowItem, pPriceMode)
+            End If
+            Dim vdblTotal As Double = Math.Round(pQty * vdblPrice, m_vintGeneralDecimalRoundingPoint)
+            Dim vdblTax As Double = 0
+            If Val(FindItemOrderRowField(rowItem, "txPymnt")) <> 0 Then
+                vdblTax = Math.Round(vdblTotal * Val(FindItemOrderRowField(rowItem, "tx1")) / 100, m_vintGeneralDecimalRoundingPoint)
+            End If
+
+            vintStep = 2
+            Dim rowCart As New DataGridViewRow
+            rowCart.CreateCells(grdShoppingCar)
+            ' Every text column starts empty so the cells can be read with ToString; column 40 is
+            ' the image column.
+            For vintCell As Integer = 0 To rowCart.Cells.Count - 1
+                If vintCell <> 40 Then rowCart.Cells(vintCell).Value = ""
+            Next
+            If pRowType = "2" Then
+                Select Case pModCode
+                    Case 2
+                        vstrDescription = "NO " & vstrDescription
+                    Case 3
+                        vstrDescription = "EXTRA " & vstrDescription
+                End Select
+                rowCart.Cells(2).Value = Space(10) & vstrDescription
+                rowCart.Cells(6).Value = pParentItemCode.Trim
+                rowCart.Cells(20).Value = pItemCode.Trim
+                rowCart.Cells(21).Value = pQty
+            Else
+                rowCart.Cells(0).Value = pQty
+                rowCart.Cells(2).Value = vstrDescription
+                rowCart.Cells(6).Value = pItemCode.Trim
+                rowCart.Cells(17).Value = FindItemOrderRowField(rowItem, "ItmDs")
+                ' The item's Micros condiment groups are kept for the modifier displays that follow.
+                vstrRequiredModifierIdSelectedMicros = FindItemOrderRowField(rowItem, "MdReq")
+                vstrAllowedModifierIdSelectedMicros = FindItemOrderRowField(rowItem, "MdAllwd")
+            End If
+            rowCart.Cells(3).Value = vdblPrice
+            rowCart.Cells(4).Value = vdblTotal
+            rowCart.Cells(5).Value = vdblTax
+            rowCart.Cells(7).Value = "0"
+            rowCart.Cells(8).Value = cmbStoresId.Text.Trim
+            rowCart.Cells(9).Value = cmbStores.Text.Trim
+            rowCart.Cells(10).Value = 0
+            rowCart.Cells(13).Value = "0"
+            rowCart.Cells(14).Value = CInt(pPriceMode).ToString
+            rowCart.Cells(16).Value = pRowType
+            rowCart.Cells(18).Value = pModCode.ToString
+            rowCart.Cells(19).Value = pModGroup.Trim
+            rowCart.Cells(23).Value = pCategory.Trim
+            rowCart.Cells(24).Value = pGroupFound.ToString
+            rowCart.Cells(25).Value = pKeyOpt.Trim
+            rowCart.Cells(26).Value = "0"
+            rowCart.Cells(27).Value = pItmModId.Trim
+            rowCart.Cells(28).Value = pModModId.Trim
+            rowCart.Cells(29).Value = m_vlngItemIdCounterPixel
+            If pParentPixelId > 0 Then
+                rowCart.Cells(30).Value = pParentPixelId
+            Else
+                rowCart.Cells(30).Value = m_vlngItemIdCounterPixel
+            End If
+            rowCart.Cells(31).Value = "0"
+            rowCart.Cells(32).Value = "0"
+            rowCart.Cells(33).Value = "0"
+            rowCart.Cells(34).Value = m_vlngComboItemIdSelectedPixel.ToString
+            For vintCell As Integer = 35 To 39
+                rowCart.Cells(vintCell).Value = "0"
+            Next
+
+            vintStep = 3
+            vintRowIndex = grdShoppingCar.Rows.Add(rowCart)
+            grdShoppingCar.Rows(vintRowIndex).Cells(22).Value = vintRowIndex
+            grdShoppingCar.CurrentCell = grdShoppingCar.Rows(vintRowIndex).Cells(2)
+            grdShoppingCar.Rows(vintRowIndex).Selected = True
+            RecalculateGranTotal()
+        Catch ex As Exception
+            MsgBox("Error #9901006, " & Err.Description & ". Please contact your system manager. " & vintStep)
+        End Try
+        Return vintRowIndex
+    End Function
+
+    ''' <summary>
+    ''' Marks cart row pRowIndex as the answer to a forced question: the answer id, whether the
+    ''' answer carries its own price, and the forced-answer flag.
+    ''' </summary>
+    Private Sub SetShoppingCarForcedAnswer(ByVal pRowIndex As Long)
+        If pRowIndex < 0 Then Exit Sub
+        grdShoppingCar.Rows(CInt(pRowIndex)).Cells(31).Value = m_vlngAnswerIDSelectedPixel.ToString
+        grdShoppingCar.Rows(CInt(pRowIndex)).Cells(32).Value = vintItemIdSelectedForceAnswerPrice.ToString
+        grdShoppingCar.Rows(CInt(pRowIndex)).Cells(33).Value = "1"
+    End Sub
+
+    ''' <summary>
+    ''' Price mode of a plain menu item: the company's default price type, or the first price.
+    ''' </summary>
+    Private Function FindItemDefaultPriceMode() As Double
+        If EvviTixVariables.v_gintPixelProductPriceType > 0 Then Return EvviTixVariables.v_gintPixelProductPriceType
+        Return 1
+    End Function
+
+    ''' <summary>
+    ''' Adds a menu item as a new cart line (category pCategoryId, option pKeyOpt, document id
+    ''' pRndDoc) and returns its grid index. pCategoryName, or the forced-choice code, is kept in
+    ''' column 12.
+    ''' </summary>
+    Private Function AddPizzaItems(ByVal pItemCode As String, ByVal pQty As Double, ByVal pCategoryId As String, ByVal pCategoryName As String,
+                                   ByVal pMenuOpt As String, ByVal pKeyOpt As String, ByVal pRndDoc As String) As Long
+        Dim vlngRow As Long = AddPizzaItemsGridRow("1", pItemCode, "", "", pQty, FindItemDefaultPriceMode(), -1, 0, pMenuOpt, pCategoryId, 0, pKeyOpt, pRndDoc, pRndDoc, 0)
+        If vlngRow >= 0 Then grdShoppingCar.Rows(CInt(vlngRow)).Cells(12).Value = pCategoryName.Trim
+        Return vlngRow
+    End Function
+
+    ''' <summary>
+    ''' New POS item line: like AddPizzaItems, always at the first price.
+    ''' </summary>
+    Private Function AddPizzaItemsNewPOS(ByVal pItemCode As String, ByVal pQty As Double, ByVal pCategoryId As String, ByVal pCategoryName As String,
+                                         ByVal pMenuOpt As String, ByVal pKeyOpt As String, ByVal pRndDoc As String) As Long
+        Dim vlngRow As Long = AddPizzaItemsGridRow("1", pItemCode, "", "", pQty, 1, -1, 0, pMenuOpt, pCategoryId, 0, pKeyOpt, pRndDoc, pRndDoc, 0)
+        If vlngRow >= 0 Then grdShoppingCar.Rows(CInt(vlngRow)).Cells(12).Value = pCategoryName.Trim
+        Return vlngRow
+    End Function
+
+    ''' <summary>
+    ''' Aloha item line: the item in size pSizeId (named pSizeName) at the Aloha price level.
+    ''' </summary>
+    Private Function AddPizzaItemsAloha(ByVal pItemCode As String, ByVal pQty As Double, ByVal pSizeId As String, ByVal pSizeName As String,
+                                        ByVal pMenuOpt As String, ByVal pModGroup As String, ByVal pRndDoc As String) As Long
+        Dim vdblPriceMode As Double = 1
+        If EvviTixVariables.m_gintvarAlohaItemPriceLeveType > 0 Then vdblPriceMode = EvviTixVariables.m_gintvarAlohaItemPriceLeveType
+        Dim vlngRow As Long = AddPizzaItemsGridRow("1", pItemCode, "", "", pQty, vdblPriceMode, -1, 0, pModGroup, pMenuOpt, 0, "", pRndDoc, pRndDoc, 0)
+        If vlngRow >= 0 Then
+            grdShoppingCar.Rows(CInt(vlngRow)).Cells(1).Value = pSizeName.Trim
+            If IsNumeric(pSizeId) Then grdShoppingCar.Rows(CInt(vlngRow)).Cells(7).Value = pSizeId.Trim
+        End If
+        Return vlngRow
+    End Function
+
+    ''' <summary>
+    ''' Discount ordering line: a coupon or discount of the coupon list goes in with a negative
+    ''' price and its coupon name; any other item as a New POS item line.
+    ''' </summary>
+    Private Function AddPizzaItemsDiscountNewPOS(ByVal pItemCode As String, ByVal pQty As Double, ByVal pCategoryId As String, ByVal pCategoryName As String,
+                                                 ByVal pMenuOpt As String, ByVal pKeyOpt As String, ByVal pRndDoc As String) As Long
+        Dim vstrCouponName As String = ""
+        Try
+            If EvviTixVariables.dtCfpxGr35006CouponDiscountList_DT.Select("itmcd = '" & pItemCode.Trim.Replace("'", "''") & "'").Length > 0 Then
+                vstrCouponName = FindCouponDiscountName(pItemCode.Trim)
+            End If
+        Catch ex As Exception
+        End Try
+        If vstrCouponName = "" Then Return AddPizzaItemsNewPOS(pItemCode, pQty, pCategoryId, pCategoryName, pMenuOpt, pKeyOpt, pRndDoc)
+        Dim vdblPrice As Double = -Math.Abs(FindItemPriceByMode(FindItemOrderRow(pItemCode), 1))
+        Dim vlngRow As Long = AddPizzaItemsGridRow("1", pItemCode, "", vstrCouponName, pQty, 1, -1, 0, pMenuOpt, pCategoryId, 0, pKeyOpt, pRndDoc, pRndDoc, 0)
+        If vlngRow >= 0 Then
+            ' The coupon price is negative, so it is set on the line after it is added.
+            grdShoppingCar.Rows(CInt(vlngRow)).Cells(3).Value = vdblPrice
+            grdShoppingCar.Rows(CInt(vlngRow)).Cells(4).Value = Math.Round(vdblPrice * CDbl(grdShoppingCar.Rows(CInt(vlngRow)).Cells(0).Value), m_vintGeneralDecimalRoundingPoint)
+            grdShoppingCar.Rows(CInt(vlngRow)).Cells(5).Value = 0
+            grdShoppingCar.Rows(CInt(vlngRow)).Cells(12).Value = pCategoryName.Trim
+            grdShoppingCar.Rows(CInt(vlngRow)).Cells(13).Value = "1"
+            RecalculateGranTotal()
+        End If
+        Return vlngRow
+    End Function
+
+    ''' <summary>
+    ''' Micros custom note: the note item goes in as a cart line named pNoteText, the note also in
+    ''' the product note column, and becomes the parent the next modifiers attach to.
+    ''' </summary>
+    Private Sub AddPizzaItemsNoteMicros(ByVal pItemCode As String, ByVal pNoteText As String, ByVal pQty As Double, ByVal pCategoryId As String,
+                                        ByVal pCategoryName As String, ByVal pMenuOpt As String, ByVal pModGroup As String, ByVal pModCode As Integer,
+                                        ByVal pItemName As String, ByVal pParentRow As Integer, ByVal pKeyOptParent As String, ByVal pQtyNote As Double,
+                                        ByVal pKeyOpt As String, ByVal pRndDoc As String)
+        Dim vlngRow As Long = AddPizzaItemsGridRow("1", pItemCode, "", pNoteText, pQty, 1, -1, pModCode, pModGroup, pCategoryId, 0, pKeyOptParent, pRndDoc, pRndDoc, 0)
+        If vlngRow >= 0 Then
+            grdShoppingCar.Rows(CInt(vlngRow)).Cells(12).Value = pCategoryName.Trim
+            grdShoppingCar.Rows(CInt(vlngRow)).Cells(15).Value = pNoteText.Trim
+            m_vlngLastItemIdSelectedPixel = m_vlngItemIdCounterPixel
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Adds a topping of the selected cart item: a modifier line of group pModGroup (pModCode 1
+    ''' with, 2 no, 3 extra, 4 side), tied to group parent pGroupParent when pGroupFound is 1, with
+    ''' group document id pGroupRndDoc. pGroupParentSel is 1 when the topping starts a group itself.
+    ''' </summary>
+    Private Function AddPizzaItemsModifier(ByVal pItemCode As String, ByVal pQty As Double, ByVal pCategoryId As String, ByVal pCategoryName As String,
+                                           ByVal pMenuOpt As String, ByVal pModGroup As String, ByVal pModCode As Integer, ByVal pGroupParent As String,
+                                           ByVal pGroupParentSel As Integer, ByVal pModifierText As String, ByVal pGroupFound As Integer,
+                                           ByVal pGroupRndDoc As String) As Long
+        Dim rowParent As DataGridViewRow = FindShoppingCarParentRow()
+        If rowParent Is Nothing Then Return -1
+        Dim vlngRow As Long = AddPizzaItemsGridRow("2", pItemCode, rowParent.Cells(6).Value.ToString, "", pQty, FindItemDefaultPriceMode(), -1, pModCode, pModGroup, pGroupParent, pGroupFound, pModifierText, rowParent.Cells(27).Value.ToString, pGroupRndDoc, CLng(Val(rowParent.Cells(29).Value.ToString)))
+        If vlngRow >= 0 Then grdShoppingCar.Rows(CInt(vlngRow)).Cells(26).Value = pGroupParentSel.ToString
+        Return vlngRow
+    End Function
+
+    ''' <summary>
+    ''' Pixel topping of the selected cart item, tied to group parent pGroupParent (pGroupFound 1)
+    ''' with document id pRndDoc, at the quantity of its item.
+    ''' </summary>
+    Private Sub AddPizzaItemsModifierOrderPixel(ByVal pItemCode As String, ByVal pQty As Double, ByVal pCategoryId As String, ByVal pForcedCode As String,
+                                                ByVal pMenuOpt As String, ByVal pModGroup As String, ByVal pModCode As Integer, ByVal pGroupParent As String,
+                                                ByVal pParentItemNo As Integer, ByVal pKeyOpt As String, ByVal pGroupFound As Integer, ByVal pRndDoc As String)
+        Dim rowParent As DataGridViewRow = FindShoppingCarParentRow()
+        If rowParent Is Nothing Then Exit Sub
+        AddPizzaItemsGridRow("2", pItemCode, rowParent.Cells(6).Value.ToString, "", pQty, FindItemDefaultPriceMode(), -1, pModCode, pModGroup, pGroupParent, pGroupFound, pKeyOpt, rowParent.Cells(27).Value.ToString, pRndDoc, CLng(Val(rowParent.Cells(29).Value.ToString)))
+    End Sub
+
+    ''' <summary>
+    ''' New POS topping of the selected cart item, tied to group parent pGroupParent with document id
+    ''' pRndDoc. pLabelCode 2 or 9 (no, less) adds it without charge.
+    ''' </summary>
+    Private Function AddPizzaItemsModifierOrderNewPOS(ByVal pItemCode As String, ByVal pQty As Double, ByVal pCategoryId As String, ByVal pCategoryName As String,
+                                                      ByVal pMenuOpt As String, ByVal pModGroup As String, ByVal pModCode As Integer, ByVal pGroupParent As String,
+                                                      ByVal pParentPos As Integer, ByVal pKeyOpt As String, ByVal pRowOrder As Integer, ByVal pRndDoc As String,
+                                                      ByVal pLabelCode As Integer) As Long
+        Dim rowParent As DataGridViewRow = FindShoppingCarParentRow()
+        If rowParent Is Nothing Then Return -1
+        If pLabelCode = 2 Or pLabelCode = 9 Then pModCode = 2
+        Return AddPizzaItemsGridRow("2", pItemCode, rowParent.Cells(6).Value.ToString, "", pQty, 1, -1, pModCode, pModGroup, pGroupParent, 1, pKeyOpt, rowParent.Cells(27).Value.ToString, pRndDoc, CLng(Val(rowParent.Cells(29).Value.ToString)))
+    End Function
+
+    ''' <summary>
+    ''' Micros condiment of the selected cart item, tied to group parent pGroupParent with document
+    ''' id pRndDoc.
+    ''' </summary>
+    Private Function AddPizzaItemsModifierMicros(ByVal pItemCode As String, ByVal pQty As Double, ByVal pCategoryId As String, ByVal pCategoryName As String,
+                                                 ByVal pMenuOpt As String, ByVal pModGroup As String, ByVal pModCode As Integer, ByVal pGroupParent As String,
+                                                 ByVal pGroupFound As Integer, ByVal pKeyOpt As String, ByVal pSplitLine As Integer, ByVal pRndDoc As String,
+                                                 ByVal pTypeMultiCpny As Integer, ByVal pCpnyID As Integer) As Long
+        Dim rowParent As DataGridViewRow = FindShoppingCarParentRow()
+        If rowParent Is Nothing Then Return -1
+        Return AddPizzaItemsGridRow("2", pItemCode, rowParent.Cells(6).Value.ToString, "", pQty, 1, -1, pModCode, pModGroup, pGroupParent, pGroupFound, pKeyOpt, rowParent.Cells(27).Value.ToString, pRndDoc, CLng(Val(rowParent.Cells(29).Value.ToString)))
+    End Function
+
+    ''' <summary>
+    ''' Aloha modifier of the selected cart item in size pSizeId, under parent item pParentItem.
+    ''' </summary>
+    Private Function AddPizzaItemsModifierAloha(ByVal pItemCode As String, ByVal pQty As Double, ByVal pSizeId As String, ByVal pSizeName As String,
+                                                ByVal pMenuOpt As String, ByVal pModGroup As String, ByVal pModCode As Integer, ByVal pParentItem As String,
+                                                ByVal pParentInOrder As Integer, ByVal pModGroupMax As String, ByVal pSubItemInOrder As Integer,
+                                                ByVal pRndDoc As String) As Long
+        Dim rowParent As DataGridViewRow = FindShoppingCarParentRow()
+        If rowParent Is Nothing Then Return -1
+        Dim vdblPriceMode As Double = 1
+        If EvviTixVariables.m_gintvarAlohaItemPriceLeveType > 0 Then vdblPriceMode = EvviTixVariables.m_gintvarAlohaItemPriceLeveType
+        Dim vlngRow As Long = AddPizzaItemsGridRow("2", pItemCode, rowParent.Cells(6).Value.ToString, "", pQty, vdblPriceMode, -1, pModCode, pModGroup, pParentItem, pParentInOrder, pModGroupMax, rowParent.Cells(27).Value.ToString, pRndDoc, CLng(Val(rowParent.Cells(29).Value.ToString)))
+        If vlngRow >= 0 AndAlso IsNumeric(pSizeId) Then grdShoppingCar.Rows(CInt(vlngRow)).Cells(7).Value = pSizeId.Trim
+        Return vlngRow
+    End Function
+
+    ''' <summary>
+    ''' Pixel answer to a forced question: a modifier line of the line that raised the question
+    ''' (m_vlngLastItemIdSelectedPixelForcedChoice), priced by pPriceMode, with its own document id
+    ''' pModDocID.
+    ''' </summary>
+    Private Sub AddPizzaItemsModifierPixel(ByVal pItemCode As String, ByVal pQty As Double, ByVal pItemCodeDefined As String, ByVal pItemDesc As String,
+                                           ByVal pMenuOpt As String, ByVal pModGroup As String, ByVal pModCode As Integer, ByVal pModCodeValue As String,
+                                           ByVal pNextModQueEnabled As Integer, ByVal pKeyOpt As String, ByVal pTakeOutPrice As Integer, ByVal pModDocID As String,
+                                           ByVal pPriceMode As Double)
+        Dim rowParent As DataGridViewRow = FindShoppingCarRowByPixelId(m_vlngLastItemIdSelectedPixelForcedChoice)
+        If rowParent Is Nothing Then Exit Sub
+        SetShoppingCarForcedAnswer(AddPizzaItemsGridRow("2", pItemCode, rowParent.Cells(6).Value.ToString, pItemDesc, pQty, pPriceMode, -1, pModCode, pModGroup, rowParent.Cells(6).Value.ToString, 1, pKeyOpt, mvstrLastRandomItemModDocID, pModDocID, CLng(Val(rowParent.Cells(29).Value.ToString))))
+    End Sub
+
+    ''' <summary>
+    ''' Forced-choice list answer: the Pixel answer line, marked with the unique id of the question
+    ''' in use (column 42), which is then done.
+    ''' </summary>
+    Private Sub AddPizzaItemsModifierPixelClassList(ByVal pItemCode As String, ByVal pQty As Double, ByVal pItemCodeDefined As String, ByVal pItemDesc As String,
+                                                    ByVal pMenuOpt As String, ByVal pModGroup As String, ByVal pModCode As Integer, ByVal pModCodeValue As String,
+                                                    ByVal pNextModQueEnabled As Integer, ByVal pKeyOpt As String, ByVal pTakeOutPrice As Integer, ByVal pModDocID As String,
+                                                    ByVal pPriceMode As Double)
+        Dim vintRows As Integer = grdShoppingCar.Rows.Count
+        AddPizzaItemsModifierPixel(pItemCode, pQty, pItemCodeDefined, pItemDesc, pMenuOpt, pModGroup, pModCode, pModCodeValue, pNextModQueEnabled, pKeyOpt, pTakeOutPrice, pModDocID, pPriceMode)
+        If grdShoppingCar.Rows.Count > vintRows Then
+            grdShoppingCar.Rows(grdShoppingCar.Rows.Count - 1).Cells(42).Value = m_vstrCurrentForcedQuestionUniqIDClassLstInUse.Trim
+            For Each vForcedChoice As ForcedChoiceClass In myForcedChoiceOptList
+                If vForcedChoice.FCCurrentQuestionUniqueID = m_vstrCurrentForcedQuestionUniqIDClassLstInUse.Trim Then vForcedChoice.FCForcedQuestionDone = True
+            Next
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' New POS answer to a forced question, like the Pixel answer; pLevel goes to the child level
+    ''' column.
+    ''' </summary>
+    Private Sub AddPizzaItemsModifierNewPOS(ByVal pItemCode As String, ByVal pQty As Double, ByVal pItemCodeDefined As String, ByVal pItemDesc As String,
+                                            ByVal pMenuOpt As String, ByVal pModGroup As String, ByVal pModCode As Integer, ByVal pModCodeValue As String,
+                                            ByVal pNextModQueEnabled As Integer, ByVal pKeyOpt As String, ByVal pTakeOutPrice As Integer, ByVal pModDocID As String,
+                                            ByVal pPriceMode As Double, ByVal pLevel As Integer)
+        Dim vintRows As Integer = grdShoppingCar.Rows.Count
+        AddPizzaItemsModifierPixel(pItemCode, pQty, pItemCodeDefined, pItemDesc, pMenuOpt, pModGroup, pModCode, pModCodeValue, pNextModQueEnabled, pKeyOpt, pTakeOutPrice, pModDocID, pPriceMode)
+        If grdShoppingCar.Rows.Count > vintRows Then grdShoppingCar.Rows(grdShoppingCar.Rows.Count - 1).Cells(26).Value = pLevel.ToString
+    End Sub
+
+    ''' <summary>
+    ''' Half-and-half choice: a modifier line of the feature-code item
+    ''' (m_vlngLastItemIdSelectedPixelFeatureCode), priced by pPriceMode.
+    ''' </summary>
+    Private Sub AddPizzaItemsModifierPixelFeatureCodeMain(ByVal pItemCode As String, ByVal pQty As Double, ByVal pItemCodeDefined As String, ByVal pItemDesc As String,
+                                                          ByVal pMenuOpt As String, ByVal pModGroup As String, ByVal pModCode As Integer, ByVal pModCodeValue As String,
+                                                          ByVal pNextModQueEnabled As Integer, ByVal pKeyOpt As String, ByVal pTakeOutPrice As Integer, ByVal pModDocID As String,
+                                                          ByVal pPriceMode As Double)
+        Dim rowParent As DataGridViewRow = FindShoppingCarRowByPixelId(m_vlngLastItemIdSelectedPixelFeatureCode)
+        If rowParent Is Nothing Then Exit Sub
+        AddPizzaItemsGridRow("2", pItemCode, rowParent.Cells(6).Value.ToString, pItemDesc, pQty, pPriceMode, -1, pModCode, m_vstrQstnPixelFeatureCodeModID, rowParent.Cells(6).Value.ToString, 1, pKeyOpt, rowParent.Cells(27).Value.ToString, pModDocID, CLng(Val(rowParent.Cells(29).Value.ToString)))
+    End Sub
+
+    ''' <summary>
+    ''' Answer to a forced question of a half-and-half choice: removing adds it as "no" without
+    ''' charge, adding extra as "extra".
+    ''' </summary>
+    Private Sub AddPizzaItemsModifierPixelFeatureCodeMod(ByVal pItemCode As String, ByVal pQty As Double, ByVal pQuestionSubTabID As String, ByVal pQuestionItemId As String,
+                                                         ByVal pMenuOpt As String, ByVal pModGroup As String, ByVal pModCode As Integer, ByVal pQuestionMenu As String,
+                                                         ByVal pQuestionTabPos As Integer, ByVal pModifierName As String, ByVal pQuestionItemPos As Integer,
+                                                         ByVal pModDocID As String, ByVal pPriceMode As Long, ByVal pRemoving As Boolean, ByVal pAddingExtra As Boolean)
+        Dim rowParent As DataGridViewRow = FindShoppingCarRowByPixelId(m_vlngLastItemIdSelectedPixelForcedChoice)
+        If rowParent Is Nothing Then Exit Sub
+        If pRemoving Then
+            pModCode = 2
+        ElseIf pAddingExtra Then
+            pModCode = 3
+        End If
+        SetShoppingCarForcedAnswer(AddPizzaItemsGridRow("2", pItemCode, rowParent.Cells(6).Value.ToString, "", pQty, pPriceMode, -1, pModCode, pModGroup, rowParent.Cells(6).Value.ToString, 1, pModifierName, mvstrLastRandomItemModDocID, pModDocID, CLng(Val(rowParent.Cells(29).Value.ToString))))
+    End Sub
+
+#End Region
+
+
+#Region "Forced questions, combos and related items"
+
+    ''' <summary>
+    ''' True when the item has forced questions, for the calling company when companies are
+    ''' enabled.
+    ''' </summary>
+    Public Function CheckIfItemHasForceQuestion(ByVal pItemCode As String) As Boolean
+        If m_vboolEnabledCompanyID Then
+            Return ValidateIfItemHasForceQuestion(pItemCode, 0, 1, vintSelectedCallCpnyID)
+        End If
+        Return ValidateIfItemHasForceQuestion(pItemCode, 0, 0, 0)
+    End Function
+
+    ''' <summary>
+    ''' True when item pItemCode has forced questions (dtRtItCh75207), within company pCpnyID when
+    ''' pTypeMultiCpny is 1. The question list loaded at start is read first, then the database.
+    ''' pModifier is 1 when the item is itself an answer or a modifier; the check is the same.
+    ''' </summary>
+    Public Function ValidateIfItemHasForceQuestion(ByVal pItemCode As String, ByVal pModifier As Integer, ByVal pTypeMultiCpny As Integer, ByVal pCpnyID As Integer) As Boolean
+        Try
+            If m_gvintWorkingDatabaseType_SQLServer_Access = 1 Then
+                Dim vstrFilter As String = "itmcd = '" & pItemCode.Trim.Replace("'", "''") & "'"
+                If pTypeMultiCpny = 1 Then vstrFilter = vstrFilter & " and CpnyID = " & pCpnyID
+                If dtRtItCh75207ForceChoiceItemDef_DT.Select(vstrFilter).Length > 0 Then Return True
+            End If
+        Catch ex As Exception
+        End Try
+        Dim dtFoundRows As DataTable
+        If pTypeMultiCpny = 1 Then
+            dtFoundRows = FindDataRowsSpOledb(Nothing, "{call spGetSQLItmFChdtRtItCh75207CountCpny(?,?)}", "SELECT COUNT(*) FROM dtRtItCh75207 WHERE itmcd = ? AND CpnyID = ?", pItemCode.Trim, pCpnyID)
+        Else
+            dtFoundRows = FindDataRowsSpOledb(Nothing, "{call spGetSQLItmFChdtRtItCh75207Count(?)}", "SELECT COUNT(*) FROM dtRtItCh75207 WHERE itmcd = ?", pItemCode.Trim)
+        End If
+        Return dtFoundRows.Rows.Count > 0 AndAlso Val(dtFoundRows.Rows(0).Item(0).ToString) > 0
+    End Function
+
+    ''' <summary>
+    ''' Forced-choice list version of FindItemHasForceQuestion: the item's questions are queued and
+    ''' the first is shown the same way, and each queued question also goes to myForcedChoiceOptList
+    ''' with a unique id of its own, so the same question asked twice is answered twice. The unique
+    ''' id of the question shown is kept in m_vstrCurrentForcedQuestionUniqIDClassLstInUse.
+    ''' </summary>
+    Public Sub FindItemHasForceQuestionClassList(ByVal apiItemId As String, ByVal apiModifier As Integer, ByVal pTypeMultiCpny As Integer, ByVal pCpnyID As Integer)
+        Dim vintIndex As Integer = 0
+        FindItemHasForceQuestion(apiItemId, apiModifier, pTypeMultiCpny, pCpnyID)
+        Try
+            For vintIndex = 0 To UBound(vSTRArrayItemIDForceQuestion) - 1
+                If Not String.IsNullOrEmpty(vSTRArrayItemIDForceQuestion(vintIndex)) AndAlso vSTRArrayItemIDForceQuestion(vintIndex).Trim <> "" AndAlso vLngArrayUniqIDForceQuestion(vintIndex) = 0 Then
+                    m_vintCurrentForcedQuestionUniqIDClassLstIndex = m_vintCurrentForcedQuestionUniqIDClassLstIndex + 1
+                    vLngArrayUniqIDForceQuestion(vintIndex) = m_vintCurrentForcedQuestionUniqIDClassLstIndex
+                    Dim vForcedChoice As New ForcedChoiceClass
+                    vForcedChoice.FQItmIDForceQuestion_QstnId = vSTRArrayItemIDForceQuestion(vintIndex).Trim
+                    vForcedChoice.FQUniqIDForceQuestion = m_vintCurrentForcedQuestionUniqIDClassLstIndex
+                    vForcedChoice.FQPriceModeForce_PrcMd = vdblArrayPriceModeForceQuestion(vintIndex)
+                    vForcedChoice.FQItemChIDForce_Itmcd = vSTRArrayItemChIDForceQuestion(vintIndex)
+                    vForcedChoice.FQParentIDForce_ParentItmcd = vSTRArrayParentIDForceQuestion(vintIndex)
+                    vForcedChoice.FQPositionIdx = vintIndex
+                    vForcedChoice.FCCurrentQuestionUniqueID = m_vintCurrentForcedQuestionUniqIDClassLstIndex.ToString
+                    myForcedChoiceOptList.Add(vForcedChoice)
+                End If
+            Next
+            If vintForceQuestionQty <= UBound(vLngArrayUniqIDForceQuestion) AndAlso vLngArrayUniqIDForceQuestion(vintForceQuestionQty) > 0 Then
+                m_vstrCurrentForcedQuestionUniqIDClassLstInUse = vLngArrayUniqIDForceQuestion(vintForceQuestionQty).ToString
+            End If
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' True when the item is a combo meal (dtRtMiCb95101).
+    ''' </summary>
+    Private Function ValidateItemIsCombo(ByVal pItemCode As String) As Boolean
+        Dim vstrFilter As String = "itmcd = '" & pItemCode.Trim.Replace("'", "''") & "'"
+        If m_vboolEnabledCompanyID Then vstrFilter = vstrFilter & " and CpnyID = " & vintSelectedCallCpnyID
+        Try
+            If m_gvintWorkingDatabaseType_SQLServer_Access = 1 AndAlso EvviTixVariables.dtRtMiCb95101ComboDefList_DT.Select(vstrFilter).Length > 0 Then Return True
+        Catch ex As Exception
+        End Try
+        If m_vboolEnabledCompanyID Then
+            Return FindDataRowsSpOledb(Nothing, "{call spGetSQLSpdtRtMiCb95101srcExtCpny (?,?)}", "SELECT * FROM dtRtMiCb95101 WHERE itmcd = ? AND CpnyID = ?", pItemCode.Trim, vintSelectedCallCpnyID).Rows.Count > 0
+        End If
+        Return FindDataRowsSpOledb(Nothing, "{call spGetSQLSpdtRtMiCb95101srcExt (?)}", "SELECT * FROM dtRtMiCb95101 WHERE itmcd = ?", pItemCode.Trim).Rows.Count > 0
+    End Function
+
+    ''' <summary>
+    ''' True when the item is one of the items a combo group offers (dtRtCbMn95103).
+    ''' </summary>
+    Private Function ValidateItemIsPartofCombo(ByVal pItemCode As String) As Boolean
+        Dim vstrFilter As String = "ItmCd = '" & pItemCode.Trim.Replace("'", "''") & "'"
+        If m_vboolEnabledCompanyID Then vstrFilter = vstrFilter & " and CpnyID = " & vintSelectedCallCpnyID
+        Try
+            If m_gvintWorkingDatabaseType_SQLServer_Access = 1 Then Return EvviTixVariables.dtRtCbMn95103ComboMealItemDef_DT.Select(vstrFilter).Length > 0
+        Catch ex As Exception
+        End Try
+        Return FindDataRowsSpOledb(Nothing, "", "SELECT * FROM dtRtCbMn95103 WHERE ItmCd = ?", pItemCode.Trim).Rows.Count > 0
+    End Function
+
+    ''' <summary>
+    ''' True when item pItemCode is one of the items combo group pComboGroup offers, the combo
+    ''' counterpart of ValidateItemModRequirement.
+    ''' </summary>
+    Private Function ValidateItemModRequirementCombo(ByVal pComboGroup As String, ByVal pItemCode As String) As Boolean
+        Dim vstrFilter As String = "cbogrp = '" & pComboGroup.Trim.Replace("'", "''") & "' and ItmCd = '" & pItemCode.Trim.Replace("'", "''") & "'"
+        If m_vboolEnabledCompanyID Then vstrFilter = vstrFilter & " and CpnyID = " & vintSelectedCallCpnyID
+        Try
+            If m_gvintWorkingDatabaseType_SQLServer_Access = 1 AndAlso EvviTixVariables.dtRtCbMn95103ComboMealItemDef_DT.Select(vstrFilter).Length > 0 Then Return True
+        Catch ex As Exception
+        End Try
+        Dim dtFoundRows As DataTable
+        If m_vboolEnabledCompanyID Then
+            dtFoundRows = FindDataRowsSpOledb(Nothing, "{call spGetSQLSpdtRtCbMn95103srcExt2Cpny(?,?)}", "SELECT * FROM dtRtCbMn95103 WHERE cbogrp = ? AND CpnyID = ?", pComboGroup.Trim, vintSelectedCallCpnyID)
+        Else
+            dtFoundRows = FindDataRowsSpOledb(Nothing, "{call spGetSQLSpdtRtCbMn95103srcExt2(?)}", "SELECT * FROM dtRtCbMn95103 WHERE cbogrp = ?", pComboGroup.Trim)
+        End If
+        For Each rowCombo As DataRow In dtFoundRows.Rows
+            If rowCombo.Item("ItmCd").ToString.Trim.ToUpper = pItemCode.Trim.ToUpper Then Return True
+        Next
+        Return False
+    End Function
+
+    ''' <summary>
+    ''' Micros counterpart of ValidateItemModifierHasRequirement. It takes the item's required and
+    ''' allowed condiment sets (MdReq, MdAllwd) and counts how many groups of the required set
+    ''' (dtRtMdMi75110) carry a minimum, maximum or free value, into the same form-level fields.
+    ''' </summary>
+    Public Sub ValidateItemModifierHasRequirementMics(ByVal dmoItem As String)
+        Dim vLngMinimum As Long = 0
+        Dim vLngMaximum As Long = 0
+        Dim vLngFree As Long = 0
+        vlngFindItemMinimumCount = 0
+        vlngFindItemMaximumCount = 0
+        vlngFindItemFreeCount = 0
+        Try
+            Dim rowItem As DataRow = FindItemOrderRow(dmoItem)
+            vstrRequiredModifierIdSelectedMicros = FindItemOrderRowField(rowItem, "MdReq")
+            vstrAllowedModifierIdSelectedMicros = FindItemOrderRowField(rowItem, "MdAllwd")
+            If Val(vstrRequiredModifierIdSelectedMicros) = 0 Then Exit Sub
+
+            Dim vstrCpnyFilter As String = ""
+            If m_vboolEnabledCompanyID Then vstrCpnyFilter = " and CpnyID = " & vintSelectedCallCpnyID
+            Dim rowsGroups() As DataRow = Nothing
+            If m_gvintWorkingDatabaseType_SQLServer_Access = 1 Then
+                rowsGroups = EvviTixVariables.dtRtMdMi75110ComboModDef_DT.Select("MdreqAllwd = " & CInt(Val(vstrRequiredModifierIdSelectedMicros)) & vstrCpnyFilter, "MdreqAllwd,id")
+            Else
+                rowsGroups = FindDataRowsSpOledb(Nothing, "", "SELECT * FROM dtRtMdMi75110 WHERE MdreqAllwd = ? ORDER BY id", CInt(Val(vstrRequiredModifierIdSelectedMicros))).Select()
+            End If
+
+            ReDim vlngFindItemTotalMinimumCount(1)
+            ReDim vlngFindItemTotalMaximumCount(1)
+            ReDim vlngFindItemTotalFreeCount(1)
+            For Each rowGroup As DataRow In rowsGroups
+                Dim rowsModifier() As DataRow
+                If m_gvintWorkingDatabaseType_SQLServer_Access = 1 Then
+                    rowsModifier = dtRtModL75106ModifierList_DT.Select("MdId = '" & rowGroup.Item("mdId").ToString.Trim.Replace("'", "''") & "'" & vstrCpnyFilter)
+                Else
+                    rowsModifier = FindDataRowsSpOledb(Nothing, "", "SELECT * FROM dtRtModL75106 WHERE MdId = ?", rowGroup.Item("mdId").ToString.Trim).Select()
+                End If
+                For Each rowModifier As DataRow In rowsModifier
+                    If rowModifier.Item("minimum").ToString.Trim <> "" Then
+                        vLngMinimum = vLngMinimum + 1
+                        ReDim Preserve vlngFindItemTotalMinimumCount(vLngMinimum)
+                        vlngFindItemTotalMinimumCount(vLngMinimum) = CLng(Val(rowModifier.Item("minimum").ToString))
+                    End If
+                    If rowModifier.Item("maximum").ToString.Trim <> "" Then
+                        vLngMaximum = vLngMaximum + 1
+                        ReDim Preserve vlngFindItemTotalMaximumCount(vLngMaximum)
+                        vlngFindItemTotalMaximumCount(vLngMaximum) = CLng(Val(rowModifier.Item("maximum").ToString))
+                    End If
+                    If rowModifier.Item("free").ToString.Trim <> "" Then
+                        vLngFree = vLngFree + 1
+                        ReDim Preserve vlngFindItemTotalFreeCount(vLngFree)
+                        vlngFindItemTotalFreeCount(vLngFree) = CLng(Val(rowModifier.Item("free").ToString))
+                    End If
+                Next
+            Next
+            vlngFindItemMinimumCount = vLngMinimum
+            vlngFindItemMaximumCount = vLngMaximum
+            vlngFindItemFreeCount = vLngFree
+        Catch ex As Exception
+            WriteLogFilesACD("logcall.log", "Error 104403, Finding Item Condiments. Please Contact your system manager." & ex.Message.ToString)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Shows on the product buttons the dimensions (variants) a New POS item is sold in
+    ''' (dtRtItDm75111), so one can be picked. An item without dimensions leaves the buttons as they
+    ''' are.
+    ''' </summary>
+    Public Sub DisplayProdDimItemsNewPOS(ByVal pItemCode As String, ByVal pTypeMultiCpny As Integer, ByVal pCpnyID As Integer)
+        Dim lclsDataControles As New ClassDataControles
+        Dim strNameBtnPrd As String = ""
+        Dim intCounter As Integer = 0
+        Dim dtFoundRows As DataTable
+        If pTypeMultiCpny = 1 Then
+            dtFoundRows = FindDataRowsSpOledb(Nothing, "{call spGetSQLSpdtRtItDm75111srcExtCpny (?,?)}", "SELECT * FROM dtRtItDm75111 WHERE ItmCd = ? AND CpnyID = ?", pItemCode.Trim, pCpnyID)
+        Else
+            dtFoundRows = FindDataRowsSpOledb(Nothing, "{call spGetSQLSpdtRtItDm75111srcExt (?)}", "SELECT * FROM dtRtItDm75111 WHERE ItmCd = ?", pItemCode.Trim)
+        End If
+        If dtFoundRows.Rows.Count = 0 Then Exit Sub
+        Try
+            For intCounter = 1 To vintTotalProductButtonList
+                strNameBtnPrd = "btnPrd" & Modgrl.PADL(intCounter.ToString.Trim, "0", 2)
+                Dim strItemDescription As String = ""
+                Dim strItemCode As String = ""
+                If intCounter <= dtFoundRows.Rows.Count Then
+                    strItemCode = dtFoundRows.Rows(intCounter - 1).Item("DimItmCd").ToString.Trim
+                    strItemDescription = Strings.Left(dtFoundRows.Rows(intCounter - 1).Item("DimDs").ToString.Trim, 40)
+                    If strItemDescription = "" Then strItemDescription = Strings.Left(FindItemNameInfo(strItemCode), 40)
+                End If
+                lclsDataControles.fnDisplayControlsInfoRecursive(Me, strNameBtnPrd, strItemDescription, strItemCode, strItemDescription, ctrlToolTipPrd, vNewMenuOptionsButtonBackColor, vNewMenuOptionsButtonForeColor)
+                lclsDataControles.fnClearButtonsControlsEmptyInfoRecursive(Me, strNameBtnPrd)
+            Next
+            vboolModifiersItemDisplayed = True
+        Catch ex As Exception
+            MsgBox("Error #9901007 " & Err.Description & ". Please contact your system manager. " & intCounter)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Adds the items sold automatically with item pItemCode (dtRtRlAs75212: the related item
+    ''' ItmRlCd and its quantity qty) as cart lines tied to the item's line, with document id
+    ''' pRndDoc, and leaves the item's line selected.
+    ''' </summary>
+    Private Sub fnAddItemsRelatedAutoSales(ByVal pItemCode As String, ByVal pMenuOpt As String, ByVal pModGroup As String, ByVal pModCode As String,
+                                           ByVal pParentItem As String, ByVal pLevel As Integer, ByVal pKeyOpt As String, ByVal pPosition As Integer,
+                                           ByVal pRndDoc As String, ByVal pRowOrder As Integer, ByVal pTypeMultiCpny As Boolean, ByVal pCpnyID As Integer)
+        Dim dtFoundRows As DataTable
+        Dim vintItemRow As Integer = -1
+        Dim vlngParentPixelId As Long = m_vlngItemIdCounterPixel
+        Try
+            If grdShoppingCar.CurrentRow IsNot Nothing Then vintItemRow = grdShoppingCar.CurrentRow.Index
+            If pTypeMultiCpny Then
+                dtFoundRows = FindDataRowsSpOledb(Nothing, "{call spGetSQLdtRtRlAs75212SrcCpny(?,?)}", "SELECT * FROM dtRtRlAs75212 WHERE itmcd = ? AND CpnyID = ?", pItemCode.Trim, pCpnyID)
+            Else
+                dtFoundRows = FindDataRowsSpOledb(Nothing, "{call spGetSQLdtRtRlAs75212Src(?)}", "SELECT * FROM dtRtRlAs75212 WHERE itmcd = ?", pItemCode.Trim)
+            End If
+            For Each rowRelated As DataRow In dtFoundRows.Rows
+                If rowRelated.Item("ItmRlCd").ToString.Trim <> "" Then
+                    m_vlngItemIdCounterPixel = m_vlngItemIdCounterPixel + 1
+                    AddPizzaItemsGridRow("1", rowRelated.Item("ItmRlCd").ToString.Trim, "", "", Val(rowRelated.Item("qty").ToString), 1, -1, CInt(Val(pModCode)), pMenuOpt, pParentItem, 0, pKeyOpt, pRndDoc, pRndDoc, vlngParentPixelId)
+                End If
+            Next
+            If vintItemRow >= 0 AndAlso vintItemRow < grdShoppingCar.Rows.Count Then
+                grdShoppingCar.CurrentCell = grdShoppingCar.Rows(vintItemRow).Cells(2)
+                grdShoppingCar.Rows(vintItemRow).Selected = True
+            End If
+        Catch ex As Exception
+            MsgBox("Error #9901008 " & Err.Description & ". Please contact your system manager.")
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Adds the items of offer pOfferCategory (dtRtCitm75109 rows of that size: itmcd, itmds, prc,
+    ''' qty) to the cart at their offer price, each as a line of the offer's document id. The order
+    ''' type, branch and customer must be set first.
+    ''' </summary>
+    Private Sub AddNewItemOffer(ByVal pOfferCategory As String)
+        Dim vstrRndDoc As String = ""
+        Dim vlngOfferPixelId As Long = 0
+        Dim vdblQty As Double = 0
+        If cmbOrderType.Text.Trim = "" Then
+            MsgBox("The order type can not be emtpy.", MsgBoxStyle.Critical)
+            Exit Sub
+        End If
+        If cmbStores.Text.Trim = "" Then
+            MsgBox("The branch can not be emtpy.", MsgBoxStyle.Critical)
+            Exit Sub
+        End If
+        If txtPhoneClient.Text.Trim = "" Then
+            MsgBox("Please select a valid customer prior to add items.", MsgBoxStyle.Critical)
+            Exit Sub
+        End If
+        Dim dtFoundRows As DataTable = FindDataRowsSpOledb(Nothing, "{call spGetSQLSpdtRtCitm75109srcSze(?)}", "SELECT itmcd, itmds, prc, qty, free, sze, id FROM dtRtCitm75109 WHERE sze = ?", pOfferCategory.Trim)
+        If dtFoundRows.Rows.Count = 0 Then Exit Sub
+        Try
+            If grdShoppingCar.Rows.Count <= 0 Then SaveCustomerOrderInf()
+            vstrRndDoc = Modgrl.fSearchRandom(6)
+            For Each rowOffer As DataRow In dtFoundRows.Rows
+                m_vlngItemIdCounterPixel = m_vlngItemIdCounterPixel + 1
+                If vlngOfferPixelId = 0 Then vlngOfferPixelId = m_vlngItemIdCounterPixel
+                vdblQty = Val(rowOffer.Item("qty").ToString)
+                If vdblQty = 0 Then vdblQty = 1
+                If Val(txtQtyPizza.Text) > 0 Then vdblQty = vdblQty * Val(txtQtyPizza.Text)
+                AddPizzaItemsGridRow("1", rowOffer.Item("itmcd").ToString.Trim, "", rowOffer.Item("itmds").ToString.Trim, vdblQty, 1, Val(rowOffer.Item("prc").ToString), 0, vstrActiveMenuOpt, pOfferCategory, 0, "", vstrRndDoc, vstrRndDoc, vlngOfferPixelId)
+            Next
+            m_vlngLastItemIdSelectedPixel = vlngOfferPixelId
+            mvstrLastRandomItemModDocID = vstrRndDoc
+        Catch ex As Exception
+            MsgBox("Error #9901009 " & Err.Description & ". Please contact your system manager.")
+        End Try
+    End Sub
+
+#End Region
+
 End Class

@@ -8,7 +8,9 @@ Partial Public Class frmSipSettingslte
     ''' Arrow and Enter keys move focus between fields. Each KeyDown handler on this form repeats
     ''' this body, so a change to one must be made in all of them.
     ''' </summary>
-    Private Sub txtCallMessagePath_KeyDown(sender As Object, e As KeyEventArgs) Handles txtCallMessagePath.KeyDown
+    Private Sub txtCallMessagePath_KeyDown(sender As Object, e As KeyEventArgs) Handles txtCallMessagePath.KeyDown, _
+        txtCallRecordPath.KeyDown, txtDeletemsg.KeyDown, txtEdPlayBackFile.KeyDown, txtNextmsg.KeyDown, _
+        txtPickupMessages.KeyDown, txtPlaymsg.KeyDown, txtRepeatmsg.KeyDown
         'Mueve el foco
         If Not Me.Controls.Count = 0 AndAlso (e.KeyCode = Keys.Up Or e.KeyCode = Keys.Down Or e.KeyCode = Keys.Enter) Then
             ' The search starts from the form's focused control, not from the sender.
@@ -26,7 +28,9 @@ Partial Public Class frmSipSettingslte
         End If
     End Sub
 
-    Private Sub txtCallMessagePath_TextChanged(sender As Object, e As EventArgs) Handles txtCallMessagePath.TextChanged
+    Private Sub txtCallMessagePath_TextChanged(sender As Object, e As EventArgs) Handles txtCallMessagePath.TextChanged, _
+        txtCallRecordPath.TextChanged, txtDeletemsg.TextChanged, txtEdPlayBackFile.TextChanged, txtNextmsg.TextChanged, _
+        txtPickupMessages.TextChanged, txtPlaymsg.TextChanged, txtRepeatmsg.TextChanged
 
     End Sub
 
