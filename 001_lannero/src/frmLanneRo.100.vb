@@ -537,7 +537,7 @@ Partial Public Class frmLanneRo
     ''' <summary>
     ''' The payment type buttons act as one choice: the one clicked stays checked.
     ''' </summary>
-    Private Sub tsbPaymentType_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tsbPaymentType_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbCreditCard.Click, tsbCash.Click, tsbeCheck.Click
         tsbCreditCard.Checked = sender Is tsbCreditCard
         tsbCash.Checked = sender Is tsbCash
         tsbeCheck.Checked = sender Is tsbeCheck

@@ -631,19 +631,19 @@ Partial Public Class frmLanneRo
         End Try
 
     End Sub
-    Private Sub btnAddnewPhone_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnAddnewPhone_Click(sender As System.Object, e As System.EventArgs) Handles btnAddnewPhone.Click
         ShowRelatedContactPhones()
     End Sub
 
     ''' <summary>
     ''' The panel is hidden right after the save call, whatever that call does.
     ''' </summary>
-    Private Sub btnSavePhones_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnSavePhones_Click(sender As System.Object, e As System.EventArgs) Handles btnSavePhones.Click
         UpdateCustomerPhoneInfo()
         tlpContactPhone.Visible = False
     End Sub
 
-    Private Sub btnStartAutoDial_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnStartAutoDial_Click(sender As System.Object, e As System.EventArgs) Handles btnStartAutoDial.Click
 
         ' The dialer starts only after the VoIP station has registered. Otherwise the click has no
         ' effect.

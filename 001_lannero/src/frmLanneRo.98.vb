@@ -1544,19 +1544,22 @@ Partial Public Class frmLanneRo
     End Function
 
     ''' <summary>
-    ''' Fills the store list (name in cmbStores, code in cmbStoresId) and the store lists kept in
-    ''' step with it (merchant, menus, company, unique id, geocode, future orders, API, tax plan,
-    ''' user fields); each store row keeps its position in idxIndex.
+    ''' Fills the store list (name in cmbStores) and the store lists kept in step with it (code,
+    ''' merchant, ready time, phone, location number, licence and password codes, menus, company,
+    ''' unique id, geocode, future orders, API, tax plan, user fields); each store row keeps its
+    ''' position in idxIndex.
     ''' </summary>
     Public Sub FillStores(ByVal pTypeMultiCpny As Integer, ByVal pCpnyID As Integer)
-        Dim vCombos() As ComboBox = {vComboBranchLocationMerchantID(0), vComboBranchLocationMerchantnO(0), vComboBranchLocationMenuDef(0), vComboBranchLocationMenuPrdID(0),
+        Dim vCombos() As ComboBox = {cmbStoresId, cmbStoreMerchantID, cmbStoreMerchantNo, cmbStoreReadyTime, cmbctCustomerProfileInf4StorePH, cmbctCustomerProfileInf5StoreLocNo,
+                                     cmbctCustomerProfileInf7StoreLicCde, cmbctCustomerProfileInf8StorePwdCe,
+                                     vComboBranchLocationMerchantID(0), vComboBranchLocationMerchantnO(0), vComboBranchLocationMenuDef(0), vComboBranchLocationMenuPrdID(0),
                                      vComboBranchLocationMenuCompanyID(0), vComboStoreLocationUniqueID(0), vComboStoreLocationGeoCode(0), vComboStoreFutureOrder(0),
                                      vComboStoreCustomSettingStoreAsApi(0), vComboStoreCustomTaxPlan(0), vComboStoreCustomUserDef(0), vComboStoreCustomUserDef(1), vComboStoreCustomUserDef(2)}
-        Dim vColumns() As String = {"mrchntid", "mrchntNo", "grpMnuDf", "PrdID", "CpnyID", "codeID", "geocode", "ftrOrd", "StrAsApi", "txPln", "usrdf1", "usrdf2", "usrdf3"}
+        Dim vColumns() As String = {"rxcd", "mrchntid", "mrchntNo", "rdyTm", "ph", "locno", "liccde", "pwdcde",
+                                    "mrchntid", "mrchntNo", "grpMnuDf", "PrdID", "CpnyID", "codeID", "geocode", "ftrOrd", "StrAsApi", "txPln", "usrdf1", "usrdf2", "usrdf3"}
         Dim vintIdx As Integer
         Try
             cmbStores.Items.Clear()
-            cmbStoresId.Items.Clear()
             For Each vCombo As ComboBox In vCombos
                 vCombo.Items.Clear()
             Next
@@ -1569,7 +1572,6 @@ Partial Public Class frmLanneRo
                 If RowText(vdrStore, "rxnm") = "" Then Continue For
                 If vdrStore.Table.Columns.Contains("idxIndex") Then vdrStore("idxIndex") = cmbStores.Items.Count
                 cmbStores.Items.Add(RowText(vdrStore, "rxnm"))
-                cmbStoresId.Items.Add(RowText(vdrStore, "rxcd"))
                 For vintIdx = 0 To vCombos.Length - 1
                     vCombos(vintIdx).Items.Add(RowText(vdrStore, vColumns(vintIdx)))
                 Next
@@ -1581,13 +1583,14 @@ Partial Public Class frmLanneRo
 
     ''' <summary>
     ''' Fills the delivery zones of store pStoreID (all zones when it is blank) in ctCmbDeliveryZone,
-    ''' with their ids, unique ids and delivery hours in the lists kept in step; each zone row keeps
+    ''' with their ids, ready times, unique ids and delivery hours in the lists kept in step; each zone row keeps
     ''' its position in idxIndex.
     ''' </summary>
     Public Sub FillDeliveryZone(ByVal pStoreID As String, ByVal pTypeMultiCpny As Integer, ByVal pCpnyID As Integer)
         Try
             ctCmbDeliveryZone.Items.Clear()
             ctCmbDeliveryZoneID.Items.Clear()
+            cmbDeliveryZoneReadyTime.Items.Clear()
             vComboDeliveryZoneUniqueID(0).Items.Clear()
             vComboDeliveryZoneTimeStart(0).Items.Clear()
             vComboDeliveryZoneTimeEnd(0).Items.Clear()
@@ -1603,6 +1606,7 @@ Partial Public Class frmLanneRo
                 If vdrZone.Table.Columns.Contains("idxIndex") Then vdrZone("idxIndex") = ctCmbDeliveryZone.Items.Count
                 ctCmbDeliveryZone.Items.Add(RowText(vdrZone, "dzne"))
                 ctCmbDeliveryZoneID.Items.Add(RowText(vdrZone, "dzneID"))
+                cmbDeliveryZoneReadyTime.Items.Add(RowText(vdrZone, "rdyTm"))
                 vComboDeliveryZoneUniqueID(0).Items.Add(RowText(vdrZone, "CodeID"))
                 vComboDeliveryZoneTimeStart(0).Items.Add(RowText(vdrZone, "tmStrt"))
                 vComboDeliveryZoneTimeEnd(0).Items.Add(RowText(vdrZone, "tmEnd"))

@@ -832,10 +832,13 @@ Partial Public Class frmLanneRo
     Private Function ValidateItemIsPartofCombo(ByVal pItemCode As String) As Boolean
         Dim vstrFilter As String = "ItmCd = '" & pItemCode.Trim.Replace("'", "''") & "'"
         If m_vboolEnabledCompanyID Then vstrFilter = vstrFilter & " and CpnyID = " & vintSelectedCallCpnyID
-        Try
-            If m_gvintWorkingDatabaseType_SQLServer_Access = 1 Then Return EvviTixVariables.dtRtCbMn95103ComboMealItemDef_DT.Select(vstrFilter).Length > 0
-        Catch ex As Exception
-        End Try
+        If m_gvintWorkingDatabaseType_SQLServer_Access = 1 Then
+            Try
+                Return EvviTixVariables.dtRtCbMn95103ComboMealItemDef_DT.Select(vstrFilter).Length > 0
+            Catch ex As Exception
+                Return False
+            End Try
+        End If
         Return FindDataRowsSpOledb(Nothing, "", "SELECT * FROM dtRtCbMn95103 WHERE ItmCd = ?", pItemCode.Trim).Rows.Count > 0
     End Function
 

@@ -1,0 +1,24 @@
+''' <summary>
+''' The binding rules of the tagged controls (ModuloControl, ClassDataControles) that the forms' jobs
+''' rest on.
+''' </summary>
+Public Class DataControlTests
+
+    <Fact>
+    Public Sub RequiredFieldLeftEmptyIsReportedFromInsideItsContainer()
+        Dim frm As New Form
+        Dim pnl As New Panel
+        Dim txtOptional As New TextBox With {.Name = "txtOptional", .Tag = "SNSNSNSXX.dtSpSrvr92101@DplyNm"}
+        Dim txtRequired As New TextBox With {.Name = "txtRequired", .Tag = "SSSNSNSXX.dtSpSrvr92101@LgUsr"}
+        pnl.Controls.Add(txtOptional)
+        pnl.Controls.Add(txtRequired)
+        frm.Controls.Add(pnl)
+
+        Assert.Equal("txtRequired", fnCheckIfCtrlReadyRecursive(frm))
+        txtRequired.Text = "0"
+        Assert.Equal("txtRequired", fnCheckIfCtrlReadyRecursive(frm))
+        txtRequired.Text = "1001"
+        Assert.Null(fnCheckIfCtrlReadyRecursive(frm))
+    End Sub
+
+End Class
