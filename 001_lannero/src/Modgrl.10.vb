@@ -658,4 +658,388 @@ Partial Public Module Modgrl
 
 #End Region
 
+    Public Function VerificaUsuarioClaveAutoriza(ByVal fbvUsuario As String, ByVal fbvPassword As String) As Boolean
+        Dim lSQLString As String = ""
+        Dim iFuncReturn As Boolean
+        Dim x As Integer
+        Dim _OdbcDataReader As System.Data.Odbc.OdbcDataReader
+        Dim _OledbDataReader As System.Data.OleDb.OleDbDataReader
+        Dim sDatasplit As String = ""
+        Dim vExtTemp As String = ""
+        Dim vPhoneLenght As String = ""
+        iFuncReturn = False
+        x = 0
+        Dim vStoredProcedure As String = ""
+        Dim vIntNivel As Integer = 0
+        Dim vBoolNivelValido As Boolean = False
+
+        Try
+            ' defining the global variable that will hold the name of the user who made the any action that require autorization for level above 12
+            EvviTixVariables.g_vstrUserWhoAutorizedTheAction = fbvUsuario.Trim
+            '++++++=========>Inicio
+            '++++++===========>SQL Server Transaction
+            If (EvviTixVariables.m_gvintWorkingDatabaseType_SQLServer_Access = 1) Then
+                vStoredProcedure = "{call spGetvalidateusrnmpwddtAgScty25100 (?,?)}"
+                Dim codbCmd25100 As New Odbc.OdbcCommand(vStoredProcedure, ModuloConexion.sqlConncnConEvviTixStatus)
+                codbCmd25100.CommandType = CommandType.StoredProcedure
+                Try
+                    Dim codbParm As Odbc.OdbcParameter
+                    codbParm = codbCmd25100.Parameters.Add("@usr", Odbc.OdbcType.NVarChar, 60)
+                    codbParm.Value = fbvUsuario.Trim.ToUpper
+                    codbParm = codbCmd25100.Parameters.Add("@pass", Odbc.OdbcType.NVarChar, 60)
+                    codbParm.Value = fbvPassword.Trim.ToUpper
+                Catch ex As Exception
+
+                End Try
+                Try
+                    ModuloConexion.sqlConncnConEvviTixStatus.Open()
+                    _OdbcDataReader = codbCmd25100.ExecuteReader()
+
+                    x = 4
+
+                    If _OdbcDataReader.HasRows Then
+
+
+                        x = 9
+
+                        While _OdbcDataReader.Read()
+                            If Not String.IsNullOrEmpty(_OdbcDataReader.Item("Levl").ToString) Then
+                                vIntNivel = _OdbcDataReader.Item("Levl")
+                            Else
+                                vIntNivel = 0
+                            End If
+                            If vIntNivel >= EvviTixVariables.boolVarLoginNivel Then '------------------------------------- Ok user was valid - begin
+                                EvviTixVariables.boolLoginNivelAutorizado = True
+                                iFuncReturn = True
+
+                            Else '------------------------------------- but NOT level to enter the Dialer
+                                MsgBox("User not authorized, Level not enougth", MsgBoxStyle.OkOnly, "Login")
+                                EvviTixVariables.boolLoginNivelAutorizado = False
+                                iFuncReturn = False
+                            End If
+                        End While
+                    Else
+                        EvviTixVariables.varUserIdLogin = ""
+                        EvviTixVariables.varUserNameLogin = ""
+                        EvviTixVariables.m_varStrUserTypeLoginccd = ""
+                        MsgBox("Invalid user name or password, try again!", MsgBoxStyle.OkOnly, "Login")
+                        iFuncReturn = False
+                    End If
+                    ModuloConexion.sqlConncnConEvviTixStatus.Close()
+                    Return iFuncReturn
+                Catch ex As Exception
+                    ModuloConexion.sqlConncnConEvviTixStatus.Close()
+                    Return iFuncReturn
+                End Try
+            End If
+            x = 7
+            lSQLString = "Select * from dtAgScty25100 where usr = ? and pass = ? order by usr,pass "
+
+            Try
+                ModuloConexion.OledbConnEvviTix4 = New OleDb.OleDbConnection(EvviTixVariables.gStrConnectionStringDB1)
+            Catch ex As Exception
+
+            End Try
+            Dim oCmd As New OleDb.OleDbCommand(lSQLString, ModuloConexion.OledbConnEvviTix4)
+            oCmd.CommandType = CommandType.Text
+            oCmd.Parameters.AddWithValue("@usr", fbvUsuario.Trim.ToUpper)
+            oCmd.Parameters.AddWithValue("@pass", fbvPassword.Trim.ToUpper)
+            Try
+                ModuloConexion.OledbConnEvviTix4.Open()
+                _OledbDataReader = oCmd.ExecuteReader()
+
+                x = 4
+                If _OledbDataReader.HasRows Then
+                    x = 9
+                    While _OledbDataReader.Read()
+                        If Not String.IsNullOrEmpty(_OledbDataReader.Item("Levl").ToString) Then
+                            vIntNivel = _OledbDataReader.Item("Levl")
+                        Else
+                            vIntNivel = 0
+                        End If
+                        If vIntNivel >= EvviTixVariables.boolVarLoginNivel Then '------------------------------------- Ok user was valid - begin
+                            EvviTixVariables.boolLoginNivelAutorizado = True
+
+                            iFuncReturn = True
+                        Else '------------------------------------- but NOT level to enter the Dialer
+                            MsgBox("User not authorized, Level not enougth", MsgBoxStyle.OkOnly, "Login")
+                            EvviTixVariables.boolLoginNivelAutorizado = False
+                            iFuncReturn = False
+                        End If
+                    End While
+                Else
+                    EvviTixVariables.varUserIdLogin = ""
+                    EvviTixVariables.varUserNameLogin = ""
+                    EvviTixVariables.m_varStrUserTypeLoginccd = ""
+                    MsgBox("Invalid user name or password, try again!", MsgBoxStyle.OkOnly, "Login")
+                    iFuncReturn = False
+                End If
+                ModuloConexion.OledbConnEvviTix4.Close()
+                _OledbDataReader.Close()
+            Catch ex As Exception
+                ModuloConexion.OledbConnEvviTix4.Close()
+            End Try
+        Catch ex As Exception
+            UpdateLog("Error 61110 " & ex.Message, CurDir.Trim & "\Logfile.txt")
+        End Try
+        Return iFuncReturn
+
+    End Function
+
+    ''' <summary>
+    ''' Returns today's remaining break time for the agent, or 0 when there is no row, a NULL value,
+    ''' or any error. Errors are shown in a message box, not logged.
+    ''' </summary>
+    Public Function FindAgentBreakTimeValue(ByVal apiAgentId As String) As Long
+        Dim OK As Integer = 0
+        Dim strsql As String = ""
+        Dim rs As Odbc.OdbcDataReader
+        Dim rs2 As OleDb.OleDbDataReader
+        Dim strsql4 As String = ""
+        Dim bTimeLeft As Long = 0
+        Dim rsExist As Boolean = False
+        Dim todayDate As String = ""
+        strsql = ""
+        strsql4 = ""
+        ' Eight digits, year then month then day. This matches the 8-character @dt parameter and
+        ' style 112 in the Access query.
+        todayDate = Now.ToString("yyyyMMdd")
+        Try
+            If EvviTixVariables.m_gvintWorkingDatabaseType_SQLServer_Access = 1 Then '1 SQLServer
+                OK = 443
+                strsql = "{call spGetSQLTablesdtAgTmBk25120(?,?)}"
+                Dim command As New System.Data.Odbc.OdbcCommand(strsql, sqlConncnConEvviTix6)
+                Dim prm As Odbc.OdbcParameter
+                command.CommandType = CommandType.StoredProcedure
+                Try
+                    ' @slsmid is declared with 6 characters and @dt with 8. Longer agent IDs do
+                    ' not fit the declared size.
+                    prm = command.Parameters.Add("@slsmid", Odbc.OdbcType.NVarChar, 6)
+                    prm.Value = CType(apiAgentId.Trim(), String)
+                    prm = command.Parameters.Add("@dt", Odbc.OdbcType.NVarChar, 8)
+                    prm.Value = CType(todayDate.Trim(), String)
+                Catch ex As Exception
+                    ' A failure while binding only shows a message, and the query still runs
+                    ' afterwards.
+                    MsgBox("Error 4456302, " + Err.Description + ". Please contact your system manager. " + CStr(OK))
+                End Try
+                Try
+                    sqlConncnConEvviTix6.Open()
+                    rs = command.ExecuteReader()
+                    OK = 4
+                    If rs.HasRows Then
+                        ' OK records how far the call got and appears in every error message: 443
+                        ' before the call, 4 after execute, 9 when rows were found, 450 at the
+                        ' end.
+                        OK = 9
+                        ' Only the last row read is kept, so with several rows for today the
+                        ' result is that row's tmlft. In the Access branch that is the row with
+                        ' the highest itmcd.
+                        While rs.Read
+                            ' A NULL tmlft comes back as DBNull, whose ToString is empty, so it
+                            ' counts as 0 rather than failing the cast.
+                            If (Not String.IsNullOrEmpty(rs.Item("tmlft").ToString())) Then
+                                bTimeLeft = CType(rs.Item("tmlft"), Long)
+                            Else
+                                bTimeLeft = 0
+                            End If
+
+                        End While
+                    End If
+                    sqlConncnConEvviTix6.Close()
+                Catch ex As Exception
+                    sqlConncnConEvviTix6.Close()
+                    MsgBox("Error 4456303, " + Err.Description + ". Please contact your system manager. " + CStr(OK))
+                End Try
+                OK = 450
+            Else '0 AccessDB
+                ' The agent ID is bound as a parameter. The date text comes from Now and holds
+                ' only digits.
+                strsql4 = "select slsmid,slsmn,dt,tmlft from dtAgTmBk25120 Where slsmid = ? and convert(nvarchar(8),dt,112) = '" + todayDate + "' order by itmcd"
+                Try
+                    ' The module-level connection is replaced on every call, so each call opens
+                    ' and closes its own instance.
+                    OledbConnEvviTix6 = New OleDb.OleDbConnection(EvviTixVariables.gStrConnectionStringDB1)
+                Catch ex As Exception
+                    MsgBox("Error 4456304, " + Err.Description + ". Please contact your system manager. " + CStr(OK))
+                End Try
+                Dim oleDBcommand1a As OleDb.OleDbCommand = New OleDb.OleDbCommand(strsql4, OledbConnEvviTix6)
+                oleDBcommand1a.CommandType = CommandType.Text
+                oleDBcommand1a.Parameters.AddWithValue("@slsmid", apiAgentId.Trim())
+                Try
+                    OledbConnEvviTix6.Open()
+                    rs2 = oleDBcommand1a.ExecuteReader()
+                    OK = 4
+                    If rs2.HasRows Then
+                        OK = 9
+
+                        While rs2.Read()
+                            If (Not String.IsNullOrEmpty(rs2.Item("tmlft").ToString())) Then
+                                bTimeLeft = CType(rs2.Item("tmlft"), Long)
+                            Else
+                                bTimeLeft = 0
+                            End If
+                        End While
+                    End If
+                    OledbConnEvviTix6.Close()
+                    rs2.Close()
+                Catch ex As Exception
+                    OledbConnEvviTix6.Close()
+                    MsgBox("Error 4456305, " + Err.Description + ". Please contact your system manager. " + CStr(OK))
+                End Try
+            End If
+        Catch ex As Exception
+            MsgBox("Error 4456306, " + Err.Description + ". Please contact your system manager. " + CStr(OK))
+
+        End Try
+        Return bTimeLeft
+    End Function
+    Public Function BuscarNombreCompany() As String
+
+        Dim lwork_String As String
+        Dim lwork_rs As Odbc.OdbcDataReader
+        Dim lwork_rs1 As OleDb.OleDbDataReader
+        Dim StrSQL As String
+        Dim m_intActual As Integer
+
+        Dim lwork_ID As String = ""
+
+        lwork_String = ""
+        StrSQL = ""
+
+        m_intActual = 0
+
+        Try
+
+            If m_gvintWorkingStoreProc_SQLServer_Enabled = 1 And m_gvintWorkingDatabaseType_SQLServer_Access = 1 Then
+                ' Open connection.
+
+                lwork_String = "{call spGetSQLTablesDetails (?,?)}"
+
+                Dim lwork_cmd = New Odbc.OdbcCommand(lwork_String, sqlConncnConEvviTix)
+                lwork_cmd.CommandType = CommandType.StoredProcedure
+
+                ' Add parameters.
+                Dim lwork_Param As Odbc.OdbcParameter
+
+                Try
+                    lwork_Param = lwork_cmd.Parameters.Add("@tblName", Odbc.OdbcType.NVarChar, 100)
+                    lwork_Param.Value = "dtCfCpny35100"
+
+                    lwork_Param = lwork_cmd.Parameters.Add("@tblOrder", Odbc.OdbcType.NVarChar, 100)
+                    lwork_Param.Value = "id"
+
+                Catch ex As Exception
+                    lwork_cmd.Dispose()
+                    Return ""
+                End Try
+
+                Try
+
+                    sqlConncnConEvviTix.Open()
+
+                    lwork_rs = lwork_cmd.ExecuteReader()
+
+                    m_intActual = 4
+
+                    If lwork_rs.HasRows = True Then
+                        m_intActual = 9
+                        Do While lwork_rs.Read
+
+                            If Not String.IsNullOrEmpty(lwork_rs("nm").ToString) Then
+                                lwork_ID = lwork_rs("nm")
+                            Else
+                                lwork_ID = ""
+                            End If
+
+                        Loop
+                    End If
+
+                    sqlConncnConEvviTix.Close()
+
+                Catch ex As Exception
+                    sqlConncnConEvviTix.Close()
+                End Try
+
+                Exit Try
+            End If
+
+            StrSQL = "Select * from dtCfCpny35100"
+
+            'Connection DB 1 (EVVITIX)
+            Try
+                OledbConnEvviTix1 = New OleDb.OleDbConnection(gStrConnectionStringDB1)
+
+            Catch ex As Exception
+                WriteLogFilesACD("logAcd.log", "Error 1002, Setting activation key. Please Contact your system manager." + Err.Description.ToString)
+
+            End Try
+
+            Dim lwork As OleDb.OleDbCommand = New OleDb.OleDbCommand(StrSQL, OledbConnEvviTix1)
+            lwork.CommandType = CommandType.Text
+
+            Try
+                OledbConnEvviTix1.Open()
+
+                lwork_rs1 = lwork.ExecuteReader()
+
+                m_intActual = 4
+
+                If lwork_rs1.HasRows = True Then
+                    m_intActual = 9
+                    Do While lwork_rs1.Read
+
+                        If Not String.IsNullOrEmpty(lwork_rs1("nm").ToString) Then
+                            lwork_ID = lwork_rs1("nm")
+                        Else
+                            lwork_ID = ""
+                        End If
+
+                    Loop
+                End If
+
+                OledbConnEvviTix1.Close()
+
+            Catch ex As Exception
+                OledbConnEvviTix1.Close()
+                WriteLogFilesACD("logAcd.log", "Error 1002, Setting activation key. Please Contact your system manager." + ex.Message.ToString)
+
+            End Try
+
+        Catch ex As Exception
+            WriteLogFilesACD("logAcd.log", "Error 1002, Setting activation key. Please Contact your system manager." + ex.Message.ToString)
+
+        End Try
+
+        Return lwork_ID
+
+    End Function
+    ''' <summary>
+    ''' Id of a queue (ACD menu) by its name; 0 when it is not found.
+    ''' </summary>
+    Public Function FindSkillMenuQueueID(ByVal pMenuName As String) As Long
+        Dim vdrQueues() As DataRow = New DataRow() {}
+        Try
+            If m_gvintWorkingDatabaseType_SQLServer_Access = 1 Then
+                If Not dtAcaMnu55101QueueList_DT Is Nothing Then
+                    vdrQueues = dtAcaMnu55101QueueList_DT.Select("MnuNm = '" & pMenuName.Trim.Replace("'", "''") & "'")
+                End If
+            Else
+                Dim vdtQueues As New DataTable
+                OledbConnEvviTix1 = New OleDb.OleDbConnection(gStrConnectionStringDB1)
+                Dim cmdQueuesOle As New OleDb.OleDbCommand("select id, MnuNm from dtAcaMnu55101 where MnuNm = ?", OledbConnEvviTix1)
+                cmdQueuesOle.Parameters.AddWithValue("@MnuNm", pMenuName.Trim)
+                Dim daQueuesOle As New OleDb.OleDbDataAdapter(cmdQueuesOle)
+                daQueuesOle.Fill(vdtQueues)
+                vdrQueues = vdtQueues.Select()
+            End If
+            If vdrQueues.Length > 0 Then
+                Return CLng(Val(vdrQueues(0)("id").ToString))
+            End If
+        Catch ex As Exception
+            UpdateLog("Error 640012 " & ex.Message, CurDir.Trim & "\Logfile.txt")
+        End Try
+        Return 0
+    End Function
+
 End Module

@@ -213,7 +213,7 @@ Public Module ModuloVariables
 
     Public varRutaSalidaEmail As String = ""
 
-    Public m_vboolExecutingQueryReturn As String = ""
+    Public m_vboolExecutingQueryReturn As Boolean = False
 
     Public m_gintvarAuthorizationType As Integer = 0
 

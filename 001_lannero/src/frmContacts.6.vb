@@ -48,6 +48,10 @@ Partial Class frmContacts
         End If
     End Sub
 
+    ''' <summary>
+    ''' The contact fields act on nothing when they change: their values are read only when the
+    ''' record is saved.
+    ''' </summary>
     Private Sub txtSupervisorClient_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtSupervisorClient.TextChanged, txtAddressClient.TextChanged, txtBeeperPs.TextChanged, txtCelularPs.TextChanged, _
         txtClientCity.TextChanged, txtClientState.TextChanged, txtClientZipCode.TextChanged, txtCompanyClient.TextChanged, _
         txtCustomerName.TextChanged, txtCustomerPhone.TextChanged, txtEmail.TextChanged, txtEmail2.TextChanged, _
@@ -403,7 +407,8 @@ Partial Class frmContacts
     ''' box. Char.IsDigit also accepts non-ASCII decimal digits. There is no '-', so a negative
     ''' amount cannot be typed. The rule is checked one keystroke at a time: '.' can be typed more
     ''' than once ("1.2.3" passes), and pasted text never goes through KeyPress. Code that parses
-    ''' this field has to cope with such text.
+    ''' this field has to cope with such text. The phone boxes of the personal tab take the same
+    ''' rule.
     ''' </summary>
     Private Sub txtCurrentAmt_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtCurrentAmt.KeyPress, txtBeeperPs.KeyPress, txtCelularPs.KeyPress, txtFax2.KeyPress, txtOtherPhone2.KeyPress
         If Not Char.IsDigit(e.KeyChar) And Not e.KeyChar = "." And Not Char.IsControl(e.KeyChar) Then

@@ -9,7 +9,7 @@ Partial Public Class frmLanneRo
     ''' the working DSN. Any other type runs the Access query pOleSql through OLE DB. The values
     ''' bind by position to the ? markers. A failure is logged and gives an empty table.
     ''' </summary>
-    Private Function FindDataRowsSpOledb(ByVal pOdbcConnection As Odbc.OdbcConnection, ByVal pSpCall As String, ByVal pOleSql As String, ByVal ParamArray pValues() As Object) As DataTable
+    Friend Shared Function FindDataRowsSpOledb(ByVal pOdbcConnection As Odbc.OdbcConnection, ByVal pSpCall As String, ByVal pOleSql As String, ByVal ParamArray pValues() As Object) As DataTable
         Dim dtFoundRows As New DataTable
         Try
             If m_gvintWorkingDatabaseType_SQLServer_Access = 1 Then
@@ -23,11 +23,9 @@ Partial Public Class frmLanneRo
                     odbcCmd.Parameters.AddWithValue("@p" & odbcCmd.Parameters.Count, vValue)
                 Next
                 Try
-                    pOdbcConnection.Open()
-                    dtFoundRows.Load(odbcCmd.ExecuteReader())
-                    pOdbcConnection.Close()
+                    Dim odbcAdapter As New Odbc.OdbcDataAdapter(odbcCmd)
+                    odbcAdapter.Fill(dtFoundRows)
                 Catch ex As Exception
-                    pOdbcConnection.Close()
                     UpdateLog("Error #1000101 " & ex.Message & " " & pSpCall, CurDir.Trim & "\Logfile.txt")
                 End Try
                 If vboolOwnConnection Then pOdbcConnection.Dispose()
@@ -38,8 +36,8 @@ Partial Public Class frmLanneRo
                     For Each vValue As Object In pValues
                         oleCmd.Parameters.AddWithValue("@p" & oleCmd.Parameters.Count, vValue)
                     Next
-                    oleConn.Open()
-                    dtFoundRows.Load(oleCmd.ExecuteReader())
+                    Dim oleAdapter As New OleDb.OleDbDataAdapter(oleCmd)
+                    oleAdapter.Fill(dtFoundRows)
                 End Using
             End If
         Catch ex As Exception
@@ -54,8 +52,8 @@ Partial Public Class frmLanneRo
     ''' </summary>
     Private Function FindFieldSpOledb(ByVal pField As String, ByVal pSpCall As String, ByVal pOleSql As String, ByVal ParamArray pValues() As Object) As String
         Dim dtFoundRows As DataTable = FindDataRowsSpOledb(Nothing, pSpCall, pOleSql, pValues)
-        If dtFoundRows.Rows.Count = 0 OrElse Not dtFoundRows.Columns.Contains(pField) Then Return ""
-        Return dtFoundRows.Rows(dtFoundRows.Rows.Count - 1)(pField).ToString.Trim
+        If dtFoundRows.Rows.Count = 0 Then Return ""
+        Return RowText(dtFoundRows.Rows(dtFoundRows.Rows.Count - 1), pField)
     End Function
 
     ''' <summary>
@@ -115,7 +113,7 @@ Partial Public Class frmLanneRo
         End If
         If dtFoundRows.Rows.Count = 0 Then Return "||"
         Dim rowFound As DataRow = dtFoundRows.Rows(dtFoundRows.Rows.Count - 1)
-        Return rowFound("nm").ToString.Trim & "|" & rowFound("ExtNo").ToString.Trim & "|" & rowFound("Dpto").ToString.Trim
+        Return RowText(rowFound, "nm") & "|" & RowText(rowFound, "ExtNo") & "|" & RowText(rowFound, "Dpto")
     End Function
 
     ''' <summary>
@@ -127,11 +125,7 @@ Partial Public Class frmLanneRo
         Dim vstrAddress As String = ""
         If dtFoundRows.Rows.Count = 0 Then Return "|||||||"
         For Each vstrField As String In New String() {"zpcd", "addr", "addr2", "addr3", "cty", "st", "AddrNo"}
-            If dtFoundRows.Columns.Contains(vstrField) Then
-                vstrAddress = vstrAddress & dtFoundRows.Rows(dtFoundRows.Rows.Count - 1)(vstrField).ToString.Trim & "|"
-            Else
-                vstrAddress = vstrAddress & "|"
-            End If
+            vstrAddress = vstrAddress & RowText(dtFoundRows.Rows(dtFoundRows.Rows.Count - 1), vstrField) & "|"
         Next
         Return vstrAddress
     End Function
@@ -143,7 +137,7 @@ Partial Public Class frmLanneRo
         Dim dtFoundRows As DataTable = FindDataRowsSpOledb(Nothing, "{call spGetSQLTablesOrderCustomerDetailsv2 (?)}", "SELECT * FROM dtCtMstr10101 WHERE ph = ?", fcPhoneNo.Trim)
         If dtFoundRows.Rows.Count = 0 Then Return "|||"
         Dim rowFound As DataRow = dtFoundRows.Rows(dtFoundRows.Rows.Count - 1)
-        Return rowFound("CmpnyDpto").ToString.Trim & "|" & rowFound("ExtNo").ToString.Trim & "|" & rowFound("tpct").ToString.Trim & "|"
+        Return RowText(rowFound, "CmpnyDpto") & "|" & RowText(rowFound, "ExtNo") & "|" & RowText(rowFound, "tpct") & "|"
     End Function
 
     ''' <summary>
@@ -188,7 +182,7 @@ Partial Public Class frmLanneRo
         End If
         If dtFoundRows.Rows.Count = 0 Then Return ""
         Dim rowFound As DataRow = dtFoundRows.Rows(dtFoundRows.Rows.Count - 1)
-        Return rowFound("drvrnm").ToString.Trim & "|" & rowFound("geocode").ToString.Trim
+        Return RowText(rowFound, "drvrnm") & "|" & RowText(rowFound, "geocode")
     End Function
 
     ''' <summary>
@@ -219,7 +213,7 @@ Partial Public Class frmLanneRo
     Public Function FindCouponDiscountName(ByVal pCouponCode As String) As String
         Try
             Dim rowsFound() As DataRow = dtCfpxGr35006CouponDiscountList_DT.Select("itmcd = '" & pCouponCode.Trim.Replace("'", "''") & "'")
-            If rowsFound.Length > 0 Then Return rowsFound(0)("ItmDs").ToString.Trim
+            If rowsFound.Length > 0 Then Return RowText(rowsFound(0), "ItmDs")
         Catch ex As Exception
         End Try
         Return FindFieldSpOledb("ItmDs", "{call spGetSQLSpdtCfpxGr35006srcItmCd (?)}", "SELECT * FROM dtCfpxGr35006 WHERE itmcd = ?", pCouponCode.Trim)
@@ -233,7 +227,7 @@ Partial Public Class frmLanneRo
     Public Function FindModifierUseMinMaxSold(ByVal pModGroupNo As Integer, ByVal pItemCode As String, ByVal pOrderId As String) As String
         Try
             Dim rowsFound() As DataRow = dtRtModL75106ModifierList_DT.Select("id = " & pModGroupNo)
-            If rowsFound.Length > 0 Then Return rowsFound(0)("MdId").ToString.Trim
+            If rowsFound.Length > 0 Then Return RowText(rowsFound(0), "MdId")
         Catch ex As Exception
         End Try
         Dim vstrGroupCode As String = FindFieldSpOledb("MdId", "{call spGetSQLSpdtRtModL75106srcID (?)}", "SELECT * FROM dtRtModL75106 WHERE id = ?", pModGroupNo)
@@ -250,9 +244,9 @@ Partial Public Class frmLanneRo
         strVarFindSalesType = lblSalesNcfTypePixel.Text.Trim
         If dtFoundRows.Rows.Count = 0 Then Exit Sub
         Dim rowFound As DataRow = dtFoundRows.Rows(dtFoundRows.Rows.Count - 1)
-        If IsNumeric(rowFound("usrdfndfld5").ToString.Trim) Then
-            intVarFindSalesType = CInt(rowFound("usrdfndfld5").ToString.Trim)
-            strVarFindSalesType = rowFound("usrdfndfld6").ToString.Trim
+        If IsNumeric(RowText(rowFound, "usrdfndfld5")) Then
+            intVarFindSalesType = CInt(RowText(rowFound, "usrdfndfld5"))
+            strVarFindSalesType = RowText(rowFound, "usrdfndfld6")
         End If
     End Sub
 
@@ -415,7 +409,7 @@ Partial Public Class frmLanneRo
     Public Function FindBluePayLinkPaymentAccount(ByVal pOrderNo As String, ByVal pToken As String, ByVal pOdbcConnection As Odbc.OdbcConnection) As String
         Dim dtFoundRows As DataTable = FindDataRowsSpOledb(pOdbcConnection, "{call spGetSQLTablesQrydtSoBlup20130SrcAcct(?,?)}", "SELECT * FROM dtSoBlup20130 WHERE IdOrd = ? AND INVOICE_ID = ?", pOrderNo.Trim, pToken.Trim)
         If dtFoundRows.Rows.Count = 0 Then Return ""
-        Return dtFoundRows.Rows(dtFoundRows.Rows.Count - 1)("PAYMENT_ACCOUNT").ToString.Trim
+        Return RowText(dtFoundRows.Rows(dtFoundRows.Rows.Count - 1), "PAYMENT_ACCOUNT")
     End Function
 
     ''' <summary>
@@ -441,10 +435,10 @@ Partial Public Class frmLanneRo
         Dim vstrAccount As String = ""
         dgrdMemberTokenList.Rows.Clear()
         For Each rowToken As DataRow In dtFoundRows.Rows
-            If rowToken("INVOICE_ID").ToString.Trim <> "" Then
-                vstrToken = rowToken("INVOICE_ID").ToString.Trim
-                vstrAccount = rowToken("PAYMENT_ACCOUNT").ToString.Trim
-                dgrdMemberTokenList.Rows.Add(vstrToken, rowToken("MmbrID").ToString.Trim, rowToken("nm").ToString.Trim, vstrAccount, rowToken("ph").ToString.Trim, rowToken("IdOrd").ToString.Trim)
+            If RowText(rowToken, "INVOICE_ID") <> "" Then
+                vstrToken = RowText(rowToken, "INVOICE_ID")
+                vstrAccount = RowText(rowToken, "PAYMENT_ACCOUNT")
+                dgrdMemberTokenList.Rows.Add(vstrToken, RowText(rowToken, "MmbrID"), RowText(rowToken, "nm"), vstrAccount, RowText(rowToken, "ph"), RowText(rowToken, "IdOrd"))
             End If
         Next
         SetBluePayTokenSelected(vstrToken, vstrAccount)
@@ -589,8 +583,8 @@ Partial Public Class frmLanneRo
         vboolOfferMenuOptionSelected = False
         vdrOptions = FindRowsListTable(dtRtOpGr75103MenuOptions_DT, vstrFilter, "select * from dtRtOpGr75103 where keyopt = ?", pKeyOpt.Trim)
         If vdrOptions.Length = 0 Then Return False
-        vboolOfferMenuOptionSelected = vdrOptions(0)("ofrs").ToString.Trim = "1" Or vdrOptions(0)("ofrs").ToString.Trim.ToUpper = "TRUE"
-        Return vdrOptions(0)("tppng").ToString.Trim = "1" Or vdrOptions(0)("tppng").ToString.Trim.ToUpper = "TRUE"
+        vboolOfferMenuOptionSelected = RowText(vdrOptions(0), "ofrs") = "1" Or RowText(vdrOptions(0), "ofrs").ToUpper = "TRUE"
+        Return RowText(vdrOptions(0), "tppng") = "1" Or RowText(vdrOptions(0), "tppng").ToUpper = "TRUE"
     End Function
 
     ''' <summary>
@@ -619,7 +613,7 @@ Partial Public Class frmLanneRo
     Public Function fFindModifierNameMaster(ByVal pModGroupId As String) As String
         Dim vdrGroups() As DataRow = FindRowsListTable(dtRtModL75106ModifierList_DT, "MdId = '" & pModGroupId.Trim.Replace("'", "''") & "'", "select * from dtRtModL75106 where MdId = ?", pModGroupId.Trim)
         If vdrGroups.Length = 0 Then Return ""
-        Return vdrGroups(0)("mdshnm").ToString.Trim
+        Return RowText(vdrGroups(0), "mdshnm")
     End Function
 
     ''' <summary>
@@ -640,7 +634,7 @@ Partial Public Class frmLanneRo
         Try
             ctToolBarOfertas.Items.Clear()
             For Each vdrCategory As DataRow In FindMenuSizeRows(vstrFilter, "select * from dtRtMSze75104 where keyopt = ?", pKeyOpt.Trim)
-                Dim vButton As New ToolStripButton(vdrCategory("sze").ToString.Trim)
+                Dim vButton As New ToolStripButton(RowText(vdrCategory, "sze"))
                 vButton.Tag = CInt(vdrCategory("id"))
                 AddHandler vButton.Click, AddressOf ToolStripButtonBarOfertas_Click
                 ctToolBarOfertas.Items.Add(vButton)
@@ -658,8 +652,8 @@ Partial Public Class frmLanneRo
         Dim vdrCategories() As DataRow = FindMenuSizeRows("id = " & pCategoryId, "select * from dtRtMSze75104 where id = ?", pCategoryId)
         vstrCategorySalesIdOptions = ""
         If vdrCategories.Length = 0 Then Return ""
-        vstrCategorySalesIdOptions = vdrCategories(0)("slsopt").ToString.Trim
-        Return vdrCategories(0)("sze").ToString.Trim
+        vstrCategorySalesIdOptions = RowText(vdrCategories(0), "slsopt")
+        Return RowText(vdrCategories(0), "sze")
     End Function
 
     ''' <summary>
@@ -697,7 +691,7 @@ Partial Public Class frmLanneRo
         If m_vboolEnabledCompanyID Then vstrFilter = vstrFilter & " and CpnyID = " & CStr(vintSelectedCallCpnyID)
         Dim vdrOptions() As DataRow = FindRowsListTable(dtRtOpGr75103MenuOptions_DT, vstrFilter, "select * from dtRtOpGr75103 where IdMnu = ?", pIdMnu)
         If vdrOptions.Length = 0 Then Return ""
-        Return vdrOptions(0)("itmcd").ToString.Trim
+        Return RowText(vdrOptions(0), "itmcd")
     End Function
 
     ''' <summary>
@@ -725,8 +719,8 @@ Partial Public Class frmLanneRo
         vintUseItemCategoryPixel = 0
         vstrReportNoItemCatPixel = ""
         If dtFoundRows.Rows.Count = 0 Then Exit Sub
-        vintUseItemCategoryPixel = CInt(Val(dtFoundRows.Rows(0)("UseItmCat").ToString))
-        vstrReportNoItemCatPixel = dtFoundRows.Rows(0)("RprtNo").ToString.Trim
+        vintUseItemCategoryPixel = CInt(Val(RowText(dtFoundRows.Rows(0), "UseItmCat")))
+        vstrReportNoItemCatPixel = RowText(dtFoundRows.Rows(0), "RprtNo")
     End Sub
 
     ''' <summary>
@@ -783,11 +777,11 @@ Partial Public Class frmLanneRo
         End If
         If dtFoundRows.Rows.Count = 0 Then Exit Sub
         vdrQuestion = dtFoundRows.Rows(0)
-        m_vSTRNameForceQuestion = vdrQuestion("QstnNm").ToString.Trim
-        m_vstrDescriptionForceQuestion = vdrQuestion("QstnDs").ToString.Trim
-        m_vintNumberChoiceForceQuestion = CInt(Val(vdrQuestion("NmbrChc").ToString))
-        m_vintFreeChoiceForceQuestion = CInt(Val(vdrQuestion("FrChc").ToString))
-        m_vintDefaultChoiceForceQuestion = CInt(Val(vdrQuestion("DfltChc").ToString))
+        m_vSTRNameForceQuestion = RowText(vdrQuestion, "QstnNm")
+        m_vstrDescriptionForceQuestion = RowText(vdrQuestion, "QstnDs")
+        m_vintNumberChoiceForceQuestion = CInt(Val(RowText(vdrQuestion, "NmbrChc")))
+        m_vintFreeChoiceForceQuestion = CInt(Val(RowText(vdrQuestion, "FrChc")))
+        m_vintDefaultChoiceForceQuestion = CInt(Val(RowText(vdrQuestion, "DfltChc")))
     End Sub
 
     ''' <summary>
@@ -810,8 +804,8 @@ Partial Public Class frmLanneRo
             vintButton = 1
             For Each vdrAnswer As DataRow In FindForceQuestionAnswerRows(pQuestionId, pTypeMultiCpny, pCpnyID)
                 If vintButton > vintTotalProductButtonList Then Exit For
-                Dim vstrAnswerName As String = FindItemNameInfo(vdrAnswer("itmcd").ToString.Trim)
-                ObjDataControl.fnDisplayControlsInfoRecursive(Me, "btnPrdFC" & PADL(vintButton.ToString, "0", 2), vstrAnswerName, vdrAnswer("itmcd").ToString.Trim, vstrAnswerName, ctrlToolTipPrdFC, vNewMenuOptionsButtonBackColor, vNewMenuOptionsButtonForeColor)
+                Dim vstrAnswerName As String = FindItemNameInfo(RowText(vdrAnswer, "itmcd"))
+                ObjDataControl.fnDisplayControlsInfoRecursive(Me, "btnPrdFC" & PADL(vintButton.ToString, "0", 2), vstrAnswerName, RowText(vdrAnswer, "itmcd"), vstrAnswerName, ctrlToolTipPrdFC, vNewMenuOptionsButtonBackColor, vNewMenuOptionsButtonForeColor)
                 vintButton = vintButton + 1
             Next
             grpCtFrame24FC.Visible = True
@@ -872,6 +866,398 @@ Partial Public Class frmLanneRo
     ''' </summary>
     Private Sub ProccessFixedCommentsMicrosMod(ByVal pCommentId As String, ByVal pCommentText As String)
         AddNewItemOrderMicrosNote(pCommentId.Trim, pCommentText.Trim)
+    End Sub
+
+#End Region
+
+#Region "Customer address, map and fiscal documents"
+
+    ''' <summary>
+    ''' Puts the hint text back, in gray, in every hint box left empty.
+    ''' </summary>
+    Private Sub SetHintVariablesToControls()
+        Dim vHintControls() As Control = {cmbAddressClient, txtAddressClient2, txtCustomerProfileInf64Addr3, txtAddressNo, cmbCityClient0, txtCustomerProfileInf59State, txtCustomerProfileInf58ZpCd, _
+                                          txtSelAprovalNo, txtSelCard, cmbCustomerType, txtDepartmentClient, txtClientExtension, txtPrice, txtDescription, txtProductInfo}
+        Dim vstrHints() As String = {TextBoxHintStreetL1, TextBoxHintStreetL2, TextBoxHintStreetL3, TextBoxHintStreetLNo, TextBoxHintCity, TextBoxHintState, TextBoxHintZip, _
+                                     TextBoxHintAproval, TextBoxHintCreditCard, TextBoxHintCustomerType, TextBoxHintDepartment, TextBoxHintExtension, TextBoxHintItemPrice, TextBoxHintItemDescription, TextBoxHintItemInfo}
+        For vintHint As Integer = 0 To vHintControls.Length - 1
+            If vHintControls(vintHint).Text.Trim = "" Then
+                vHintControls(vintHint).ForeColor = Color.Gray
+                vHintControls(vintHint).Text = vstrHints(vintHint)
+            End If
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Makes an address text fit a map query: "12 Main St" gives "12+Main+St".
+    ''' </summary>
+    Public Function ReverseGeoLoc(ByVal pAddressText As String) As String
+        Return Uri.EscapeDataString(pAddressText.Trim).Replace("%20", "+")
+    End Function
+
+    ''' <summary>
+    ''' Shows the map of an address query in the map browser, from the maps address of the
+    ''' settings ([MapSettings] GoogleMapsDefaultAddress) and the company's map key.
+    ''' </summary>
+    Public Sub showmapaddress4(ByVal pSearchText As String)
+        Try
+            WebBrowserMap.Navigate(m_vstrGoogleMapsDefaultAddress.Trim.TrimEnd("/"c) & "/maps/api/staticmap?size=640x480&markers=" & pSearchText.Trim & "&key=" & m_gvstrGoogleApiKey.Trim)
+        Catch ex As Exception
+            UpdateLog("Error #1000501 " & ex.Message, CurDir.Trim & "\Logfile.txt")
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Offers the address suggestions of the maps service for the text typed in the address box
+    ''' (m_vstrTextToGoogleAutoSearch), with the default city when the policy asks for it.
+    ''' </summary>
+    Public Sub GAddressAutoComplete()
+        Dim vstrInput As String = m_vstrTextToGoogleAutoSearch.Trim
+        Dim vstrTyped As String = cmbAddressClient.Text
+        If m_vboolPolicyEnabledUseDefaultCityOnGoogleAutoComplete And m_vstrDefaulCitySelected.Trim <> "" Then
+            vstrInput = vstrInput & " " & m_vstrDefaulCitySelected.Trim
+        End If
+        Try
+            Dim vstrAnswer As String
+            Using wcMaps As New System.Net.WebClient
+                wcMaps.Encoding = System.Text.Encoding.UTF8
+                vstrAnswer = wcMaps.DownloadString(m_vstrGoogleMapsDefaultAddress.Trim.TrimEnd("/"c) & "/maps/api/place/autocomplete/json?input=" & Uri.EscapeDataString(vstrInput) & _
+                                                   "&language=" & m_vstrGoogleAddressAutoCompleteLanguage.Trim & "&key=" & m_gvstrGoogleApiKey.Trim)
+            End Using
+            Dim dicAnswer As Dictionary(Of String, Object) = New System.Web.Script.Serialization.JavaScriptSerializer().DeserializeObject(vstrAnswer)
+            If Not dicAnswer.ContainsKey("predictions") Then Exit Sub
+            cmbAddressClient.Items.Clear()
+            For Each objPrediction As Object In CType(dicAnswer("predictions"), Object())
+                cmbAddressClient.Items.Add(CType(objPrediction, Dictionary(Of String, Object))("description").ToString)
+            Next
+            cmbAddressClient.Text = vstrTyped
+            cmbAddressClient.SelectionStart = vstrTyped.Length
+            cmbAddressClient.DroppedDown = cmbAddressClient.Items.Count > 0
+        Catch ex As Exception
+            UpdateLog("Error #1000502 " & ex.Message, CurDir.Trim & "\Logfile.txt")
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Typing in the address box asks for suggestions on the next autocomplete timer tick.
+    ''' </summary>
+    Private Sub cmbAddressClient_TextUpdate(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbAddressClient.TextUpdate
+        If Not M_vboolEnabledGoogleAddressAutoComplete Then Exit Sub
+        m_vstrTextToGoogleAutoSearch = cmbAddressClient.Text
+        m_vboolEnabledExsecuteGoogleAutoSearch = True
+        TimerGoogleComplete.Enabled = True
+    End Sub
+
+    ''' <summary>
+    ''' Opens the tax id panel with the fiscal document types.
+    ''' </summary>
+    Public Sub ShowNewPOSFiscalDocType()
+        tlpPanelTaxIDInfo.BringToFront()
+        tlpPanelTaxIDInfo.Visible = True
+    End Sub
+
+    Private Sub chkUseTaxID_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkUseTaxID.Click
+        If chkUseTaxID.Checked Then ShowNewPOSFiscalDocType()
+    End Sub
+
+    Private Sub btnCloseTaxIDInf_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCloseTaxIDInf.Click
+        tlpPanelTaxIDInfo.Visible = False
+    End Sub
+
+    ''' <summary>
+    ''' The id list follows the fiscal document type chosen; the two lists are parallel.
+    ''' </summary>
+    Private Sub lstFiscalDocTypes_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles lstFiscalDocTypes.SelectedIndexChanged
+        If lstFiscalDocTypes.SelectedIndex < lstFiscalDocTypeID.Items.Count Then lstFiscalDocTypeID.SelectedIndex = lstFiscalDocTypes.SelectedIndex
+    End Sub
+
+    ''' <summary>
+    ''' Returns the store (rxcd) the delivery zone belongs to, "-1" when the zone has none.
+    ''' </summary>
+    Public Function FindLocationFromDeliveryZone(ByVal pDeliveryZone As String, ByVal pTypeMultiCpny As Integer, ByVal pCpnyID As Integer) As String
+        Dim vstrStoreCode As String
+        If pTypeMultiCpny = 1 Then
+            vstrStoreCode = FindFieldSpOledb("rxcd", "{call spGetSQLSpdtIvDlzn15112srcdznCpny(?,?)}", "SELECT * FROM dtIvDlzn15112 WHERE dzne = ? AND CpnyID = ?", pDeliveryZone.Trim, pCpnyID)
+        Else
+            vstrStoreCode = FindFieldSpOledb("rxcd", "{call spGetSQLSpdtIvDlzn15112srcdzn(?)}", "SELECT * FROM dtIvDlzn15112 WHERE dzne = ?", pDeliveryZone.Trim)
+        End If
+        If vstrStoreCode = "" Then Return "-1"
+        Return vstrStoreCode
+    End Function
+
+#End Region
+
+#Region "Agent: script, wrap-up and dialer"
+
+    ''' <summary>
+    ''' The campaign script buttons: 0 goes back to the previous question, 1 goes on to the
+    ''' question the chosen answer leads to, 2 hides the script and 3 ends it.
+    ''' </summary>
+    Private Sub BtnPlayScript_Click(ByVal pScriptAction As Integer)
+        Try
+            Select Case pScriptAction
+                Case 0
+                    If vintListPreviousQuestionCount > 1 Then
+                        vintListPreviousQuestionCount = vintListPreviousQuestionCount - 1
+                        vintScriptNextQuestionNumber = vintListPreviousQuestionFromAnswers(vintListPreviousQuestionCount)
+                        ShowScript(vintScriptNextQuestionNumber, vstrCampaignScriptId)
+                    End If
+                Case 1
+                    If lstResponse.SelectedIndex >= 0 Then
+                        vintScriptNextQuestionNumber = vintNextQuestionFromAnswers(lstResponse.SelectedIndex)
+                    ElseIf vboolQuestionNoAnswerRequired Then
+                        vintScriptNextQuestionNumber = vIntNextForNoAnswerRequired
+                    Else
+                        MsgBox("Please select an answer.", vbInformation)
+                        Exit Sub
+                    End If
+                    If vintScriptNextQuestionNumber > 0 Then
+                        vintScriptPreviousQuestionNumber = vintScriptActuallyQuestionNumber
+                        AddPreviousListQuestion(vintScriptNextQuestionNumber)
+                        ShowScript(vintScriptNextQuestionNumber, vstrCampaignScriptId)
+                    End If
+                Case 2
+                    tlpContanerScripting.Visible = False
+                Case 3
+                    vboolCampignScriptIsRunning = False
+                    vintScriptNextQuestionNumber = -1
+                    vintListPreviousQuestionCount = 0
+                    tlpContanerScripting.Visible = False
+            End Select
+        Catch ex As Exception
+            UpdateLog("Error #1000601 " & ex.Message, CurDir.Trim & "\Logfile.txt")
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Sends the wrap-up parameter, two commas and the login id to the switch, e.g. "H,,200".
+    ''' </summary>
+    Private Sub fSetWrapupTimeOnOffParams(ByVal swtParam As String)
+        If swtParam.Trim = "" Then Exit Sub
+        Try
+            DialDirectSend(swtParam.Trim & ",," & vstrVoIpSipLoginUserId.Trim)
+            System.Threading.Thread.Sleep(1500)
+        Catch ex As Exception
+            UpdateLog("Error 210005 " & ex.Message, CurDir.Trim & "\Logfile.txt")
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Dials the next customer of the running campaign not yet called today, and marks the
+    ''' customer as called today.
+    ''' </summary>
+    Public Sub cmdStartDialer()
+        Dim vstrToday As String = Now.ToString("yyyyMMdd")
+        Dim dtNextClient As DataTable = FindDataRowsSpOledb(Nothing, "{call spGetSQLNextClientToDialCmpgn (?,?)}", _
+            "SELECT * FROM " & vgstrClientTableNameCampaign.Trim & " WHERE cmpng = ? AND (lstdtcll IS NULL OR lstdtcll <> ?) ORDER BY ph", gvarDialerCampaignSelected.Trim, vstrToday)
+        vboolStopDialerButtonPressed = False
+        If dtNextClient.Rows.Count = 0 Then
+            vBoolchkStatusDialer = False
+            lblDisplayInfo.Text = "No more numbers to dial"
+            Exit Sub
+        End If
+        Dim vstrPhone As String = RowText(dtNextClient.Rows(0), "ph")
+        ExecuteSpOledb("{call spUpdateSQLClientLastCallCmpgn (?,?)}", "UPDATE " & vgstrClientTableNameCampaign.Trim & " SET lstdtcll = ? WHERE ph = ?", vstrToday, vstrPhone)
+        vBoolchkStatusDialer = True
+        cmbNumberToDial.Text = vstrPhone
+        DialDirect_Click(Me, EventArgs.Empty)
+    End Sub
+
+    ''' <summary>
+    ''' Stops the campaign dialer after the call in progress.
+    ''' </summary>
+    Public Sub cmdStopDialer()
+        vboolStopDialerButtonPressed = True
+        vBoolchkStatusDialer = False
+        lblDisplayInfo.Text = "Dialer stopped"
+    End Sub
+
+#End Region
+
+#Region "Exit, menus, navigator and phone book"
+
+    ''' <summary>
+    ''' Closes the program; FormClosing asks for confirmation and takes the station off line.
+    ''' </summary>
+    Private Sub tstBtnExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tstBtnExit.Click
+        Me.Close()
+    End Sub
+
+    Private Sub tstbtnMnuExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tstbtnMnuExit.Click
+        tstBtnExit_Click(sender, e)
+    End Sub
+
+    ''' <summary>
+    ''' Sends the line password as tones on the selected line (for the switch or voice mail).
+    ''' </summary>
+    Private Sub tstmnuSendPassword_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tstmnuSendPassword.Click
+        If cboLineSel.SelectedIndex < 0 Then Exit Sub
+        For Each vchrDigit As Char In vstrVoIpSipPassword.Trim
+            vsuao.DigitDTMF(cboLineSel.SelectedIndex, vchrDigit.ToString)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Shows the number of the last incoming call and puts it in the number to dial.
+    ''' </summary>
+    Private Sub tstmnuShowLastNumber_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tstmnuShowLastNumber.Click
+        cmbNumberToDial.Text = vstrLastphonenumberOnIncomingCall.Trim
+        MsgBox("Last Number: " & vstrLastphonenumberOnIncomingCall.Trim, vbInformation)
+    End Sub
+
+    Private Sub tstmnuHelpAbout_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tstmnuHelpAbout.Click
+        MsgBox(Application.ProductName & " " & Application.ProductVersion, vbInformation, "About")
+    End Sub
+
+    Private Sub BackToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BackToolStripButton.Click
+        WebBrowserStatus.GoBack()
+    End Sub
+
+    Private Sub ForwardToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ForwardToolStripButton.Click
+        WebBrowserStatus.GoForward()
+    End Sub
+
+    Private Sub RefreshToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RefreshToolStripButton.Click
+        WebBrowserStatus.Refresh()
+    End Sub
+
+    Private Sub tstbuttonStop_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tstbuttonStop.Click
+        WebBrowserStatus.Stop()
+    End Sub
+
+    Private Sub cboAddress_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboAddress.SelectedIndexChanged
+        If cboAddress.Text.Trim <> "" Then WebBrowserStatus.Navigate(cboAddress.Text.Trim)
+    End Sub
+
+    Private Sub tsttxtUrlAddress_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles tsttxtUrlAddress.KeyDown
+        If e.KeyCode = Keys.Enter And tsttxtUrlAddress.Text.Trim <> "" Then WebBrowserStatus.Navigate(tsttxtUrlAddress.Text.Trim)
+    End Sub
+
+    ''' <summary>
+    ''' Lists the phones of the customer on screen in the phone book.
+    ''' </summary>
+    Private Sub btnMenu24PhoneBook_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnMenu24PhoneBook.Click
+        Dim vPhones() As TextBox = {txtResidentialPhone, txtWorkPhone, txtOfficePhone, txtMobilePhone}
+        Dim vstrTypes() As String = {"Residential", "Work", "Office", "Mobile"}
+        dgvctListActivities1.Rows.Clear()
+        If txtPhoneClient.Text.Trim <> "" Then dgvctListActivities1.Rows.Add(txtPhoneClient.Text.Trim, "Phone")
+        For vintPhone As Integer = 0 To vPhones.Length - 1
+            If vPhones(vintPhone).Text.Trim <> "" Then dgvctListActivities1.Rows.Add(vPhones(vintPhone).Text.Trim, vstrTypes(vintPhone))
+        Next
+        tlpFN15PhoneBook.BringToFront()
+        tlpFN15PhoneBook.Visible = True
+    End Sub
+
+    Private Sub lblClosePhoneBook_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblClosePhoneBook.Click
+        tlpFN15PhoneBook.Visible = False
+    End Sub
+
+#End Region
+
+#Region "Today's orders and complaints"
+
+    ''' <summary>
+    ''' Lists the orders of the dates chosen (today unless the date filter is on), of the branch
+    ''' and agent chosen ("ALL" for every one).
+    ''' </summary>
+    Private Sub cmdFilterCallsQV_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdFilterCallsQV.Click
+        Dim vstrDateIni As String = Now.ToString("yyyyMMdd")
+        Dim vstrDateEnd As String = vstrDateIni
+        Dim vstrBranch As String = "%"
+        Dim vstrAgent As String = "%"
+        If chkusedatetimeQV.Checked Then
+            vstrDateIni = dtpInitDateOrd.Value.ToString("yyyyMMdd")
+            vstrDateEnd = dtpEndDateOrd.Value.ToString("yyyyMMdd")
+        End If
+        If cmbOrderBranch.Text.Trim <> "ALL" And cmbOrderBranch.SelectedIndex >= 0 And cmbOrderBranch.SelectedIndex < cmbcmbOrderBranchID.Items.Count Then
+            vstrBranch = cmbcmbOrderBranchID.Items(cmbOrderBranch.SelectedIndex).ToString.Trim
+        End If
+        If cmbUserFilterQV.Text.Trim <> "ALL" And cmbUserFilterQV.SelectedIndex >= 0 And cmbUserFilterQV.SelectedIndex < cmbUserIDFilterQV.Items.Count Then
+            vstrAgent = cmbUserIDFilterQV.Items(cmbUserFilterQV.SelectedIndex).ToString.Trim
+        End If
+        Dim dtOrders As DataTable = FindDataRowsSpOledb(Nothing, "{call spGetSQLTablesQrydtSoRtOh20109ByDate (?,?,?,?)}", _
+            "SELECT o.* FROM dtSoRtOh20109 o INNER JOIN dtIvWhse15111 w ON o.idLcton = w.id WHERE o.dt >= ? AND o.dt <= ? AND w.rxcd LIKE ? AND o.slsmId LIKE ? ORDER BY o.dt, o.tm", _
+            vstrDateIni, vstrDateEnd, vstrBranch, vstrAgent)
+        dgrdMyOrders.DataSource = dtOrders
+        tstlblTotalOrders.Text = "Total: " & dtOrders.Rows.Count
+    End Sub
+
+    ''' <summary>
+    ''' The order id of the row chosen in the order list, "" when there is none.
+    ''' </summary>
+    Private Function MyOrdersSelectedOrderId() As String
+        If dgrdMyOrders.CurrentRow Is Nothing OrElse Not dgrdMyOrders.Columns.Contains("IdOrd") Then Return ""
+        Return dgrdMyOrders.CurrentRow.Cells("IdOrd").FormattedValue.ToString.Trim
+    End Function
+
+    ''' <summary>
+    ''' Shows the order chosen in the list in the last order panel.
+    ''' </summary>
+    Private Sub dgrdMyOrders_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgrdMyOrders.CellDoubleClick
+        If MyOrdersSelectedOrderId() = "" Then Exit Sub
+        If m_vboolEnabledCompanyID Then
+            ShowLastOrderPizza(MyOrdersSelectedOrderId(), False, 1, vintSelectedCallCpnyID)
+        Else
+            ShowLastOrderPizza(MyOrdersSelectedOrderId(), False, 0, 0)
+        End If
+        tlpFN6LastOrderInfo.BringToFront()
+        tlpFN6LastOrderInfo.Visible = True
+    End Sub
+
+    ''' <summary>
+    ''' Loads order pOrderId into the order screen to be changed.
+    ''' </summary>
+    Private Sub EditOrderSelected(ByVal pOrderId As String)
+        If pOrderId.Trim = "" Then Exit Sub
+        If m_vboolEnabledCompanyID Then
+            EditOrderPizza(pOrderId.Trim, 1, vintSelectedCallCpnyID)
+        Else
+            EditOrderPizza(pOrderId.Trim, 0, 0)
+        End If
+    End Sub
+
+    Private Sub btnEditOrder_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEditOrder.Click
+        EditOrderSelected(MyOrdersSelectedOrderId())
+    End Sub
+
+    Private Sub btnMenu27EditOLF_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnMenu27EditOLF.Click
+        tlpFN6LastOrderInfo.Visible = False
+        EditOrderSelected(txtCPInfo46LOFOrderID.Text)
+    End Sub
+
+    Private Sub btnMenu28CancelOLF_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnMenu28CancelOLF.Click
+        tlpFN6LastOrderInfo.Visible = False
+    End Sub
+
+    ''' <summary>
+    ''' Saves the complaint chosen for the order on the last order panel, for its branch.
+    ''' </summary>
+    Private Sub btnMenu29SendToBranchOLF_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnMenu29SendToBranchOLF.Click
+        If txtCPInfo46LOFOrderID.Text.Trim = "" Or cmbCPInf11CustomerComplian.Text.Trim = "" Then
+            MsgBox("Please select the order and the complaint.", vbInformation)
+            Exit Sub
+        End If
+        If ExecuteSpOledb("{call SpInsertdtSoCmplOrd20511 (?,?,?,?,?,?)}", "INSERT INTO dtSoCmplOrd20511 (IdOrd, rxcd, dsc, tp, dt, slsmId) VALUES (?,?,?,?,?,?)", _
+                          txtCPInfo46LOFOrderID.Text.Trim, vstrNotifyOrderComplainLocationid.Trim, cmbCPInf11CustomerComplian.Text.Trim, cmbComplaintType.Text.Trim, _
+                          Now.ToString("yyyyMMdd HH:mm:ss"), varSalesmanId.Trim) Then
+            MsgBox("The complaint has been saved.", vbInformation)
+        End If
+    End Sub
+
+#End Region
+
+#Region "Last order reference"
+
+    ''' <summary>
+    ''' Restores the order kept as reference into the order screen.
+    ''' </summary>
+    Private Sub btnMenu57RestoreOrderRef_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnMenu57RestoreOrderRef.Click
+        tlpFN14LastOrderRef.Visible = False
+        fnShowLastOrderReference()
+    End Sub
+
+    Private Sub btnMenu56CancelOrderRef_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnMenu56CancelOrderRef.Click
+        tlpFN14LastOrderRef.Visible = False
     End Sub
 
 #End Region

@@ -30,10 +30,6 @@ Partial Public Class frmLanneRo
     Private varPathFileNameRecordingCallNow() As String
 
 
-    ''' <summary>
-    ''' Used as the size of the duration string parameters.
-    ''' </summary>
-
 #Region "Methods"
     ''' <summary>
     ''' Saves one recorded call for line srcdLineNo, which indexes every per-line array. Database

@@ -273,7 +273,7 @@ Partial Public Class frmLanneRo
             ' A regular break takes its allotted seconds from FindAgentBreakTimeValue and stops
             ' when none are left. A custom break carries no allotment.
             If m_vboolAgentOnCustomBreakTime = False Then
-                varlngAllotedBreakTime = FindAgentBreakTimeValue(varSalesmanId.Trim(), varlngAllotedBreakTime)
+                varlngAllotedBreakTime = FindAgentBreakTimeValue(varSalesmanId.Trim())
                 If varlngAllotedBreakTime <= 0 Then
                     MsgBox(" Break Time is over, Please contact your system manager. Time Left: " & varlngAllotedBreakTime)
                     Return

@@ -221,8 +221,9 @@ Partial Public Class frmLanneRo
                 End If
             End Try
 
-            ' These cells are read in both modes, so a current cart row is needed even when adding
-            ' a plain item.
+            ' These cells are read in both modes when the cart has a current row. The first item
+            ' of an empty cart leaves them empty.
+            If grdShoppingCar.CurrentRow IsNot Nothing Then
             vstrItemModOptRquiredID = grdShoppingCar.Rows(grdShoppingCar.CurrentRow.Index).Cells(16).Value
             vintGroupCodeFoundType = grdShoppingCar.Rows(grdShoppingCar.CurrentRow.Index).Cells(24).Value
             vstrSelectedModGrdRquired = grdShoppingCar.Rows(grdShoppingCar.CurrentRow.Index).Cells(25).Value
@@ -234,6 +235,7 @@ Partial Public Class frmLanneRo
                 vstrItemToLookForParent = grdShoppingCar.Rows(grdShoppingCar.CurrentRow.Index).Cells(23).Value
             Else
                 vstrItemToLookForParent = grdShoppingCar.Rows(grdShoppingCar.CurrentRow.Index).Cells(6).Value
+            End If
             End If
 
             ' Three passes credit the click to one minimum rule, in order of preference. The first

@@ -102,15 +102,15 @@ Partial Public Class frmLanneRo
         FindItemMouseOver(sender, e)
     End Sub
 
-    Private Sub btnPrd25_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnPrd25_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrd25.MouseHover
         FindItemMouseOver(sender, e)
     End Sub
 
-    Private Sub btnPrd26_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnPrd26_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrd26.MouseHover
         FindItemMouseOver(sender, e)
     End Sub
 
-    Private Sub btnPrd27_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnPrd27_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrd27.MouseHover
         FindItemMouseOver(sender, e)
     End Sub
 
@@ -126,123 +126,123 @@ Partial Public Class frmLanneRo
         FindItemMouseOver(sender, e)
     End Sub
 
-    Private Sub btnPrd31_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnPrd31_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrd31.MouseHover
         FindItemMouseOver(sender, e)
     End Sub
 
-    Private Sub btnPrd32_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnPrd32_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrd32.MouseHover
         FindItemMouseOver(sender, e)
     End Sub
 
-    Private Sub btnPrd33_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnPrd33_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrd33.MouseHover
         FindItemMouseOver(sender, e)
     End Sub
 
-    Private Sub btnPrd34_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnPrd34_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrd34.MouseHover
         FindItemMouseOver(sender, e)
     End Sub
 
-    Private Sub btnPrd35_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnPrd35_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrd35.MouseHover
         FindItemMouseOver(sender, e)
     End Sub
 
-    Private Sub btnPrd36_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnPrd36_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrd36.MouseHover
         FindItemMouseOver(sender, e)
     End Sub
 
-    Private Sub btnPrd37_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnPrd37_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrd37.MouseHover
         FindItemMouseOver(sender, e)
     End Sub
 
-    Private Sub btnPrd38_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnPrd38_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrd38.MouseHover
         FindItemMouseOver(sender, e)
     End Sub
 
-    Private Sub btnPrd39_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnPrd39_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrd39.MouseHover
         FindItemMouseOver(sender, e)
     End Sub
 
-    Private Sub btnPrd40_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnPrd40_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrd40.MouseHover
         FindItemMouseOver(sender, e)
     End Sub
 
-    Private Sub btnPrd41_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnPrd41_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrd41.MouseHover
         FindItemMouseOver(sender, e)
     End Sub
 
-    Private Sub btnPrd42_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnPrd42_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrd42.MouseHover
         FindItemMouseOver(sender, e)
     End Sub
 
-    Private Sub btnPrd43_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnPrd43_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrd43.MouseHover
         FindItemMouseOver(sender, e)
     End Sub
 
-    Private Sub btnPrd44_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnPrd44_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrd44.MouseHover
         FindItemMouseOver(sender, e)
     End Sub
 
-    Private Sub btnPrd45_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnPrd45_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrd45.MouseHover
         FindItemMouseOver(sender, e)
     End Sub
 
-    Private Sub btnPrd46_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnPrd46_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrd46.MouseHover
         FindItemMouseOver(sender, e)
     End Sub
 
-    Private Sub btnPrd47_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnPrd47_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrd47.MouseHover
         FindItemMouseOver(sender, e)
     End Sub
 
-    Private Sub btnPrd48_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnPrd48_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrd48.MouseHover
         FindItemMouseOver(sender, e)
     End Sub
 
-    Private Sub btnPrd49_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnPrd49_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrd49.MouseHover
         FindItemMouseOver(sender, e)
     End Sub
 
-    Private Sub btnPrd50_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnPrd50_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrd50.MouseHover
         FindItemMouseOver(sender, e)
     End Sub
 
-    Private Sub btnPrd51_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnPrd51_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrd51.MouseHover
         FindItemMouseOver(sender, e)
     End Sub
 
-    Private Sub btnPrd52_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnPrd52_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrd52.MouseHover
         FindItemMouseOver(sender, e)
     End Sub
 
-    Private Sub btnPrd53_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnPrd53_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrd53.MouseHover
         FindItemMouseOver(sender, e)
     End Sub
 
-    Private Sub btnPrd54_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnPrd54_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrd54.MouseHover
         FindItemMouseOver(sender, e)
     End Sub
 
-    Private Sub btnPrd55_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnPrd55_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrd55.MouseHover
         FindItemMouseOver(sender, e)
     End Sub
 
-    Private Sub btnPrd56_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnPrd56_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrd56.MouseHover
         FindItemMouseOver(sender, e)
     End Sub
 
-    Private Sub btnPrd57_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnPrd57_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrd57.MouseHover
         FindItemMouseOver(sender, e)
     End Sub
 
-    Private Sub btnPrd58_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnPrd58_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrd58.MouseHover
         FindItemMouseOver(sender, e)
     End Sub
 
-    Private Sub btnPrd59_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnPrd59_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrd59.MouseHover
         FindItemMouseOver(sender, e)
     End Sub
 
-    Private Sub btnPrd60_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnPrd60_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrd60.MouseHover
         FindItemMouseOver(sender, e)
     End Sub
 

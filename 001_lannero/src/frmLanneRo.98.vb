@@ -313,6 +313,35 @@ Partial Public Class frmLanneRo
         SetBtnDialPad("#")
     End Sub
 
+    ''' <summary>
+    ''' Calls the customer on screen.
+    ''' </summary>
+    Private Sub btnClickDial_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClickDial.Click
+        If txtPhoneClient.Text.Trim <> "" Then
+            cmbNumberToDial.Text = txtPhoneClient.Text.Trim
+            DialDirect_Click(sender, e)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Calls the store selected for the order (its phone in the store list).
+    ''' </summary>
+    Private Sub btnDialLocation_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDialLocation.Click
+        Try
+            cmbctCustomerProfileInf4StorePH.SelectedIndex = cmbStores.SelectedIndex
+            If cmbctCustomerProfileInf4StorePH.Text.Trim <> "" Then
+                cmbNumberToDial.Text = cmbctCustomerProfileInf4StorePH.Text.Trim
+                DialDirect_Click(sender, e)
+            End If
+        Catch ex As Exception
+            UpdateLog("Error 310109 " & ex.Message, CurDir.Trim & "\Logfile.txt")
+        End Try
+    End Sub
+
+    Private Sub tstmnuRegister_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tstmnuRegister.Click
+        cmdOnOffLine_Click(sender, e)
+    End Sub
+
     Private Sub Cancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cancel.Click
         If cmbNumberToDial.Enabled Then
             cmbNumberToDial.Text = ""
@@ -406,6 +435,7 @@ Partial Public Class frmLanneRo
             vBoolchkStatusDialer = False
             vboolStartClockTalkTime = False
             vintLineNo2ToTrnasferFrom = -1
+            If cboLineSel.SelectedIndex < 0 Then Exit Sub
             If gmboolvarDialerOnOutBoundCall = False Then
                 If Not vArrayboolCustomerDisconnectedCall(cboLineSel.SelectedIndex) Then
                     varStrStatusUserAccionFromDialerAuto = "HANG UP"
@@ -733,6 +763,8 @@ Partial Public Class frmLanneRo
             varPDStatusClientCallingNow(e.lineNo) = varStatusClientCallingNow.Trim
             vArrayboolCustomerDisconnectedCall(e.lineNo) = False
             m_gvlngTotalLinesOpenNow = m_gvlngTotalLinesOpenNow + 1
+            varStation(e.lineNo) = lblStationInf.Text.Trim
+            varAgentName(e.lineNo) = lblUserInf.Text.Trim
             If gmboolvarDialerOnOutBoundCall Then
                 State = 3
                 m_vStrIncomingCallAgentResult(e.lineNo) = "CONNECTED"
@@ -1190,18 +1222,6 @@ Partial Public Class frmLanneRo
         End If
     End Sub
 
-    ''' <summary>
-    ''' Id of a queue (ACD menu) by its name; 0 when it is not found.
-    ''' </summary>
-    Public Function FindSkillMenuQueueID(ByVal pMenuName As String) As Long
-        Dim vdrRows() As DataRow
-        vdrRows = FindRowsListTable(dtAcaMnu55101QueueList_DT, "MnuNm = '" & pMenuName.Trim.Replace("'", "''") & "'",
-                                    "select id, MnuNm from dtAcaMnu55101 where MnuNm = ?", pMenuName.Trim)
-        If vdrRows.Length > 0 Then
-            Return CLng(Val(vdrRows(0)("id").ToString))
-        End If
-        Return 0
-    End Function
 
     ''' <summary>
     ''' Queue login of the agent, from the agent's row: the codes dialled to enter and leave the
@@ -1816,6 +1836,333 @@ Partial Public Class frmLanneRo
         vboolEnabledAmountChargeGral = False
         vintTypeAmountChargeGral = 0
         vstrTypeOperationChargeGral = ""
+    End Sub
+
+#End Region
+
+#Region "Customer on screen"
+
+    ''' <summary>
+    ''' Rows of one ODBC stored procedure with parameters, or of one file-database query with the
+    ''' same parameters in the same order.
+    ''' </summary>
+    Private Function FindRowsSpOrOledb(ByVal pStoredProc As String, ByVal pOledbText As String, ByVal pOdbcConnection As Odbc.OdbcConnection, ByVal pValues() As Object) As DataTable
+        Dim vdtRows As New DataTable
+        Dim vintIdx As Integer
+        Try
+            If m_gvintWorkingDatabaseType_SQLServer_Access = 1 Then
+                Dim cmdRows As New Odbc.OdbcCommand(pStoredProc, pOdbcConnection)
+                cmdRows.CommandType = CommandType.StoredProcedure
+                For vintIdx = 0 To pValues.Length - 1
+                    cmdRows.Parameters.AddWithValue("@p" & CStr(vintIdx), pValues(vintIdx))
+                Next
+                Dim daRows As New Odbc.OdbcDataAdapter(cmdRows)
+                daRows.Fill(vdtRows)
+            Else
+                OledbConnEvviTix1 = New OleDb.OleDbConnection(gStrConnectionStringDB1)
+                Dim cmdRowsOle As New OleDb.OleDbCommand(pOledbText, OledbConnEvviTix1)
+                For vintIdx = 0 To pValues.Length - 1
+                    cmdRowsOle.Parameters.AddWithValue("@p" & CStr(vintIdx), pValues(vintIdx))
+                Next
+                Dim daRowsOle As New OleDb.OleDbDataAdapter(cmdRowsOle)
+                daRowsOle.Fill(vdtRows)
+            End If
+        Catch ex As Exception
+            UpdateLog("Error 220010 " & ex.Message, CurDir.Trim & "\Logfile.txt")
+        End Try
+        Return vdtRows
+    End Function
+
+    ''' <summary>
+    ''' Address ids of the customer with this phone, in cmbIdAddress.
+    ''' </summary>
+    Public Sub FillCustomerIdAdress(ByVal pPhone As String)
+        Dim vdtAddresses As DataTable
+        vdtAddresses = FindRowsSpOrOledb("{call spGetSQLSContactpdtCtAddr10105SrcPh (?)}", "select * from dtCtAddr10105 where ph = ? order by IdAddr", sqlConncnConEvviTixSrcClt, New Object() {pPhone.Trim})
+        cmbIdAddress.Items.Clear()
+        For Each vdrAddress As DataRow In vdtAddresses.Rows
+            If RowText(vdrAddress, "IdAddr") <> "" Then
+                cmbIdAddress.Items.Add(RowText(vdrAddress, "IdAddr"))
+            End If
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Puts an address row on screen (street lines, number, zip, city, state, delivery zone) and,
+    ''' with pSelectStore, selects its store.
+    ''' </summary>
+    Private Sub ShowCustomerAddressRow(ByVal pAddress As DataRow, ByVal pSelectStore As Boolean)
+        cmbAddressClient.Text = RowText(pAddress, "Addr")
+        txtAddressClient2.Text = RowText(pAddress, "Addr2")
+        txtCustomerProfileInf64Addr3.Text = RowText(pAddress, "Addr3")
+        txtAddressNo.Text = RowText(pAddress, "AddrNo")
+        txtCustomerProfileInf58ZpCd.Text = RowText(pAddress, "zpcd")
+        cmbCityClient0.Text = RowText(pAddress, "cty")
+        txtCustomerProfileInf59State.Text = RowText(pAddress, "st")
+        If pSelectStore And RowText(pAddress, "rxcd") <> "" Then
+            Dim vintStore As Integer = cmbStoresId.Items.IndexOf(RowText(pAddress, "rxcd"))
+            If vintStore >= 0 And vintStore < cmbStores.Items.Count Then
+                cmbStores.SelectedIndex = vintStore
+                cmbStoresId.SelectedIndex = vintStore
+            End If
+        End If
+        If RowText(pAddress, "zne") <> "" Then
+            Dim vintZone As Integer = ctCmbDeliveryZone.Items.IndexOf(RowText(pAddress, "zne"))
+            If vintZone >= 0 Then
+                ctCmbDeliveryZone.SelectedIndex = vintZone
+            Else
+                ctCmbDeliveryZone.Text = RowText(pAddress, "zne")
+            End If
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Shows the address whose pField is pValue (pField2 = pValue2 too when given, company
+    ''' pCpnyID when not 0); pSelectStore also selects its store.
+    ''' </summary>
+    Public Sub SelectCustomerAdress(ByVal pField As String, ByVal pValue As String, ByVal pField2 As String, ByVal pValue2 As String, ByVal pCpnyID As Integer, ByVal pSelectStore As Boolean)
+        Dim vdtAddresses As DataTable
+        Try
+            If pField.Trim.ToUpper = "IDADDR" Then
+                vdtAddresses = FindRowsSpOrOledb("{call spGetSQLSContactpdtCtAddr10105Src3 (?)}", "select * from dtCtAddr10105 where IdAddr = ?", sqlConncnConEvviTixSrcClt, New Object() {pValue.Trim})
+            Else
+                vdtAddresses = FindRowsSpOrOledb("{call spGetSQLSContactpdtCtAddr10105SrcPh (?)}", "select * from dtCtAddr10105 where ph = ? order by IdAddr", sqlConncnConEvviTixSrcClt, New Object() {pValue.Trim})
+            End If
+            For Each vdrAddress As DataRow In vdtAddresses.Rows
+                If pField2.Trim <> "" AndAlso RowText(vdrAddress, pField2.Trim) <> pValue2.Trim Then Continue For
+                If pCpnyID <> 0 AndAlso RowText(vdrAddress, "CpnyID") <> CStr(pCpnyID) Then Continue For
+                ShowCustomerAddressRow(vdrAddress, pSelectStore)
+                Exit For
+            Next
+        Catch ex As Exception
+            UpdateLog("Error 220011 " & ex.Message, CurDir.Trim & "\Logfile.txt")
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Shows the first address saved for this phone and selects its store.
+    ''' </summary>
+    Public Sub SelectCustomerAdressByPhone(ByVal pPhone As String)
+        SelectCustomerAdress("ph", pPhone, "", "", 0, True)
+        If cmbIdAddress.Items.Count = 0 Then
+            FillCustomerIdAdress(pPhone)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' The other phones of the customer (residence, office, beeper, mobile), listed in
+    ''' ctListPhones.
+    ''' </summary>
+    Public Sub FillGridCustomerPhones(ByVal pPhone As String)
+        Dim vdtPhones As DataTable
+        ctListPhones.Items.Clear()
+        If pPhone.Trim = "" Then Exit Sub
+        vdtPhones = FindRowsSpOrOledb("{call spGetSQLCstmerCodintCntacInfv2 (?)}", "select ph,cdintct,Rsdtlph,OffcePh,BperPh,Celph from " & vgstrClientTableNameCampaign.Trim & " where ph = ?", sqlConncnConEvviTix2, New Object() {pPhone.Trim})
+        For Each vdrPhones As DataRow In vdtPhones.Rows
+            For Each vstrColumn As String In New String() {"Rsdtlph", "OffcePh", "BperPh", "Celph"}
+                If RowText(vdrPhones, vstrColumn) <> "" AndAlso Not ctListPhones.Items.Contains(RowText(vdrPhones, vstrColumn)) Then
+                    ctListPhones.Items.Add(RowText(vdrPhones, vstrColumn))
+                End If
+            Next
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Code of the caller's name record (phone and name on screen), -1 when there is none.
+    ''' </summary>
+    Public Function FindIDCallOrderName(ByVal pOdbcConnection As Odbc.OdbcConnection) As Integer
+        Dim vdtNames As DataTable
+        vdtNames = FindRowsSpOrOledb("{call spGetSQLTablesQuerydtCtMstr10119Src2(?,?)}", "select * from dtCtMstr10119 where ph = ? and nm = ?", pOdbcConnection, New Object() {txtPhoneClient.Text.Trim, txtClientName.Text.Trim})
+        For Each vdrName As DataRow In vdtNames.Rows
+            If IsNumeric(RowText(vdrName, "codeID")) Then
+                Return CInt(RowText(vdrName, "codeID"))
+            End If
+        Next
+        Return -1
+    End Function
+
+    ''' <summary>
+    ''' Tells the agent when today is the birthday saved for this customer.
+    ''' </summary>
+    Public Sub FindCustomerHappyBird(ByVal pPhone As String)
+        Dim vdtBirthdays As DataTable
+        vdtBirthdays = FindRowsSpOrOledb("{call spGetSQLTablesQueryHappyBirddtCtDobG10111R2 (?,?,?,?)}", "select * from dtCtDobG10111 where ph = ? and nm = ? and mm = ? and dd = ?",
+                                         sqlConncnConEvviTix, New Object() {pPhone.Trim, txtClientName.Text.Trim, Now.Month, Now.Day})
+        If vdtBirthdays.Rows.Count > 0 Then
+            m_gvintTimesLabelAddNewCustomer = 10
+            m_gvintCounterLabelAddNewCustomer = 0
+            m_gvboolShowLabelAddNewCustomer = True
+            m_gvStrShowLabelMessageCustomer = "Today is the patron's birthday."
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' True when this phone has an order dated today.
+    ''' </summary>
+    Function FindCustomerOrderToday(ByVal hbPhoneClient As String) As Boolean
+        If hbPhoneClient.Trim = "" Then Return False
+        Dim vdtOrders As DataTable
+        vdtOrders = FindRowsSpOrOledb("{call spGetSQLTablesDetailFields2ParamDte (?,?,?,?,?,?,?)}", "select IdOrd,ph,nm,dt from dtSoRtOd20108 where dt = ? and ph = ?",
+                                      sqlConncnConEvviTix, If(m_gvintWorkingDatabaseType_SQLServer_Access = 1,
+                                          New Object() {"dtSoRtOd20108", "IdOrd,ph,nm,dt", "dt", Now.ToString("yyyyMMdd"), "ph", hbPhoneClient.Trim, "IdOrd desc"},
+                                          New Object() {Now.ToString("yyyyMMdd"), hbPhoneClient.Trim}))
+        Return vdtOrders.Rows.Count > 0
+    End Function
+
+    ''' <summary>
+    ''' True when the date is a holiday: every year on that day and month, or on that one year.
+    ''' </summary>
+    Function FindHollyDaysDate(ByVal fhdYear As String, ByVal fhdMonth As String, ByVal fhdDay As String, ByVal fhdDate As String) As Boolean
+        Dim vdtHolidays As DataTable
+        vdtHolidays = FindRowsSpOrOledb("{call spGetSQLHllydaysdtCrHlDt60234 (?, ?, ?)}", "select yy,mm,dd,Prptl,dt from dtCrHlDt60234 where dd = ? and mm = ? and Prptl = ?",
+                                        sqlConncnConEvviTix, New Object() {fhdDay.Trim, fhdMonth.Trim, 1})
+        If vdtHolidays.Rows.Count > 0 Then Return True
+        vdtHolidays = FindRowsSpOrOledb("{call spGetSQLHllydays2yydtCrHlDt60234 (?, ?, ?)}", "select yy,mm,dd,Prptl,dt from dtCrHlDt60234 where dd = ? and mm = ? and yy = ?",
+                                        sqlConncnConEvviTix, New Object() {fhdDay.Trim, fhdMonth.Trim, fhdYear.Trim})
+        Return vdtHolidays.Rows.Count > 0
+    End Function
+
+    ''' <summary>
+    ''' Map of the customer's address (street, zone and city) in the map browser.
+    ''' </summary>
+    Public Sub showmapaddress()
+        Dim sbAddress As New System.Text.StringBuilder
+        Try
+            If m_gvstrGoogleApiKey.Trim = "" Then Exit Sub
+            If cmbAddressClient.Text.Trim <> "" Then sbAddress.Append(cmbAddressClient.Text.Trim & ",+")
+            If ctCmbDeliveryZone.Text.Trim <> "" Then sbAddress.Append(ctCmbDeliveryZone.Text.Trim & ",+")
+            If cmbCityClient0.Text.Trim <> "" Then sbAddress.Append(cmbCityClient0.Text.Trim)
+            If sbAddress.ToString.Trim <> "" Then
+                showmapaddress4(sbAddress.ToString.Trim)
+            End If
+        Catch ex As Exception
+            UpdateLog("Error 220012 " & ex.Message, CurDir.Trim & "\Logfile.txt")
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Latitude and longitude of the address, from the geocoding service, into txtAddressGeoCode.
+    ''' </summary>
+    Public Sub getGeocode(ByVal pAddress As String, ByVal pGApiKey As String)
+        txtAddressGeoString.Text = pAddress.Trim
+        txtAddressGeoCode.Text = getGeocodeParams(pAddress, pGApiKey)
+    End Sub
+
+    ''' <summary>
+    ''' Code of the comment item that carries the company tax id (RNC) on a sale: the item named
+    ''' "RNC".
+    ''' </summary>
+    Public Function FindItemCommentInfo() As String
+        Dim vdtItems As DataTable
+        vdtItems = FindRowsSpOrOledb("{call spGetSQLdtRtlitm75101srcItmDs (?)}", "select itmcd,itmds from dtRtLitm75101 where itmds = ?", sqlConncnConEvviTix3, New Object() {"RNC"})
+        For Each vdrItem As DataRow In vdtItems.Rows
+            Return RowText(vdrItem, "itmcd")
+        Next
+        Return ""
+    End Function
+
+    ''' <summary>
+    ''' Name of an item, from the item table loaded at start when there is one, otherwise from the
+    ''' database.
+    ''' </summary>
+    Public Function FindItemNameInfo2(ByVal apiItemId As String) As String
+        Try
+            If m_gvintWorkingDatabaseType_SQLServer_Access = 1 AndAlso Not dtRtLitm75101Products_DT Is Nothing AndAlso dtRtLitm75101Products_DT.Columns.Contains("itmcd") Then
+                Dim vdrItems() As DataRow = dtRtLitm75101Products_DT.Select("itmcd = '" & apiItemId.Trim.Replace("'", "''") & "'")
+                If vdrItems.Length > 0 Then
+                    Return RowText(vdrItems(0), "itmds")
+                End If
+            End If
+        Catch ex As Exception
+            UpdateLog("Error 220013 " & ex.Message, CurDir.Trim & "\Logfile.txt")
+        End Try
+        Return Modgrl.FindItemNameInfo(apiItemId.Trim)
+    End Function
+
+    ''' <summary>
+    ''' Loads the item table with every item field (dtRtLitm75101Products_DT) the screen reads
+    ''' items from on ODBC.
+    ''' </summary>
+    Public Sub FillGeneralDataTablesLocalCustomProdField(ByVal pOdbcConnection As Odbc.OdbcConnection)
+        If m_gvintWorkingDatabaseType_SQLServer_Access <> 1 Then Exit Sub
+        Dim vDataControles As New ClassDataControles
+        dtRtLitm75101Products_DT = New DataTable
+        vDataControles.ReFillGeneralDataTables(dtRtLitm75101Products_DT, "spGetSQLdtRtLitm75101Lst", pOdbcConnection)
+    End Sub
+
+    ''' <summary>
+    ''' Refreshes the offers shown by the hour (offers of the menu in use), from the first one.
+    ''' </summary>
+    Public Sub AddDisplayHourPromoScreenItems(ByVal pEnabledCompany As Boolean, ByVal pCpnyID As Integer)
+        Dim vintTypeMultiCpny As Integer = 0
+        If pEnabledCompany Then vintTypeMultiCpny = 1
+        ShowProductMenuOptionsOffers(vMenuGrp.Trim, FindMenuOptionOffersDefault(vintTypeMultiCpny, pCpnyID), vstroptLastSizeSelected, vintTypeMultiCpny, pCpnyID)
+        vintNextOffersProductToShowIndex = 0
+        ShowProductOffersImage(vintNextOffersProductToShowIndex)
+    End Sub
+
+    ''' <summary>
+    ''' True when store pLocationID is already in the online order database (of company pCpnyID
+    ''' when pTypeMultiCpny is 1).
+    ''' </summary>
+    Public Function FindStoreInOrderDBAzureOline(ByVal pLocationID As String, ByVal pTypeMultiCpny As Integer, ByVal pCpnyID As Integer) As Boolean
+        Dim vdtStores As DataTable
+        vdtStores = FindRowsSpOrOledb("{call spGetSQLSpdtIvWhse15111src4(?)}", "select * from dtIvWhse15111 where rxcd = ? order by rxcd", sqlConncnConEvviTixOnlineMSA13, New Object() {pLocationID.Trim})
+        For Each vdrStore As DataRow In vdtStores.Rows
+            If pTypeMultiCpny <> 1 OrElse RowText(vdrStore, "CpnyID") = CStr(pCpnyID) Then Return True
+        Next
+        Return False
+    End Function
+
+#End Region
+
+#Region "Start-up settings"
+
+    ''' <summary>
+    ''' Monitoring settings of the configuration group (dtCfCfGr35002): the kind of server
+    ''' monitoring and the seconds between status updates.
+    ''' </summary>
+    Public Sub fSetVarFromTablesConfigGr()
+        Try
+            m_vintTypeSystemMonitoringPropietaryAsterisk = FindIdFieldValueVariantAnyTableCfg("tpMon", "dtCfCfGr35002", 0)
+        Catch ex As Exception
+            m_vintTypeSystemMonitoringPropietaryAsterisk = 0
+        End Try
+        Try
+            m_vlongTimeInSecondsForStatusUpdate = FindIdFieldValueVariantAnyTableCfg("tmUpdSttusUsr", "dtCfCfGr35002", 0)
+        Catch ex As Exception
+            m_vlongTimeInSecondsForStatusUpdate = 0
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Service charges that can be added to an order (dtCfSrvChg35120): number, name, type and
+    ''' amount in the lists kept in step.
+    ''' </summary>
+    Public Sub FindInsertServiceChargeList()
+        Dim vdtCharges As DataTable
+        lstServicesChargeNo.Items.Clear()
+        lstServicesChargeDs.Items.Clear()
+        lstServicesChargeTp.Items.Clear()
+        lstServicesChargeAmount.Items.Clear()
+        vdtCharges = FindRowsSpOrOledb("{call spGetSQLTablesDetails (?,?)}", "select * from dtCfSrvChg35120 order by id", sqlConncnConEvviTix6a,
+                                       If(m_gvintWorkingDatabaseType_SQLServer_Access = 1, New Object() {"dtCfSrvChg35120", "id"}, New Object() {}))
+        For Each vdrCharge As DataRow In vdtCharges.Rows
+            If RowText(vdrCharge, "SrvDs") = "" Then Continue For
+            lstServicesChargeNo.Items.Add(RowText(vdrCharge, "SrvNo"))
+            lstServicesChargeDs.Items.Add(RowText(vdrCharge, "SrvDs"))
+            lstServicesChargeTp.Items.Add(RowText(vdrCharge, "SrvTp"))
+            lstServicesChargeAmount.Items.Add(RowText(vdrCharge, "SrvAmnt"))
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' The call and order queries start without their filters (all calls and orders).
+    ''' </summary>
+    Public Sub ClickPictObjFilter()
+        chkUseFilter.Checked = False
+        chkUseFilterQ.Checked = False
+        chkUseFilterQV.Checked = False
     End Sub
 
 #End Region

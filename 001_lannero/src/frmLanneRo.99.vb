@@ -286,13 +286,13 @@ Partial Public Class frmLanneRo
         Dim vdblLineTotal As Double = 0
         Try
             For Each rowLine As DataGridViewRow In grdShoppingCar.Rows
-                vdblLineTotal = ClearTexboxCommaValue(rowLine.Cells(4).FormattedValue.ToString)
+                vdblLineTotal = ClearTexboxCommaValue(ShoppingCarCellText(rowLine, 4))
                 If vdblLineTotal < 0 Then
                     vdblDiscount = vdblDiscount - vdblLineTotal
                 Else
                     vdblSubTotal = vdblSubTotal + vdblLineTotal
                 End If
-                vdblTax = vdblTax + ClearTexboxCommaValue(rowLine.Cells(5).FormattedValue.ToString)
+                vdblTax = vdblTax + ClearTexboxCommaValue(ShoppingCarCellText(rowLine, 5))
             Next
             txtOrderGranSubTotal.Text = vdblSubTotal.ToString("#,##0.00")
             txtOtherCharges1.Text = vdblDiscount.ToString("#,##0.00")
@@ -362,7 +362,7 @@ Partial Public Class frmLanneRo
             If grdShoppingCar.CurrentRow IsNot Nothing Then vintRow = grdShoppingCar.CurrentRow.Index
             If vintRow < 0 Then vintRow = grdShoppingCar.Rows.Count - 1
             While vintRow >= 0
-                If grdShoppingCar.Rows(vintRow).Cells(16).Value.ToString.Trim = "1" Then Return grdShoppingCar.Rows(vintRow)
+                If ShoppingCarCellText(grdShoppingCar.Rows(vintRow), 16) = "1" Then Return grdShoppingCar.Rows(vintRow)
                 vintRow = vintRow - 1
             End While
         Catch ex As Exception
@@ -376,7 +376,7 @@ Partial Public Class frmLanneRo
     ''' </summary>
     Private Function FindShoppingCarRowByPixelId(ByVal pPixelItemId As Long) As DataGridViewRow
         For Each rowLine As DataGridViewRow In grdShoppingCar.Rows
-            If rowLine.Cells(29).Value IsNot Nothing AndAlso rowLine.Cells(29).Value.ToString.Trim = pPixelItemId.ToString Then Return rowLine
+            If ShoppingCarCellText(rowLine, 29) = pPixelItemId.ToString Then Return rowLine
         Next
         Return FindShoppingCarParentRow()
     End Function
@@ -603,7 +603,7 @@ Partial Public Class frmLanneRo
                                            ByVal pGroupRndDoc As String) As Long
         Dim rowParent As DataGridViewRow = FindShoppingCarParentRow()
         If rowParent Is Nothing Then Return -1
-        Dim vlngRow As Long = AddPizzaItemsGridRow("2", pItemCode, rowParent.Cells(6).Value.ToString, "", pQty, FindItemDefaultPriceMode(), -1, pModCode, pModGroup, pGroupParent, pGroupFound, pModifierText, rowParent.Cells(27).Value.ToString, pGroupRndDoc, CLng(Val(rowParent.Cells(29).Value.ToString)))
+        Dim vlngRow As Long = AddPizzaItemsGridRow("2", pItemCode, ShoppingCarCellText(rowParent, 6), "", pQty, FindItemDefaultPriceMode(), -1, pModCode, pModGroup, pGroupParent, pGroupFound, pModifierText, ShoppingCarCellText(rowParent, 27), pGroupRndDoc, CLng(Val(ShoppingCarCellText(rowParent, 29))))
         If vlngRow >= 0 Then grdShoppingCar.Rows(CInt(vlngRow)).Cells(26).Value = pGroupParentSel.ToString
         Return vlngRow
     End Function
@@ -617,7 +617,7 @@ Partial Public Class frmLanneRo
                                                 ByVal pParentItemNo As Integer, ByVal pKeyOpt As String, ByVal pGroupFound As Integer, ByVal pRndDoc As String)
         Dim rowParent As DataGridViewRow = FindShoppingCarParentRow()
         If rowParent Is Nothing Then Exit Sub
-        AddPizzaItemsGridRow("2", pItemCode, rowParent.Cells(6).Value.ToString, "", pQty, FindItemDefaultPriceMode(), -1, pModCode, pModGroup, pGroupParent, pGroupFound, pKeyOpt, rowParent.Cells(27).Value.ToString, pRndDoc, CLng(Val(rowParent.Cells(29).Value.ToString)))
+        AddPizzaItemsGridRow("2", pItemCode, ShoppingCarCellText(rowParent, 6), "", pQty, FindItemDefaultPriceMode(), -1, pModCode, pModGroup, pGroupParent, pGroupFound, pKeyOpt, ShoppingCarCellText(rowParent, 27), pRndDoc, CLng(Val(ShoppingCarCellText(rowParent, 29))))
     End Sub
 
     ''' <summary>
@@ -631,7 +631,7 @@ Partial Public Class frmLanneRo
         Dim rowParent As DataGridViewRow = FindShoppingCarParentRow()
         If rowParent Is Nothing Then Return -1
         If pLabelCode = 2 Or pLabelCode = 9 Then pModCode = 2
-        Return AddPizzaItemsGridRow("2", pItemCode, rowParent.Cells(6).Value.ToString, "", pQty, 1, -1, pModCode, pModGroup, pGroupParent, 1, pKeyOpt, rowParent.Cells(27).Value.ToString, pRndDoc, CLng(Val(rowParent.Cells(29).Value.ToString)))
+        Return AddPizzaItemsGridRow("2", pItemCode, ShoppingCarCellText(rowParent, 6), "", pQty, 1, -1, pModCode, pModGroup, pGroupParent, 1, pKeyOpt, ShoppingCarCellText(rowParent, 27), pRndDoc, CLng(Val(ShoppingCarCellText(rowParent, 29))))
     End Function
 
     ''' <summary>
@@ -644,7 +644,7 @@ Partial Public Class frmLanneRo
                                                  ByVal pTypeMultiCpny As Integer, ByVal pCpnyID As Integer) As Long
         Dim rowParent As DataGridViewRow = FindShoppingCarParentRow()
         If rowParent Is Nothing Then Return -1
-        Return AddPizzaItemsGridRow("2", pItemCode, rowParent.Cells(6).Value.ToString, "", pQty, 1, -1, pModCode, pModGroup, pGroupParent, pGroupFound, pKeyOpt, rowParent.Cells(27).Value.ToString, pRndDoc, CLng(Val(rowParent.Cells(29).Value.ToString)))
+        Return AddPizzaItemsGridRow("2", pItemCode, ShoppingCarCellText(rowParent, 6), "", pQty, 1, -1, pModCode, pModGroup, pGroupParent, pGroupFound, pKeyOpt, ShoppingCarCellText(rowParent, 27), pRndDoc, CLng(Val(ShoppingCarCellText(rowParent, 29))))
     End Function
 
     ''' <summary>
@@ -658,7 +658,7 @@ Partial Public Class frmLanneRo
         If rowParent Is Nothing Then Return -1
         Dim vdblPriceMode As Double = 1
         If EvviTixVariables.m_gintvarAlohaItemPriceLeveType > 0 Then vdblPriceMode = EvviTixVariables.m_gintvarAlohaItemPriceLeveType
-        Dim vlngRow As Long = AddPizzaItemsGridRow("2", pItemCode, rowParent.Cells(6).Value.ToString, "", pQty, vdblPriceMode, -1, pModCode, pModGroup, pParentItem, pParentInOrder, pModGroupMax, rowParent.Cells(27).Value.ToString, pRndDoc, CLng(Val(rowParent.Cells(29).Value.ToString)))
+        Dim vlngRow As Long = AddPizzaItemsGridRow("2", pItemCode, ShoppingCarCellText(rowParent, 6), "", pQty, vdblPriceMode, -1, pModCode, pModGroup, pParentItem, pParentInOrder, pModGroupMax, ShoppingCarCellText(rowParent, 27), pRndDoc, CLng(Val(ShoppingCarCellText(rowParent, 29))))
         If vlngRow >= 0 AndAlso IsNumeric(pSizeId) Then grdShoppingCar.Rows(CInt(vlngRow)).Cells(7).Value = pSizeId.Trim
         Return vlngRow
     End Function
@@ -674,7 +674,7 @@ Partial Public Class frmLanneRo
                                            ByVal pPriceMode As Double)
         Dim rowParent As DataGridViewRow = FindShoppingCarRowByPixelId(m_vlngLastItemIdSelectedPixelForcedChoice)
         If rowParent Is Nothing Then Exit Sub
-        SetShoppingCarForcedAnswer(AddPizzaItemsGridRow("2", pItemCode, rowParent.Cells(6).Value.ToString, pItemDesc, pQty, pPriceMode, -1, pModCode, pModGroup, rowParent.Cells(6).Value.ToString, 1, pKeyOpt, mvstrLastRandomItemModDocID, pModDocID, CLng(Val(rowParent.Cells(29).Value.ToString))))
+        SetShoppingCarForcedAnswer(AddPizzaItemsGridRow("2", pItemCode, ShoppingCarCellText(rowParent, 6), pItemDesc, pQty, pPriceMode, -1, pModCode, pModGroup, ShoppingCarCellText(rowParent, 6), 1, pKeyOpt, mvstrLastRandomItemModDocID, pModDocID, CLng(Val(ShoppingCarCellText(rowParent, 29)))))
     End Sub
 
     ''' <summary>
@@ -718,7 +718,7 @@ Partial Public Class frmLanneRo
                                                           ByVal pPriceMode As Double)
         Dim rowParent As DataGridViewRow = FindShoppingCarRowByPixelId(m_vlngLastItemIdSelectedPixelFeatureCode)
         If rowParent Is Nothing Then Exit Sub
-        AddPizzaItemsGridRow("2", pItemCode, rowParent.Cells(6).Value.ToString, pItemDesc, pQty, pPriceMode, -1, pModCode, m_vstrQstnPixelFeatureCodeModID, rowParent.Cells(6).Value.ToString, 1, pKeyOpt, rowParent.Cells(27).Value.ToString, pModDocID, CLng(Val(rowParent.Cells(29).Value.ToString)))
+        AddPizzaItemsGridRow("2", pItemCode, ShoppingCarCellText(rowParent, 6), pItemDesc, pQty, pPriceMode, -1, pModCode, m_vstrQstnPixelFeatureCodeModID, ShoppingCarCellText(rowParent, 6), 1, pKeyOpt, ShoppingCarCellText(rowParent, 27), pModDocID, CLng(Val(ShoppingCarCellText(rowParent, 29))))
     End Sub
 
     ''' <summary>
@@ -736,7 +736,7 @@ Partial Public Class frmLanneRo
         ElseIf pAddingExtra Then
             pModCode = 3
         End If
-        SetShoppingCarForcedAnswer(AddPizzaItemsGridRow("2", pItemCode, rowParent.Cells(6).Value.ToString, "", pQty, pPriceMode, -1, pModCode, pModGroup, rowParent.Cells(6).Value.ToString, 1, pModifierName, mvstrLastRandomItemModDocID, pModDocID, CLng(Val(rowParent.Cells(29).Value.ToString))))
+        SetShoppingCarForcedAnswer(AddPizzaItemsGridRow("2", pItemCode, ShoppingCarCellText(rowParent, 6), "", pQty, pPriceMode, -1, pModCode, pModGroup, ShoppingCarCellText(rowParent, 6), 1, pModifierName, mvstrLastRandomItemModDocID, pModDocID, CLng(Val(ShoppingCarCellText(rowParent, 29)))))
     End Sub
 
 #End Region
@@ -1034,6 +1034,399 @@ Partial Public Class frmLanneRo
             mvstrLastRandomItemModDocID = vstrRndDoc
         Catch ex As Exception
             MsgBox("Error #9901009 " & Err.Description & ". Please contact your system manager.")
+        End Try
+    End Sub
+
+#End Region
+
+
+#Region "Order buttons"
+
+    ''' <summary>
+    ''' A product button holds its item code in Tag. The item goes to the order through the item
+    ''' entry of the POS interface in use (IDPOSInterfaceInUse): 0 SE, 1 Micros, 2 Pixel, 3 New POS,
+    ''' 4 online POS, 5 Aloha and 6 the New POS discount entry. A button without an item does nothing.
+    ''' </summary>
+    Private Sub btnPrd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrd01.Click, btnPrd02.Click, btnPrd03.Click, btnPrd04.Click, btnPrd05.Click, btnPrd06.Click, btnPrd07.Click, btnPrd08.Click, btnPrd09.Click, btnPrd10.Click,
+        btnPrd11.Click, btnPrd12.Click, btnPrd13.Click, btnPrd14.Click, btnPrd15.Click, btnPrd16.Click, btnPrd17.Click, btnPrd18.Click, btnPrd19.Click, btnPrd20.Click,
+        btnPrd21.Click, btnPrd22.Click, btnPrd23.Click, btnPrd24.Click, btnPrd25.Click, btnPrd26.Click, btnPrd27.Click, btnPrd28.Click, btnPrd29.Click, btnPrd30.Click,
+        btnPrd31.Click, btnPrd32.Click, btnPrd33.Click, btnPrd34.Click, btnPrd35.Click, btnPrd36.Click, btnPrd37.Click, btnPrd38.Click, btnPrd39.Click, btnPrd40.Click,
+        btnPrd41.Click, btnPrd42.Click, btnPrd43.Click, btnPrd44.Click, btnPrd45.Click, btnPrd46.Click, btnPrd47.Click, btnPrd48.Click, btnPrd49.Click, btnPrd50.Click,
+        btnPrd51.Click, btnPrd52.Click, btnPrd53.Click, btnPrd54.Click, btnPrd55.Click, btnPrd56.Click, btnPrd57.Click, btnPrd58.Click, btnPrd59.Click, btnPrd60.Click,
+        btnPrd61.Click
+        Dim vstrItemCodeSelected As String = ""
+        Try
+            Dim btnProduct As Button = DirectCast(sender, Button)
+            If btnProduct.Tag IsNot Nothing Then vstrItemCodeSelected = btnProduct.Tag.ToString.Trim
+            If vstrItemCodeSelected = "" Then Exit Sub
+            Select Case m_gvintPOSOnlineInterfaceInUse
+                Case 1
+                    AddNewItemOrderMicros(vstrItemCodeSelected)
+                Case 2
+                    AddNewItemOrderPixel(vstrItemCodeSelected)
+                Case 3
+                    AddNewItemOrderNewPOS(vstrItemCodeSelected)
+                Case 4
+                    AddNewItemOrderDRD(vstrItemCodeSelected)
+                Case 5
+                    AddNewItemOrderAloha(vstrItemCodeSelected)
+                Case 6
+                    AddNewItemOrderDiscountDRD(vstrItemCodeSelected)
+                Case Else
+                    AddNewItemOrder(vstrItemCodeSelected)
+            End Select
+        Catch ex As Exception
+            MsgBox("Error #9901010, " & Err.Description & ". Please contact your system manager.")
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' A button of the forced-choice panel holds the item code of the option in Tag. The panel
+    ''' header tells what is being asked: a combo component, a half-and-half choice, or the answer
+    ''' to the forced question shown (within a half-and-half choice when the question came from
+    ''' one).
+    ''' </summary>
+    Private Sub btnPrdFC_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrdFC01.Click, btnPrdFC02.Click, btnPrdFC03.Click, btnPrdFC04.Click, btnPrdFC05.Click, btnPrdFC06.Click, btnPrdFC07.Click, btnPrdFC08.Click,
+        btnPrdFC09.Click, btnPrdFC10.Click, btnPrdFC11.Click, btnPrdFC12.Click, btnPrdFC13.Click, btnPrdFC14.Click, btnPrdFC15.Click, btnPrdFC16.Click,
+        btnPrdFC17.Click, btnPrdFC18.Click, btnPrdFC19.Click, btnPrdFC20.Click, btnPrdFC21.Click, btnPrdFC22.Click, btnPrdFC23.Click, btnPrdFC24.Click,
+        btnPrdFC25.Click, btnPrdFC26.Click, btnPrdFC27.Click, btnPrdFC28.Click, btnPrdFC29.Click, btnPrdFC30.Click, btnPrdFC31.Click, btnPrdFC32.Click
+        Dim vstrItemCodeSelected As String = ""
+        Try
+            Dim btnProduct As Button = DirectCast(sender, Button)
+            If btnProduct.Tag IsNot Nothing Then vstrItemCodeSelected = btnProduct.Tag.ToString.Trim
+            If vstrItemCodeSelected = "" Then Exit Sub
+            If lblLabe268FCQuestionHdr.Text.StartsWith("Combo:") Then
+                AddNewItemPixelCombo(vstrItemCodeSelected, vstrKeyMod)
+            ElseIf lblLabe268FCQuestionHdr.Text.StartsWith("Half & Half:") Then
+                AddNewItemPixelFeatureCode(vstrItemCodeSelected, m_vstrQstnPixelFeatureCodeModID)
+            ElseIf _vboolFindItemHasQuestionCombinedWithPixelFeatureCode_Running AndAlso _vboolFindItemPixelFeatureCode_hasForcedQuestion Then
+                AddNewItemForcedQuestionFeatureCode(vstrItemCodeSelected, vSTRItemIDForceQuestion, False, False, CInt(Val(txtQtyPizza.Text)), False)
+            ElseIf m_gvintPOSOnlineInterfaceInUse = 3 Or m_gvintPOSOnlineInterfaceInUse = 6 Then
+                AddNewItemForcedQuestionNewPOS(vstrItemCodeSelected, vSTRItemIDForceQuestion)
+            Else
+                AddNewItemForcedQuestion(vstrItemCodeSelected, vSTRItemIDForceQuestion)
+            End If
+        Catch ex As Exception
+            MsgBox("Error #9901011, " & Err.Description & ". Please contact your system manager.")
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Saves and sends the order in the mode selected (sales, draft or future).
+    ''' </summary>
+    Private Sub tstbtnSend_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tstbtnSend.Click
+        Dim vCallCpnyID As Integer = 0
+        Dim varCallCpnyID As Integer = 0
+        If m_vboolEnabledCompanyID Then
+            varCallCpnyID = vintSelectedCallCpnyID
+            vCallCpnyID = 1
+        End If
+        SaveOrderPizza(vCallCpnyID, varCallCpnyID)
+    End Sub
+
+    ''' <summary>
+    ''' Starts a new order for a new caller: the order and the customer fields are cleared. An order
+    ''' with lines is only dropped after confirmation.
+    ''' </summary>
+    Private Sub tstbtnNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tstbtnNew.Click
+        If grdShoppingCar.Rows.Count > 0 Then
+            If MsgBox("The current order has not been sent. Do you want to start a new order?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, "New order") = MsgBoxResult.No Then Exit Sub
+        End If
+        ClearOrderPizza(True)
+        txtPhoneClient.Focus()
+    End Sub
+
+    ''' <summary>
+    ''' Cancels the order being taken, after confirmation: its lines and order fields are cleared,
+    ''' while the caller stays on screen for a new order.
+    ''' </summary>
+    Private Sub tstbtnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tstbtnCancel.Click
+        If MsgBox("Are you sure you want to cancel this order?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, "Cancel order") = MsgBoxResult.No Then Exit Sub
+        ClearOrderPizza(False)
+    End Sub
+
+    ''' <summary>
+    ''' Removes the selected cart line. An item line goes together with the modifier lines below it
+    ''' that share its document id; a modifier line goes alone. The totals are recalculated.
+    ''' </summary>
+    Private Sub tstbtnCut_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tstbtnCut.Click
+        Try
+            If grdShoppingCar.CurrentRow Is Nothing OrElse grdShoppingCar.CurrentRow.Index < 0 Then Exit Sub
+            Dim vintRow As Integer = grdShoppingCar.CurrentRow.Index
+            Dim rowSelected As DataGridViewRow = grdShoppingCar.Rows(vintRow)
+            If ShoppingCarCellText(rowSelected, 16) = "1" Then
+                Dim vstrItmModId As String = ShoppingCarCellText(rowSelected, 27)
+                While vintRow + 1 < grdShoppingCar.Rows.Count AndAlso ShoppingCarCellText(grdShoppingCar.Rows(vintRow + 1), 16) = "2" AndAlso ShoppingCarCellText(grdShoppingCar.Rows(vintRow + 1), 27) = vstrItmModId
+                    grdShoppingCar.Rows.RemoveAt(vintRow + 1)
+                End While
+            End If
+            grdShoppingCar.Rows.RemoveAt(vintRow)
+            For vintRow = 0 To grdShoppingCar.Rows.Count - 1
+                grdShoppingCar.Rows(vintRow).Cells(22).Value = vintRow
+            Next
+            RecalculateGranTotal()
+        Catch ex As Exception
+            MsgBox("Error #9901012, " & Err.Description & ". Please contact your system manager.")
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The future date is only picked for a future order.
+    ''' </summary>
+    Private Sub rdbOrderMode_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rdbOrderModeSales.CheckedChanged, rdbOrderModeDraft.CheckedChanged, rdbOrderModeFuture.CheckedChanged
+        dtpFutureOrderDate.Enabled = rdbOrderModeFuture.Checked
+        If rdbOrderModeFuture.Checked AndAlso dtpFutureOrderDate.Value < Now Then dtpFutureOrderDate.Value = Now
+    End Sub
+
+    ''' <summary>
+    ''' Applies the change-price panel to the line chosen with the change button: a new quantity, a
+    ''' new price or free (price 0), and a new name. The line total and its tax follow, and the order
+    ''' totals are recalculated.
+    ''' </summary>
+    Private Sub btnMenu55OkChangePrd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnMenu55OkChangePrd.Click
+        Try
+            If vBoolChangingItemSelected AndAlso vlngPositionItemChangeSelected >= 0 AndAlso vlngPositionItemChangeSelected < grdShoppingCar.Rows.Count Then
+                Dim rowChange As DataGridViewRow = grdShoppingCar.Rows(CInt(vlngPositionItemChangeSelected))
+                Dim vintQtyCell As Integer = 0
+                If ShoppingCarCellText(rowChange, 16) = "2" Then vintQtyCell = 21
+                Dim vdblQty As Double = ClearTexboxCommaValue(ShoppingCarCellText(rowChange, vintQtyCell))
+                Dim vdblPrice As Double = ClearTexboxCommaValue(ShoppingCarCellText(rowChange, 3))
+                Dim vdblOldTotal As Double = ClearTexboxCommaValue(ShoppingCarCellText(rowChange, 4))
+                Dim vdblOldTax As Double = ClearTexboxCommaValue(ShoppingCarCellText(rowChange, 5))
+                If IsNumeric(txtCPInf87QtyProdNewQty.Text.Trim) Then vdblQty = CDbl(txtCPInf87QtyProdNewQty.Text.Trim)
+                If IsNumeric(txtCPInf88PriceProdNewPrice.Text.Trim) Then vdblPrice = CDbl(txtCPInf88PriceProdNewPrice.Text.Trim)
+                If chkCPInfSelPrdFreePrice.Checked Then vdblPrice = 0
+                Dim vdblTotal As Double = Math.Round(vdblQty * vdblPrice, m_vintGeneralDecimalRoundingPoint)
+                rowChange.Cells(vintQtyCell).Value = vdblQty
+                rowChange.Cells(3).Value = vdblPrice
+                rowChange.Cells(4).Value = vdblTotal
+                If vdblOldTotal <> 0 Then
+                    rowChange.Cells(5).Value = Math.Round(vdblOldTax / vdblOldTotal * vdblTotal, m_vintGeneralDecimalRoundingPoint)
+                Else
+                    rowChange.Cells(5).Value = 0
+                End If
+                If txtCPInf63NewProdNewPrice.Text.Trim <> "" Then
+                    If vintQtyCell = 21 Then
+                        rowChange.Cells(2).Value = Space(10) & txtCPInf63NewProdNewPrice.Text.Trim
+                    Else
+                        rowChange.Cells(2).Value = txtCPInf63NewProdNewPrice.Text.Trim
+                    End If
+                End If
+                RecalculateGranTotal()
+            End If
+            vBoolChangingItemSelected = False
+            tlpFN12ChangeProductPrice.Visible = False
+        Catch ex As Exception
+            MsgBox("Error #9901013, " & Err.Description & ". Please contact your system manager.")
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Closes the change-price panel without changing the line.
+    ''' </summary>
+    Private Sub btnMenu55CancelChangePrd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnMenu55CancelChangePrd.Click
+        vBoolChangingItemSelected = False
+        tlpFN12ChangeProductPrice.Visible = False
+    End Sub
+
+    ''' <summary>
+    ''' Empties the order being taken: its lines, totals, tip, modifier state and order fields, and the
+    ''' order mode goes back to the default of the policy. pClearCustomer also clears the caller.
+    ''' </summary>
+    Private Sub ClearOrderPizza(ByVal pClearCustomer As Boolean)
+        Try
+            grdShoppingCar.Rows.Clear()
+            ctToolBarModifiers.Items.Clear()
+            grpCtFrame24FC.Visible = False
+            myForcedChoiceOptList.Clear()
+            fnClear_Fields()
+            If pClearCustomer Then Clearcustomerfields()
+            Select Case EvviTixVariables.m_vstrPolicyDefaultSalesOrderMode.Trim.ToUpper
+                Case "DRAFT"
+                    rdbOrderModeDraft.Checked = True
+                Case "FUTURE"
+                    rdbOrderModeFuture.Checked = True
+                Case Else
+                    rdbOrderModeSales.Checked = True
+            End Select
+            dtpFutureOrderDate.Value = Now
+            txtPropinaVoluntaria.Text = ""
+            RecalculateGranTotal()
+        Catch ex As Exception
+            MsgBox("Error #9901014, " & Err.Description & ". Please contact your system manager.")
+        End Try
+    End Sub
+
+#End Region
+
+#Region "Order save"
+
+    ''' <summary>
+    ''' Text of cell pCell of a cart line, trimmed, numbers in invariant form; "" when the cell is
+    ''' empty.
+    ''' </summary>
+    Private Function ShoppingCarCellText(ByVal pRow As DataGridViewRow, ByVal pCell As Integer) As String
+        Return Convert.ToString(pRow.Cells(pCell).Value, Globalization.CultureInfo.InvariantCulture).Trim
+    End Function
+
+    ''' <summary>
+    ''' Saves the order on screen and sends it on. The mode sets the status and transaction type:
+    ''' sales (the policy's default status, type 1), draft ("DRAFT", 2) or future ("FUTURE", 3). A new
+    ''' order takes the next order number; an order loaded for editing keeps its number and its lines
+    ''' are replaced. The header, the item lines (dtSoRtOd20108) with their modifiers
+    ''' (dtSoRtMd20116), the report header and lines are written; then a Pixel sales order is
+    ''' forwarded to the store, the order goes to the web ordering service and the web printer when
+    ''' they are in use, and the screen is cleared for the next order.
+    ''' </summary>
+    Public Sub SaveOrderPizza(ByVal pTypeMultiCpny As Integer, ByVal pCpnyID As Integer)
+        Dim vintStep As Integer = 0
+        Dim vstrStatus As String = ""
+        Dim vintTrxTp As Integer = 1
+        Dim vstrTrxTp As String = ""
+        Dim vboolModifying As Boolean = False
+        Dim vlngIDCustCallOrderNm As Long = 0
+        Dim vstrOrderNo As String = ""
+        Dim vboolCpny As Boolean = (pTypeMultiCpny = 1)
+
+        If grdShoppingCar.Rows.Count <= 0 Then
+            MsgBox("Please add the items of the order prior to send it.", MsgBoxStyle.Critical)
+            Exit Sub
+        End If
+        If cmbOrderType.Text.Trim = "" Then
+            MsgBox("The order type can not be emtpy.", MsgBoxStyle.Critical)
+            Exit Sub
+        End If
+        If cmbStores.Text.Trim = "" Then
+            MsgBox("The branch can not be emtpy.", MsgBoxStyle.Critical)
+            Exit Sub
+        End If
+        If txtPhoneClient.Text.Trim = "" Then
+            MsgBox("Please select a valid customer prior to send the order.", MsgBoxStyle.Critical)
+            Exit Sub
+        End If
+
+        Try
+            vintStep = 1
+            If rdbOrderModeDraft.Checked Then
+                vstrStatus = "DRAFT"
+                vintTrxTp = 2
+                vstrTrxTp = "DRAFT"
+            ElseIf rdbOrderModeFuture.Checked Then
+                vstrStatus = "FUTURE"
+                vintTrxTp = 3
+                vstrTrxTp = "FUTURE"
+            Else
+                vstrStatus = EvviTixVariables.m_vstrPolicyDefaultSalesOrderMode.Trim.ToUpper
+                If vstrStatus = "" Or vstrStatus = "DRAFT" Or vstrStatus = "FUTURE" Then vstrStatus = "NEW"
+                vintTrxTp = 1
+                vstrTrxTp = "SALES"
+            End If
+
+            vintStep = 2
+            If vstrOrderIdClient.Trim = "" Then SaveCustomerOrderInf()
+            vlngIDCustCallOrderNm = FindIDCallOrderName(sqlConncnConEvviTix5_cllid)
+            vboolModifying = (vstrOrderId.Trim <> "")
+            If Not vboolModifying Then vstrOrderId = FindNextIdNumber("IdOrd", 8)
+            vstrOrderNo = vstrOrderId.Trim
+            m_vstrCurrentIdOrderNoInUse = vstrOrderNo
+            vstrStatusOrder = vstrStatus
+            RecalculateGranTotal()
+
+            vintStep = 3
+            If Not SaveOrderPizzaHeader(vstrOrderNo, vstrStatus, CLng(Val(vstrOrderIdClient)), vlngIDCustCallOrderNm, vintTrxTp, vstrTrxTp, intVarFindSalesType, m_gvintPixelPointPOSSelectedPaymentMethod, pTypeMultiCpny, pCpnyID) Then
+                MsgBox("The order " & vstrOrderNo & " could not be saved.", MsgBoxStyle.Critical)
+                Exit Sub
+            End If
+
+            vintStep = 4
+            If vboolModifying Then
+                If m_gvintWorkingDatabaseType_SQLServer_Access = 1 Then
+                    Modgrl.fnDeleteOrderDetailsModifying(vstrOrderNo, vboolCpny, pCpnyID, sqlConncnConEvviTix5c)
+                    Modgrl.fnDeleteOrderDetailsSubModifying(vstrOrderNo, vboolCpny, pCpnyID, sqlConncnConEvviTix5c)
+                Else
+                    ExecuteSpOledb("", "DELETE FROM dtSoRtOd20108 WHERE IdOrd = ?", vstrOrderNo)
+                    ExecuteSpOledb("", "DELETE FROM dtSoRtMd20116 WHERE SOPNUMBR = ?", vstrOrderNo)
+                End If
+            End If
+
+            vintStep = 5
+            For Each rowLine As DataGridViewRow In grdShoppingCar.Rows
+                If ShoppingCarCellText(rowLine, 2) = "" Then Continue For
+                Dim lstValues As New List(Of Object)
+                If ShoppingCarCellText(rowLine, 16) = "2" Then
+                    lstValues.AddRange(New Object() {vstrOrderNo, ShoppingCarCellText(rowLine, 6), ShoppingCarCellText(rowLine, 20),
+                                                     ClearTexboxCommaValue(ShoppingCarCellText(rowLine, 21)), CInt(Val(ShoppingCarCellText(rowLine, 18))),
+                                                     ShoppingCarCellText(rowLine, 19), Strings.Left(ShoppingCarCellText(rowLine, 2), 60)})
+                Else
+                    lstValues.AddRange(New Object() {vstrOrderNo, ShoppingCarCellText(rowLine, 16), ClearTexboxCommaValue(ShoppingCarCellText(rowLine, 0)),
+                                                     CInt(Val(ShoppingCarCellText(rowLine, 7))), ShoppingCarCellText(rowLine, 6)})
+                End If
+                lstValues.AddRange(New Object() {ClearTexboxCommaValue(ShoppingCarCellText(rowLine, 3)), ClearTexboxCommaValue(ShoppingCarCellText(rowLine, 4)),
+                                                 ClearTexboxCommaValue(ShoppingCarCellText(rowLine, 5))})
+                If ShoppingCarCellText(rowLine, 16) = "2" Then
+                    lstValues.AddRange(New Object() {ShoppingCarCellText(rowLine, 28), ShoppingCarCellText(rowLine, 27)})
+                Else
+                    lstValues.AddRange(New Object() {ClearTexboxCommaValue(ShoppingCarCellText(rowLine, 10)), Strings.Left(ShoppingCarCellText(rowLine, 15), 254),
+                                                     ShoppingCarCellText(rowLine, 27)})
+                End If
+                lstValues.AddRange(New Object() {CInt(Val(ShoppingCarCellText(rowLine, 29))), CInt(Val(ShoppingCarCellText(rowLine, 30))),
+                                                 CInt(Val(ShoppingCarCellText(rowLine, 31))), CInt(Val(ShoppingCarCellText(rowLine, 32))),
+                                                 CInt(Val(ShoppingCarCellText(rowLine, 33))), CInt(Val(ShoppingCarCellText(rowLine, 34)))})
+                If ShoppingCarCellText(rowLine, 16) <> "2" Then
+                    lstValues.AddRange(New Object() {CInt(Val(ShoppingCarCellText(rowLine, 13))), CInt(Val(ShoppingCarCellText(rowLine, 14))),
+                                                     ShoppingCarCellText(rowLine, 25)})
+                End If
+                lstValues.AddRange(New Object() {CInt(Val(ShoppingCarCellText(rowLine, 35))), Strings.Left(ShoppingCarCellText(rowLine, 36), 20),
+                                                 CLng(Val(ShoppingCarCellText(rowLine, 37))), Strings.Left(ShoppingCarCellText(rowLine, 38), 20),
+                                                 Strings.Left(ShoppingCarCellText(rowLine, 39), 20)})
+                If vboolCpny Then lstValues.Add(pCpnyID)
+                If ShoppingCarCellText(rowLine, 16) = "2" Then
+                    ExecuteSpOledb(IIf(vboolCpny, "{call SpInsertdtSoRtMd20116Cpny(?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)}", "{call SpInsertdtSoRtMd20116(?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)}"),
+                                   "INSERT INTO dtSoRtMd20116 (SOPNUMBR, ITEMNUMBR, ITEMID, QTY, MODCODE, MODGRPID, ITEMMODNAME, prc, Tt, txMto, ModModId, ItmModId, itmid, prntid, answid, answprc, frcdansw, cbitmid, cbitmtp, cbGrpid, CboGrpObj, cboMlInf1, cbgrpitm) VALUES (?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)",
+                                   lstValues.ToArray)
+                Else
+                    ExecuteSpOledb(IIf(vboolCpny, "{call SpInsertdtSoRtOd20108Cpny(?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)}", "{call SpInsertdtSoRtOd20108(?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)}"),
+                                   "INSERT INTO dtSoRtOd20108 (IdOrd, tp, qty, szeId, Itmcd, prc, Tt, txMto, cst, Nte, ItmModId, itmid, prntid, answid, answprc, frcdansw, cbitmid, tpCpn, prcappld, keyopt, cbitmtp, cbGrpid, CboGrpObj, cboMlInf1, cbgrpitm) VALUES (?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)",
+                                   lstValues.ToArray)
+                End If
+            Next
+
+            vintStep = 6
+            SaveOrderHeaderReport(vstrOrderNo, vstrStatus, CLng(Val(vstrOrderIdClient)), vlngIDCustCallOrderNm, vintTrxTp, vstrTrxTp, intVarFindSalesType, m_gvintPixelPointPOSSelectedPaymentMethod, pTypeMultiCpny, pCpnyID)
+            SaveOrderDataDetailsReport(vstrOrderNo, vstrOrderIdClient, vstrStatus, vboolModifying, pTypeMultiCpny, pCpnyID)
+
+            vintStep = 7
+            If vgboolConnectionPlaceOrderOnlineEnabled And vgboolConnectionPlaceOrderServerOnline Then
+                UpdateCustomerInfoCloud(cmbIdAddress.Text.Trim, CInt(vlngIDCustCallOrderNm), sqlConncnConEvviTixOnlineMSA14, sqlConncnConEvviTixOnlineMSA15, sqlConncnConEvviTixOnlineMSA16)
+            End If
+            If vintTrxTp = 1 AndAlso m_gvintWorkingDatabaseType_SQLServer_Access = 1 AndAlso m_gvintPOSOnlineInterfaceInUse = 2 Then
+                GerneateOrderForwardOdbcPixel(vstrOrderNo, sqlConncnConEvviTix14, sqlConncnConEvviTix15, sqlConncnConEvviTix15, pTypeMultiCpny, pCpnyID)
+            End If
+
+            vintStep = 8
+            If m_gvintPOSOnlineInterfaceInUse = 4 And m_vboolPolicyEnabledSubPosOptionWebIntegreation And m_gvintPolicyWebIPOSOnlineInterfaceInUse = 9 Then
+                SendWebOrderingRequest("", InitializeAppSuiteOrderParams(vstrOrderNo, pTypeMultiCpny, pCpnyID))
+            End If
+            If m_vboolEnabledWebOrderPrinter AndAlso m_vstrWebPrinterURL.Trim <> "" Then
+                Dim vstrPrinterOrder As String = InitializeWebPrinterParams(vstrOrderNo, pTypeMultiCpny, pCpnyID)
+                Try
+                    Using wcWebPrinter As New System.Net.WebClient
+                        wcWebPrinter.Headers.Add("Content-Type", "application/json")
+                        If m_vstrWebPrinterUserID.Trim <> "" Then wcWebPrinter.Credentials = New System.Net.NetworkCredential(m_vstrWebPrinterUserID.Trim, m_vstrWebPrinterUserPWD.Trim)
+                        wcWebPrinter.UploadString(m_vstrWebPrinterURL.Trim, "POST", vstrPrinterOrder)
+                    End Using
+                Catch ex As Exception
+                    UpdateLog("Error 9901015 " & ex.Message, CurDir.Trim & "\Logfile.txt")
+                End Try
+            End If
+
+            vintStep = 9
+            m_vboolBluePayPaymentProccessInitialized = False
+            WriteLogFilesEntry(gvstrTextMsgLogEntryFileName, "Host: " & varStrStationHostNameMonitoring.Trim & " Agent: " & varSalesmanId.Trim & " Date:" & Now.ToString.Trim & vbCrLf & " Order saved : " & vstrOrderNo & " " & vstrStatus)
+            MsgBox("Order " & vstrOrderNo & " saved (" & vstrStatus & ").", MsgBoxStyle.Information, "Send order")
+            ClearOrderPizza(False)
+        Catch ex As Exception
+            MsgBox("Error #9901016, " & Err.Description & ". Please contact your system manager. " & vintStep)
         End Try
     End Sub
 

@@ -22,6 +22,10 @@ Module ModuloConexion
     ''' depends on which ran last.
     ''' </summary>
     Public sqlConnEvviTixOdbc As OdbcConnection
+    ''' <summary>
+    ''' Connection for writes, built by StartConEvviTixOdbc on the main DSN.
+    ''' </summary>
+    Public sqlConnEvviNoOdbcMod As OdbcConnection
 
 
     ''' <summary>
@@ -61,6 +65,7 @@ Module ModuloConexion
             ' inside a value would start a new keyword in the string.
             sqlConncnConCallCenterDEx = New System.Data.Odbc.OdbcConnection("DSN=" & pDSNName.Trim & ";uid=" & pUserId.Trim & ";pwd=" & pUserPwd.Trim & ";")
             sqlConnEvviTixOdbc = New System.Data.Odbc.OdbcConnection("DSN=" & pDSNName.Trim & ";uid=" & pUserId.Trim & ";pwd=" & pUserPwd.Trim & ";")
+            sqlConnEvviNoOdbcMod = New System.Data.Odbc.OdbcConnection("DSN=" & pDSNName.Trim & ";uid=" & pUserId.Trim & ";pwd=" & pUserPwd.Trim & ";")
             sqlConncnConEvviTix = New System.Data.Odbc.OdbcConnection("DSN=" & pDSNName.Trim & ";uid=" & pUserId.Trim & ";pwd=" & pUserPwd.Trim & ";")
             sqlConncnConEvviTixStatus = New System.Data.Odbc.OdbcConnection("DSN=" & pDSNName.Trim & ";uid=" & pUserId.Trim & ";pwd=" & pUserPwd.Trim & ";")
             sqlConncnConEvviTix2 = New System.Data.Odbc.OdbcConnection("DSN=" & pDSNName.Trim & ";uid=" & pUserId.Trim & ";pwd=" & pUserPwd.Trim & ";")

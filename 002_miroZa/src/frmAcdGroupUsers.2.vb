@@ -302,6 +302,103 @@ Partial Public Class frmAcdGroupUsers
             Call UpdateLog("Error 623004 " & ex.Message, CurDir().Trim & "\Logfile.txt")
         End Try
     End Sub
+    ''' <summary>
+    ''' Removes the agent's entry from the queue list of the group uagUserGroup.
+    ''' </summary>
+    Public Sub DeleteUserQueue(ByVal uagAgentId As String, ByVal uagUserGroup As String)
+        Dim strUpdatestring As String = ""
+        Try
+            If m_gvintWorkingDatabaseType_SQLServer_Access = 1 Then
+                strUpdatestring = "{call spDeleteSQLAgntQueuedtAgQuLs25101 (?,?)}"
+                Dim objCmdAgentQueueDeleteCmd As New Odbc.OdbcCommand(strUpdatestring, sqlConncnConEvviTix7)
+                objCmdAgentQueueDeleteCmd.CommandType = CommandType.StoredProcedure
+                Try
+                    Dim Parslsmid As Odbc.OdbcParameter = objCmdAgentQueueDeleteCmd.Parameters.Add("@SlsmId", Odbc.OdbcType.NVarChar, 6)
+                    Parslsmid.Value = uagAgentId.Trim
+                    Parslsmid = objCmdAgentQueueDeleteCmd.Parameters.Add("@GrpNm", Odbc.OdbcType.NVarChar, 80)
+                    Parslsmid.Value = uagUserGroup.Trim
+                Catch excCreateParameters As Exception
+                    objCmdAgentQueueDeleteCmd.Dispose()
+                    Exit Sub
+                End Try
+                Try
+                    sqlConncnConEvviTix7.Open()
+                    objCmdAgentQueueDeleteCmd.ExecuteNonQuery()
+                    sqlConncnConEvviTix7.Close()
+                Catch excDeleteData As Exception
+                    sqlConncnConEvviTix7.Close()
+                End Try
+            Else
+                strUpdatestring = "Delete from dtAgQuLs25101 where SlsmId = ? and GrpNm = ?"
+                Try
+                    OledbConnEvviTix8 = New OleDb.OleDbConnection(gStrConnectionStringDB1)
+                Catch excConnecton As Exception
+                    Exit Sub
+                End Try
+                Dim objCmdDeleteAgQueue As New OleDb.OleDbCommand(strUpdatestring, OledbConnEvviTix8)
+                objCmdDeleteAgQueue.CommandType = CommandType.Text
+                objCmdDeleteAgQueue.Parameters.AddWithValue("@SlsmId", uagAgentId.Trim)
+                objCmdDeleteAgQueue.Parameters.AddWithValue("@GrpNm", uagUserGroup.Trim.ToUpper)
+                Try
+                    OledbConnEvviTix8.Open()
+                    objCmdDeleteAgQueue.ExecuteNonQuery()
+                    OledbConnEvviTix8.Close()
+                Catch excDeleteData As Exception
+                    OledbConnEvviTix8.Close()
+                End Try
+            End If
+        Catch ex As Exception
+            Call UpdateLog("Error 623004 " & ex.Message, CurDir().Trim & "\Logfile.txt")
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Removes the agent from the queue lists of every group, so the agent can be added to one
+    ''' group only.
+    ''' </summary>
+    Public Sub DeleteUserQueueFromAllQueue(ByVal uagAgentId As String)
+        Dim strUpdatestring As String = ""
+        Try
+            If m_gvintWorkingDatabaseType_SQLServer_Access = 1 Then
+                strUpdatestring = "{call spDeleteSQLAgntAllQueuedtAgQuLs25101 (?)}"
+                Dim objCmdAgentQueueDeleteCmd As New Odbc.OdbcCommand(strUpdatestring, sqlConncnConEvviTix7)
+                objCmdAgentQueueDeleteCmd.CommandType = CommandType.StoredProcedure
+                Try
+                    Dim Parslsmid As Odbc.OdbcParameter = objCmdAgentQueueDeleteCmd.Parameters.Add("@SlsmId", Odbc.OdbcType.NVarChar, 6)
+                    Parslsmid.Value = uagAgentId.Trim
+                Catch excCreateParameters As Exception
+                    objCmdAgentQueueDeleteCmd.Dispose()
+                    Exit Sub
+                End Try
+                Try
+                    sqlConncnConEvviTix7.Open()
+                    objCmdAgentQueueDeleteCmd.ExecuteNonQuery()
+                    sqlConncnConEvviTix7.Close()
+                Catch excDeleteData As Exception
+                    sqlConncnConEvviTix7.Close()
+                End Try
+            Else
+                strUpdatestring = "Delete from dtAgQuLs25101 where SlsmId = ?"
+                Try
+                    OledbConnEvviTix8 = New OleDb.OleDbConnection(gStrConnectionStringDB1)
+                Catch excConnecton As Exception
+                    Exit Sub
+                End Try
+                Dim objCmdDeleteAgQueue As New OleDb.OleDbCommand(strUpdatestring, OledbConnEvviTix8)
+                objCmdDeleteAgQueue.CommandType = CommandType.Text
+                objCmdDeleteAgQueue.Parameters.AddWithValue("@SlsmId", uagAgentId.Trim)
+                Try
+                    OledbConnEvviTix8.Open()
+                    objCmdDeleteAgQueue.ExecuteNonQuery()
+                    OledbConnEvviTix8.Close()
+                Catch excDeleteData As Exception
+                    OledbConnEvviTix8.Close()
+                End Try
+            End If
+        Catch ex As Exception
+            Call UpdateLog("Error 623004 " & ex.Message, CurDir().Trim & "\Logfile.txt")
+        End Try
+    End Sub
     Public Sub UpdateInsertUserSkillsetQueue(ByVal uagAgentId As String, ByVal uagAgentName As String, ByVal uagUserGroup As String, ByVal uagGrpExt As String, ByVal uagSkillSet As String, ByVal uagEnableCompany As Boolean, ByVal uagCompanyID As Integer)
         'define a new object
         Dim intOleSQLConvID As Integer = 0

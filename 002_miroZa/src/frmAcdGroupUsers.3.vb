@@ -394,7 +394,7 @@ Partial Public Class frmAcdGroupUsers
 
     End Sub
 
-    Private Sub twAssignedUsers_AfterSelect(ByVal sender As System.Object, ByVal e As System.Windows.Forms.TreeViewEventArgs)
+    Private Sub twAssignedUsers_AfterSelect(ByVal sender As System.Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles twAssignedUsers.AfterSelect
         ' All four fields are cleared first. A root node or a failed parse then leaves them empty,
         ' which makes cmdRemoveAgentGroups_Click stop before removing anything.
         gvstrlSalesmanID = ""
@@ -423,5 +423,141 @@ Partial Public Class frmAcdGroupUsers
         End Try
     End Sub
 
+
+    Private Sub frmAcdGroupUsers_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+        ' StartLoadSection runs at most once for each form instance.
+        If Me.vboolStartLoadSectionDone = False Then
+            StartLoadSection()
+            Me.vboolStartLoadSectionDone = True
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Lists the ACD groups in TreeViewQueue and every user in twUsers (node keys "R" plus the
+    ''' record id, root "Users"), then shows the form in view mode.
+    ''' </summary>
+    Public Sub StartLoadSection()
+        Dim clctrl As New ClassDataControles
+        Try
+            If m_gvintWorkingDatabaseType_SQLServer_Access = 1 Then
+                clctrl.FillTreeveiewSql(TreeViewQueue, "GrpNm", "spGetagntgrpspdtAcAGrp55106Lst", 2, "Groups", sqlConncnConEvviTix2)
+                clctrl.FillTreeveiewSql(twUsers, "slsmn", "spGetSQLAgentAgSctylst", 2, "Users", sqlConncnConEvviTix3)
+            Else
+                OledbConnEvviTix3 = New OleDb.OleDbConnection(gStrConnectionStringDB1)
+                clctrl.FillTreeveiewOledb(TreeViewQueue, "GrpNm", "select * from dtAcAGrp55106 order by GrpNm", 1, "Groups", OledbConnEvviTix3)
+                OledbConnEvviTix2 = New OleDb.OleDbConnection(gStrConnectionStringDB1)
+                clctrl.FillTreeveiewOledb(twUsers, "slsmn", "select * from dtAgScty25100 order by slsmn", 1, "Users", OledbConnEvviTix2)
+            End If
+        Catch ex As Exception
+            UpdateLog("Error 623005 " & ex.Message, CurDir.Trim & "\Logfile.txt")
+        End Try
+        twAssignedUsers.Nodes.Clear()
+        SetEditMode(False)
+    End Sub
+
+    ''' <summary>
+    ''' In edit mode the group list is locked and the user buttons are open; in view mode it is the
+    ''' other way round.
+    ''' </summary>
+    Private Sub SetEditMode(ByVal pEditing As Boolean)
+        TreeViewQueue.Enabled = Not pEditing
+        grbMenuOpt.Enabled = pEditing
+        tstbEdit.Enabled = Not pEditing
+        EditToolStripMenuItem.Enabled = Not pEditing
+        tstbSave.Enabled = pEditing
+        SaveToolStripMenuItem.Enabled = pEditing
+        tstbCancel.Enabled = pEditing
+        CancelToolStripMenuItem.Enabled = pEditing
+    End Sub
+
+    ''' <summary>
+    ''' Shows the selected group: its fields, and its users in twAssignedUsers and the grid.
+    ''' </summary>
+    Private Sub TreeViewQueue_AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles TreeViewQueue.AfterSelect
+        Try
+            ' The root node (key "R0") is only the list title.
+            If e.Node.Text <> "" And e.Node.Name.Trim <> "R0" Then
+                txtGroupName.Text = e.Node.Text.Trim
+                fnDisplayGroupInfo(txtGroupName.Text.Trim)
+                fnDisplayAgentGroupsTreeview(txtGroupName.Text.Trim, twAssignedUsers, "Users", CInt(Val(cmbConceptID.Text)))
+                fnDisplayAgentGroups(txtGroupName.Text.Trim, CInt(Val(cmbConceptID.Text)))
+            End If
+        Catch ex As Exception
+            UpdateLog("Error 623005 " & ex.Message, CurDir.Trim & "\Logfile.txt")
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Reads the group record (dtAcAGrp55106) into the group fields named in their tags.
+    ''' </summary>
+    Public Sub fnDisplayGroupInfo(ByVal dgiGroupName As String)
+        Dim rdrGroup As IDataReader
+        txtExtension.Text = ""
+        txtQueueName.Text = ""
+        txtQueueAdd.Text = ""
+        txtQueueRemove.Text = ""
+        txtCodeID.Text = ""
+        cmbConceptID.Text = ""
+        Try
+            Dim cmdGroup As IDbCommand
+            If m_gvintWorkingDatabaseType_SQLServer_Access = 1 Then
+                cmdGroup = New Odbc.OdbcCommand("{call spGetagntgrpspdtAcAGrp55106 (?)}", sqlConncnConEvviTix2)
+                cmdGroup.CommandType = CommandType.StoredProcedure
+                CType(cmdGroup, Odbc.OdbcCommand).Parameters.Add("@GrpNm", Odbc.OdbcType.NVarChar, 80).Value = dgiGroupName.Trim
+            Else
+                OledbConnEvviTix3 = New OleDb.OleDbConnection(gStrConnectionStringDB1)
+                cmdGroup = New OleDb.OleDbCommand("select * from dtAcAGrp55106 where GrpNm = ?", OledbConnEvviTix3)
+                CType(cmdGroup, OleDb.OleDbCommand).Parameters.AddWithValue("@GrpNm", dgiGroupName.Trim)
+            End If
+            Try
+                cmdGroup.Connection.Open()
+                rdrGroup = cmdGroup.ExecuteReader
+                Do While rdrGroup.Read()
+                    txtExtension.Text = rdrGroup.Item("ExtNo").ToString.Trim
+                    txtQueueName.Text = rdrGroup.Item("lqueuDs").ToString.Trim
+                    txtQueueAdd.Text = rdrGroup.Item("lqueuOn").ToString.Trim
+                    txtQueueRemove.Text = rdrGroup.Item("lqueuOff").ToString.Trim
+                    txtCodeID.Text = rdrGroup.Item("CodeID").ToString.Trim
+                    cmbConceptID.Text = rdrGroup.Item("CpnyID").ToString.Trim
+                Loop
+                rdrGroup.Close()
+                cmdGroup.Connection.Close()
+            Catch ex As Exception
+                cmdGroup.Connection.Close()
+            End Try
+        Catch ex As Exception
+            UpdateLog("Error 623005 " & ex.Message, CurDir.Trim & "\Logfile.txt")
+        End Try
+    End Sub
+
+    Private Sub tstbEdit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tstbEdit.Click, EditToolStripMenuItem.Click
+        ' Users are added to or removed from the selected group only.
+        If txtGroupName.Text.Trim = "" Then Exit Sub
+        SetEditMode(True)
+    End Sub
+
+    ''' <summary>
+    ''' Each add or remove is written when it is made, so saving shows the group's users again as
+    ''' the database now holds them and goes back to view mode.
+    ''' </summary>
+    Private Sub tstbSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tstbSave.Click, SaveToolStripMenuItem.Click
+        Try
+            If txtGroupName.Text.Trim <> "" Then
+                fnDisplayAgentGroupsTreeview(txtGroupName.Text.Trim, twAssignedUsers, "Users", CInt(Val(cmbConceptID.Text)))
+                fnDisplayAgentGroups(txtGroupName.Text.Trim, CInt(Val(cmbConceptID.Text)))
+            End If
+        Catch ex As Exception
+            UpdateLog("Error 623005 " & ex.Message, CurDir.Trim & "\Logfile.txt")
+        End Try
+        SetEditMode(False)
+    End Sub
+
+    Private Sub tstbCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tstbCancel.Click, CancelToolStripMenuItem.Click
+        SetEditMode(False)
+    End Sub
+
+    Private Sub tstbExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tstbExit.Click, ExitToolStripMenuItem.Click, ExitToolStripMenuItem1.Click
+        Me.Close()
+    End Sub
 
 End Class

@@ -114,6 +114,76 @@ Partial Public Class frmAcdGroupUsers
     End Function
 
     ''' <summary>
+    ''' Returns the trimmed agent id (slsmid) of the agent record with this record id, read the same
+    ''' way as FindSalesmanUserTypeFromID. Returns "" when there is no record.
+    ''' </summary>
+    Public Function FindSalesmanIdFromID(ByVal uagID As Int64) As String
+        Dim strSQL As String
+        Dim crsrSalesmanData As OleDbDataReader
+        Dim strFunctionName As String = ""
+        Dim strResult As String = ""
+
+        Try
+            If m_gvintWorkingDatabaseType_SQLServer_Access = 1 Then
+                strFunctionName = "{call spGetSQLTablesAgntAgdtAgScty25100RecID (?)}"
+                Dim sqlPortCmd As New OdbcCommand(strFunctionName, sqlConncnConEvviTix2)
+                sqlPortCmd.CommandType = CommandType.StoredProcedure
+                Try
+                    Dim parameterId As OdbcParameter = sqlPortCmd.Parameters.Add("@Id", OdbcType.BigInt)
+                    parameterId.Value = uagID
+                Catch ex As Exception
+                    sqlPortCmd.Dispose()
+                    Return strResult
+                End Try
+
+                Dim sqlPortReader As OdbcDataReader
+                Try
+                    sqlConncnConEvviTix2.Open()
+                    sqlPortReader = sqlPortCmd.ExecuteReader
+                    Do While sqlPortReader.Read()
+                        If Not String.IsNullOrEmpty(sqlPortReader.Item("slsmid").ToString()) Then
+                            strResult = sqlPortReader.Item("slsmid").ToString()
+                        Else
+                            strResult = ""
+                        End If
+                    Loop
+                    sqlConncnConEvviTix2.Close()
+                Catch ex As Exception
+                    sqlConncnConEvviTix2.Close()
+                End Try
+                Return strResult.Trim
+            End If
+
+            strSQL = "select slsmid from dtAgScty25100 WHERE id = ?"
+            Try
+                OledbConnEvviTix2 = New System.Data.OleDb.OleDbConnection(gStrConnectionStringDB1)
+            Catch ex As Exception
+            End Try
+            Dim objCmd As New OleDbCommand(strSQL, OledbConnEvviTix2)
+            objCmd.CommandType = CommandType.Text
+            objCmd.Parameters.AddWithValue("@id", uagID)
+            Try
+                OledbConnEvviTix2.Open()
+                crsrSalesmanData = objCmd.ExecuteReader
+                Do While crsrSalesmanData.Read()
+                    If Not String.IsNullOrEmpty(crsrSalesmanData.Item("slsmid").ToString()) Then
+                        strResult = crsrSalesmanData.Item("slsmid").ToString().Trim
+                    Else
+                        strResult = ""
+                    End If
+                Loop
+                OledbConnEvviTix2.Close()
+                crsrSalesmanData.Close()
+            Catch ex As Exception
+                OledbConnEvviTix2.Close()
+            End Try
+        Catch ex As Exception
+            UpdateLog("Error 623001 " & ex.Message, CurDir.Trim & "\Logfile.txt")
+        End Try
+        Return strResult.Trim
+    End Function
+
+    ''' <summary>
     ''' Fills two list boxes in parallel from comma-separated lists, after stripping every "%".
     ''' </summary>
     Public Function FillListFieldsSelected(ByVal ffsDisplaySelected As String, ByVal fcfListDisplay As ListBox, ByVal ffsKeyOptSelected As String, ByVal fcfListKeyOpt As ListBox) As String

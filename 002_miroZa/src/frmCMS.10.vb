@@ -10,7 +10,6 @@ Partial Public Class frmCMS
     Inherits System.Windows.Forms.Form
 
 #Region "Declare Windows API Services related"
-    Private Const SND_PURGE = 64
 #End Region
 
 #Region "Form variables - Find these Data if we are on edit Mode"

@@ -14,7 +14,6 @@ Partial Public Class frmCMS
 
     ' Item del Combo 
 
-    Private Const SND_APPLICATION As Integer = 128
 
 #Region "Exportar Excel"
 

@@ -15,7 +15,6 @@ Imports System.IO.Ports
 Partial Public Class frmCMS
     Inherits System.Windows.Forms.Form
 
-    Const SND_APPLICATION As Integer = &H80
 
     ''' <summary>
     ''' Clears and refills six name lists and six matching ID lists, adding each name and its ID in

@@ -1152,4 +1152,1127 @@ Partial Class frmCMS
         Me.btnSelCompanyQueue.UseVisualStyleBackColor = True
         '
     End Sub
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponentPart5()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmCMS))
+        '
+        'chkQueueHistory
+        '
+        Me.chkQueueHistory.CheckAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.chkQueueHistory.Location = New System.Drawing.Point(121, 6)
+        Me.chkQueueHistory.Name = "chkQueueHistory"
+        Me.chkQueueHistory.Size = New System.Drawing.Size(70, 16)
+        Me.chkQueueHistory.TabIndex = 397
+        Me.chkQueueHistory.Text = "History"
+        '
+        'cmbUserIDFilterQ
+        '
+        Me.cmbUserIDFilterQ.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbUserIDFilterQ.Location = New System.Drawing.Point(205, 85)
+        Me.cmbUserIDFilterQ.Name = "cmbUserIDFilterQ"
+        Me.cmbUserIDFilterQ.Size = New System.Drawing.Size(120, 21)
+        Me.cmbUserIDFilterQ.TabIndex = 390
+        Me.cmbUserIDFilterQ.Visible = False
+        '
+        'cmbDispositionQ
+        '
+        Me.cmbDispositionQ.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbDispositionQ.Location = New System.Drawing.Point(58, 78)
+        Me.cmbDispositionQ.Name = "cmbDispositionQ"
+        Me.cmbDispositionQ.Size = New System.Drawing.Size(134, 21)
+        Me.cmbDispositionQ.TabIndex = 392
+        '
+        'Label5
+        '
+        Me.Label5.Location = New System.Drawing.Point(3, 77)
+        Me.Label5.Name = "Label5"
+        Me.Label5.Size = New System.Drawing.Size(62, 16)
+        Me.Label5.TabIndex = 391
+        Me.Label5.Text = "Status :"
+        '
+        'cmbQueueList
+        '
+        Me.cmbQueueList.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbQueueList.Location = New System.Drawing.Point(58, 51)
+        Me.cmbQueueList.Name = "cmbQueueList"
+        Me.cmbQueueList.Size = New System.Drawing.Size(134, 21)
+        Me.cmbQueueList.TabIndex = 383
+        '
+        'Label7
+        '
+        Me.Label7.Location = New System.Drawing.Point(3, 51)
+        Me.Label7.Name = "Label7"
+        Me.Label7.Size = New System.Drawing.Size(62, 16)
+        Me.Label7.TabIndex = 382
+        Me.Label7.Text = "Queue :"
+        '
+        'dtpEndTimeQ
+        '
+        Me.dtpEndTimeQ.Enabled = False
+        Me.dtpEndTimeQ.Format = System.Windows.Forms.DateTimePickerFormat.Time
+        Me.dtpEndTimeQ.Location = New System.Drawing.Point(313, 71)
+        Me.dtpEndTimeQ.Name = "dtpEndTimeQ"
+        Me.dtpEndTimeQ.Size = New System.Drawing.Size(94, 20)
+        Me.dtpEndTimeQ.TabIndex = 388
+        '
+        'Label22
+        '
+        Me.Label22.Location = New System.Drawing.Point(310, 54)
+        Me.Label22.Name = "Label22"
+        Me.Label22.Size = New System.Drawing.Size(68, 16)
+        Me.Label22.TabIndex = 389
+        Me.Label22.Text = "Time To:"
+        '
+        'dtpInitTimeQ
+        '
+        Me.dtpInitTimeQ.Enabled = False
+        Me.dtpInitTimeQ.Format = System.Windows.Forms.DateTimePickerFormat.Time
+        Me.dtpInitTimeQ.Location = New System.Drawing.Point(313, 28)
+        Me.dtpInitTimeQ.Name = "dtpInitTimeQ"
+        Me.dtpInitTimeQ.Size = New System.Drawing.Size(94, 20)
+        Me.dtpInitTimeQ.TabIndex = 386
+        '
+        'Label43
+        '
+        Me.Label43.Location = New System.Drawing.Point(310, 11)
+        Me.Label43.Name = "Label43"
+        Me.Label43.Size = New System.Drawing.Size(68, 16)
+        Me.Label43.TabIndex = 387
+        Me.Label43.Text = "Time From:"
+        '
+        'dtpEndDateQ
+        '
+        Me.dtpEndDateQ.Format = System.Windows.Forms.DateTimePickerFormat.[Short]
+        Me.dtpEndDateQ.Location = New System.Drawing.Point(205, 70)
+        Me.dtpEndDateQ.Name = "dtpEndDateQ"
+        Me.dtpEndDateQ.Size = New System.Drawing.Size(94, 20)
+        Me.dtpEndDateQ.TabIndex = 384
+        '
+        'cmbUserFilterQ
+        '
+        Me.cmbUserFilterQ.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbUserFilterQ.Location = New System.Drawing.Point(58, 22)
+        Me.cmbUserFilterQ.Name = "cmbUserFilterQ"
+        Me.cmbUserFilterQ.Size = New System.Drawing.Size(134, 21)
+        Me.cmbUserFilterQ.TabIndex = 18
+        '
+        'Label45
+        '
+        Me.Label45.Location = New System.Drawing.Point(202, 53)
+        Me.Label45.Name = "Label45"
+        Me.Label45.Size = New System.Drawing.Size(68, 16)
+        Me.Label45.TabIndex = 385
+        Me.Label45.Text = "Date To:"
+        '
+        'chkusedatetimeQ
+        '
+        Me.chkusedatetimeQ.Location = New System.Drawing.Point(385, 9)
+        Me.chkusedatetimeQ.Name = "chkusedatetimeQ"
+        Me.chkusedatetimeQ.Size = New System.Drawing.Size(70, 16)
+        Me.chkusedatetimeQ.TabIndex = 378
+        Me.chkusedatetimeQ.Text = "Use time"
+        '
+        'Label46
+        '
+        Me.Label46.Location = New System.Drawing.Point(202, 10)
+        Me.Label46.Name = "Label46"
+        Me.Label46.Size = New System.Drawing.Size(68, 16)
+        Me.Label46.TabIndex = 376
+        Me.Label46.Text = "Date From:"
+        '
+        'dtpInitDateQ
+        '
+        Me.dtpInitDateQ.Format = System.Windows.Forms.DateTimePickerFormat.[Short]
+        Me.dtpInitDateQ.Location = New System.Drawing.Point(205, 27)
+        Me.dtpInitDateQ.Name = "dtpInitDateQ"
+        Me.dtpInitDateQ.Size = New System.Drawing.Size(94, 20)
+        Me.dtpInitDateQ.TabIndex = 375
+        '
+        'cmdFilterCallsQ
+        '
+        Me.cmdFilterCallsQ.Image = Global.miroZa.My.Resources.Resources.Accept
+        Me.cmdFilterCallsQ.Location = New System.Drawing.Point(425, 29)
+        Me.cmdFilterCallsQ.Name = "cmdFilterCallsQ"
+        Me.cmdFilterCallsQ.Size = New System.Drawing.Size(30, 60)
+        Me.cmdFilterCallsQ.TabIndex = 373
+        Me.cmdFilterCallsQ.UseVisualStyleBackColor = True
+        '
+        'Label51
+        '
+        Me.Label51.Location = New System.Drawing.Point(3, 23)
+        Me.Label51.Name = "Label51"
+        Me.Label51.Size = New System.Drawing.Size(56, 16)
+        Me.Label51.TabIndex = 17
+        Me.Label51.Text = "User :"
+        '
+        'GroupBox7
+        '
+        Me.GroupBox7.Controls.Add(Me.chkAutoSearchQ)
+        Me.GroupBox7.Controls.Add(Me.chkUseFilterQ)
+        Me.GroupBox7.Controls.Add(Me.btnFindQ)
+        Me.GroupBox7.Controls.Add(Me.Label56)
+        Me.GroupBox7.Controls.Add(Me.cmbSearchParamsQ)
+        Me.GroupBox7.Controls.Add(Me.Label57)
+        Me.GroupBox7.Controls.Add(Me.cmbSearchByQ)
+        Me.GroupBox7.Location = New System.Drawing.Point(470, 3)
+        Me.GroupBox7.Name = "GroupBox7"
+        Me.GroupBox7.Size = New System.Drawing.Size(180, 106)
+        Me.GroupBox7.TabIndex = 328
+        Me.GroupBox7.TabStop = False
+        '
+        'chkAutoSearchQ
+        '
+        Me.chkAutoSearchQ.Location = New System.Drawing.Point(67, 5)
+        Me.chkAutoSearchQ.Name = "chkAutoSearchQ"
+        Me.chkAutoSearchQ.Size = New System.Drawing.Size(88, 16)
+        Me.chkAutoSearchQ.TabIndex = 375
+        Me.chkAutoSearchQ.Text = "Auto Search"
+        Me.chkAutoSearchQ.Visible = False
+        '
+        'chkUseFilterQ
+        '
+        Me.chkUseFilterQ.Checked = True
+        Me.chkUseFilterQ.CheckState = System.Windows.Forms.CheckState.Checked
+        Me.chkUseFilterQ.Location = New System.Drawing.Point(102, 9)
+        Me.chkUseFilterQ.Name = "chkUseFilterQ"
+        Me.chkUseFilterQ.RightToLeft = System.Windows.Forms.RightToLeft.Yes
+        Me.chkUseFilterQ.Size = New System.Drawing.Size(70, 16)
+        Me.chkUseFilterQ.TabIndex = 374
+        Me.chkUseFilterQ.Text = "Use filter"
+        Me.chkUseFilterQ.Visible = False
+        '
+        'btnFindQ
+        '
+        Me.btnFindQ.Image = Global.miroZa.My.Resources.Resources.Search
+        Me.btnFindQ.Location = New System.Drawing.Point(140, 30)
+        Me.btnFindQ.Name = "btnFindQ"
+        Me.btnFindQ.Size = New System.Drawing.Size(32, 57)
+        Me.btnFindQ.TabIndex = 372
+        Me.btnFindQ.UseVisualStyleBackColor = True
+        '
+        'Label56
+        '
+        Me.Label56.Location = New System.Drawing.Point(6, 51)
+        Me.Label56.Name = "Label56"
+        Me.Label56.Size = New System.Drawing.Size(84, 16)
+        Me.Label56.TabIndex = 22
+        Me.Label56.Text = "Parameter"
+        '
+        'cmbSearchParamsQ
+        '
+        Me.cmbSearchParamsQ.Location = New System.Drawing.Point(8, 67)
+        Me.cmbSearchParamsQ.Name = "cmbSearchParamsQ"
+        Me.cmbSearchParamsQ.Size = New System.Drawing.Size(126, 21)
+        Me.cmbSearchParamsQ.TabIndex = 21
+        '
+        'Label57
+        '
+        Me.Label57.Location = New System.Drawing.Point(4, 10)
+        Me.Label57.Name = "Label57"
+        Me.Label57.Size = New System.Drawing.Size(144, 16)
+        Me.Label57.TabIndex = 17
+        Me.Label57.Text = "Search by"
+        '
+        'cmbSearchByQ
+        '
+        Me.cmbSearchByQ.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbSearchByQ.Location = New System.Drawing.Point(7, 26)
+        Me.cmbSearchByQ.Name = "cmbSearchByQ"
+        Me.cmbSearchByQ.Size = New System.Drawing.Size(127, 21)
+        Me.cmbSearchByQ.TabIndex = 18
+        '
+        'ToolStrip3
+        '
+        Me.ToolStrip3.AutoSize = False
+        Me.ToolStrip3.BackgroundImage = Global.miroZa.My.Resources.Resources.cell_blue
+        Me.ToolStrip3.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
+        Me.ToolStrip3.CanOverflow = False
+        Me.ToolStrip3.Dock = System.Windows.Forms.DockStyle.None
+        Me.ToolStrip3.GripStyle = System.Windows.Forms.ToolStripGripStyle.Hidden
+        Me.ToolStrip3.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripLabel10, Me.ToolStripLabel11, Me.ToolStripLabel12, Me.tstbtnCallQueueExportXls})
+        Me.ToolStrip3.Location = New System.Drawing.Point(3, 310)
+        Me.ToolStrip3.Name = "ToolStrip3"
+        Me.ToolStrip3.Size = New System.Drawing.Size(575, 25)
+        Me.ToolStrip3.TabIndex = 332
+        '
+        'ToolStripLabel10
+        '
+        Me.ToolStripLabel10.Name = "ToolStripLabel10"
+        Me.ToolStripLabel10.Size = New System.Drawing.Size(0, 22)
+        '
+        'ToolStripLabel11
+        '
+        Me.ToolStripLabel11.Name = "ToolStripLabel11"
+        Me.ToolStripLabel11.Size = New System.Drawing.Size(0, 22)
+        '
+        'ToolStripLabel12
+        '
+        Me.ToolStripLabel12.Name = "ToolStripLabel12"
+        Me.ToolStripLabel12.Size = New System.Drawing.Size(0, 22)
+        '
+        'tstbtnCallQueueExportXls
+        '
+        Me.tstbtnCallQueueExportXls.Image = CType(resources.GetObject("tstbtnCallQueueExportXls.Image"), System.Drawing.Image)
+        Me.tstbtnCallQueueExportXls.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.tstbtnCallQueueExportXls.Name = "tstbtnCallQueueExportXls"
+        Me.tstbtnCallQueueExportXls.Size = New System.Drawing.Size(103, 22)
+        Me.tstbtnCallQueueExportXls.Text = "Export to Excel"
+        Me.tstbtnCallQueueExportXls.ToolTipText = "Export excel"
+        '
+        'TabPage4
+        '
+        Me.TabPage4.Controls.Add(Me.GroupBox17)
+        Me.TabPage4.Controls.Add(Me.ToolStrip5)
+        Me.TabPage4.Controls.Add(Me.Panel26)
+        Me.TabPage4.Controls.Add(Me.ListView2)
+        Me.TabPage4.Location = New System.Drawing.Point(4, 22)
+        Me.TabPage4.Name = "TabPage4"
+        Me.TabPage4.Padding = New System.Windows.Forms.Padding(3)
+        Me.TabPage4.Size = New System.Drawing.Size(654, 339)
+        Me.TabPage4.TabIndex = 2
+        Me.TabPage4.Text = "Queue Statistics"
+        Me.TabPage4.UseVisualStyleBackColor = True
+        '
+        'GroupBox17
+        '
+        Me.GroupBox17.Controls.Add(Me.chkHistory)
+        Me.GroupBox17.Controls.Add(Me.cmbQueueStatistics)
+        Me.GroupBox17.Controls.Add(Me.Label70)
+        Me.GroupBox17.Controls.Add(Me.dtpInitTimeQS)
+        Me.GroupBox17.Controls.Add(Me.Label71)
+        Me.GroupBox17.Controls.Add(Me.dtpEndDateQS)
+        Me.GroupBox17.Controls.Add(Me.cmbQueueRangeBy)
+        Me.GroupBox17.Controls.Add(Me.Label72)
+        Me.GroupBox17.Controls.Add(Me.chkEnableQS)
+        Me.GroupBox17.Controls.Add(Me.Label73)
+        Me.GroupBox17.Controls.Add(Me.dtpInitDateQS)
+        Me.GroupBox17.Controls.Add(Me.btnShowQStatistics)
+        Me.GroupBox17.Controls.Add(Me.Label74)
+        Me.GroupBox17.Location = New System.Drawing.Point(3, 3)
+        Me.GroupBox17.Name = "GroupBox17"
+        Me.GroupBox17.Size = New System.Drawing.Size(645, 62)
+        Me.GroupBox17.TabIndex = 330
+        Me.GroupBox17.TabStop = False
+        '
+        'chkHistory
+        '
+        Me.chkHistory.CheckAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.chkHistory.Location = New System.Drawing.Point(528, 36)
+        Me.chkHistory.Name = "chkHistory"
+        Me.chkHistory.Size = New System.Drawing.Size(70, 16)
+        Me.chkHistory.TabIndex = 396
+        Me.chkHistory.Text = "History"
+        '
+        'cmbQueueStatistics
+        '
+        Me.cmbQueueStatistics.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbQueueStatistics.Location = New System.Drawing.Point(6, 30)
+        Me.cmbQueueStatistics.Name = "cmbQueueStatistics"
+        Me.cmbQueueStatistics.Size = New System.Drawing.Size(130, 21)
+        Me.cmbQueueStatistics.TabIndex = 383
+        '
+        'Label70
+        '
+        Me.Label70.Location = New System.Drawing.Point(3, 13)
+        Me.Label70.Name = "Label70"
+        Me.Label70.Size = New System.Drawing.Size(62, 16)
+        Me.Label70.TabIndex = 382
+        Me.Label70.Text = "Queue :"
+        '
+        'dtpInitTimeQS
+        '
+        Me.dtpInitTimeQS.Format = System.Windows.Forms.DateTimePickerFormat.Time
+        Me.dtpInitTimeQS.Location = New System.Drawing.Point(438, 30)
+        Me.dtpInitTimeQS.Name = "dtpInitTimeQS"
+        Me.dtpInitTimeQS.Size = New System.Drawing.Size(84, 20)
+        Me.dtpInitTimeQS.TabIndex = 386
+        '
+        'Label71
+        '
+        Me.Label71.Location = New System.Drawing.Point(435, 13)
+        Me.Label71.Name = "Label71"
+        Me.Label71.Size = New System.Drawing.Size(68, 16)
+        Me.Label71.TabIndex = 387
+        Me.Label71.Text = "Time From:"
+        '
+        'dtpEndDateQS
+        '
+        Me.dtpEndDateQS.Format = System.Windows.Forms.DateTimePickerFormat.[Short]
+        Me.dtpEndDateQS.Location = New System.Drawing.Point(338, 30)
+        Me.dtpEndDateQS.Name = "dtpEndDateQS"
+        Me.dtpEndDateQS.Size = New System.Drawing.Size(94, 20)
+        Me.dtpEndDateQS.TabIndex = 384
+        '
+        'cmbQueueRangeBy
+        '
+        Me.cmbQueueRangeBy.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbQueueRangeBy.Items.AddRange(New Object() {"Hours", "Days", "Weekly", "Monthly", "Yearly"})
+        Me.cmbQueueRangeBy.Location = New System.Drawing.Point(142, 30)
+        Me.cmbQueueRangeBy.Name = "cmbQueueRangeBy"
+        Me.cmbQueueRangeBy.Size = New System.Drawing.Size(90, 21)
+        Me.cmbQueueRangeBy.TabIndex = 390
+        '
+        'Label72
+        '
+        Me.Label72.Location = New System.Drawing.Point(139, 13)
+        Me.Label72.Name = "Label72"
+        Me.Label72.Size = New System.Drawing.Size(68, 16)
+        Me.Label72.TabIndex = 391
+        Me.Label72.Text = "Range by :"
+        '
+        'chkEnableQS
+        '
+        Me.chkEnableQS.Location = New System.Drawing.Point(528, 14)
+        Me.chkEnableQS.Name = "chkEnableQS"
+        Me.chkEnableQS.Size = New System.Drawing.Size(70, 16)
+        Me.chkEnableQS.TabIndex = 378
+        Me.chkEnableQS.Text = "Enable"
+        '
+        'Label73
+        '
+        Me.Label73.Location = New System.Drawing.Point(335, 13)
+        Me.Label73.Name = "Label73"
+        Me.Label73.Size = New System.Drawing.Size(68, 16)
+        Me.Label73.TabIndex = 385
+        Me.Label73.Text = "Date To:"
+        '
+        'dtpInitDateQS
+        '
+        Me.dtpInitDateQS.Format = System.Windows.Forms.DateTimePickerFormat.[Short]
+        Me.dtpInitDateQS.Location = New System.Drawing.Point(238, 30)
+        Me.dtpInitDateQS.Name = "dtpInitDateQS"
+        Me.dtpInitDateQS.Size = New System.Drawing.Size(94, 20)
+        Me.dtpInitDateQS.TabIndex = 375
+        '
+        'btnShowQStatistics
+        '
+        Me.btnShowQStatistics.Image = Global.miroZa.My.Resources.Resources.Accept
+        Me.btnShowQStatistics.Location = New System.Drawing.Point(604, 12)
+        Me.btnShowQStatistics.Name = "btnShowQStatistics"
+        Me.btnShowQStatistics.Size = New System.Drawing.Size(35, 44)
+        Me.btnShowQStatistics.TabIndex = 373
+        Me.btnShowQStatistics.UseVisualStyleBackColor = True
+        '
+        'Label74
+        '
+        Me.Label74.Location = New System.Drawing.Point(235, 13)
+        Me.Label74.Name = "Label74"
+        Me.Label74.Size = New System.Drawing.Size(68, 16)
+        Me.Label74.TabIndex = 376
+        Me.Label74.Text = "Date From:"
+        '
+        'ToolStrip5
+        '
+        Me.ToolStrip5.AutoSize = False
+        Me.ToolStrip5.BackgroundImage = Global.miroZa.My.Resources.Resources.cell_blue
+        Me.ToolStrip5.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
+        Me.ToolStrip5.CanOverflow = False
+        Me.ToolStrip5.Dock = System.Windows.Forms.DockStyle.None
+        Me.ToolStrip5.GripStyle = System.Windows.Forms.ToolStripGripStyle.Hidden
+        Me.ToolStrip5.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripLabel16, Me.ToolStripLabel17, Me.ToolStripLabel18, Me.tstBtnExportQS})
+        Me.ToolStrip5.Location = New System.Drawing.Point(3, 311)
+        Me.ToolStrip5.Name = "ToolStrip5"
+        Me.ToolStrip5.Size = New System.Drawing.Size(645, 25)
+        Me.ToolStrip5.TabIndex = 333
+        '
+        'ToolStripLabel16
+        '
+        Me.ToolStripLabel16.Name = "ToolStripLabel16"
+        Me.ToolStripLabel16.Size = New System.Drawing.Size(0, 22)
+        '
+        'ToolStripLabel17
+        '
+        Me.ToolStripLabel17.Name = "ToolStripLabel17"
+        Me.ToolStripLabel17.Size = New System.Drawing.Size(0, 22)
+        '
+        'ToolStripLabel18
+        '
+        Me.ToolStripLabel18.Name = "ToolStripLabel18"
+        Me.ToolStripLabel18.Size = New System.Drawing.Size(0, 22)
+        '
+        'tstBtnExportQS
+        '
+        Me.tstBtnExportQS.Image = CType(resources.GetObject("tstBtnExportQS.Image"), System.Drawing.Image)
+        Me.tstBtnExportQS.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.tstBtnExportQS.Name = "tstBtnExportQS"
+        Me.tstBtnExportQS.Size = New System.Drawing.Size(103, 22)
+        Me.tstBtnExportQS.Text = "Export to Excel"
+        Me.tstBtnExportQS.ToolTipText = "Export excel"
+        '
+        'Panel26
+        '
+        Me.Panel26.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.Panel26.BackgroundImage = Global.miroZa.My.Resources.Resources.cell_blue
+        Me.Panel26.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
+        Me.Panel26.Controls.Add(Me.Label67)
+        Me.Panel26.Location = New System.Drawing.Point(3, 68)
+        Me.Panel26.Name = "Panel26"
+        Me.Panel26.Size = New System.Drawing.Size(645, 25)
+        Me.Panel26.TabIndex = 47
+        '
+        'Label67
+        '
+        Me.Label67.BackColor = System.Drawing.Color.Transparent
+        Me.Label67.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label67.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.Label67.Location = New System.Drawing.Point(2, 3)
+        Me.Label67.Name = "Label67"
+        Me.Label67.Size = New System.Drawing.Size(636, 16)
+        Me.Label67.TabIndex = 0
+        Me.Label67.Text = "Queue Statistics"
+        Me.Label67.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'ListView2
+        '
+        Me.ListView2.FullRowSelect = True
+        Me.ListView2.GridLines = True
+        Me.ListView2.Location = New System.Drawing.Point(3, 93)
+        Me.ListView2.Name = "ListView2"
+        Me.ListView2.Size = New System.Drawing.Size(645, 216)
+        Me.ListView2.TabIndex = 331
+        Me.ListView2.UseCompatibleStateImageBehavior = False
+        Me.ListView2.View = System.Windows.Forms.View.Details
+        '
+        'TabPage5
+        '
+        Me.TabPage5.Controls.Add(Me.ToolStrip7)
+        Me.TabPage5.Controls.Add(Me.GroupBox20)
+        Me.TabPage5.Controls.Add(Me.GroupBox21)
+        Me.TabPage5.Controls.Add(Me.GroupBox18)
+        Me.TabPage5.Controls.Add(Me.GroupBox19)
+        Me.TabPage5.Location = New System.Drawing.Point(4, 22)
+        Me.TabPage5.Name = "TabPage5"
+        Me.TabPage5.Padding = New System.Windows.Forms.Padding(3)
+        Me.TabPage5.Size = New System.Drawing.Size(654, 339)
+        Me.TabPage5.TabIndex = 3
+        Me.TabPage5.Text = "Quality Viewer"
+        Me.TabPage5.UseVisualStyleBackColor = True
+        '
+        'ToolStrip7
+        '
+        Me.ToolStrip7.AutoSize = False
+        Me.ToolStrip7.BackgroundImage = Global.miroZa.My.Resources.Resources.cell_blue
+        Me.ToolStrip7.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
+        Me.ToolStrip7.CanOverflow = False
+        Me.ToolStrip7.Dock = System.Windows.Forms.DockStyle.None
+        Me.ToolStrip7.GripStyle = System.Windows.Forms.ToolStripGripStyle.Hidden
+        Me.ToolStrip7.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripLabel22, Me.ToolStripLabel23, Me.ToolStripLabel24, Me.tstBtnExportQualityViewer})
+        Me.ToolStrip7.Location = New System.Drawing.Point(3, 311)
+        Me.ToolStrip7.Name = "ToolStrip7"
+        Me.ToolStrip7.Size = New System.Drawing.Size(645, 25)
+        Me.ToolStrip7.TabIndex = 334
+        '
+        'ToolStripLabel22
+        '
+        Me.ToolStripLabel22.Name = "ToolStripLabel22"
+        Me.ToolStripLabel22.Size = New System.Drawing.Size(0, 22)
+        '
+        'ToolStripLabel23
+        '
+        Me.ToolStripLabel23.Name = "ToolStripLabel23"
+        Me.ToolStripLabel23.Size = New System.Drawing.Size(0, 22)
+        '
+        'ToolStripLabel24
+        '
+        Me.ToolStripLabel24.Name = "ToolStripLabel24"
+        Me.ToolStripLabel24.Size = New System.Drawing.Size(0, 22)
+        '
+        'tstBtnExportQualityViewer
+        '
+        Me.tstBtnExportQualityViewer.Image = CType(resources.GetObject("tstBtnExportQualityViewer.Image"), System.Drawing.Image)
+        Me.tstBtnExportQualityViewer.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.tstBtnExportQualityViewer.Name = "tstBtnExportQualityViewer"
+        Me.tstBtnExportQualityViewer.Size = New System.Drawing.Size(103, 22)
+        Me.tstBtnExportQualityViewer.Text = "Export to Excel"
+        Me.tstBtnExportQualityViewer.ToolTipText = "Export excel"
+        '
+        'GroupBox20
+        '
+        Me.GroupBox20.BackColor = System.Drawing.SystemColors.Control
+        Me.GroupBox20.Controls.Add(Me.dgrdSupervisions)
+        Me.GroupBox20.Controls.Add(Me.Panel34)
+        Me.GroupBox20.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.GroupBox20.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.GroupBox20.Location = New System.Drawing.Point(1, 112)
+        Me.GroupBox20.Name = "GroupBox20"
+        Me.GroupBox20.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.GroupBox20.Size = New System.Drawing.Size(645, 198)
+        Me.GroupBox20.TabIndex = 330
+        Me.GroupBox20.TabStop = False
+        '
+        'dgrdSupervisions
+        '
+        Me.dgrdSupervisions.AllowSorting = False
+        Me.dgrdSupervisions.CaptionVisible = False
+        Me.dgrdSupervisions.DataMember = ""
+        Me.dgrdSupervisions.HeaderForeColor = System.Drawing.SystemColors.ControlText
+        Me.dgrdSupervisions.Location = New System.Drawing.Point(1, 27)
+        Me.dgrdSupervisions.Name = "dgrdSupervisions"
+        Me.dgrdSupervisions.ReadOnly = True
+        Me.dgrdSupervisions.Size = New System.Drawing.Size(645, 170)
+        Me.dgrdSupervisions.TabIndex = 325
+        Me.dgrdSupervisions.TabStop = False
+        '
+        'Panel34
+        '
+        Me.Panel34.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.Panel34.BackgroundImage = Global.miroZa.My.Resources.Resources.cell_blue
+        Me.Panel34.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
+        Me.Panel34.Controls.Add(Me.Label84)
+        Me.Panel34.Location = New System.Drawing.Point(1, 2)
+        Me.Panel34.Name = "Panel34"
+        Me.Panel34.Size = New System.Drawing.Size(644, 25)
+        Me.Panel34.TabIndex = 47
+        '
+        'Label84
+        '
+        Me.Label84.BackColor = System.Drawing.Color.Transparent
+        Me.Label84.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label84.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.Label84.Location = New System.Drawing.Point(2, 3)
+        Me.Label84.Name = "Label84"
+        Me.Label84.Size = New System.Drawing.Size(636, 16)
+        Me.Label84.TabIndex = 0
+        Me.Label84.Text = "Supervised Calls"
+        Me.Label84.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'GroupBox21
+        '
+        Me.GroupBox21.Controls.Add(Me.chkAutoSearchQV)
+        Me.GroupBox21.Controls.Add(Me.chkUseFilterQV)
+        Me.GroupBox21.Controls.Add(Me.btnFindQV)
+        Me.GroupBox21.Controls.Add(Me.Label85)
+        Me.GroupBox21.Controls.Add(Me.cmbSearchParamsQV)
+        Me.GroupBox21.Controls.Add(Me.Label86)
+        Me.GroupBox21.Controls.Add(Me.cmbSearchByQV)
+        Me.GroupBox21.Location = New System.Drawing.Point(470, 3)
+        Me.GroupBox21.Name = "GroupBox21"
+        Me.GroupBox21.Size = New System.Drawing.Size(180, 106)
+        Me.GroupBox21.TabIndex = 328
+        Me.GroupBox21.TabStop = False
+        '
+        'chkAutoSearchQV
+        '
+        Me.chkAutoSearchQV.Location = New System.Drawing.Point(67, 5)
+        Me.chkAutoSearchQV.Name = "chkAutoSearchQV"
+        Me.chkAutoSearchQV.Size = New System.Drawing.Size(88, 16)
+        Me.chkAutoSearchQV.TabIndex = 375
+        Me.chkAutoSearchQV.Text = "Auto Search"
+        Me.chkAutoSearchQV.Visible = False
+        '
+        'chkUseFilterQV
+        '
+        Me.chkUseFilterQV.Checked = True
+        Me.chkUseFilterQV.CheckState = System.Windows.Forms.CheckState.Checked
+        Me.chkUseFilterQV.Location = New System.Drawing.Point(102, 9)
+        Me.chkUseFilterQV.Name = "chkUseFilterQV"
+        Me.chkUseFilterQV.RightToLeft = System.Windows.Forms.RightToLeft.Yes
+        Me.chkUseFilterQV.Size = New System.Drawing.Size(70, 16)
+        Me.chkUseFilterQV.TabIndex = 374
+        Me.chkUseFilterQV.Text = "Use filter"
+        Me.chkUseFilterQV.Visible = False
+        '
+        'btnFindQV
+        '
+        Me.btnFindQV.Image = Global.miroZa.My.Resources.Resources.Search
+        Me.btnFindQV.Location = New System.Drawing.Point(140, 30)
+        Me.btnFindQV.Name = "btnFindQV"
+        Me.btnFindQV.Size = New System.Drawing.Size(32, 57)
+        Me.btnFindQV.TabIndex = 372
+        Me.btnFindQV.UseVisualStyleBackColor = True
+        '
+        'Label85
+        '
+        Me.Label85.Location = New System.Drawing.Point(6, 51)
+        Me.Label85.Name = "Label85"
+        Me.Label85.Size = New System.Drawing.Size(84, 16)
+        Me.Label85.TabIndex = 22
+        Me.Label85.Text = "Parameter"
+        '
+        'cmbSearchParamsQV
+        '
+        Me.cmbSearchParamsQV.Location = New System.Drawing.Point(8, 67)
+        Me.cmbSearchParamsQV.Name = "cmbSearchParamsQV"
+        Me.cmbSearchParamsQV.Size = New System.Drawing.Size(126, 21)
+        Me.cmbSearchParamsQV.TabIndex = 21
+        '
+        'Label86
+        '
+        Me.Label86.Location = New System.Drawing.Point(4, 10)
+        Me.Label86.Name = "Label86"
+        Me.Label86.Size = New System.Drawing.Size(144, 16)
+        Me.Label86.TabIndex = 17
+        Me.Label86.Text = "Search by"
+        '
+        'cmbSearchByQV
+        '
+        Me.cmbSearchByQV.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbSearchByQV.Location = New System.Drawing.Point(7, 26)
+        Me.cmbSearchByQV.Name = "cmbSearchByQV"
+        Me.cmbSearchByQV.Size = New System.Drawing.Size(127, 21)
+        Me.cmbSearchByQV.TabIndex = 18
+        '
+        'GroupBox18
+        '
+        Me.GroupBox18.Controls.Add(Me.cmbSupervIDFilterQV)
+        Me.GroupBox18.Controls.Add(Me.cmbUserIDFilterQV)
+        Me.GroupBox18.Controls.Add(Me.cmbSupervFilterQV)
+        Me.GroupBox18.Controls.Add(Me.Label59)
+        Me.GroupBox18.Controls.Add(Me.cmbQueueQV)
+        Me.GroupBox18.Controls.Add(Me.Label76)
+        Me.GroupBox18.Controls.Add(Me.dtpEndTimeQv)
+        Me.GroupBox18.Controls.Add(Me.Label77)
+        Me.GroupBox18.Controls.Add(Me.dtpInitTimeQV)
+        Me.GroupBox18.Controls.Add(Me.Label78)
+        Me.GroupBox18.Controls.Add(Me.dtpEndDateQV)
+        Me.GroupBox18.Controls.Add(Me.cmbUserFilterQV)
+        Me.GroupBox18.Controls.Add(Me.Label79)
+        Me.GroupBox18.Controls.Add(Me.chkusedatetimeQV)
+        Me.GroupBox18.Controls.Add(Me.Label80)
+        Me.GroupBox18.Controls.Add(Me.dtpInitDateQV)
+        Me.GroupBox18.Controls.Add(Me.cmdFilterCallsQV)
+        Me.GroupBox18.Controls.Add(Me.Label81)
+        Me.GroupBox18.Location = New System.Drawing.Point(3, 3)
+        Me.GroupBox18.Name = "GroupBox18"
+        Me.GroupBox18.Size = New System.Drawing.Size(461, 106)
+        Me.GroupBox18.TabIndex = 329
+        Me.GroupBox18.TabStop = False
+        '
+        'cmbSupervIDFilterQV
+        '
+        Me.cmbSupervIDFilterQV.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbSupervIDFilterQV.Location = New System.Drawing.Point(205, 92)
+        Me.cmbSupervIDFilterQV.Name = "cmbSupervIDFilterQV"
+        Me.cmbSupervIDFilterQV.Size = New System.Drawing.Size(120, 21)
+        Me.cmbSupervIDFilterQV.TabIndex = 393
+        Me.cmbSupervIDFilterQV.Visible = False
+        '
+        'cmbUserIDFilterQV
+        '
+        Me.cmbUserIDFilterQV.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbUserIDFilterQV.Location = New System.Drawing.Point(205, 85)
+        Me.cmbUserIDFilterQV.Name = "cmbUserIDFilterQV"
+        Me.cmbUserIDFilterQV.Size = New System.Drawing.Size(120, 21)
+        Me.cmbUserIDFilterQV.TabIndex = 390
+        Me.cmbUserIDFilterQV.Visible = False
+        '
+        'cmbSupervFilterQV
+        '
+        Me.cmbSupervFilterQV.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbSupervFilterQV.Location = New System.Drawing.Point(58, 78)
+        Me.cmbSupervFilterQV.Name = "cmbSupervFilterQV"
+        Me.cmbSupervFilterQV.Size = New System.Drawing.Size(134, 21)
+        Me.cmbSupervFilterQV.TabIndex = 392
+        '
+        'Label59
+        '
+        Me.Label59.Location = New System.Drawing.Point(3, 77)
+        Me.Label59.Name = "Label59"
+        Me.Label59.Size = New System.Drawing.Size(62, 16)
+        Me.Label59.TabIndex = 391
+        Me.Label59.Text = "Supervisor :"
+        '
+        'cmbQueueQV
+        '
+        Me.cmbQueueQV.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbQueueQV.Location = New System.Drawing.Point(58, 51)
+        Me.cmbQueueQV.Name = "cmbQueueQV"
+        Me.cmbQueueQV.Size = New System.Drawing.Size(134, 21)
+        Me.cmbQueueQV.TabIndex = 383
+        '
+        'Label76
+        '
+        Me.Label76.Location = New System.Drawing.Point(3, 51)
+        Me.Label76.Name = "Label76"
+        Me.Label76.Size = New System.Drawing.Size(62, 16)
+        Me.Label76.TabIndex = 382
+        Me.Label76.Text = "Queue :"
+        '
+        'dtpEndTimeQv
+        '
+        Me.dtpEndTimeQv.Enabled = False
+        Me.dtpEndTimeQv.Format = System.Windows.Forms.DateTimePickerFormat.Time
+        Me.dtpEndTimeQv.Location = New System.Drawing.Point(313, 71)
+        Me.dtpEndTimeQv.Name = "dtpEndTimeQv"
+        Me.dtpEndTimeQv.Size = New System.Drawing.Size(94, 20)
+        Me.dtpEndTimeQv.TabIndex = 388
+        '
+        'Label77
+        '
+        Me.Label77.Location = New System.Drawing.Point(310, 54)
+        Me.Label77.Name = "Label77"
+        Me.Label77.Size = New System.Drawing.Size(68, 16)
+        Me.Label77.TabIndex = 389
+        Me.Label77.Text = "Time To:"
+        '
+        'dtpInitTimeQV
+        '
+        Me.dtpInitTimeQV.Enabled = False
+        Me.dtpInitTimeQV.Format = System.Windows.Forms.DateTimePickerFormat.Time
+        Me.dtpInitTimeQV.Location = New System.Drawing.Point(313, 28)
+        Me.dtpInitTimeQV.Name = "dtpInitTimeQV"
+        Me.dtpInitTimeQV.Size = New System.Drawing.Size(94, 20)
+        Me.dtpInitTimeQV.TabIndex = 386
+        '
+        'Label78
+        '
+        Me.Label78.Location = New System.Drawing.Point(310, 11)
+        Me.Label78.Name = "Label78"
+        Me.Label78.Size = New System.Drawing.Size(68, 16)
+        Me.Label78.TabIndex = 387
+        Me.Label78.Text = "Time From:"
+        '
+        'dtpEndDateQV
+        '
+        Me.dtpEndDateQV.Format = System.Windows.Forms.DateTimePickerFormat.[Short]
+        Me.dtpEndDateQV.Location = New System.Drawing.Point(205, 70)
+        Me.dtpEndDateQV.Name = "dtpEndDateQV"
+        Me.dtpEndDateQV.Size = New System.Drawing.Size(94, 20)
+        Me.dtpEndDateQV.TabIndex = 384
+        '
+        'cmbUserFilterQV
+        '
+        Me.cmbUserFilterQV.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbUserFilterQV.Location = New System.Drawing.Point(58, 22)
+        Me.cmbUserFilterQV.Name = "cmbUserFilterQV"
+        Me.cmbUserFilterQV.Size = New System.Drawing.Size(134, 21)
+        Me.cmbUserFilterQV.TabIndex = 18
+        '
+        'Label79
+        '
+        Me.Label79.Location = New System.Drawing.Point(202, 53)
+        Me.Label79.Name = "Label79"
+        Me.Label79.Size = New System.Drawing.Size(68, 16)
+        Me.Label79.TabIndex = 385
+        Me.Label79.Text = "Date To:"
+        '
+        'chkusedatetimeQV
+        '
+        Me.chkusedatetimeQV.Location = New System.Drawing.Point(385, 9)
+        Me.chkusedatetimeQV.Name = "chkusedatetimeQV"
+        Me.chkusedatetimeQV.Size = New System.Drawing.Size(70, 16)
+        Me.chkusedatetimeQV.TabIndex = 378
+        Me.chkusedatetimeQV.Text = "Use time"
+        '
+        'Label80
+        '
+        Me.Label80.Location = New System.Drawing.Point(202, 10)
+        Me.Label80.Name = "Label80"
+        Me.Label80.Size = New System.Drawing.Size(68, 16)
+        Me.Label80.TabIndex = 376
+        Me.Label80.Text = "Date From:"
+        '
+        'dtpInitDateQV
+        '
+        Me.dtpInitDateQV.Format = System.Windows.Forms.DateTimePickerFormat.[Short]
+        Me.dtpInitDateQV.Location = New System.Drawing.Point(205, 27)
+        Me.dtpInitDateQV.Name = "dtpInitDateQV"
+        Me.dtpInitDateQV.Size = New System.Drawing.Size(94, 20)
+        Me.dtpInitDateQV.TabIndex = 375
+        '
+        'cmdFilterCallsQV
+        '
+        Me.cmdFilterCallsQV.Image = Global.miroZa.My.Resources.Resources.Accept
+        Me.cmdFilterCallsQV.Location = New System.Drawing.Point(425, 29)
+        Me.cmdFilterCallsQV.Name = "cmdFilterCallsQV"
+        Me.cmdFilterCallsQV.Size = New System.Drawing.Size(30, 60)
+        Me.cmdFilterCallsQV.TabIndex = 373
+        Me.cmdFilterCallsQV.UseVisualStyleBackColor = True
+        '
+        'Label81
+        '
+        Me.Label81.Location = New System.Drawing.Point(3, 23)
+        Me.Label81.Name = "Label81"
+        Me.Label81.Size = New System.Drawing.Size(56, 16)
+        Me.Label81.TabIndex = 17
+        Me.Label81.Text = "User :"
+        '
+        'GroupBox19
+        '
+        Me.GroupBox19.Controls.Add(Me.CheckBox2)
+        Me.GroupBox19.Controls.Add(Me.CheckBox3)
+        Me.GroupBox19.Controls.Add(Me.Button3)
+        Me.GroupBox19.Controls.Add(Me.Label82)
+        Me.GroupBox19.Controls.Add(Me.ComboBox5)
+        Me.GroupBox19.Controls.Add(Me.Label83)
+        Me.GroupBox19.Controls.Add(Me.ComboBox6)
+        Me.GroupBox19.Location = New System.Drawing.Point(470, 3)
+        Me.GroupBox19.Name = "GroupBox19"
+        Me.GroupBox19.Size = New System.Drawing.Size(180, 106)
+        Me.GroupBox19.TabIndex = 327
+        Me.GroupBox19.TabStop = False
+        Me.GroupBox19.Visible = False
+        '
+        'CheckBox2
+        '
+        Me.CheckBox2.Location = New System.Drawing.Point(67, 5)
+        Me.CheckBox2.Name = "CheckBox2"
+        Me.CheckBox2.Size = New System.Drawing.Size(88, 16)
+        Me.CheckBox2.TabIndex = 375
+        Me.CheckBox2.Text = "Auto Search"
+        Me.CheckBox2.Visible = False
+        '
+        'CheckBox3
+        '
+        Me.CheckBox3.Checked = True
+        Me.CheckBox3.CheckState = System.Windows.Forms.CheckState.Checked
+        Me.CheckBox3.Location = New System.Drawing.Point(102, 9)
+        Me.CheckBox3.Name = "CheckBox3"
+        Me.CheckBox3.RightToLeft = System.Windows.Forms.RightToLeft.Yes
+        Me.CheckBox3.Size = New System.Drawing.Size(70, 16)
+        Me.CheckBox3.TabIndex = 374
+        Me.CheckBox3.Text = "Use filter"
+        Me.CheckBox3.Visible = False
+        '
+        'Button3
+        '
+        Me.Button3.Image = Global.miroZa.My.Resources.Resources.Search
+        Me.Button3.Location = New System.Drawing.Point(140, 30)
+        Me.Button3.Name = "Button3"
+        Me.Button3.Size = New System.Drawing.Size(32, 57)
+        Me.Button3.TabIndex = 372
+        Me.Button3.UseVisualStyleBackColor = True
+        '
+        'Label82
+        '
+        Me.Label82.Location = New System.Drawing.Point(6, 51)
+        Me.Label82.Name = "Label82"
+        Me.Label82.Size = New System.Drawing.Size(84, 16)
+        Me.Label82.TabIndex = 22
+        Me.Label82.Text = "Parameter"
+        '
+        'ComboBox5
+        '
+        Me.ComboBox5.Location = New System.Drawing.Point(8, 67)
+        Me.ComboBox5.Name = "ComboBox5"
+        Me.ComboBox5.Size = New System.Drawing.Size(126, 21)
+        Me.ComboBox5.TabIndex = 21
+        '
+        'Label83
+        '
+        Me.Label83.Location = New System.Drawing.Point(4, 10)
+        Me.Label83.Name = "Label83"
+        Me.Label83.Size = New System.Drawing.Size(144, 16)
+        Me.Label83.TabIndex = 17
+        Me.Label83.Text = "Search by"
+        '
+        'ComboBox6
+        '
+        Me.ComboBox6.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.ComboBox6.Location = New System.Drawing.Point(7, 26)
+        Me.ComboBox6.Name = "ComboBox6"
+        Me.ComboBox6.Size = New System.Drawing.Size(127, 21)
+        Me.ComboBox6.TabIndex = 18
+        '
+        'TabPage8
+        '
+        Me.TabPage8.Controls.Add(Me.Panel41)
+        Me.TabPage8.Controls.Add(Me.gbPanelOdetails)
+        Me.TabPage8.Controls.Add(Me.GroupBox23)
+        Me.TabPage8.Controls.Add(Me.GroupBox24)
+        Me.TabPage8.Location = New System.Drawing.Point(4, 22)
+        Me.TabPage8.Name = "TabPage8"
+        Me.TabPage8.Padding = New System.Windows.Forms.Padding(3)
+        Me.TabPage8.Size = New System.Drawing.Size(654, 339)
+        Me.TabPage8.TabIndex = 6
+        Me.TabPage8.Text = "My Orders"
+        Me.TabPage8.UseVisualStyleBackColor = True
+        '
+        'Panel41
+        '
+        Me.Panel41.Controls.Add(Me.lblTotalOrder)
+        Me.Panel41.Controls.Add(Me.ToolStripOrders)
+        Me.Panel41.Location = New System.Drawing.Point(1, 311)
+        Me.Panel41.Name = "Panel41"
+        Me.Panel41.Size = New System.Drawing.Size(650, 26)
+        Me.Panel41.TabIndex = 337
+        '
+        'lblTotalOrder
+        '
+        Me.lblTotalOrder.BackColor = System.Drawing.Color.Transparent
+        Me.lblTotalOrder.Location = New System.Drawing.Point(585, 5)
+        Me.lblTotalOrder.Name = "lblTotalOrder"
+        Me.lblTotalOrder.Size = New System.Drawing.Size(55, 15)
+        Me.lblTotalOrder.TabIndex = 332
+        Me.lblTotalOrder.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'ToolStripOrders
+        '
+        Me.ToolStripOrders.AutoSize = False
+        Me.ToolStripOrders.BackgroundImage = Global.miroZa.My.Resources.Resources.cell_blue
+        Me.ToolStripOrders.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
+        Me.ToolStripOrders.CanOverflow = False
+        Me.ToolStripOrders.Dock = System.Windows.Forms.DockStyle.None
+        Me.ToolStripOrders.GripStyle = System.Windows.Forms.ToolStripGripStyle.Hidden
+        Me.ToolStripOrders.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tstbtnExportOrder})
+        Me.ToolStripOrders.Location = New System.Drawing.Point(2, 0)
+        Me.ToolStripOrders.Name = "ToolStripOrders"
+        Me.ToolStripOrders.Size = New System.Drawing.Size(575, 25)
+        Me.ToolStripOrders.TabIndex = 205
+        '
+        'tstbtnExportOrder
+        '
+        Me.tstbtnExportOrder.Image = CType(resources.GetObject("tstbtnExportOrder.Image"), System.Drawing.Image)
+        Me.tstbtnExportOrder.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.tstbtnExportOrder.Name = "tstbtnExportOrder"
+        Me.tstbtnExportOrder.Size = New System.Drawing.Size(103, 22)
+        Me.tstbtnExportOrder.Text = "Export to Excel"
+        Me.tstbtnExportOrder.ToolTipText = "Export excel"
+        '
+        'gbPanelOdetails
+        '
+        Me.gbPanelOdetails.BackColor = System.Drawing.SystemColors.Control
+        Me.gbPanelOdetails.Controls.Add(Me.dgrdMyOrders)
+        Me.gbPanelOdetails.Controls.Add(Me.Panel35)
+        Me.gbPanelOdetails.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.gbPanelOdetails.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.gbPanelOdetails.Location = New System.Drawing.Point(1, 108)
+        Me.gbPanelOdetails.Name = "gbPanelOdetails"
+        Me.gbPanelOdetails.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.gbPanelOdetails.Size = New System.Drawing.Size(650, 202)
+        Me.gbPanelOdetails.TabIndex = 336
+        Me.gbPanelOdetails.TabStop = False
+        '
+        'dgrdMyOrders
+        '
+        Me.dgrdMyOrders.AllowUserToAddRows = False
+        Me.dgrdMyOrders.AllowUserToDeleteRows = False
+        Me.dgrdMyOrders.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
+        Me.dgrdMyOrders.Location = New System.Drawing.Point(1, 29)
+        Me.dgrdMyOrders.MultiSelect = False
+        Me.dgrdMyOrders.Name = "dgrdMyOrders"
+        Me.dgrdMyOrders.ReadOnly = True
+        Me.dgrdMyOrders.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
+        Me.dgrdMyOrders.Size = New System.Drawing.Size(648, 170)
+        Me.dgrdMyOrders.TabIndex = 329
+        '
+        'Panel35
+        '
+        Me.Panel35.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.Panel35.BackgroundImage = Global.miroZa.My.Resources.Resources.cell_blue
+        Me.Panel35.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
+        Me.Panel35.Controls.Add(Me.lblIntegrationStatus)
+        Me.Panel35.Controls.Add(Me.lblCancelOrder)
+        Me.Panel35.Controls.Add(Me.lblExpandDetails)
+        Me.Panel35.Controls.Add(Me.Label87)
+        Me.Panel35.Location = New System.Drawing.Point(1, 2)
+        Me.Panel35.Name = "Panel35"
+        Me.Panel35.Size = New System.Drawing.Size(648, 25)
+        Me.Panel35.TabIndex = 47
+        '
+        'lblIntegrationStatus
+        '
+        Me.lblIntegrationStatus.AutoSize = True
+        Me.lblIntegrationStatus.BackColor = System.Drawing.Color.Transparent
+        Me.lblIntegrationStatus.Location = New System.Drawing.Point(6, 6)
+        Me.lblIntegrationStatus.Name = "lblIntegrationStatus"
+        Me.lblIntegrationStatus.Size = New System.Drawing.Size(0, 13)
+        Me.lblIntegrationStatus.TabIndex = 3
+        '
+        'lblCancelOrder
+        '
+        Me.lblCancelOrder.AutoSize = True
+        Me.lblCancelOrder.BackColor = System.Drawing.Color.Transparent
+        Me.lblCancelOrder.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.lblCancelOrder.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Underline, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblCancelOrder.Location = New System.Drawing.Point(488, 6)
+        Me.lblCancelOrder.Name = "lblCancelOrder"
+        Me.lblCancelOrder.Size = New System.Drawing.Size(69, 13)
+        Me.lblCancelOrder.TabIndex = 2
+        Me.lblCancelOrder.Text = "Cancel order"
+        '
+        'lblExpandDetails
+        '
+        Me.lblExpandDetails.AutoSize = True
+        Me.lblExpandDetails.BackColor = System.Drawing.Color.Transparent
+        Me.lblExpandDetails.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.lblExpandDetails.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Underline, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblExpandDetails.Location = New System.Drawing.Point(568, 6)
+        Me.lblExpandDetails.Name = "lblExpandDetails"
+        Me.lblExpandDetails.Size = New System.Drawing.Size(71, 13)
+        Me.lblExpandDetails.TabIndex = 1
+        Me.lblExpandDetails.Text = "Order details"
+        '
+        'Label87
+        '
+        Me.Label87.BackColor = System.Drawing.Color.Transparent
+        Me.Label87.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label87.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.Label87.Location = New System.Drawing.Point(180, 3)
+        Me.Label87.Name = "Label87"
+        Me.Label87.Size = New System.Drawing.Size(290, 16)
+        Me.Label87.TabIndex = 0
+        Me.Label87.Text = "My Orders"
+        Me.Label87.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'GroupBox23
+        '
+        Me.GroupBox23.Controls.Add(Me.btnEditOrder)
+        Me.GroupBox23.Controls.Add(Me.chkAutoSearchQO)
+        Me.GroupBox23.Controls.Add(Me.chkFilterQO)
+        Me.GroupBox23.Controls.Add(Me.btnFindQO)
+        Me.GroupBox23.Controls.Add(Me.Label88)
+        Me.GroupBox23.Controls.Add(Me.cmbSearchParamsQO)
+        Me.GroupBox23.Controls.Add(Me.Label89)
+        Me.GroupBox23.Controls.Add(Me.cmbSearchByQO)
+        Me.GroupBox23.Location = New System.Drawing.Point(420, 1)
+        Me.GroupBox23.Name = "GroupBox23"
+        Me.GroupBox23.Size = New System.Drawing.Size(230, 106)
+        Me.GroupBox23.TabIndex = 334
+        Me.GroupBox23.TabStop = False
+        '
+        'btnEditOrder
+        '
+        Me.btnEditOrder.Location = New System.Drawing.Point(180, 30)
+        Me.btnEditOrder.Name = "btnEditOrder"
+        Me.btnEditOrder.Size = New System.Drawing.Size(44, 57)
+        Me.btnEditOrder.TabIndex = 376
+        Me.btnEditOrder.Text = "Edit"
+        Me.btnEditOrder.UseVisualStyleBackColor = True
+        '
+        'chkAutoSearchQO
+        '
+        Me.chkAutoSearchQO.Location = New System.Drawing.Point(67, 5)
+        Me.chkAutoSearchQO.Name = "chkAutoSearchQO"
+        Me.chkAutoSearchQO.Size = New System.Drawing.Size(88, 16)
+        Me.chkAutoSearchQO.TabIndex = 375
+        Me.chkAutoSearchQO.Text = "Auto Search"
+        Me.chkAutoSearchQO.Visible = False
+        '
+        'chkFilterQO
+        '
+        Me.chkFilterQO.Checked = True
+        Me.chkFilterQO.CheckState = System.Windows.Forms.CheckState.Checked
+        Me.chkFilterQO.Location = New System.Drawing.Point(102, 9)
+        Me.chkFilterQO.Name = "chkFilterQO"
+        Me.chkFilterQO.RightToLeft = System.Windows.Forms.RightToLeft.Yes
+        Me.chkFilterQO.Size = New System.Drawing.Size(70, 16)
+        Me.chkFilterQO.TabIndex = 374
+        Me.chkFilterQO.Text = "Use filter"
+        Me.chkFilterQO.Visible = False
+        '
+        'btnFindQO
+        '
+        Me.btnFindQO.Image = Global.miroZa.My.Resources.Resources.Search
+        Me.btnFindQO.Location = New System.Drawing.Point(142, 30)
+        Me.btnFindQO.Name = "btnFindQO"
+        Me.btnFindQO.Size = New System.Drawing.Size(32, 57)
+        Me.btnFindQO.TabIndex = 372
+        Me.btnFindQO.UseVisualStyleBackColor = True
+        '
+        'Label88
+        '
+        Me.Label88.Location = New System.Drawing.Point(2, 52)
+        Me.Label88.Name = "Label88"
+        Me.Label88.Size = New System.Drawing.Size(84, 16)
+        Me.Label88.TabIndex = 22
+        Me.Label88.Text = "Parameter"
+        '
+        'cmbSearchParamsQO
+        '
+    End Sub
 End Class

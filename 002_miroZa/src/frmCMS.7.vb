@@ -7,9 +7,6 @@ Imports System.Math
 Partial Public Class frmCMS
     Inherits System.Windows.Forms.Form
 
-    Private Declare Function PlaySound Lib "winmm.dll" Alias _
- "PlaySoundA" (ByVal lpszName As String, ByVal hModule As Integer, _
- ByVal dwFlags As Integer) As Integer
 
     Private Const NCBASTAT As Integer = 51
     Private Const NCBRESET As Integer = 50
