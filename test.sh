@@ -29,7 +29,7 @@ PASSED=0; FAILED=0; STATUS=0
 for dll in "${TESTS[@]}"; do
     xml="$ROOT/.run/$(basename "$dll" .dll).xml"
     cp settings/* "$(dirname "$dll")/"
-    (cd "$(dirname "$dll")" && mono "$RUNNER" "$(basename "$dll")" -parallel none -noappdomain -xml "$xml") || STATUS=1
+    (cd "$(dirname "$dll")" && timeout 1800 mono "$RUNNER" "$(basename "$dll")" -parallel none -noappdomain -xml "$xml") || STATUS=1
     PASSED=$((PASSED + $(grep -o 'passed="[0-9]*"' "$xml" | head -1 | tr -dc 0-9)))
     FAILED=$((FAILED + $(grep -o 'failed="[0-9]*"' "$xml" | head -1 | tr -dc 0-9)))
 done

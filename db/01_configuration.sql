@@ -13,7 +13,12 @@ CREATE TABLE dtCfCfgn35001 (
     CltDtilTblDef VARCHAR(255) NULL,
     CltTblbkDef VARCHAR(255) NULL,
     CltTblByCmpngOn VARCHAR(50) NULL,
-    dtCmStff85125 VARCHAR(255) NULL
+    dtCmStff85125 VARCHAR(255) NULL,
+    -- Counters of FindNextIdNumber (orders, order names, customers, addresses): the last number used.
+    IdOrd VARCHAR(20) NOT NULL DEFAULT '0',
+    idCstNm VARCHAR(20) NOT NULL DEFAULT '0',
+    idCt VARCHAR(20) NOT NULL DEFAULT '0',
+    idaddr VARCHAR(20) NOT NULL DEFAULT '0'
 );
 INSERT INTO dtCfCfgn35001 (id, IdLngge) VALUES (1, '1');
 

@@ -77,7 +77,7 @@ CREATE TABLE dtIvWhse15111 (
     usrdf1 VARCHAR(255) NULL,
     usrdf2 VARCHAR(255) NULL,
     usrdf3 VARCHAR(255) NULL,
-    outsls INT NULL,
+    outsls BIT(1) NULL,
     CpnyID INT NULL
 );
 
@@ -104,7 +104,7 @@ CREATE TABLE dtLCfgQu70215 (
     EnbldAzScaleLoc TINYINT NULL,
     EnbldCndAsItm TINYINT NULL,
     EnbldTxExcptn TINYINT NULL,
-    TxExcptnTp INT NULL,
+    TxExcptnTp VARCHAR(20) NULL,
     DfltPrc INT NULL,
     MxLenAddr1 INT NULL,
     MxLenAddr2 INT NULL,
@@ -118,8 +118,9 @@ CREATE TABLE dtLCfgQu70215 (
     GgApiKey TEXT NULL,
     Cmpgn VARCHAR(80) NULL,
     DocID VARCHAR(20) NULL,
-    IdAppmnt VARCHAR(6) NULL,
-    StrtpPrg VARCHAR(255) NULL,
+    IdAppmnt BIGINT NULL,
+    StrtpPrg INT NULL,
+    dtebtch VARCHAR(8) NULL,
     EnbldAutoEOD TINYINT NULL,
     EnbldAutoClseBtch TINYINT NULL,
     TmBtchClse VARCHAR(8) NULL
@@ -362,7 +363,7 @@ CREATE TABLE dtRtLitm75101 (
     KeyOpt VARCHAR(60) NULL,
     grp VARCHAR(60) NULL,
     sze VARCHAR(20) NULL,
-    shincld INT NULL,
+    shincld BIT(1) NULL,
     phtopth VARCHAR(255) NULL,
     prc DOUBLE NULL,
     prc2 DOUBLE NULL,
@@ -375,7 +376,7 @@ CREATE TABLE dtRtLitm75101 (
     prc9 DOUBLE NULL,
     prc10 DOUBLE NULL,
     SpclPrc DOUBLE NULL,
-    OnSpcal INT NULL,
+    OnSpcal BIT(1) NULL,
     tx1 DOUBLE NULL,
     tx2 DOUBLE NULL,
     tx3 DOUBLE NULL,
@@ -399,12 +400,18 @@ CREATE TABLE dtRtLitm75101 (
     cfgno VARCHAR(20) NULL,
     bclor VARCHAR(30) NULL,
     fclor VARCHAR(30) NULL,
-    outsls INT NULL,
-    UseItmCat INT NULL,
+    outsls BIT(1) NULL,
+    UseItmCat BIT(1) NULL,
     UsdItmCt VARCHAR(20) NULL,
     usrdf1 VARCHAR(255) NULL,
     usrdf2 VARCHAR(255) NULL,
     usrdf3 VARCHAR(255) NULL,
+    tt DOUBLE NULL,
+    cst DOUBLE NULL,
+    Ultcst DOUBLE NULL,
+    txPymnt BIT(1) NULL,
+    lngh VARCHAR(20) NULL,
+    idord INT NULL,
     CpnyID INT NULL
 );
 
@@ -417,7 +424,7 @@ CREATE TABLE dtRtLMnu75101 (
     KeyOpt VARCHAR(60) NULL,
     grp VARCHAR(60) NULL,
     sze VARCHAR(20) NULL,
-    shincld INT NULL,
+    shincld BIT(1) NULL,
     phtopth VARCHAR(255) NULL,
     prc DOUBLE NULL,
     CpnyID INT NULL
@@ -810,7 +817,15 @@ CREATE TABLE dtLmSttc70103 (
     ttlg INT NOT NULL DEFAULT 0,
     sttus VARCHAR(60) NULL,
     slsmn VARCHAR(80) NULL,
-    cab VARCHAR(80) NULL
+    cab VARCHAR(80) NULL,
+    TtCllOffrd BIGINT NOT NULL DEFAULT 0,
+    TtCllHln BIGINT NOT NULL DEFAULT 0,
+    TtCllRjtd BIGINT NOT NULL DEFAULT 0,
+    ttClladbdn BIGINT NOT NULL DEFAULT 0,
+    tmAnsSt VARCHAR(8) NULL,
+    tmAnsEn VARCHAR(8) NULL,
+    tmAnsDur VARCHAR(20) NULL,
+    tpAns INT NULL
 );
 
 -- Callbacks and activities of the customers.
@@ -864,5 +879,945 @@ CREATE TABLE dtcfDrvr25209 (
     drvrId BIGINT NULL,
     drvrnm VARCHAR(80) NULL,
     geocode VARCHAR(80) NULL,
+    CpnyID INT NULL
+);
+
+-- Customers (contacts) by phone: the fields of frmContacts (Tags dtctMstr10101@field) and of the order screen.
+CREATE TABLE dtCtMstr10101 (
+    id INT AUTO_INCREMENT PRIMARY KEY,
+    ph VARCHAR(30) NULL,
+    nm VARCHAR(80) NULL,
+    CdIntCt VARCHAR(20) NULL,
+    accntNo VARCHAR(60) NULL,
+    AcdGrpExt VARCHAR(60) NULL,
+    AcdGrpNm VARCHAR(60) NULL,
+    addr VARCHAR(180) NULL,
+    Addr2 VARCHAR(180) NULL,
+    addr3 VARCHAR(180) NULL,
+    anvsry DATETIME NULL,
+    Bce DOUBLE NULL,
+    BcePdte DOUBLE NULL,
+    bperPh VARCHAR(60) NULL,
+    celPh VARCHAR(60) NULL,
+    Chldrn BIT(1) NULL,
+    Cmpny VARCHAR(60) NULL,
+    CmpnyAsstnt VARCHAR(60) NULL,
+    CmpnyBss VARCHAR(60) NULL,
+    CmpnyDpto VARCHAR(60) NULL,
+    CmpnyPstn VARCHAR(60) NULL,
+    Cntct1 VARCHAR(60) NULL,
+    Cntct2 VARCHAR(60) NULL,
+    Cntct3 VARCHAR(60) NULL,
+    CntctFinTm DATETIME NULL,
+    CntctIniTm DATETIME NULL,
+    Cntrto VARCHAR(60) NULL,
+    Cntry VARCHAR(60) NULL,
+    ctgry VARCHAR(60) NULL,
+    cty VARCHAR(60) NULL,
+    DctoPdte DOUBLE NULL,
+    DctoVcdo DOUBLE NULL,
+    Dob DATETIME NULL,
+    eml VARCHAR(120) NULL,
+    eml2 VARCHAR(120) NULL,
+    ExtNo VARCHAR(60) NULL,
+    FmneNm VARCHAR(60) NULL,
+    Fthr VARCHAR(60) NULL,
+    fxno VARCHAR(60) NULL,
+    fxno2 VARCHAR(60) NULL,
+    grp VARCHAR(60) NULL,
+    Heigth VARCHAR(60) NULL,
+    LmtCr DOUBLE NULL,
+    lstdtCll VARCHAR(60) NULL,
+    lstdtOrd VARCHAR(60) NULL,
+    lstItmDs VARCHAR(60) NULL,
+    lstrxNm VARCHAR(60) NULL,
+    LstTpOrd VARCHAR(60) NULL,
+    MlneNm VARCHAR(60) NULL,
+    MntlyPmnt DOUBLE NULL,
+    Mrrd BIT(1) NULL,
+    Mthr VARCHAR(60) NULL,
+    mto030 DOUBLE NULL,
+    mto3160 DOUBLE NULL,
+    mto6190 DOUBLE NULL,
+    mto91120 DOUBLE NULL,
+    mtoM120 DOUBLE NULL,
+    MtoPgdo DOUBLE NULL,
+    mtott DOUBLE NULL,
+    MtoVcdo DOUBLE NULL,
+    nxtdtCll VARCHAR(60) NULL,
+    Ocptn VARCHAR(60) NULL,
+    OffcePh VARCHAR(60) NULL,
+    OnCntct1 BIT(1) NULL,
+    OnCntct2 BIT(1) NULL,
+    OnCntct3 BIT(1) NULL,
+    OnCntctTm BIT(1) NULL,
+    OthrPh1 VARCHAR(60) NULL,
+    OthrPh2 VARCHAR(60) NULL,
+    Phto VARCHAR(255) NULL,
+    Prfssn VARCHAR(60) NULL,
+    PrsnlId VARCHAR(60) NULL,
+    prtyid VARCHAR(60) NULL,
+    Qfmne VARCHAR(60) NULL,
+    Qmlne VARCHAR(60) NULL,
+    Rgn VARCHAR(60) NULL,
+    RltdPrsn VARCHAR(60) NULL,
+    Rprsttv VARCHAR(60) NULL,
+    Rsdtlph VARCHAR(60) NULL,
+    ScrtyId VARCHAR(60) NULL,
+    Sex VARCHAR(60) NULL,
+    Slsmn VARCHAR(60) NULL,
+    Slsprsn VARCHAR(60) NULL,
+    SlsRgn VARCHAR(60) NULL,
+    slttn VARCHAR(60) NULL,
+    st VARCHAR(60) NULL,
+    tpct VARCHAR(60) NULL,
+    Ttle VARCHAR(60) NULL,
+    UsrdfndFld1 VARCHAR(60) NULL,
+    UsrdfndFld2 VARCHAR(60) NULL,
+    UsrdfndFld3 VARCHAR(60) NULL,
+    UsrdfndFld4 VARCHAR(60) NULL,
+    UsrdfndFld5 VARCHAR(60) NULL,
+    UsrdfndFld6 VARCHAR(60) NULL,
+    UsrdfndFldMto1 DOUBLE NULL,
+    UsrdfndFldMto2 DOUBLE NULL,
+    UsrdfndFldMto3 DOUBLE NULL,
+    UsrdfndFldMto4 DOUBLE NULL,
+    UsrdfndFldMto5 DOUBLE NULL,
+    UsrdfndFldMto6 DOUBLE NULL,
+    Weigth VARCHAR(60) NULL,
+    wfeHbndNm VARCHAR(60) NULL,
+    YrPmnt DOUBLE NULL,
+    zne VARCHAR(60) NULL,
+    zpcd VARCHAR(60) NULL,
+    IdAddr VARCHAR(6) NULL,
+    AddrNo VARCHAR(6) NULL,
+    CrdtCrd VARCHAR(25) NULL,
+    CrdHlder VARCHAR(80) NULL,
+    CrdTp VARCHAR(60) NULL,
+    txId VARCHAR(30) NULL,
+    dzne VARCHAR(60) NULL,
+    Crtetm DATETIME NULL,
+    LyltyID VARCHAR(30) NULL,
+    Tkn VARCHAR(30) NULL,
+    sttus VARCHAR(60) NULL,
+    lsttrckid VARCHAR(30) NULL,
+    nte VARCHAR(255) NULL,
+    EspCm VARCHAR(60) NULL,
+    Cmpng VARCHAR(80) NULL,
+    CpnyID INT NULL
+);
+
+-- Customer addresses (address book by phone).
+CREATE TABLE dtCtAddr10105 (
+    id INT AUTO_INCREMENT PRIMARY KEY,
+    IdAddr VARCHAR(6) NULL,
+    ph VARCHAR(30) NULL,
+    OthrPh VARCHAR(30) NULL,
+    nm VARCHAR(80) NULL,
+    CdIntCt VARCHAR(20) NULL,
+    addr VARCHAR(180) NULL,
+    addr2 VARCHAR(180) NULL,
+    addr3 VARCHAR(180) NULL,
+    mpAddr VARCHAR(250) NULL,
+    AddrBill VARCHAR(180) NULL,
+    zpcd VARCHAR(15) NULL,
+    cty VARCHAR(100) NULL,
+    st VARCHAR(60) NULL,
+    lstdtOrd VARCHAR(8) NULL,
+    rxcd VARCHAR(20) NULL,
+    zne VARCHAR(40) NULL,
+    AddrNo VARCHAR(6) NULL,
+    CpnyID INT NULL
+);
+
+
+-- Queue (ACD) groups: name, extension, SIP account and queue login codes.
+CREATE TABLE dtAcAGrp55106 (
+    id INT AUTO_INCREMENT PRIMARY KEY,
+    GrpNm VARCHAR(80) NULL,
+    ExtNo VARCHAR(20) NULL,
+    SpAccNm VARCHAR(60) NULL,
+    lqueuDs VARCHAR(80) NULL,
+    lqueuOn VARCHAR(20) NULL,
+    lqueuOff VARCHAR(20) NULL,
+    CodeID INT NULL,
+    CpnyID INT NULL
+);
+
+-- Contact lookups: countries, regions, sales regions, customer groups, territories, customer types,
+-- categories and priorities (skills).
+CREATE TABLE dtCrCtry60202 (
+    id INT AUTO_INCREMENT PRIMARY KEY,
+    cd VARCHAR(10) NULL,
+    nm VARCHAR(80) NULL
+);
+
+CREATE TABLE dtCrRgn060201 (
+    id INT AUTO_INCREMENT PRIMARY KEY,
+    cd VARCHAR(10) NULL,
+    nm VARCHAR(80) NULL
+);
+
+CREATE TABLE dtCrSrgn60205 (
+    id INT AUTO_INCREMENT PRIMARY KEY,
+    cd VARCHAR(10) NULL,
+    des VARCHAR(80) NULL
+);
+
+CREATE TABLE dtCtGrCt10107 (
+    id INT AUTO_INCREMENT PRIMARY KEY,
+    grpct VARCHAR(80) NULL
+);
+
+CREATE TABLE dtCrZne060200 (
+    id INT AUTO_INCREMENT PRIMARY KEY,
+    cd VARCHAR(10) NULL,
+    dsc VARCHAR(80) NULL
+);
+
+CREATE TABLE dtCrTpCt60198 (
+    id INT AUTO_INCREMENT PRIMARY KEY,
+    cd VARCHAR(10) NULL,
+    des VARCHAR(80) NULL
+);
+
+CREATE TABLE dtCrCtgr60199 (
+    id INT AUTO_INCREMENT PRIMARY KEY,
+    cd VARCHAR(10) NULL,
+    des VARCHAR(80) NULL
+);
+
+CREATE TABLE dtAcSkll55116 (
+    Id INT AUTO_INCREMENT PRIMARY KEY,
+    cd VARCHAR(8) NULL,
+    Dsc VARCHAR(80) NULL,
+    AcdGrpId VARCHAR(20) NULL,
+    RtnId VARCHAR(20) NULL
+);
+
+-- Item lookups of the order screen: offer items by size, discounts by item, item dimensions, POS price levels,
+-- category report links, related items sold together, station price methods and campaign scripts.
+CREATE TABLE dtRtCitm75109 (
+    id INT AUTO_INCREMENT PRIMARY KEY,
+    itmcd VARCHAR(20) NULL,
+    itmds VARCHAR(80) NULL,
+    prc DOUBLE NULL,
+    qty DOUBLE NULL,
+    free INT NULL,
+    sze VARCHAR(20) NULL,
+    CpnyID INT NULL
+);
+
+CREATE TABLE dtCfDcGr35008 (
+    id INT AUTO_INCREMENT PRIMARY KEY,
+    itmcd VARCHAR(30) NULL,
+    DscntDs VARCHAR(20) NULL,
+    CpnyID INT NULL
+);
+
+CREATE TABLE dtRtItDm75111 (
+    id INT AUTO_INCREMENT PRIMARY KEY,
+    ItmCd VARCHAR(20) NULL,
+    DimItmCd VARCHAR(20) NULL,
+    DimDs VARCHAR(80) NULL,
+    CpnyID INT NULL
+);
+
+CREATE TABLE dtRtPxPr75701 (
+    id INT AUTO_INCREMENT PRIMARY KEY,
+    Itmcd VARCHAR(20) NULL,
+    mdfsc1 VARCHAR(60) NULL,
+    mdfsc2 VARCHAR(60) NULL,
+    mdfsc3 VARCHAR(60) NULL,
+    mdfsc4 VARCHAR(60) NULL,
+    mdfsc5 VARCHAR(60) NULL,
+    CpnyID INT NULL
+);
+
+CREATE TABLE dtRtPxCt75801 (
+    id INT AUTO_INCREMENT PRIMARY KEY,
+    rprtno VARCHAR(20) NULL,
+    mdfsc1 VARCHAR(60) NULL,
+    mdfsc2 VARCHAR(60) NULL,
+    mdfsc3 VARCHAR(60) NULL,
+    mdfsc4 VARCHAR(60) NULL,
+    mdfsc5 VARCHAR(60) NULL,
+    CpnyID INT NULL
+);
+
+CREATE TABLE dtRtRlAs75212 (
+    id INT AUTO_INCREMENT PRIMARY KEY,
+    itmcd VARCHAR(20) NULL,
+    ItmRlCd VARCHAR(20) NULL,
+    qty DOUBLE NULL,
+    CpnyID INT NULL
+);
+
+CREATE TABLE dtCfStPx35062 (
+    id INT AUTO_INCREMENT PRIMARY KEY,
+    StnNo INT NULL,
+    PrcMd INT NULL,
+    CpnyID INT NULL
+);
+
+CREATE TABLE dtcfScrp35102 (
+    id INT AUTO_INCREMENT PRIMARY KEY,
+    IdScrptng VARCHAR(20) NULL,
+    QstnNo INT NULL,
+    Qstn VARCHAR(255) NULL,
+    AnswRqrd INT NULL,
+    NxtNoAnsw INT NULL
+);
+
+-- Names that order on a customer's phone, customer birthdays and holidays.
+CREATE TABLE dtCtMstr10119 (
+    id INT AUTO_INCREMENT PRIMARY KEY,
+    CdIntCt VARCHAR(60) NULL,
+    ph VARCHAR(30) NULL,
+    nm VARCHAR(80) NULL,
+    codeID INT NULL,
+    celph VARCHAR(20) NULL,
+    ntfSMS BIGINT NULL,
+    ExtNo VARCHAR(20) NULL,
+    Dpto VARCHAR(30) NULL
+);
+
+CREATE TABLE dtCtDobG10111 (
+    id INT AUTO_INCREMENT PRIMARY KEY,
+    ph VARCHAR(30) NULL,
+    nm VARCHAR(80) NULL,
+    dob VARCHAR(8) NULL,
+    mm INT NULL,
+    dd INT NULL
+);
+
+CREATE TABLE dtCrHlDt60234 (
+    id INT AUTO_INCREMENT PRIMARY KEY,
+    yy VARCHAR(4) NULL,
+    mm VARCHAR(2) NULL,
+    dd VARCHAR(2) NULL,
+    Prptl BIT(1) NULL,
+    dt DATETIME NULL
+);
+
+-- Orders: header, the report header of each order (by host), and the header history after the day close.
+CREATE TABLE dtSoRtOh20109 (
+    id INT AUTO_INCREMENT PRIMARY KEY,
+    IdOrd VARCHAR(20) NULL,
+    sttus VARCHAR(60) NULL,
+    slsmId VARCHAR(6) NULL,
+    dt DATETIME NULL,
+    tm DATETIME NULL,
+    IdClt DOUBLE NULL,
+    Ph VARCHAR(30) NULL,
+    IdAddr VARCHAR(6) NULL,
+    CrdHlder VARCHAR(140) NULL,
+    crdTp VARCHAR(120) NULL,
+    Exprtion VARCHAR(120) NULL,
+    cvv VARCHAR(20) NULL,
+    GSt DOUBLE NULL,
+    Gtt DOUBLE NULL,
+    Gtx DOUBLE NULL,
+    PymtTp INT NULL,
+    CrdOrdCfrmNo VARCHAR(30) NULL,
+    idCstNm BIGINT NULL,
+    idLcton BIGINT NULL,
+    idDlzn BIGINT NULL,
+    idSoTp BIGINT NULL,
+    idtrxTp BIGINT NULL,
+    idSttn BIGINT NULL,
+    hstnm VARCHAR(80) NULL,
+    RdyTm INT NULL,
+    DlvryNte VARCHAR(60) NULL,
+    OrdrNte VARCHAR(80) NULL,
+    IdDc VARCHAR(6) NULL,
+    geocode VARCHAR(80) NULL,
+    geoStr VARCHAR(80) NULL,
+    geoDstnce DOUBLE NULL,
+    geoDur VARCHAR(30) NULL,
+    TxId VARCHAR(30) NULL,
+    txDcTp VARCHAR(5) NULL,
+    txCpnyNm VARCHAR(60) NULL,
+    nwclt BIT(1) NULL,
+    dtftrd DATETIME NULL,
+    cllph VARCHAR(30) NULL,
+    dtebtch VARCHAR(8) NULL,
+    STPN INT NULL,
+    pymmthdno INT NULL,
+    GttSh DOUBLE NULL,
+    GttCst DOUBLE NULL,
+    GttBen DOUBLE NULL,
+    GttPBen DOUBLE NULL,
+    GttBenSlsm DOUBLE NULL,
+    nm VARCHAR(80) NULL,
+    OrdrId VARCHAR(30) NULL,
+    Tkn VARCHAR(30) NULL,
+    LyltyID VARCHAR(30) NULL,
+    CpnyID INT NULL
+);
+
+
+CREATE TABLE dtShRtrp20108 (
+    id INT AUTO_INCREMENT PRIMARY KEY,
+    IdOrd VARCHAR(20) NULL,
+    sttus VARCHAR(60) NULL,
+    slsmId VARCHAR(6) NULL,
+    dt DATETIME NULL,
+    tm DATETIME NULL,
+    IdClt DOUBLE NULL,
+    Ph VARCHAR(30) NULL,
+    IdAddr VARCHAR(6) NULL,
+    CrdHlder VARCHAR(140) NULL,
+    crdTp VARCHAR(120) NULL,
+    Exprtion VARCHAR(120) NULL,
+    cvv VARCHAR(20) NULL,
+    GSt DOUBLE NULL,
+    Gtt DOUBLE NULL,
+    Gtx DOUBLE NULL,
+    PymtTp INT NULL,
+    CrdOrdCfrmNo VARCHAR(30) NULL,
+    idCstNm BIGINT NULL,
+    idLcton BIGINT NULL,
+    idDlzn BIGINT NULL,
+    idSoTp BIGINT NULL,
+    idtrxTp BIGINT NULL,
+    idSttn BIGINT NULL,
+    hstnm VARCHAR(80) NULL,
+    RdyTm INT NULL,
+    DlvryNte VARCHAR(60) NULL,
+    OrdrNte VARCHAR(80) NULL,
+    IdDc VARCHAR(6) NULL,
+    geocode VARCHAR(80) NULL,
+    geoStr VARCHAR(80) NULL,
+    geoDstnce DOUBLE NULL,
+    geoDur VARCHAR(30) NULL,
+    TxId VARCHAR(30) NULL,
+    txDcTp VARCHAR(5) NULL,
+    txCpnyNm VARCHAR(60) NULL,
+    nwclt BIT(1) NULL,
+    dtftrd DATETIME NULL,
+    cllph VARCHAR(30) NULL,
+    dtebtch VARCHAR(8) NULL,
+    STPN INT NULL,
+    pymmthdno INT NULL,
+    GttSh DOUBLE NULL,
+    GttCst DOUBLE NULL,
+    GttBen DOUBLE NULL,
+    GttPBen DOUBLE NULL,
+    GttBenSlsm DOUBLE NULL,
+    nm VARCHAR(80) NULL,
+    OrdrId VARCHAR(30) NULL,
+    Tkn VARCHAR(30) NULL,
+    LyltyID VARCHAR(30) NULL,
+    CpnyID INT NULL
+);
+
+
+CREATE TABLE dtSoRhRh20199 (
+    id INT AUTO_INCREMENT PRIMARY KEY,
+    IdOrd VARCHAR(20) NULL,
+    sttus VARCHAR(60) NULL,
+    slsmId VARCHAR(6) NULL,
+    dt DATETIME NULL,
+    tm DATETIME NULL,
+    IdClt DOUBLE NULL,
+    Ph VARCHAR(30) NULL,
+    IdAddr VARCHAR(6) NULL,
+    CrdHlder VARCHAR(140) NULL,
+    crdTp VARCHAR(120) NULL,
+    Exprtion VARCHAR(120) NULL,
+    cvv VARCHAR(20) NULL,
+    GSt DOUBLE NULL,
+    Gtt DOUBLE NULL,
+    Gtx DOUBLE NULL,
+    PymtTp INT NULL,
+    CrdOrdCfrmNo VARCHAR(30) NULL,
+    idCstNm BIGINT NULL,
+    idLcton BIGINT NULL,
+    idDlzn BIGINT NULL,
+    idSoTp BIGINT NULL,
+    idtrxTp BIGINT NULL,
+    idSttn BIGINT NULL,
+    hstnm VARCHAR(80) NULL,
+    RdyTm INT NULL,
+    DlvryNte VARCHAR(60) NULL,
+    OrdrNte VARCHAR(80) NULL,
+    IdDc VARCHAR(6) NULL,
+    geocode VARCHAR(80) NULL,
+    geoStr VARCHAR(80) NULL,
+    geoDstnce DOUBLE NULL,
+    geoDur VARCHAR(30) NULL,
+    TxId VARCHAR(30) NULL,
+    txDcTp VARCHAR(5) NULL,
+    txCpnyNm VARCHAR(60) NULL,
+    nwclt BIT(1) NULL,
+    dtftrd DATETIME NULL,
+    cllph VARCHAR(30) NULL,
+    dtebtch VARCHAR(8) NULL,
+    STPN INT NULL,
+    pymmthdno INT NULL,
+    GttSh DOUBLE NULL,
+    GttCst DOUBLE NULL,
+    GttBen DOUBLE NULL,
+    GttPBen DOUBLE NULL,
+    GttBenSlsm DOUBLE NULL,
+    nm VARCHAR(80) NULL,
+    OrdrId VARCHAR(30) NULL,
+    Tkn VARCHAR(30) NULL,
+    LyltyID VARCHAR(30) NULL,
+    CpnyID INT NULL
+);
+
+-- Order lines: the lines, their report copy, and the line history after the day close.
+CREATE TABLE dtSoRtOd20108 (
+    id INT AUTO_INCREMENT PRIMARY KEY,
+    IdOrd VARCHAR(20) NULL,
+    tp VARCHAR(20) NULL,
+    dt DATETIME NULL,
+    tm DATETIME NULL,
+    ph VARCHAR(30) NULL,
+    nm VARCHAR(80) NULL,
+    qty DOUBLE NULL,
+    szeId INT NULL,
+    Itmcd VARCHAR(20) NULL,
+    prc DOUBLE NULL,
+    Tt DOUBLE NULL,
+    txMto DOUBLE NULL,
+    cst DOUBLE NULL,
+    Nte VARCHAR(254) NULL,
+    OnmtoCod BIT(1) NULL,
+    OnmtoCrdt BIT(1) NULL,
+    OnmtoeChk BIT(1) NULL,
+    mtoChrgeBy DOUBLE NULL,
+    mtoChrgeTp INT NULL,
+    ItmModId VARCHAR(30) NULL,
+    itmid INT NULL,
+    prntid INT NULL,
+    answid INT NULL,
+    answprc BIT(1) NULL,
+    frcdansw BIT(1) NULL,
+    cbitmid INT NULL,
+    tpCpn INT NULL,
+    prcappld INT NULL,
+    keyopt VARCHAR(60) NULL,
+    cbitmtp INT NULL,
+    cbGrpid VARCHAR(20) NULL,
+    CboGrpObj BIGINT NULL,
+    cboMlInf1 VARCHAR(20) NULL,
+    cbgrpitm VARCHAR(20) NULL,
+    hstnm VARCHAR(80) NULL,
+    CpnyID INT NULL
+);
+
+
+CREATE TABLE dtSoRtrp20108 (
+    id INT AUTO_INCREMENT PRIMARY KEY,
+    IdOrd VARCHAR(20) NULL,
+    tp VARCHAR(20) NULL,
+    dt DATETIME NULL,
+    tm DATETIME NULL,
+    ph VARCHAR(30) NULL,
+    nm VARCHAR(80) NULL,
+    qty DOUBLE NULL,
+    szeId INT NULL,
+    Itmcd VARCHAR(20) NULL,
+    prc DOUBLE NULL,
+    Tt DOUBLE NULL,
+    txMto DOUBLE NULL,
+    cst DOUBLE NULL,
+    Nte VARCHAR(254) NULL,
+    OnmtoCod BIT(1) NULL,
+    OnmtoCrdt BIT(1) NULL,
+    OnmtoeChk BIT(1) NULL,
+    mtoChrgeBy DOUBLE NULL,
+    mtoChrgeTp INT NULL,
+    ItmModId VARCHAR(30) NULL,
+    itmid INT NULL,
+    prntid INT NULL,
+    answid INT NULL,
+    answprc BIT(1) NULL,
+    frcdansw BIT(1) NULL,
+    cbitmid INT NULL,
+    tpCpn INT NULL,
+    prcappld INT NULL,
+    keyopt VARCHAR(60) NULL,
+    cbitmtp INT NULL,
+    cbGrpid VARCHAR(20) NULL,
+    CboGrpObj BIGINT NULL,
+    cboMlInf1 VARCHAR(20) NULL,
+    cbgrpitm VARCHAR(20) NULL,
+    hstnm VARCHAR(80) NULL,
+    CpnyID INT NULL
+);
+
+
+CREATE TABLE dtSoRhRo20198 (
+    id INT AUTO_INCREMENT PRIMARY KEY,
+    IdOrd VARCHAR(20) NULL,
+    tp VARCHAR(20) NULL,
+    dt DATETIME NULL,
+    tm DATETIME NULL,
+    ph VARCHAR(30) NULL,
+    nm VARCHAR(80) NULL,
+    qty DOUBLE NULL,
+    szeId INT NULL,
+    Itmcd VARCHAR(20) NULL,
+    prc DOUBLE NULL,
+    Tt DOUBLE NULL,
+    txMto DOUBLE NULL,
+    cst DOUBLE NULL,
+    Nte VARCHAR(254) NULL,
+    OnmtoCod BIT(1) NULL,
+    OnmtoCrdt BIT(1) NULL,
+    OnmtoeChk BIT(1) NULL,
+    mtoChrgeBy DOUBLE NULL,
+    mtoChrgeTp INT NULL,
+    ItmModId VARCHAR(30) NULL,
+    itmid INT NULL,
+    prntid INT NULL,
+    answid INT NULL,
+    answprc BIT(1) NULL,
+    frcdansw BIT(1) NULL,
+    cbitmid INT NULL,
+    tpCpn INT NULL,
+    prcappld INT NULL,
+    keyopt VARCHAR(60) NULL,
+    cbitmtp INT NULL,
+    cbGrpid VARCHAR(20) NULL,
+    CboGrpObj BIGINT NULL,
+    cboMlInf1 VARCHAR(20) NULL,
+    cbgrpitm VARCHAR(20) NULL,
+    hstnm VARCHAR(80) NULL,
+    CpnyID INT NULL
+);
+
+-- Modifiers of the order lines (ITEMNUMBR of order SOPNUMBR) and modifiers of modifiers.
+CREATE TABLE dtSoRtMd20116 (
+    id INT AUTO_INCREMENT PRIMARY KEY,
+    SOPNUMBR VARCHAR(20) NULL,
+    ITEMNUMBR VARCHAR(20) NULL,
+    ITEMID VARCHAR(20) NULL,
+    QTY DOUBLE NULL,
+    MODCODE INT NULL,
+    MODGRPID VARCHAR(20) NULL,
+    ITEMMODNAME VARCHAR(60) NULL,
+    prc DOUBLE NULL,
+    Tt DOUBLE NULL,
+    txMto DOUBLE NULL,
+    ModModId VARCHAR(160) NULL,
+    ItmModId VARCHAR(30) NULL,
+    itmid INT NULL,
+    prntid INT NULL,
+    answid INT NULL,
+    answprc BIT(1) NULL,
+    frcdansw BIT(1) NULL,
+    cbitmid INT NULL,
+    cbitmtp INT NULL,
+    cbGrpid VARCHAR(20) NULL,
+    CboGrpObj BIGINT NULL,
+    cboMlInf1 VARCHAR(20) NULL,
+    cbgrpitm VARCHAR(20) NULL,
+    CpnyID INT NULL
+);
+
+CREATE TABLE dtSoRtMd20117 (
+    id INT AUTO_INCREMENT PRIMARY KEY,
+    SOPNUMBR VARCHAR(20) NULL,
+    ITEMNUMBR VARCHAR(100) NULL,
+    ITEMID VARCHAR(20) NULL,
+    QTY DOUBLE NULL,
+    MODGRPID VARCHAR(20) NULL,
+    ITEMMODNAME VARCHAR(60) NULL,
+    ModModId VARCHAR(160) NULL,
+    prc DOUBLE NULL,
+    CpnyID INT NULL
+);
+
+-- Orders received from the POS interface: order info, POS alerts sent to the stores and their answers,
+-- and forwarded orders.
+CREATE TABLE dtSoRtIf20115 (
+    id INT AUTO_INCREMENT PRIMARY KEY,
+    SOPNUMBR VARCHAR(20) NULL,
+    DELIVERYNOTE VARCHAR(255) NULL,
+    POSTALCODE VARCHAR(20) NULL,
+    ITEMNOTE VARCHAR(255) NULL,
+    NOTE VARCHAR(255) NULL,
+    READYDATETIME DATETIME NULL,
+    CpnyID INT NULL
+);
+
+CREATE TABLE dtSoRtPx20215 (
+    id INT AUTO_INCREMENT PRIMARY KEY,
+    ph VARCHAR(30) NULL,
+    eml VARCHAR(40) NULL,
+    sopnmbr VARCHAR(20) NULL,
+    sttus VARCHAR(60) NULL,
+    dt VARCHAR(8) NULL,
+    lctnid VARCHAR(60) NULL,
+    lctnnm VARCHAR(60) NULL,
+    lctnno INT NULL,
+    licensecde VARCHAR(30) NULL,
+    pwdcde VARCHAR(30) NULL,
+    grp VARCHAR(30) NULL,
+    ordy INT NULL,
+    okds INT NULL,
+    dlvrynte VARCHAR(255) NULL,
+    itemnote VARCHAR(255) NULL,
+    note VARCHAR(255) NULL,
+    readytime VARCHAR(20) NULL,
+    CpnyID INT NULL
+);
+
+CREATE TABLE dtSoRtPO20225 (
+    id INT AUTO_INCREMENT PRIMARY KEY,
+    lctnid VARCHAR(60) NULL,
+    sopnmbr VARCHAR(20) NULL,
+    ordy INT NULL,
+    CpnyID INT NULL
+);
+
+-- Complaints on orders.
+CREATE TABLE dtSoCmplOrd20511 (
+    id INT AUTO_INCREMENT PRIMARY KEY,
+    IdOrd VARCHAR(20) NULL,
+    rxcd VARCHAR(20) NULL,
+    dsc VARCHAR(120) NULL,
+    tp VARCHAR(60) NULL,
+    dt VARCHAR(20) NULL,
+    slsmId VARCHAR(6) NULL
+);
+
+-- Called numbers (DNIS) and their routing, and the routing options by key pressed.
+CREATE TABLE dtAcDnis55115 (
+    id INT AUTO_INCREMENT PRIMARY KEY,
+    PH VARCHAR(30) NULL,
+    RtnId VARCHAR(60) NULL
+);
+
+CREATE TABLE dtAcRatv55102 (
+    id INT AUTO_INCREMENT PRIMARY KEY,
+    IdRtnKyPd VARCHAR(15) NULL,
+    rtnOptDs VARCHAR(80) NULL
+);
+
+-- Break time left per agent and day, staff pay rates and hours, and the login time records.
+CREATE TABLE dtAgTmBk25120 (
+    id INT AUTO_INCREMENT PRIMARY KEY,
+    slsmid VARCHAR(6) NULL,
+    slsmn VARCHAR(80) NULL,
+    dt VARCHAR(8) NULL,
+    tmlft BIGINT NULL
+);
+
+CREATE TABLE dtCmStff85125 (
+    id INT AUTO_INCREMENT PRIMARY KEY,
+    hPrc DOUBLE NULL,
+    hePrc DOUBLE NULL,
+    ntmIni VARCHAR(8) NULL,
+    ntmFin VARCHAR(8) NULL
+);
+
+CREATE TABLE dtLmLgTm70125 (
+    id INT AUTO_INCREMENT PRIMARY KEY,
+    SlsmId VARCHAR(6) NULL,
+    slsmn VARCHAR(80) NULL,
+    Cab VARCHAR(80) NULL,
+    dt DATETIME NULL,
+    tm DATETIME NULL,
+    tmIni DATETIME NULL,
+    tmFin DATETIME NULL,
+    tmDur VARCHAR(20) NULL,
+    hh VARCHAR(2) NULL,
+    mm VARCHAR(2) NULL,
+    ss VARCHAR(2) NULL,
+    tmeDur VARCHAR(20) NULL,
+    ehh VARCHAR(2) NULL,
+    emm VARCHAR(2) NULL,
+    ess VARCHAR(2) NULL,
+    tmtDur VARCHAR(20) NULL,
+    thh VARCHAR(2) NULL,
+    tmm VARCHAR(2) NULL,
+    tss VARCHAR(2) NULL,
+    hPrc DOUBLE NULL,
+    hePrc DOUBLE NULL,
+    hmto DOUBLE NULL,
+    hemto DOUBLE NULL,
+    ttMto DOUBLE NULL,
+    idSttn DOUBLE NULL,
+    lgds VARCHAR(30) NULL,
+    hstnm VARCHAR(80) NULL,
+    CpnyID INT NULL
+);
+
+-- Recorded calls, and the skill set (queue) of each call.
+CREATE TABLE dtLmCRcd70110 (
+    id INT AUTO_INCREMENT PRIMARY KEY,
+    ph VARCHAR(30) NULL,
+    nm VARCHAR(80) NULL,
+    slsmid VARCHAR(6) NULL,
+    slsmn VARCHAR(80) NULL,
+    dt DATETIME NULL,
+    tm DATETIME NULL,
+    tmini DATETIME NULL,
+    tmfin DATETIME NULL,
+    tmdur VARCHAR(20) NULL,
+    Pthflenm VARCHAR(254) NULL,
+    InctmIni DATETIME NULL,
+    InctmFin DATETIME NULL,
+    InctmDur VARCHAR(20) NULL,
+    cllid VARCHAR(160) NULL,
+    clltp VARCHAR(30) NULL,
+    idCstNm DOUBLE NULL,
+    idSttn DOUBLE NULL,
+    idCmpgn DOUBLE NULL,
+    idsttus DOUBLE NULL,
+    idUsrAcc DOUBLE NULL,
+    idCllTp DOUBLE NULL,
+    idIncSttus DOUBLE NULL,
+    idDsptn DOUBLE NULL,
+    CpnyID INT NULL
+);
+
+CREATE TABLE dtLmSkll55118 (
+    id INT AUTO_INCREMENT PRIMARY KEY,
+    CllId VARCHAR(160) NULL,
+    dt VARCHAR(8) NULL,
+    skst VARCHAR(80) NULL,
+    CpnyID INT NULL
+);
+
+-- Payment links sent to customers and the payments that came back.
+CREATE TABLE dtSoBlup20130 (
+    id INT AUTO_INCREMENT PRIMARY KEY,
+    Custom_ID VARCHAR(30) NULL,
+    IdOrd VARCHAR(20) NULL,
+    INVOICE_ID VARCHAR(30) NULL,
+    AMOUNT DOUBLE NULL,
+    TIP DOUBLE NULL,
+    MmbrID INT NULL,
+    Eml VARCHAR(120) NULL,
+    rdy BIT(1) NOT NULL DEFAULT b'0',
+    dt DATETIME NULL,
+    ph VARCHAR(30) NULL,
+    nm VARCHAR(80) NULL,
+    PAYMENT_ACCOUNT VARCHAR(30) NULL,
+    Result VARCHAR(30) NULL,
+    CpnyID INT NULL
+);
+
+-- The campaign's backup and predictive-dialer copies of the customer table.
+CREATE TABLE dtCtBckp10102 LIKE dtCtMstr10101;
+
+CREATE TABLE dtCtMstP10110 LIKE dtCtMstr10101;
+
+-- Company name for the reports.
+CREATE TABLE dtCfCpny35100 (
+    id INT AUTO_INCREMENT PRIMARY KEY,
+    nm VARCHAR(80) NULL
+);
+
+-- Monitoring switch per host (miroZa).
+CREATE TABLE dtLmInfo70102 (
+    id INT AUTO_INCREMENT PRIMARY KEY,
+    hstnm VARCHAR(80) NULL,
+    MonOn BIT(1) NULL,
+    MnProt VARCHAR(20) NULL
+);
+
+-- Calls in the queue (one row per call), and their history after the day close.
+CREATE TABLE dtLmCRQu70112 (
+    id INT AUTO_INCREMENT PRIMARY KEY,
+    ph VARCHAR(30) NULL,
+    Nm VARCHAR(80) NULL,
+    CllTp VARCHAR(60) NULL,
+    Grp VARCHAR(80) NULL,
+    sttus VARCHAR(60) NULL,
+    Cmpng VARCHAR(80) NULL,
+    usrAcc VARCHAR(80) NULL,
+    dt DATETIME NULL,
+    tm DATETIME NULL,
+    InctmIni DATETIME NULL,
+    InctmFin DATETIME NULL,
+    InctmDur VARCHAR(50) NULL,
+    Incsttus VARCHAR(60) NULL,
+    cllid VARCHAR(160) NULL,
+    ani VARCHAR(30) NULL,
+    QueueEnbld INT NULL,
+    Intcll INT NULL,
+    svcslvlcfg BIGINT NULL,
+    svcslvl BIGINT NULL,
+    slsmId VARCHAR(6) NULL,
+    slsmn VARCHAR(80) NULL,
+    hh VARCHAR(2) NULL,
+    mm VARCHAR(2) NULL,
+    ss VARCHAR(2) NULL,
+    ExtTrnsfrd VARCHAR(30) NULL,
+    lne VARCHAR(5) NULL,
+    cllQ INT NULL,
+    CpnyID INT NULL
+);
+
+CREATE TABLE dtLmCRQu70114 LIKE dtLmCRQu70112;
+
+-- Routing history of the calls (transfers).
+CREATE TABLE dtAcHrtn55130 (
+    id INT AUTO_INCREMENT PRIMARY KEY,
+    ph VARCHAR(30) NULL,
+    nm VARCHAR(80) NULL,
+    Sttus VARCHAR(30) NULL,
+    TrsfrTo VARCHAR(40) NULL,
+    RotdTo VARCHAR(40) NULL,
+    ExtNmTo VARCHAR(80) NULL,
+    InctmIni VARCHAR(8) NULL,
+    CllSttus VARCHAR(30) NULL,
+    dt DATETIME NULL
+);
+
+-- Customer suggestions (items a customer asked for).
+CREATE TABLE dtCtSgtn10106 (
+    id INT AUTO_INCREMENT PRIMARY KEY,
+    ph VARCHAR(30) NULL,
+    nm VARCHAR(60) NULL,
+    nte VARCHAR(254) NULL,
+    itmcd VARCHAR(20) NULL,
+    sze VARCHAR(20) NULL,
+    SlsmId VARCHAR(6) NULL,
+    dt VARCHAR(8) NULL
+);
+
+-- Last number dialed of each dialer list.
+CREATE TABLE dtDlLstD94001 (
+    id INT AUTO_INCREMENT PRIMARY KEY,
+    lstNo INT NULL,
+    dt DATETIME NULL,
+    ttLst DOUBLE NULL,
+    ttClled DOUBLE NULL,
+    ttPdte DOUBLE NULL,
+    lstPgnTt INT NULL,
+    cab VARCHAR(80) NULL,
+    GrpSt VARCHAR(80) NULL,
+    sttus VARCHAR(60) NULL,
+    SlsmId VARCHAR(6) NULL,
+    St VARCHAR(60) NULL,
+    Cmpng VARCHAR(80) NULL
+);
+
+-- Items out of sale by store.
+CREATE TABLE dtItmout20120 (
+    id INT AUTO_INCREMENT PRIMARY KEY,
+    itmcd VARCHAR(20) NULL,
+    stcd VARCHAR(20) NULL,
+    nte VARCHAR(180) NULL,
+    ntfyd INT NULL
+);
+
+-- Skill sets (queues) of the agents.
+CREATE TABLE dtAgSkLs25102 (
+    id INT AUTO_INCREMENT PRIMARY KEY,
+    SlsmId VARCHAR(6) NULL,
+    Slsmn VARCHAR(80) NULL,
+    skst VARCHAR(20) NULL,
+    GrpNm VARCHAR(80) NULL,
+    GrpExt VARCHAR(20) NULL,
     CpnyID INT NULL
 );

@@ -84,44 +84,44 @@ BEGIN
 END //
 
 -- lannero: SetearStationHostName (frmLanneRo.13.vb); miroZa: SetearStationHostName (frmCMS.6.vb)
-CREATE PROCEDURE spUpdateSQLSttnHstnmdtLmSttn70101R2()
+CREATE PROCEDURE spUpdateSQLSttnHstnmdtLmSttn70101R2(IN phstnm VARCHAR(80), IN pslsmId VARCHAR(6), IN pdt VARCHAR(8), IN ptM VARCHAR(8), IN pIpAddr VARCHAR(40), IN pMnPort VARCHAR(10), IN pMnIpAddr VARCHAR(40), IN pusrExt VARCHAR(20), IN pusrtp VARCHAR(60), IN pidSttn BIGINT, IN pidCmpgn BIGINT, IN pidQgrp BIGINT)
 BEGIN
     UPDATE dtLmSttn70101 SET slsmid = pslsmId, dt = pdt, tM = ptM, IpAddr = pIpAddr, MnPort = pMnPort, MnIpAddr = pMnIpAddr,
            usrExt = pusrExt, usrtp = pusrtp, idSttn = pidSttn, idCmpgn = pidCmpgn, idQgrp = pidQgrp
     WHERE hstnm = phstnm;
 END //
 
--- lannero: SetOffOnLineCallStationMon (frmLanneRo.98.vb)
+-- lannero: SetOffOnLineCallStationMon (frmLanneRo.98.vb); miroZa: SetOffOnLineCallStationMon (frmCMS.36.vb)
 CREATE PROCEDURE spUpdateSQLSttnOlndtLmSttn70101(IN phstnm VARCHAR(80), IN poln INT, IN psttus VARCHAR(60), IN pslsmn VARCHAR(80), IN pcab VARCHAR(80))
 BEGIN
     UPDATE dtLmSttn70101 SET oln = poln, sttus = psttus, slsmn = pslsmn, cab = pcab WHERE hstnm = phstnm;
 END //
 
--- lannero: UpdateStatusCallStationMon2 (frmLanneRo.98.vb)
+-- lannero: UpdateStatusCallStationMon2 (frmLanneRo.98.vb); miroZa: UpdateStatusCallStationMon2 (frmCMS.36.vb)
 CREATE PROCEDURE spUpdateSQLSttnSttusdtLmSttn70101(IN phstnm VARCHAR(80), IN psttus VARCHAR(60), IN ptM VARCHAR(8))
 BEGIN
     UPDATE dtLmSttn70101 SET sttus = psttus, tM = ptM WHERE hstnm = phstnm;
 END //
 
--- lannero: UpdateStatusCallStationMon (frmLanneRo.98.vb)
+-- lannero: UpdateStatusCallStationMon (frmLanneRo.98.vb); miroZa: UpdateStatusCallStationMon (frmCMS.36.vb)
 CREATE PROCEDURE spUpdateSQLSttnSttusCllrdtLmSttn70101(IN phstnm VARCHAR(80), IN psttus VARCHAR(60), IN pph VARCHAR(30), IN pnm VARCHAR(80), IN ptM VARCHAR(8))
 BEGIN
     UPDATE dtLmSttn70101 SET sttus = psttus, ph = pph, nm = pnm, tM = ptM WHERE hstnm = phstnm;
 END //
 
--- lannero: FindCallStationMonStatisticRow (frmLanneRo.98.vb); miroZa: UpdateLoginDurationCallStationMon (frmCMS.19.vb)
+-- lannero: FindCallStationMonStatisticRow (frmLanneRo.98.vb); miroZa: FindCallStationMonStatisticRow (frmCMS.36.vb), UpdateLoginDurationCallStationMon (frmCMS.19.vb)
 CREATE PROCEDURE spGetlogdurcllsttonMondtLmSttc70103(IN phstnm VARCHAR(80), IN pdt VARCHAR(8))
 BEGIN
     SELECT * FROM dtLmSttc70103 WHERE hstnm = phstnm AND dt = pdt;
 END //
 
--- lannero: SetOffOnLineCallStationMonStatistic (frmLanneRo.98.vb)
+-- lannero: SetOffOnLineCallStationMonStatistic (frmLanneRo.98.vb); miroZa: SetOffOnLineCallStationMonStatistic (frmCMS.36.vb)
 CREATE PROCEDURE spInsertSQLSttcHstnmdtLmSttc70103(IN phstnm VARCHAR(80), IN pdt VARCHAR(8), IN ptmLgSt VARCHAR(8), IN psttus VARCHAR(60), IN pslsmn VARCHAR(80), IN pcab VARCHAR(80))
 BEGIN
     INSERT INTO dtLmSttc70103 (hstnm, dt, tmLgSt, sttus, slsmn, cab, ttlg) VALUES (phstnm, pdt, ptmLgSt, psttus, pslsmn, pcab, 0);
 END //
 
--- lannero: SetOffOnLineCallStationMonStatistic (frmLanneRo.98.vb)
+-- lannero: SetOffOnLineCallStationMonStatistic (frmLanneRo.98.vb); miroZa: SetOffOnLineCallStationMonStatistic (frmCMS.36.vb)
 CREATE PROCEDURE spUpdateSQLSttcSttusdtLmSttc70103(IN phstnm VARCHAR(80), IN pdt VARCHAR(8), IN psttus VARCHAR(60), IN pslsmn VARCHAR(80), IN pcab VARCHAR(80))
 BEGIN
     UPDATE dtLmSttc70103 SET sttus = psttus, slsmn = pslsmn, cab = pcab WHERE hstnm = phstnm AND dt = pdt;
@@ -376,7 +376,7 @@ BEGIN
 END //
 
 -- lannero: FillDeliveryOrderType (frmLanneRo.10.vb), StartLoadSection (frmLanneRo.9.vb)
-CREATE PROCEDURE spGetSQLSpdtCfSdlv35150Lst(IN pCpnyID INT)
+CREATE PROCEDURE spGetSQLSpdtCfSdlv35150Lst()
 BEGIN
     SELECT * FROM dtCfSdlv35150 ORDER BY id;
 END //

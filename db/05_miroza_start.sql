@@ -4,8 +4,8 @@ SET sql_mode = 'NO_ENGINE_SUBSTITUTION';
 
 DELIMITER //
 
--- lannero: frmSipServerSettings_Load (frmContacts.2.vb); miroZa: MainForm_Load (frmCMS.5.vb), fnDisplayAgentGroups (frmAcdGroupUsers.vb), fnDisplayAgentGroupsTreeview (frmAcdGroupUsers.vb)
-CREATE PROCEDURE spGetSQLAgentAgSctylst(IN pCpnyID INT)
+-- lannero: frmSipServerSettings_Load (frmContacts.2.vb); miroZa: MainForm_Load (frmCMS.5.vb), StartLoadSection (frmAcdGroupUsers.3.vb), fnDisplayAgentGroups (frmAcdGroupUsers.vb), fnDisplayAgentGroupsTreeview (frmAcdGroupUsers.vb)
+CREATE PROCEDURE spGetSQLAgentAgSctylst()
 BEGIN
     SELECT * FROM dtAgScty25100 ORDER BY SlsmN;
 END //

@@ -2,7 +2,7 @@
 # Starts the project's own MariaDB on 127.0.0.1 (private data folder under .run/), loads db/*.sql into the
 # EvviTix database and writes the ODBC DSN "EvviTix" into .run/odbc.ini. Source it: it exports ODBCINI.
 ROOT="$(cd "$(dirname "${BASH_SOURCE[0]}")/.." && pwd)"
-RUN="$ROOT/.run"
+RUN="${EVVITIX_RUN:-$ROOT/.run}"
 DB_PORT="${DB_PORT:-3317}"
 mkdir -p "$RUN"
 if ! mysqladmin --no-defaults --socket="$RUN/mysqld.sock" -uroot status >/dev/null 2>&1; then

@@ -113,8 +113,9 @@ Partial Public Class frmLanneRo
                 vboolTransferCallDone = True
                 BnTransferDial_Click(sender, e)
             ElseIf vboolTransferConferenceCallActivate = 2 Then
-                ' Mode 2 (conference) only sets the flag; nothing is dialled from here.
-                vboolTransferCallDone = True
+                ' Mode 2 (conference) only sets the flag that lets the next BnThreeWay_Click dial;
+                ' nothing is dialled from here.
+                vboolCallConferenceDone = True
             Else
 
                 ' Any other mode places a plain call.

@@ -341,6 +341,8 @@ Partial Public Class frmLanneRo
 
         If vboolExecutingChangeInSIPAccount = True Then
             vboolExecutingChangeInSIPAccount = False
+            ' The accounts cached at start are dropped, so the account just saved is read again.
+            If Not dtSpSrvr92101SIPServerAccount_DT Is Nothing Then dtSpSrvr92101SIPServerAccount_DT.Clear()
             'set up line status
             fnFindDefaultSipServerAccount()
             lblUserInf.Text = "User : " & varUserNameLoginDialer.ToLower.Trim

@@ -81,7 +81,7 @@ Partial Public Class frmLanneRo
         lvarStrStatusUserAccionFromDialer = varStrStatusUserAccionFromDialerAuto.Trim
 
 
-        If String.IsNullOrEmpty(m_vStrIncomingCallAgentCallId(srcdLineNo).ToString) = True Then
+        If String.IsNullOrEmpty(m_vStrIncomingCallAgentCallId(srcdLineNo)) = True Then
             m_vStrIncomingCallAgentCallId(srcdLineNo) = ""
         End If
 

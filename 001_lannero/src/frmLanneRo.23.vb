@@ -591,4 +591,22 @@ Partial Public Class frmLanneRo
 
     End Sub
 
+    ''' <summary>
+    ''' Starts the break chosen in the break options list (the first one when none is chosen) and
+    ''' closes the list.
+    ''' </summary>
+    Private Sub btnStartBreak_Click(sender As Object, e As EventArgs) Handles btnStartBreak.Click
+        tlpBreakOptionList.Visible = False
+        If lstBreakOptions.SelectedIndex = -1 And lstBreakOptions.Items.Count > 0 Then
+            lstBreakOptions.SelectedIndex = 0
+        End If
+        If lstBreakOptions.Text.Trim <> "" Then
+            GoBreakTime_Click(lstBreakOptions.Text.Trim)
+        End If
+    End Sub
+
+    Private Sub btnCloseBkOpt_Click(sender As Object, e As EventArgs) Handles btnCloseBkOpt.Click
+        tlpBreakOptionList.Visible = False
+    End Sub
+
 End Class

@@ -763,5 +763,126 @@ Partial Public Class frmLanneRo
         End Try
     End Sub
 
+#Region "Recorded calls and queue activities"
+
+    ''' <summary>
+    ''' Lists in the Recorded Calls tab the calls recorded (dtLmCRcd70110) on the dates chosen (from
+    ''' and to the times chosen when chkusedatetime is ticked), of the agent chosen ("ALL" for
+    ''' every one).
+    ''' </summary>
+    Private Sub cmdFilterCalls_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdFilterCalls.Click
+        Dim vdteIni As Date = dtpInitDate.Value.Date
+        Dim vdteFin As Date = dtpEndDate.Value.Date.AddDays(1)
+        If chkusedatetime.Checked Then
+            vdteIni = dtpInitDate.Value.Date.Add(dtpInitTime.Value.TimeOfDay)
+            vdteFin = dtpEndDate.Value.Date.Add(dtpEndTime.Value.TimeOfDay)
+        End If
+        Dim vdtCalls As DataTable = FindDataRowsSpOledb(Nothing, "{call spGetSQLTable70110CllRcdByDate (?,?)}", "select * from dtLmCRcd70110 where tmini >= ? and tmini < ? order by tmini", vdteIni, vdteFin)
+        If cmbUserIDFilter.Text.Trim <> "" And cmbUserIDFilter.Text.Trim.ToUpper <> "ALL" And vdtCalls.Columns.Contains("slsmid") Then
+            vdtCalls.DefaultView.RowFilter = "slsmid = '" & cmbUserIDFilter.Text.Trim.Replace("'", "''") & "'"
+        End If
+        dgrdCallList.DataSource = vdtCalls.DefaultView
+        tstlblTotalCalls.Text = vdtCalls.DefaultView.Count.ToString
+    End Sub
+
+    ''' <summary>
+    ''' Lists in the Queue Activities tab the queued calls (dtLmCRQu70112) on the dates chosen, of
+    ''' the agent, queue and disposition chosen ("ALL" for every one).
+    ''' </summary>
+    Private Sub cmdFilterCallsQ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdFilterCallsQ.Click
+        Dim vdteIni As Date = dtpInitDateQ.Value.Date
+        Dim vdteFin As Date = dtpEndDateQ.Value.Date.AddDays(1)
+        Dim vstrFilter As String = ""
+        If chkusedatetimeQ.Checked Then
+            vdteIni = dtpInitDateQ.Value.Date.Add(dtpInitTimeQ.Value.TimeOfDay)
+            vdteFin = dtpEndDateQ.Value.Date.Add(dtpEndTimeQ.Value.TimeOfDay)
+        End If
+        Dim vdtCalls As DataTable = FindDataRowsSpOledb(Nothing, "{call spGetSQLTable70112CllQueueByDate (?,?)}", "select * from dtLmCRQu70112 where InctmIni >= ? and InctmIni < ? order by InctmIni", vdteIni, vdteFin)
+        For Each vpair As String() In New String()() {New String() {"slsmId", cmbUserIDFilterQ.Text}, New String() {"Grp", cmbQueueList.Text}, New String() {"sttus", cmbDispositionQ.Text}}
+            If vpair(1).Trim <> "" And vpair(1).Trim.ToUpper <> "ALL" And vdtCalls.Columns.Contains(vpair(0)) Then
+                If vstrFilter <> "" Then vstrFilter = vstrFilter & " and "
+                vstrFilter = vstrFilter & vpair(0) & " = '" & vpair(1).Trim.Replace("'", "''") & "'"
+            End If
+        Next
+        vdtCalls.DefaultView.RowFilter = vstrFilter
+        dgrdQueueCalls.DataSource = vdtCalls.DefaultView
+    End Sub
+
+    ''' <summary>
+    ''' The recording file (Pthflenm) of the row selected in the call list, "" when there is none.
+    ''' </summary>
+    Private Function SelectedRecordingFile() As String
+        If dgrdCallList.CurrentRow Is Nothing OrElse Not dgrdCallList.Columns.Contains("Pthflenm") Then Return ""
+        Return dgrdCallList.CurrentRow.Cells("Pthflenm").Value.ToString.Trim
+    End Function
+
+    ''' <summary>
+    ''' Plays the recording of the selected call (a paused one goes on); TimerRefreshUsers follows
+    ''' it on ProgressBarWave.
+    ''' </summary>
+    Private Sub tstbtnPlayWave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tstbtnPlayWave.Click
+        Try
+            If Not g_audioFile Is Nothing AndAlso g_audioFile.Paused Then
+                g_audioFile.Play()
+                Exit Sub
+            End If
+            Dim vstrFile As String = SelectedRecordingFile()
+            If vstrFile = "" Or Not File.Exists(vstrFile) Then
+                lblDisplayInfo.Text = "Recording not found"
+                Exit Sub
+            End If
+            If Not g_audioFile Is Nothing Then g_audioFile.Stop()
+            g_audioFile = New Microsoft.DirectX.AudioVideoPlayback.Audio(vstrFile)
+            g_audioFile.Play()
+            g_audioPlayBackEnabled = True
+        Catch ex As Exception
+            UpdateLog("Error 3901003 " & ex.Message, CurDir.Trim & "\Logfile.txt")
+        End Try
+    End Sub
+
+    Private Sub tstbtnPauseWave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tstbtnPauseWave.Click
+        If Not g_audioFile Is Nothing Then g_audioFile.Pause()
+    End Sub
+
+    Private Sub tstbtnStopWave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tstbtnStopWave.Click
+        If Not g_audioFile Is Nothing Then g_audioFile.Stop()
+        ProgressBarWave.Visible = False
+    End Sub
+
+    ''' <summary>
+    ''' Copies recordings into a folder the user picks: the selected call's, or those of every
+    ''' listed call. A file already in the folder is left as it is.
+    ''' </summary>
+    Private Sub ExportRecordings(ByVal pAll As Boolean)
+        Dim vfldrDialog As New FolderBrowserDialog
+        Dim vlstFiles As New List(Of String)
+        vfldrDialog.ShowNewFolderButton = True
+        If vfldrDialog.ShowDialog <> DialogResult.OK Then Exit Sub
+        If pAll Then
+            For Each vrowCall As DataGridViewRow In dgrdCallList.Rows
+                If Not vrowCall.IsNewRow AndAlso dgrdCallList.Columns.Contains("Pthflenm") Then vlstFiles.Add(vrowCall.Cells("Pthflenm").Value.ToString.Trim)
+            Next
+        Else
+            vlstFiles.Add(SelectedRecordingFile())
+        End If
+        For Each vstrFile As String In vlstFiles
+            Try
+                If vstrFile <> "" AndAlso File.Exists(vstrFile) Then
+                    File.Copy(vstrFile, Path.Combine(vfldrDialog.SelectedPath, Path.GetFileName(vstrFile)))
+                End If
+            Catch ex As IOException
+            End Try
+        Next
+    End Sub
+
+    Private Sub tstBtnExportSel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tstBtnExportSel.Click
+        ExportRecordings(False)
+    End Sub
+
+    Private Sub tstBtnExportAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tstBtnExportAll.Click
+        ExportRecordings(True)
+    End Sub
+
+#End Region
 
 End Class

@@ -93,9 +93,8 @@ Partial Public Class frmLanneRo
 
         Try
             ' The last checked button wins. With none checked, the category tag and name stay
-            ' empty. A toolbar item that is not a ToolStripButton fails the cast and ends up in
-            ' the catch below.
-            For Each vstrCategoryOpt As ToolStripButton In ctToolBarGral3MenuCategory.Items
+            ' empty. Toolbar items that are not buttons (separators, labels) are skipped.
+            For Each vstrCategoryOpt As ToolStripButton In ctToolBarGral3MenuCategory.Items.OfType(Of ToolStripButton)()
 
                 If vstrCategoryOpt.Checked Then
                     vstrMenuItemOptSelected = vstrCategoryOpt.Tag

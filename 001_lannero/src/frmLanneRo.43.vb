@@ -103,7 +103,7 @@ Partial Public Class frmLanneRo
         vstrItemThisClickid = aioItemCode
         ' The checked category supplies the category id and name for the new line. If several are
         ' checked, the last one wins; if none is checked, both stay empty.
-        For Each btncat In ctToolBarGral3MenuCategory.Items
+        For Each btncat In ctToolBarGral3MenuCategory.Items.OfType(Of ToolStripButton)()
             If btncat.Checked = True Then
                 vstrPizzaItemTopitemid = btncat.Tag
                 vstrPizzaItemName = btncat.Text

@@ -115,7 +115,7 @@ Partial Public Class frmLanneRo
 
                 intStep = 9
                 'get category info
-                For Each btn As ToolStripButton In ctToolBarGral3MenuCategory.Items
+                For Each btn As ToolStripButton In ctToolBarGral3MenuCategory.Items.OfType(Of ToolStripButton)()
                     If btn.Checked = True Then
                         vstrCategory = btn.Tag
                         vstrCateName = btn.Text

@@ -120,7 +120,7 @@ Partial Public Class frmLanneRo
                 iintPosition = 9
                 ' The category label and description come from the checked category button. If
                 ' several are checked, the last one wins. If none is checked, both stay empty.
-                For Each aioNewToolBarItem As ToolStripButton In ctToolBarGral3MenuCategory.Items
+                For Each aioNewToolBarItem As ToolStripButton In ctToolBarGral3MenuCategory.Items.OfType(Of ToolStripButton)()
                     If aioNewToolBarItem.Checked = True Then
                         aioMenuCategoryLabel = aioNewToolBarItem.Tag
                         aioMenuDescription = aioNewToolBarItem.Text

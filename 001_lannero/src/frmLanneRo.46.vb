@@ -209,7 +209,7 @@ Partial Public Class frmLanneRo
                 vintPos = 9
                 ' If more than one category button is checked, the last one wins; with none
                 ' checked, the menu id stays empty.
-                For Each vctToolBarButton As ToolStripButton In ctToolBarGral3MenuCategory.Items
+                For Each vctToolBarButton As ToolStripButton In ctToolBarGral3MenuCategory.Items.OfType(Of ToolStripButton)()
                     If vctToolBarButton.Checked Then
                         vstrCurrentMenuID = vctToolBarButton.Tag
                         vstrCurrentMenuDescipSearch = vctToolBarButton.Text

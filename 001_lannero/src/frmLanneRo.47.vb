@@ -172,9 +172,8 @@ Partial Public Class frmLanneRo
             Try
                 ' The checked category button supplies the category id (its Tag) and its
                 ' description. If several are checked, the last one wins; if none is, both stay
-                ' Nothing. A strip item that is not a ToolStripButton makes the cast throw, which
-                ' ends the scan at that item.
-                For Each mbtnMy As ToolStripItem In ctToolBarGral3MenuCategory.Items
+                ' Nothing. Strip items that are not buttons (separators, labels) are skipped.
+                For Each mbtnMy As ToolStripItem In ctToolBarGral3MenuCategory.Items.OfType(Of ToolStripButton)()
                     If CType(mbtnMy, ToolStripButton).Checked = True Then
                         tmpCatId = CType(mbtnMy, ToolStripButton).Tag
                         tmpCatDescription = CType(mbtnMy, ToolStripButton).Text

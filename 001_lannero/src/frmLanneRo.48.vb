@@ -84,7 +84,7 @@ Partial Public Class frmLanneRo
             Dim btn As ToolStripButton
             ' If several category buttons are checked, the last one wins. If none is checked, the
             ' category sequence and name stay empty.
-            For Each btn In ctToolBarGral3MenuCategory.Items
+            For Each btn In ctToolBarGral3MenuCategory.Items.OfType(Of ToolStripButton)()
                 If btn.Checked Then
                     lngCatSeq = btn.Tag
                     strMenuCAt = btn.Text

@@ -93,7 +93,7 @@ Partial Public Class frmLanneRo
             vstrItemCodeBevAloha = aioItemCode
 
             'Find the size
-            For Each btnSizeCat As ToolStripButton In ctToolBarGral3MenuCategory.Items
+            For Each btnSizeCat As ToolStripButton In ctToolBarGral3MenuCategory.Items.OfType(Of ToolStripButton)()
 
                 ' If several size buttons are checked, the last one wins. With none checked, the
                 ' size ID and name stay empty.

@@ -298,6 +298,11 @@ Partial Public Class frmLanneRo
             Catch ex As Exception
                 MsgBox("finding modfier " + Err.Description)
             End Try
+            ' The offer's items are shown in the grid panel, whose Ok adds the offer to the order.
+            If grdItemsMod0.Rows.Count > 0 Then
+                tlpFN6ModifiersGrid.BringToFront()
+                tlpFN6ModifiersGrid.Visible = True
+            End If
         Catch ex As Exception
 
         End Try

@@ -11,6 +11,36 @@ Partial Public Class frmLanneRo
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
+    ''' The note buttons open the notes panel for a delivery note (1), an order note (2) or a note of
+    ''' the selected product (3), with the box of that note shown.
+    ''' </summary>
+    Private Sub tsbtnNote_Click(sender As System.Object, e As System.EventArgs) Handles tsbtnDeliveryNote.Click, tsbtnOrderNote.Click, tsbtnProductNote.Click
+        If sender Is tsbtnDeliveryNote Then
+            m_vintNoteTypeSelected = 1
+        ElseIf sender Is tsbtnOrderNote Then
+            m_vintNoteTypeSelected = 2
+        Else
+            m_vintNoteTypeSelected = 3
+        End If
+        lblNoteLabel.Text = CType(sender, ToolStripButton).Text & ":"
+        txtOrderNote1Delivery.Visible = (m_vintNoteTypeSelected = 1)
+        txtOrderNote2Order.Visible = (m_vintNoteTypeSelected = 2)
+        txtOrderNote0Products.Visible = (m_vintNoteTypeSelected = 3)
+        tlpPanelNotes.BringToFront()
+        tlpPanelNotes.Visible = True
+    End Sub
+
+    ''' <summary>
+    ''' The custom note button opens the kitchen, bar, pizza and hot comments.
+    ''' </summary>
+    Private Sub tsbtnCustomNote_Click(sender As System.Object, e As System.EventArgs) Handles tsbtnCustomNote.Click
+        m_gvintPixelCustomNoteSelected = 0
+        txtPixelCustomNote.Text = ""
+        tlpPixelCustomNote.BringToFront()
+        tlpPixelCustomNote.Visible = True
+    End Sub
+
+    ''' <summary>
     ''' Saves the typed note according to m_vintNoteTypeSelected, then hides the notes panel. Errors
     ''' are swallowed, and the panel is still hidden when one occurs.
     ''' </summary>

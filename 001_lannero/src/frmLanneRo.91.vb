@@ -281,6 +281,26 @@ EndCmdCheckifAgenthasCoaching:
         End If
         FillDeliveryZone("", m_vintSetEnableCallCenterIDActivate, m_vintSetSelectedCallCenterID)
     End Sub
+    ''' <summary>
+    ''' The store the agent picks: its code follows in cmbStoresId (read when the order is saved)
+    ''' and its delivery zones are listed.
+    ''' </summary>
+    Private Sub cmbStores_SelectionChangeCommitted(sender As System.Object, e As System.EventArgs) Handles cmbStores.SelectionChangeCommitted
+        Dim vintSetEnableCallCenterIDActivate As Integer = 0
+        Dim vintSetSelectedCallCenterID As Integer = 0
+        If m_vboolEnabledCompanyID Then
+            vintSetSelectedCallCenterID = vintSelectedCallCpnyID
+            vintSetEnableCallCenterIDActivate = 1
+        End If
+        If cmbStores.SelectedIndex < cmbStoresId.Items.Count Then cmbStoresId.SelectedIndex = cmbStores.SelectedIndex
+        FillDeliveryZone(cmbStoresId.Text.Trim, vintSetEnableCallCenterIDActivate, vintSetSelectedCallCenterID)
+    End Sub
+    ''' <summary>
+    ''' The delivery zone the agent picks sends the order to the store that serves it.
+    ''' </summary>
+    Private Sub ctCmbDeliveryZone_SelectionChangeCommitted(sender As System.Object, e As System.EventArgs) Handles ctCmbDeliveryZone.SelectionChangeCommitted
+        SetStoreDeliveryzone()
+    End Sub
     Private Sub grdShoppingCar_CellDoubleClick(sender As System.Object, e As System.Windows.Forms.DataGridViewCellEventArgs) Handles grdShoppingCar.CellDoubleClick
     End Sub
     Private Sub btnChanceProduct_Click(sender As System.Object, e As System.EventArgs) Handles btnChanceProduct.Click
@@ -292,13 +312,13 @@ EndCmdCheckifAgenthasCoaching:
         End Try
         Try
             vlngPositionItemChangeSelected = grdShoppingCar.CurrentRow.Index
-            ' Cart grid columns used here: 16 is the item type, 2 the price, 0 the quantity.
+            ' Cart grid columns used here: 16 is the item type, 2 the description, 0 the quantity.
             Dim strItemTypeID As String = grdShoppingCar.Rows(grdShoppingCar.CurrentRow.Index).Cells(16).Value.ToString.Trim
-            ' Type 1 items get a blank price, so the change-price panel below is never shown for
-            ' them; only type 2 with a non-empty price opens it.
-            If strItemTypeID = CStr(1) Then
+            ' Type 2 (modifier) lines get a blank product, so the change panel below is only shown
+            ' for item lines (type 1), whose quantity is in column 0.
+            If strItemTypeID = CStr(2) Then
                 txtCPInf62SelProdNewPrice.Text = ""
-            ElseIf strItemTypeID = CStr(2) Then
+            ElseIf strItemTypeID = CStr(1) Then
                 txtCPInf62SelProdNewPrice.Text = grdShoppingCar.Rows(grdShoppingCar.CurrentRow.Index).Cells(2).Value.ToString.Trim
             End If
             Try
@@ -344,6 +364,53 @@ EndCmdCheckifAgenthasCoaching:
             chkOrderPrepay.Visible = True
             lblPaymentMthTitle.Text = "Payment Method"
         End If
+    End Sub
+    ''' <summary>
+    ''' Applies the coupon or discount chosen in the list as a cart line of negative price: the
+    ''' amount typed, or else the coupon's own amount; with the percent box checked, that percent of
+    ''' the order subtotal. The panel closes and the totals are recalculated.
+    ''' </summary>
+    Private Sub btnApplyDiscountList44_Click(sender As System.Object, e As System.EventArgs) Handles btnApplyDiscountList44.Click
+        Dim vintDiscount As Integer = lstPaymentMethodPixel5.SelectedIndex
+        Try
+            If vintDiscount < 0 Then
+                MsgBox("Please select the discount.", MsgBoxStyle.Information)
+                Exit Sub
+            End If
+            Dim vdblAmount As Double = Val(lstPaymentMethodPixel7.Items(vintDiscount).ToString)
+            If IsNumeric(txtCPInf61DiscountAmount.Text.Trim) Then vdblAmount = CDbl(txtCPInf61DiscountAmount.Text.Trim)
+            If chkCPInfEnbldDiscountPercent.Checked Then vdblAmount = ClearTexboxCommaValue(txtOrderGranSubTotal.Text) * vdblAmount / 100
+            vdblAmount = -Math.Round(Math.Abs(vdblAmount), m_vintGeneralDecimalRoundingPoint)
+            Dim vstrRndDoc As String = fSearchRandom(6)
+            Dim vlngRow As Long = AddPizzaItemsGridRow("1", lstPaymentMethodPixel6.Items(vintDiscount).ToString, "", lstPaymentMethodPixel5.Items(vintDiscount).ToString, 1, 1, 0, 0, vstrActiveMenuOpt, "", 0, "", vstrRndDoc, vstrRndDoc, 0)
+            If vlngRow >= 0 Then
+                grdShoppingCar.Rows(CInt(vlngRow)).Cells(3).Value = vdblAmount
+                grdShoppingCar.Rows(CInt(vlngRow)).Cells(4).Value = vdblAmount
+                grdShoppingCar.Rows(CInt(vlngRow)).Cells(13).Value = "1"
+                grdShoppingCar.Rows(CInt(vlngRow)).Cells(41).Value = vstrRndDoc
+                RecalculateGranTotal()
+            End If
+            txtCPInf61DiscountAmount.Text = ""
+            tlpFN11DiscountList.Visible = False
+        Catch ex As Exception
+            MsgBox("Error #9101001, " & Err.Description & ". Please contact your system manager.")
+        End Try
+    End Sub
+    Private Sub btnCancelDiscountList44_Click(sender As System.Object, e As System.EventArgs) Handles btnCancelDiscountList44.Click
+        tlpFN11DiscountList.Visible = False
+    End Sub
+    ''' <summary>
+    ''' Takes the discounts applied (the lines of negative total) off the order.
+    ''' </summary>
+    Private Sub btnDeleteDiscount_Click(sender As System.Object, e As System.EventArgs) Handles btnDeleteDiscount.Click
+        For vintRow As Integer = grdShoppingCar.Rows.Count - 1 To 0 Step -1
+            If ClearTexboxCommaValue(ShoppingCarCellText(grdShoppingCar.Rows(vintRow), 4)) < 0 Then grdShoppingCar.Rows.RemoveAt(vintRow)
+        Next
+        For vintRow As Integer = 0 To grdShoppingCar.Rows.Count - 1
+            grdShoppingCar.Rows(vintRow).Cells(22).Value = vintRow
+        Next
+        RecalculateGranTotal()
+        tlpFN11DiscountList.Visible = False
     End Sub
     Private Sub grdShoppingCar_DoubleClick(sender As System.Object, e As System.EventArgs) Handles grdShoppingCar.DoubleClick
         Dim intTempLoc As Integer = 0

@@ -445,5 +445,28 @@ Partial Public Class frmLanneRo
 
     End Sub
 
+    ''' <summary>
+    ''' The company buttons of the order, call and queue searches open the company choice.
+    ''' </summary>
+    Private Sub btnSelCompany_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSelCompanyOrd.Click, btnSelCompanyCall.Click, btnSelCompanyQueue.Click
+        tlpSelectCompany.BringToFront()
+        tlpSelectCompany.Visible = True
+    End Sub
+
+    Private Sub cmbCompanySelected_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbCompanySelected.SelectedIndexChanged
+        If cmbCompanySelected.SelectedIndex < cmbCompanySelectedID.Items.Count Then cmbCompanySelectedID.SelectedIndex = cmbCompanySelected.SelectedIndex
+    End Sub
+
+    ''' <summary>
+    ''' Ok keeps the company chosen as the default company and loads its settings.
+    ''' </summary>
+    Private Sub btnCloseCompanySel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCloseCompanySel.Click
+        If IsNumeric(cmbCompanySelectedID.Text.Trim) Then
+            vintSelectedDefaultCpnyID = CInt(cmbCompanySelectedID.Text.Trim)
+            FindCompanyInfoByCpnyID(vintSelectedDefaultCpnyID)
+        End If
+        tlpSelectCompany.Visible = False
+    End Sub
+
 
 End Class

@@ -666,7 +666,6 @@ Partial Public Class frmLanneRo
             lblCallerInfo.Text = "Name " & vCallerName & " Phone " & phonenumberOnCallerId
             If phonenumberOnCallerId <> "NOPHONE" And FindAnyLineBusy() = False Then
                 txtPhoneClient.Text = phonenumberOnCallerId
-                cmbNumberToDial.Text = phonenumberOnCallerId
                 FindClientDataFields(phonenumberOnCallerId)
                 varClientNameIncomingCall = txtClientName.Text.Trim
             End If
@@ -771,7 +770,7 @@ Partial Public Class frmLanneRo
                 m_vintAgentWrapupTimeCallTypeInbound(e.lineNo) = 0
                 If vBoolOnRecordingCall(e.lineNo) = False Then
                     varCallTypeRecordingCallNow(e.lineNo) = "OutBound"
-                    fmTAPIExRecord(vStrEdFileNameRecordwaveOnOutBoundCall(e.lineNo), e.lineNo)
+                    fmTAPIExRecord(If(vStrEdFileNameRecordwaveOnOutBoundCall(e.lineNo), ""), e.lineNo)
                 End If
             Else
                 m_vintAgentWrapupTimeCallTypeInbound(e.lineNo) = 1
@@ -780,7 +779,7 @@ Partial Public Class frmLanneRo
                 varPDNameClientCallingInboundNow(e.lineNo) = txtClientName.Text.Trim
                 m_vcntCountForTotalHandlinCallsInbound = m_vcntCountForTotalHandlinCallsInbound + 1
                 If mvboolRejectingCallDonotRecord = False Then
-                    fmTAPIExRecord(vStrEdFileNameRecordwaveOnInBoundCall(e.lineNo), e.lineNo)
+                    fmTAPIExRecord(If(vStrEdFileNameRecordwaveOnInBoundCall(e.lineNo), ""), e.lineNo)
                 Else
                     mvboolRejectingCallDonotRecord = False
                 End If
@@ -2189,6 +2188,33 @@ Partial Public Class frmLanneRo
         Catch ex As Exception
             UpdateLog("Error 320120 " & ex.Message, CurDir.Trim & "\Logfile.txt")
         End Try
+    End Sub
+
+#End Region
+
+#Region "Telephony: SIP account"
+
+    ''' <summary>
+    ''' Opens the SIP settings: this host's SIP user (frmSipUserDetails) when the account does not
+    ''' use its general login, otherwise the account in use (frmSipSettingslte). A change saved
+    ''' there is taken up by TimerQuery once the form exits.
+    ''' </summary>
+    Private Sub tstbtnServerPROXY_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tstbtnServerPROXY.Click
+        vboolExecutingChangeInSIPAccount = False
+        TimerQuery.Enabled = True
+        If vboolUseGeneralVoIpSipLoginParameters = False Then
+            Dim frmSipUserDetailsX As New frmSipUserDetails
+            frmSipUserDetailsX.Tag = varStrStationHostNameMonitoring.Trim
+            frmSipUserDetailsX.Show()
+        Else
+            Dim frmSipSettingsltelX As New frmSipSettingslte
+            frmSipSettingsltelX.Tag = vstrSipServerAccountSelected.Trim
+            frmSipSettingsltelX.Show()
+        End If
+    End Sub
+
+    Private Sub tstmnuSipAccount_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tstmnuSipAccount.Click
+        tstbtnServerPROXY_Click(sender, e)
     End Sub
 
 #End Region

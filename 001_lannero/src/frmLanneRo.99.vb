@@ -277,9 +277,10 @@ Partial Public Class frmLanneRo
     ''' <summary>
     ''' Recalculates the order totals from the cart: column 4 is the line total and column 5 its
     ''' tax. Lines with a negative total (discounts and coupons) make up the discount box; the
-    ''' others the subtotal. The total due adds the tax, the service charge and the tip.
+    ''' others the subtotal. The total due adds the tax, the service charge and the tip; a tip typed
+    ''' counts at once.
     ''' </summary>
-    Public Sub RecalculateGranTotal()
+    Public Sub RecalculateGranTotal() Handles txtPropinaVoluntaria.TextChanged
         Dim vdblSubTotal As Double = 0
         Dim vdblDiscount As Double = 0
         Dim vdblTax As Double = 0
@@ -416,7 +417,7 @@ Partial Public Class frmLanneRo
             End If
             Dim vdblTotal As Double = Math.Round(pQty * vdblPrice, m_vintGeneralDecimalRoundingPoint)
             Dim vdblTax As Double = 0
-            If Val(FindItemOrderRowField(rowItem, "txPymnt")) <> 0 Then
+            If FindItemOrderRowField(rowItem, "txPymnt") = "True" OrElse Val(FindItemOrderRowField(rowItem, "txPymnt")) <> 0 Then
                 vdblTax = Math.Round(vdblTotal * Val(FindItemOrderRowField(rowItem, "tx1")) / 100, m_vintGeneralDecimalRoundingPoint)
             End If
 
@@ -1273,7 +1274,8 @@ Partial Public Class frmLanneRo
     ''' Saves the order on screen and sends it on. The mode sets the status and transaction type:
     ''' sales (the policy's default status, type 1), draft ("DRAFT", 2) or future ("FUTURE", 3). A new
     ''' order takes the next order number; an order loaded for editing keeps its number and its lines
-    ''' are replaced. The header, the item lines (dtSoRtOd20108) with their modifiers
+    ''' are replaced, except a sent sale sent again as a sale while the policy does not let sales
+    ''' orders be updated: that one is saved as a new order. The header, the item lines (dtSoRtOd20108) with their modifiers
     ''' (dtSoRtMd20116), the report header and lines are written; then a Pixel sales order is
     ''' forwarded to the store, the order goes to the web ordering service and the web printer when
     ''' they are in use, and the screen is cleared for the next order.
@@ -1326,6 +1328,7 @@ Partial Public Class frmLanneRo
             If vstrOrderIdClient.Trim = "" Then SaveCustomerOrderInf()
             vlngIDCustCallOrderNm = FindIDCallOrderName(sqlConncnConEvviTix5_cllid)
             vboolModifying = (vstrOrderId.Trim <> "")
+            If vboolModifying AndAlso vintTrxTp = 1 AndAlso Not vboolPolicyEnabledUpdateSalesOrder AndAlso Modgrl.FindOrderTrnsactTypeDataInfo(vstrOrderId.Trim, False, 0, sqlConncnConEvviTix4Src) = 1 Then vboolModifying = False
             If Not vboolModifying Then vstrOrderId = FindNextIdNumber("IdOrd", 8)
             vstrOrderNo = vstrOrderId.Trim
             m_vstrCurrentIdOrderNoInUse = vstrOrderNo
@@ -1381,11 +1384,11 @@ Partial Public Class frmLanneRo
                                                  Strings.Left(ShoppingCarCellText(rowLine, 39), 20)})
                 If vboolCpny Then lstValues.Add(pCpnyID)
                 If ShoppingCarCellText(rowLine, 16) = "2" Then
-                    ExecuteSpOledb(IIf(vboolCpny, "{call SpInsertdtSoRtMd20116Cpny(?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)}", "{call SpInsertdtSoRtMd20116(?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)}"),
+                    ExecuteSpOledb(If(vboolCpny, "{call SpInsertdtSoRtMd20116Cpny(?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)}", "{call SpInsertdtSoRtMd20116(?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)}"),
                                    "INSERT INTO dtSoRtMd20116 (SOPNUMBR, ITEMNUMBR, ITEMID, QTY, MODCODE, MODGRPID, ITEMMODNAME, prc, Tt, txMto, ModModId, ItmModId, itmid, prntid, answid, answprc, frcdansw, cbitmid, cbitmtp, cbGrpid, CboGrpObj, cboMlInf1, cbgrpitm) VALUES (?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)",
                                    lstValues.ToArray)
                 Else
-                    ExecuteSpOledb(IIf(vboolCpny, "{call SpInsertdtSoRtOd20108Cpny(?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)}", "{call SpInsertdtSoRtOd20108(?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)}"),
+                    ExecuteSpOledb(If(vboolCpny, "{call SpInsertdtSoRtOd20108Cpny(?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)}", "{call SpInsertdtSoRtOd20108(?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)}"),
                                    "INSERT INTO dtSoRtOd20108 (IdOrd, tp, qty, szeId, Itmcd, prc, Tt, txMto, cst, Nte, ItmModId, itmid, prntid, answid, answprc, frcdansw, cbitmid, tpCpn, prcappld, keyopt, cbitmtp, cbGrpid, CboGrpObj, cboMlInf1, cbgrpitm) VALUES (?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)",
                                    lstValues.ToArray)
                 End If

@@ -106,7 +106,7 @@ Partial Public Class frmLanneRo
                 intStep = 9
                 ' When several category buttons are checked, the last one in toolbar order
                 ' supplies the category.
-                For Each Itm As ToolStripButton In ctToolBarGral3MenuCategory.Items
+                For Each Itm As ToolStripButton In ctToolBarGral3MenuCategory.Items.OfType(Of ToolStripButton)()
                     If Itm.Checked Then
                         strCatIdOrder = Itm.Tag
                         strCatNameOrder = Itm.Text

@@ -271,6 +271,7 @@ Partial Public Class frmSipSettingslte
         If psqlType = 1 Then
             myCmd.CommandType = CommandType.Text
         Else
+            myCmd.CommandText = "{call " & pSqlQuery.Trim & "}"
             myCmd.CommandType = CommandType.StoredProcedure
         End If
 

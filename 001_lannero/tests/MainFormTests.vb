@@ -13,4 +13,15 @@ Public Class MainFormTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub LoadPastTheLicenceChecksFillsTheStoresAndCompanies()
+        MessageBoxes.Shown.Clear()
+        Using frm As frmLanneRo = LanneroForm.Create()
+            Application.DoEvents()
+            Assert.DoesNotContain(MessageBoxes.Shown, Function(m) m.Contains("Error"))
+            Assert.True(frm.cmbOrderBranch.Items.Count > 0)
+            Assert.True(frm.cmbCompanySelected.Items.Count > 0)
+        End Using
+    End Sub
+
 End Class

@@ -5,6 +5,7 @@
 Public Module TestDb
 
     Public Sub Connect()
+        MessageBoxes.Watch()
         EvviTixVariables.m_gvintWorkingDatabaseType_SQLServer_Access = 1
         EvviTixVariables.m_gvintWorkingStoreProc_SQLServer_Enabled = 1
         ConnModule.SetConnectionString()

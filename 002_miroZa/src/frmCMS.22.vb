@@ -595,7 +595,7 @@ Partial Public Class frmCMS
 
             ' In a custom format, "/" is replaced by the current culture's date separator, so the
             ' stored text follows the machine's culture.
-            SetClientDataField(xvcallingNumber.Trim, "ph", "lstdtcll", Now().ToString("MM/dd/yyyy"))
+            SetClientDataField("ph", xvcallingNumber.Trim, "lstdtcll", Now().ToString("MM/dd/yyyy"))
 
             ' This is reached only after the stamp succeeded, because an exception skips it.
             EvviTixVariables.varStrStatusUserAccionFromDialerAuto = "" 'Tomado la reuuesta

@@ -370,10 +370,10 @@ Partial Public Class frmCMS
             If m_gvintWorkingDatabaseType_SQLServer_Access = 1 Then
                 ' VERIFY MAC ADDRESS
 
-                Dim bolMacAddressFoundOrValid As Boolean = VerifyMacAddress(varMacAddress)
+                Dim bolMacAddressFoundOrValid As Boolean = VerifyMacAddress(varMacAddress, sqlConncnConEvviTix)
 
                 If bolMacAddressFoundOrValid = True Then
-                    If VerifyAuthorizationKey(varMacAddress) = False Then
+                    If VerifyAuthorizationKey(varMacAddress, sqlConncnConEvviTix) = False Then
                         vboolShowAuthorizationKeyForm = True
                     Else
                         vboolShowAuthorizationKeyForm = False
@@ -389,7 +389,7 @@ Partial Public Class frmCMS
                     ' happened inside the dialog.
                     m_gvBoolAutorizationKeyAllreadyActivated = False
 
-                    SetActivationKey(varMacAddress)
+                    SetActivationKey(varMacAddress, sqlConncnConEvviTix)
                     m_vgstrActivationKeyMacAddressSelected = varMacAddress
 
 

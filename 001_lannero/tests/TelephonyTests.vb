@@ -1,0 +1,412 @@
+''' <summary>
+''' The telephony jobs of frmLanneRo (L2-L11): on/off line and registration, dialing, incoming calls,
+''' line handling, transfer and conference, recordings, agent state, coaching, the campaign dialer and
+''' the SIP account settings. The softphone is the VaxSIP stand-in; the events it posts for what the
+''' program asks arrive on the form's thread once the messages are pumped (Application.DoEvents).
+''' </summary>
+Public Class TelephonyTests
+
+    Private Const HostName As String = "telephony-host"
+    Private Const AgentId As String = "TA1"
+
+    ''' <summary>Runs one statement on the test database; values go in the order of the ? markers.</summary>
+    Private Shared Sub Sql(ByVal strSql As String, ByVal ParamArray values() As Object)
+        Using cn As New Odbc.OdbcConnection("DSN=EvviTix;UID=evvitix;PWD=evvitix")
+            cn.Open()
+            Using cmd As New Odbc.OdbcCommand(strSql, cn)
+                For Each v In values
+                    cmd.Parameters.AddWithValue("@p" & cmd.Parameters.Count, v)
+                Next
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+    End Sub
+
+    ''' <summary>The rows of a query on the test database.</summary>
+    Private Shared Function Rows(ByVal strSql As String, ByVal ParamArray values() As Object) As DataTable
+        Dim dt As New DataTable
+        Using cn As New Odbc.OdbcConnection("DSN=EvviTix;UID=evvitix;PWD=evvitix")
+            Using cmd As New Odbc.OdbcCommand(strSql, cn)
+                For Each v In values
+                    cmd.Parameters.AddWithValue("@p" & cmd.Parameters.Count, v)
+                Next
+                Using da As New Odbc.OdbcDataAdapter(cmd)
+                    da.Fill(dt)
+                End Using
+            End Using
+        End Using
+        Return dt
+    End Function
+
+    Private Shared Function RecordFolder() As String
+        Dim strFolder As String = Path.Combine(Path.GetTempPath(), "lannero-recordings")
+        Directory.CreateDirectory(strFolder)
+        Return strFolder
+    End Function
+
+    ''' <summary>
+    ''' The default SIP account of this host (two lines, registering to the proxy on this machine,
+    ''' general login), the station's monitoring row and the agent, then the form as Load leaves it,
+    ''' with the softphone's window made as a shown form makes it.
+    ''' </summary>
+    Private Shared Function CreateForm() As frmLanneRo
+        Sql("DELETE FROM dtSpSrvr92101 WHERE AccNm = 'TelAccount'")
+        Sql("INSERT INTO dtSpSrvr92101 (AccNm, LgUsr, Pwd, DplyNm, LocDom, VopSpPxy, TtGrlLn, OnRgstrSipPxy, OnGrlUsrSip, OnDplyNmGrl, AccOnOffr, AnsOnOffr, CdcG711A, CdcG711U, CdcGsm610, CdciLbc, VopEchoCncl, VopAgc, VopMicBoost, VopNDisturb, CallRecPath) VALUES ('TelAccount', '101', '101', 'Agent 101', '127.0.0.1', '127.0.0.1', 2, 1, 1, 1, 0, 0, 0, 1, 0, 0, 1, 0, 0, 0, ?)", RecordFolder())
+        Sql("DELETE FROM dtSpDpln92001 WHERE AccNm = 'TelAccount'")
+        Sql("INSERT INTO dtSpDpln92001 (AccNm, dpln, strsb, sb, sblng, strtrk, trk, trklng, RtngDscn, enbld) VALUES ('TelAccount', '(xxxxxxxxxxxx){0}', '(|)', 'xxxxxxxxxxxx', 12, '{|}', '0', 1, 0, 1)")
+        Sql("UPDATE dtCfCfgn35001 SET SpAccntDef = 'TelAccount'")
+        Sql("DELETE FROM dtLmSttn70101 WHERE hstnm = ?", HostName)
+        Sql("INSERT INTO dtLmSttn70101 (hstnm, oln, sttus) VALUES (?, 0, '')", HostName)
+        EvviTixVariables.varStrStationHostNameMonitoring = HostName
+        EvviTixVariables.vstrSipServerAccountSelectedDefault = ""
+        EvviTixVariables.varSalesmanId = AgentId
+        EvviTixVariables.varSalesmanName = "Tel Agent"
+        Dim frm As frmLanneRo = LanneroForm.Create()
+        frm.vsuao.CreateControl()
+        Dim h As IntPtr = frm.vsuao.Handle
+        Return frm
+    End Function
+
+    ''' <summary>The form of CreateForm, gone on line with the Go On button.</summary>
+    Private Shared Function CreateOnlineForm() As frmLanneRo
+        Dim frm As frmLanneRo = CreateForm()
+        frm.cmdOnOffLine.Text = "Go On"
+        Click(frm, "cmdOnOffLine")
+        Return frm
+    End Function
+
+    ''' <summary>
+    ''' A click on a control or menu item of a form, through the handler its Click event is joined
+    ''' to (the form is not shown, so PerformClick would not reach it), then the posted events.
+    ''' </summary>
+    Private Shared Sub Click(ByVal frm As Form, ByVal strControl As String)
+        Dim ctls() As Control = frm.Controls.Find(strControl, True)
+        LanneroForm.CallPrivate(frm, strControl & "_Click", If(ctls.Length > 0, ctls(0), CObj(frm)), EventArgs.Empty)
+        Application.DoEvents()
+    End Sub
+
+    Private Shared Sub PressEnterInNumberToDial(ByVal frm As frmLanneRo)
+        LanneroForm.CallPrivate(frm, "cmbNumberToDial_KeyDown", frm.cmbNumberToDial, New KeyEventArgs(Keys.Enter))
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>Types a number in the number to dial and dials it with Dial.</summary>
+    Private Shared Sub Dial(ByVal frm As frmLanneRo, ByVal strNumber As String)
+        frm.cmbNumberToDial.Text = strNumber
+        Click(frm, "DialDirect")
+    End Sub
+
+    Private Shared Function StationRow() As DataRow
+        Return Rows("SELECT * FROM dtLmSttn70101 WHERE hstnm = ?", HostName).Rows(0)
+    End Function
+
+    Private Shared Function StationStatus() As String
+        Return StationRow()("sttus").ToString
+    End Function
+
+    ' L2: Go On opens the lines of the default account and registers; Go Off takes the station off line.
+    <Fact>
+    Public Sub GoOnLineRegistersAndGoOffLineUnregisters()
+        Using frm As frmLanneRo = CreateForm()
+            frm.cmdOnOffLine.Text = "Go On"
+            Click(frm, "cmdOnOffLine")
+            Assert.Equal("Go Off", frm.cmdOnOffLine.Text)
+            Assert.True(frm.DialDirect.Enabled)
+            Assert.Equal(2, frm.cboLineSel.Items.Count)
+            Assert.True(frm.vsuao.IsLineOpen(1))
+            Assert.Equal(1, CInt(StationRow()("oln")))
+            Assert.Equal("Registered", StationStatus())
+
+            Click(frm, "cmdOnOffLine")
+            Assert.Equal("Go On", frm.cmdOnOffLine.Text)
+            Assert.False(frm.DialDirect.Enabled)
+            Assert.False(frm.vsuao.IsLineOpen(0))
+            Assert.Equal(0, CInt(StationRow()("oln")))
+        End Using
+    End Sub
+
+    ' L3: the dial pad builds the number and Enter in the number box dials it on the first free line.
+    <Fact>
+    Public Sub DialPadAndEnterDialTheNumberOnAFreeLine()
+        Using frm As frmLanneRo = CreateOnlineForm()
+            frm.cmbNumberToDial.Text = ""
+            For Each strKey As String In {"5", "5", "5", "0", "1"}
+                Click(frm, "BtnDialPad" & strKey)
+            Next
+            Assert.Equal("55501", frm.cmbNumberToDial.Text)
+
+            PressEnterInNumberToDial(frm)
+            Assert.True(frm.vsuao.IsLineBusy(0))
+            Assert.Equal("Line 1", frm.lblDisplayLine.Text)
+            Assert.Equal("Call connected", StationStatus())
+        End Using
+    End Sub
+
+    ' L3: with a call up on the first line the next call goes out on the second, and with both
+    ' lines busy nothing is dialed.
+    <Fact>
+    Public Sub DialingTakesTheNextFreeLineAndStopsWhenNoneIsFree()
+        Using frm As frmLanneRo = CreateOnlineForm()
+            Dial(frm, "55501")
+            Dial(frm, "55502")
+            Assert.True(frm.vsuao.IsLineBusy(1))
+            Assert.Equal("Line 2", frm.lblDisplayLine.Text)
+
+            Dial(frm, "55503")
+            Assert.Equal("No line is free", frm.lblDisplayInfo.Text)
+        End Using
+    End Sub
+
+    ' L4: a call comes in: it is listed with the customer of its number; Hang up turns it down,
+    ' and Dial answers the next one.
+    <Fact>
+    Public Sub IncomingCallShowsTheCustomerAndIsRejectedOrAnswered()
+        Sql("DELETE FROM dtCtMstr10101 WHERE ph = '8095550101'")
+        Sql("INSERT INTO dtCtMstr10101 (ph, nm) VALUES ('8095550101', 'Ana Perez')")
+        Using frm As frmLanneRo = CreateOnlineForm()
+            frm.vsuao.RaiseIncomingCall("call-1", "Ana", "8095550101", "sip:8095550101@127.0.0.1", "sip:101@127.0.0.1")
+            Application.DoEvents()
+            Assert.Equal(1, frm.ListIncomingCall.Items.Count)
+            Assert.Equal("8095550101", frm.txtPhoneClient.Text)
+            Assert.Equal("Ana Perez", frm.txtClientName.Text)
+
+            Click(frm, "cmdHangupCall")
+            Assert.Equal(0, frm.ListIncomingCall.Items.Count)
+            Assert.False(frm.vsuao.IsLineBusy(0))
+            Assert.False(frm.vsuao.AcceptCall(0, "call-1", -1, -1))
+
+            frm.vsuao.RaiseIncomingCall("call-2", "Ana", "8095550101", "sip:8095550101@127.0.0.1", "sip:101@127.0.0.1")
+            Application.DoEvents()
+            Click(frm, "DialDirect")
+            Assert.True(frm.vsuao.IsLineBusy(0))
+            Assert.Equal(0, frm.ListIncomingCall.Items.Count)
+        End Using
+    End Sub
+
+    ' L4: a caller who gives up before the call is answered leaves the incoming list.
+    <Fact>
+    Public Sub AbandonedIncomingCallLeavesTheList()
+        Using frm As frmLanneRo = CreateOnlineForm()
+            frm.vsuao.RaiseIncomingCall("call-3", "", "8095550199", "sip:8095550199@127.0.0.1", "sip:101@127.0.0.1")
+            Application.DoEvents()
+            Assert.Equal(1, frm.dgrdGrdIncomingCall.Rows.Count)
+            frm.vsuao.RaiseIncomingCallCancelled("call-3")
+            Application.DoEvents()
+            Assert.Equal(0, frm.ListIncomingCall.Items.Count)
+            Assert.Equal(0, frm.dgrdGrdIncomingCall.Rows.Count)
+        End Using
+    End Sub
+
+    ' L5: hold and take back a call from its line icon, set the speaker volume and mute, hang up.
+    <Fact>
+    Public Sub HoldSelectLineVolumeMuteAndHangUp()
+        Using frm As frmLanneRo = CreateOnlineForm()
+            Dial(frm, "55501")
+            Click(frm, "cmdHold")
+            Assert.True(frm.vsuao.IsLineHold(0))
+            Assert.Equal("UnHold", frm.cmdHold.Text)
+            Click(frm, "pictImgLine1")
+            Assert.False(frm.vsuao.IsLineHold(0))
+            Assert.Equal("Hold", frm.cmdHold.Text)
+
+            frm.SliderSpkVol.Value = 8
+            LanneroForm.CallPrivate(frm, "SliderSpkVol_Scroll", frm.SliderSpkVol, EventArgs.Empty)
+            Assert.Equal(200, frm.vsuao.GetSpkVolume())
+            frm.chkMuteSpk.Checked = True
+            Assert.Equal("x", frm.lblimgspk.Text)
+
+            Click(frm, "cmdHangupCall")
+            Assert.False(frm.vsuao.IsLineBusy(0))
+            Assert.True(frm.DialDirect.Enabled)
+            Assert.Equal("", frm.lblDisplayLine.Text)
+        End Using
+    End Sub
+
+    ' L5: the far end hanging up frees the line and ends the call on screen.
+    <Fact>
+    Public Sub RemoteHangUpEndsTheCall()
+        Using frm As frmLanneRo = CreateOnlineForm()
+            Dial(frm, "55501")
+            frm.vsuao.RaiseDisconnectCall(0)
+            Application.DoEvents()
+            Assert.False(frm.vsuao.IsLineBusy(0))
+            Assert.Equal("Disconnected", StationStatus())
+            Assert.Equal("", frm.lblDisplayLine.Text)
+        End Using
+    End Sub
+
+    ' L6: Transfer hands the call over to the number typed; Three-way dials a third party on
+    ' another line with both calls live.
+    <Fact>
+    Public Sub TransferHandsTheCallOverAndThreeWayAddsACaller()
+        Using frm As frmLanneRo = CreateOnlineForm()
+            Dial(frm, "55501")
+            Click(frm, "BnTransferDial")
+            Assert.Equal("Transfer to", frm.lblScrDisplay.Text)
+            frm.cmbNumberToDial.Text = "200"
+            PressEnterInNumberToDial(frm)
+            Assert.False(frm.vsuao.IsLineBusy(0))
+            Assert.Equal("Dial to", frm.lblScrDisplay.Text)
+
+            Dial(frm, "55502")
+            Click(frm, "BnThreeWay")
+            Assert.Equal("Conference to", frm.lblScrDisplay.Text)
+            frm.cmbNumberToDial.Text = "55503"
+            PressEnterInNumberToDial(frm)
+            Click(frm, "BnThreeWay")
+            Assert.True(frm.vsuao.IsLineBusy(0))
+            Assert.True(frm.vsuao.IsLineBusy(1))
+            Assert.False(frm.vsuao.IsLineHold(0))
+            Assert.False(frm.vsuao.IsLineHold(1))
+        End Using
+    End Sub
+
+    ' L7: a call is recorded to a wave file and saved in the recorded calls; the Recorded Calls tab
+    ' lists it and plays it.
+    <Fact>
+    Public Sub CallIsRecordedListedAndPlayed()
+        Sql("DELETE FROM dtLmCRcd70110 WHERE slsmid = ?", AgentId)
+        Using frm As frmLanneRo = CreateOnlineForm()
+            Dial(frm, "55501")
+            Threading.Thread.Sleep(1100)
+            Click(frm, "cmdHangupCall")
+            Dim dtCalls As DataTable = Rows("SELECT * FROM dtLmCRcd70110 WHERE slsmid = ?", AgentId)
+            Assert.Equal(1, dtCalls.Rows.Count)
+            Assert.Equal("55501", dtCalls.Rows(0)("ph").ToString)
+            Dim strFile As String = dtCalls.Rows(0)("Pthflenm").ToString
+            Assert.True(File.Exists(strFile), strFile)
+
+            Click(frm, "cmdFilterCalls")
+            Assert.Equal("1", frm.tstlblTotalCalls.Text)
+            frm.dgrdCallList.CurrentCell = frm.dgrdCallList.Rows(0).Cells("Pthflenm")
+            Click(frm, "tstbtnPlayWave")
+            Dim audio = CType(frm.GetType().GetField("g_audioFile", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(frm), Microsoft.DirectX.AudioVideoPlayback.Audio)
+            Assert.True(audio.Playing)
+            Assert.True(audio.Duration >= 1)
+        End Using
+    End Sub
+
+    ' L8: a break books the login time so far and takes the phone off; Restart brings it back.
+    <Fact>
+    Public Sub BreakBooksLoginTimeAndRestartGoesBackOnLine()
+        Sql("DELETE FROM dtAgTmBk25120 WHERE slsmid = ?", AgentId)
+        Sql("INSERT INTO dtAgTmBk25120 (slsmid, slsmn, dt, tmlft) VALUES (?, 'Tel Agent', ?, 900)", AgentId, Now.ToString("yyyyMMdd"))
+        Sql("DELETE FROM dtLmLgTm70125 WHERE hstnm = ?", HostName)
+        Using frm As frmLanneRo = CreateOnlineForm()
+            Click(frm, "GoBreakToolStripMenuItem")
+            Click(frm, "btnStartBreak")
+            Assert.False(frm.vsuao.IsLineOpen(0))
+            Assert.Equal("BREAK", StationStatus())
+            Dim dtLogin As DataTable = Rows("SELECT * FROM dtLmLgTm70125 WHERE hstnm = ?", HostName)
+            Assert.Equal(1, dtLogin.Rows.Count)
+            Assert.Equal(AgentId, dtLogin.Rows(0)("SlsmId").ToString)
+            Assert.Equal("BREAK", dtLogin.Rows(0)("lgds").ToString)
+
+            Click(frm, "btnRestarBreakTime")
+            Assert.True(frm.vsuao.IsLineOpen(0))
+            Assert.Equal("Registered", StationStatus())
+        End Using
+    End Sub
+
+    ' L8: pausing the queue and the wrap-up after a call show in the station's state until restart.
+    <Fact>
+    Public Sub PauseAndWrapUpShowUntilRestart()
+        Using frm As frmLanneRo = CreateOnlineForm()
+            Click(frm, "BnForwardTo")
+            Assert.Equal("Offline Queue", StationStatus())
+            Click(frm, "btnRestartQOff")
+            Assert.Equal("Restarting", StationStatus())
+
+            Dim fWrap = frm.GetType().GetField("m_vboolAgentWrapupTimeEnabledCampaign", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+            fWrap.SetValue(frm, True)
+            Dial(frm, "55501")
+            Click(frm, "cmdHangupCall")
+            Assert.StartsWith("Wrap-up Time", frm.lblWrapTime.Text)
+            frm.btnRestartWrap.Text = "Restart"
+            Click(frm, "btnRestartWrap")
+            Assert.Equal("Restarting", StationStatus())
+        End Using
+    End Sub
+
+    ' L9: a supervisor's coaching request takes the agent into coaching, once; its removal ends it.
+    <Fact>
+    Public Sub CoachingRequestIsTakenUpAndEnded()
+        Sql("DELETE FROM dtAgchng20101 WHERE hstnm = ?", HostName)
+        Sql("INSERT INTO dtAgchng20101 (hstnm, ExtNo, enbld, cut) VALUES (?, '', 1, 0)", HostName)
+        Using frm As frmLanneRo = CreateOnlineForm()
+            For i As Integer = 0 To CInt(EvviTixVariables.m_vlongTimeInSecondsForStatusShow) + 1
+                LanneroForm.CallPrivate(frm, "TimerRefreshUsers_Tick", frm, EventArgs.Empty)
+            Next
+            Assert.Equal("Coaching", StationStatus())
+            Assert.Equal(0, CInt(Rows("SELECT enbld FROM dtAgchng20101 WHERE hstnm = ?", HostName).Rows(0)(0)))
+            LanneroForm.CallPrivate(frm, "TimerNotify_Tick", frm, EventArgs.Empty)
+            Assert.Equal("Coaching :", frm.lblPauseAgent.Text)
+
+            Sql("DELETE FROM dtAgchng20101 WHERE hstnm = ?", HostName)
+            For i As Integer = 0 To CInt(EvviTixVariables.m_vlongTimeInSecondsForStatusShow) + 1
+                LanneroForm.CallPrivate(frm, "TimerRefreshUsers_Tick", frm, EventArgs.Empty)
+            Next
+            Assert.Equal("Restarting", StationStatus())
+        End Using
+    End Sub
+
+    ' L10: the campaign dialer calls the campaign's next customer not called today; Stop halts it.
+    ' Today's callbacks are listed.
+    <Fact>
+    Public Sub CampaignDialerCallsTheNextCustomerAndTodaysCallbacksAreListed()
+        Sql("DELETE FROM dtCtMstr10101 WHERE Cmpng = 'TELCAMP'")
+        Sql("INSERT INTO dtCtMstr10101 (ph, nm, Cmpng) VALUES ('8095550301', 'First Customer', 'TELCAMP'), ('8095550302', 'Second Customer', 'TELCAMP')")
+        Sql("DELETE FROM dtCrAtty60100 WHERE ph = '8095550309'")
+        Sql("INSERT INTO dtCrAtty60100 (ph, nm, SlsmId, slsmn, sttus, dt, tmcall) VALUES ('8095550309', 'Call Back', ?, 'Tel Agent', 'CALLBACK', ?, '10:00:00')", AgentId, Now.ToString("yyyyMMdd"))
+        EvviTixVariables.gvarDialerCampaignSelected = "TELCAMP"
+        Using frm As frmLanneRo = CreateOnlineForm()
+            Click(frm, "btnStartAutoDial")
+            Assert.True(frm.vsuao.IsLineBusy(0))
+            Assert.Equal("8095550301", frm.cmbNumberToDial.Text)
+            Assert.Equal(Now.ToString("yyyyMMdd"), Rows("SELECT lstdtCll FROM dtCtMstr10101 WHERE ph = '8095550301'").Rows(0)(0).ToString)
+            Click(frm, "btnStopAutoDialer")
+            Assert.Equal("Dialer stopped", frm.lblDisplayInfo.Text)
+
+            frm.ShowTodayCallBackPending()
+            Assert.Contains("8095550309", frm.vstrArrayPhoneCallBack)
+        End Using
+    End Sub
+
+    ' L11: the SIP account button opens the account in use; a change saved there is written back
+    ' and, on exit, taken up by the phone.
+    <Fact>
+    Public Sub SipAccountSettingsLoadAndSaveTheAccount()
+        Using frm As frmLanneRo = CreateOnlineForm()
+            Click(frm, "tstbtnServerPROXY")
+            Dim frmSip As frmSipSettingslte = Application.OpenForms.OfType(Of frmSipSettingslte)().Single()
+            Try
+                Application.DoEvents()
+                Dim txtDisplayName As Control = TaggedControl(frmSip, "dtSpSrvr92101@DplyNm")
+                Assert.Equal("TelAccount", frmSip.txtSipAccount.Text)
+                Assert.Equal("Agent 101", txtDisplayName.Text)
+                Assert.Equal("127.0.0.1", TaggedControl(frmSip, "dtSpSrvr92101@locdom").Text)
+
+                txtDisplayName.Text = "Agent 101 Desk"
+                Click(frmSip, "tstbSave")
+                Click(frmSip, "tstbExit")
+            Finally
+                frmSip.Dispose()
+            End Try
+            Assert.Equal("Agent 101 Desk", Rows("SELECT DplyNm FROM dtSpSrvr92101 WHERE AccNm = 'TelAccount'").Rows(0)(0).ToString)
+            LanneroForm.CallPrivate(frm, "TimerQuery_Tick", frm, EventArgs.Empty)
+            Application.DoEvents()
+            Assert.Equal("Agent 101 Desk", frm.GetType().GetField("vstrVoIpSipDisplayName", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(frm))
+            Assert.Equal("Registered", StationStatus())
+        End Using
+    End Sub
+
+    Private Shared Function TaggedControl(ByVal ctlParent As Control, ByVal strTagEnd As String) As Control
+        For Each ctl As Control In ctlParent.Controls
+            If ctl.Tag IsNot Nothing AndAlso ctl.Tag.ToString.EndsWith(strTagEnd, StringComparison.OrdinalIgnoreCase) Then Return ctl
+            Dim ctlFound As Control = TaggedControl(ctl, strTagEnd)
+            If ctlFound IsNot Nothing Then Return ctlFound
+        Next
+        Return Nothing
+    End Function
+
+End Class

@@ -1,0 +1,48 @@
+-- Order taking (L17-L25): a second company, a second store with delivery zones, and a small menu
+-- (a pizza with a topping group of minimum 1 and maximum 2, a soda, a kitchen comment item, an
+-- offer and a coupon), inserted plainly.
+
+SET sql_mode = 'NO_ENGINE_SUBSTITUTION';
+
+-- DisplayMenuSizeGrl (frmLanneRo.98.vb) and DisplayMenuCategories (frmLanneRo.100.vb) pick the
+-- sizes of a category by its menu group too.
+ALTER TABLE dtRtMSze75104 ADD COLUMN IF NOT EXISTS grp VARCHAR(60) NULL;
+
+INSERT INTO dtLCfgQu70215 (CpnyID, CpnyNm, mnuGrp, SttnNo, WlcmMsg) VALUES (2, 'Second Company', 'MAIN', 2, 'Welcome to Second');
+INSERT INTO dtIvWhse15111 (rxcd, rxnm, cty, ph, locno, rdyTm, codeID, CpnyID) VALUES ('002', 'North Store', 'Main City', '', 2, 25, 2, 1);
+INSERT INTO dtIvDlzn15112 (dzne, rxcd, rdyTm, dzneID, cty, CpnyID) VALUES
+    ('Downtown', '001', 20, 'Z1', 'Main City', 1),
+    ('Hillside', '002', 35, 'Z2', 'Main City', 1);
+
+INSERT INTO dtRtRmnu75102 (grp, dsc, CpnyID) VALUES ('MAIN', 'Main Menu', 1);
+INSERT INTO dtRtOpGr75103 (grp, KeyOpt, dsc, itmcd, IdMnu, ofrs, tppng, pages, CpnyID) VALUES
+    ('MAIN', 'PIZZAS', 'Pizzas', '', 1, 0, 0, 0, 1),
+    ('MAIN', 'DRINKS', 'Drinks', '', 2, 0, 0, 0, 1),
+    ('MAIN', 'OFFERS', 'Offers', '', 3, 1, 0, 0, 1);
+INSERT INTO dtRtLitm75101 (itmcd, ItmDs, ItmDsSH, KeyOpt, grp, sze, prc, tx1, txPymnt, CpnyID) VALUES
+    ('P100', 'Cheese Pizza', 'Cheese Pizza', 'PIZZAS', 'MAIN', '', 10, 10, 1, 1),
+    ('D200', 'Soda', 'Soda', 'DRINKS', 'MAIN', '', 2.5, 0, 0, 1),
+    ('T10', 'Pepperoni', 'Pepperoni', 'MEATS', 'MAIN', '', 1.5, 10, 1, 1),
+    ('T20', 'Ham', 'Ham', 'MEATS', 'MAIN', '', 1.25, 10, 1, 1),
+    ('T30', 'Bacon', 'Bacon', 'MEATS', 'MAIN', '', 1, 10, 1, 1),
+    ('K1', 'Kitchen comment', 'Kitchen comment', 'COMMENTS', 'MAIN', '', 0, 0, 0, 1);
+
+-- The pizza's meat group: at least one and at most two.
+INSERT INTO dtRtModL75106 (MdId, mdshnm, mdlngnm, grp, IdMnu, mdvsbld, MdReq, MdAllwd, MdReqAllwd, minimum, maximum, free, pages, CpnyID) VALUES
+    ('M1', 'Meats', 'Pizza meats', 'MAIN', 0, 1, 0, 0, 0, 1, 2, 0, 0, 1);
+INSERT INTO dtRtItMd75107 (itmcd, MdId, mdshnm, minimum, maximum, free, CpnyID) VALUES ('P100', 'M1', 'Meats', 1, 2, 0, 1);
+INSERT INTO dtRtModf75105 (MdId, mdshnm, ItmCd, ItmShNm, ItmLngNm, CpnyID) VALUES
+    ('M1', 'Meats', 'T10', 'Pepperoni', 'Pepperoni', 1),
+    ('M1', 'Meats', 'T20', 'Ham', 'Ham', 1),
+    ('M1', 'Meats', 'T30', 'Bacon', 'Bacon', 1);
+
+-- The family offer: two pizzas and a soda for 20.
+INSERT INTO dtRtMSze75104 (KeyOpt, sze, SlsOpt, grp, CpnyID) VALUES ('OFFERS', 'FAMILY', '2', 'MAIN', 1);
+INSERT INTO dtRtCitm75109 (itmcd, itmds, prc, qty, free, sze, CpnyID) VALUES
+    ('P100', 'Cheese Pizza (family)', 8.75, 2, 0, 'FAMILY', 1),
+    ('D200', 'Soda (family)', 2.5, 1, 0, 'FAMILY', 1);
+
+-- Coupons: 3.00 off, and 10 (percent when asked).
+INSERT INTO dtCfpxGr35006 (itmcd, ItmDs, tp, amnt, TxDsbl, CpnyID) VALUES
+    ('CP3', 'Coupon 3 off', 1, 3, 0, 1),
+    ('CP10', 'Ten percent', 2, 10, 0, 1);
