@@ -39,6 +39,12 @@ Public Class OrderingTests
         Next
     End Sub
 
+    Private Shared Sub Hist(frm As frmLanneRo, t As String)
+        Dim f = frm.GetType.GetField("vstrLastKeyOptSelectedGoBack", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Dim a As String() = f.GetValue(frm)
+        Console.WriteLine(t & " HIST=" & If(a Is Nothing, "nothing", String.Join("|", a)))
+    End Sub
+
     Private Shared Sub Cat(frm As frmLanneRo, key As String)
         For Each it As ToolStripItem In frm.ctToolBarTelephony.Items
             If CStr(it.Tag) = key Then it.PerformClick()
@@ -59,13 +65,18 @@ Public Class OrderingTests
             frm.cmbStores.SelectedIndex = 0
             LanneroForm.CallPrivate(frm, "cmbStores_SelectionChangeCommitted", frm.cmbStores, EventArgs.Empty)
             Console.WriteLine("store=" & frm.cmbStores.Text & " id=" & frm.cmbStoresId.Text & " zones=" & frm.ctCmbDeliveryZone.Items.Count)
+            Hist(frm, "start")
             Cat(frm, "DRINKS")
+            Hist(frm, "drinks")
             Console.WriteLine("prd01=" & frm.btnPrd01.Text & " tag=" & CStr(frm.btnPrd01.Tag) & " prd02=" & frm.btnPrd02.Text)
             LanneroForm.CallPrivate(frm, "btnMenu16GoBack_Click", frm.btnMenu16GoBack, EventArgs.Empty)
+            Hist(frm, "back")
             Console.WriteLine("back prd01=" & frm.btnPrd01.Text & " tag=" & CStr(frm.btnPrd01.Tag) & " prd02=" & frm.btnPrd02.Text)
             Cat(frm, "PIZZAS")
             LanneroForm.CallPrivate(frm, "btnPrd_Click", frm.btnPrd01, EventArgs.Empty)
+            Console.WriteLine("MAX=" & If(vlngModifiersMaximumItem Is Nothing, "nothing", String.Join(",", vlngModifiersMaximumItem)) & " ids=" & If(vlngModifiersRequiredItemIdMax Is Nothing, "nothing", String.Join(",", vlngModifiersRequiredItemIdMax)))
             frm.ctToolBarModifiers.Items(0).PerformClick()
+            Console.WriteLine("topping=" & CStr(frm.GetType.GetField("vboolRestaurantToppingOption", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(frm)))
             Console.WriteLine("prd01=" & frm.btnPrd01.Text & " prd02=" & frm.btnPrd02.Text & " prd03=" & frm.btnPrd03.Text)
             LanneroForm.CallPrivate(frm, "btnPrd_Click", frm.btnPrd01, EventArgs.Empty)
             LanneroForm.CallPrivate(frm, "btnPrd_Click", frm.btnPrd02, EventArgs.Empty)

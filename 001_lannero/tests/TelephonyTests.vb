@@ -49,9 +49,9 @@ Public Class TelephonyTests
     ''' general login), the station's monitoring row and the agent, then the form as Load leaves it,
     ''' with the softphone's window made as a shown form makes it.
     ''' </summary>
-    Private Shared Function CreateForm() As frmLanneRo
+    Private Shared Function CreateForm(Optional ByVal strLoginId As String = "101") As frmLanneRo
         Sql("DELETE FROM dtSpSrvr92101 WHERE AccNm = 'TelAccount'")
-        Sql("INSERT INTO dtSpSrvr92101 (AccNm, LgUsr, Pwd, DplyNm, LocDom, VopSpPxy, TtGrlLn, OnRgstrSipPxy, OnGrlUsrSip, OnDplyNmGrl, AccOnOffr, AnsOnOffr, CdcG711A, CdcG711U, CdcGsm610, CdciLbc, VopEchoCncl, VopAgc, VopMicBoost, VopNDisturb, CallRecPath) VALUES ('TelAccount', '101', '101', 'Agent 101', '127.0.0.1', '127.0.0.1', 2, 1, 1, 1, 0, 0, 0, 1, 0, 0, 1, 0, 0, 0, ?)", RecordFolder())
+        Sql("INSERT INTO dtSpSrvr92101 (AccNm, LgUsr, Pwd, DplyNm, LocDom, VopSpPxy, TtGrlLn, OnRgstrSipPxy, OnGrlUsrSip, OnDplyNmGrl, AccOnOffr, AnsOnOffr, CdcG711A, CdcG711U, CdcGsm610, CdciLbc, VopEchoCncl, VopAgc, VopMicBoost, VopNDisturb, CallRecPath) VALUES ('TelAccount', ?, '101', 'Agent 101', '127.0.0.1', '127.0.0.1', 2, 1, 1, 1, 0, 0, 0, 1, 0, 0, 1, 0, 0, 0, ?)", strLoginId, RecordFolder())
         Sql("DELETE FROM dtSpDpln92001 WHERE AccNm = 'TelAccount'")
         Sql("INSERT INTO dtSpDpln92001 (AccNm, dpln, strsb, sb, sblng, strtrk, trk, trklng, RtngDscn, enbld) VALUES ('TelAccount', '(xxxxxxxxxxxx){0}', '(|)', 'xxxxxxxxxxxx', 12, '{|}', '0', 1, 0, 1)")
         Sql("UPDATE dtCfCfgn35001 SET SpAccntDef = 'TelAccount'")
@@ -125,6 +125,20 @@ Public Class TelephonyTests
         End Using
     End Sub
 
+    ' L2: an account without a login id is not put on line; the agent is told what is missing.
+    <Fact>
+    Public Sub GoOnWithoutALoginIdTellsTheAgentAndStaysOffLine()
+        Using frm As frmLanneRo = CreateForm("")
+            frm.cmdOnOffLine.Text = "Go On"
+            Click(frm, "cmdOnOffLine")
+            Threading.Thread.Sleep(500)
+            Application.DoEvents()
+            Assert.Contains(MessageBoxes.Shown.ToList(), Function(m) m.Contains("Please enter the SIP proxy Login Id."))
+            Assert.False(frm.vsuao.IsLineOpen(0))
+            Assert.Equal("Go On", frm.cmdOnOffLine.Text)
+        End Using
+    End Sub
+
     ' L3: the dial pad builds the number and Enter in the number box dials it on the first free line.
     <Fact>
     Public Sub DialPadAndEnterDialTheNumberOnAFreeLine()
@@ -154,6 +168,18 @@ Public Class TelephonyTests
 
             Dial(frm, "55503")
             Assert.Equal("No line is free", frm.lblDisplayInfo.Text)
+        End Using
+    End Sub
+
+    ' L3: the dial plan of the account adds the prefix and trunk of the first entry whose length
+    ' (or leading digits, for a routing entry) matches the number; other numbers go as typed.
+    <Fact>
+    Public Sub DialPlanAddsThePrefixAndTrunkOfTheMatchingEntry()
+        Using frm As frmLanneRo = CreateForm()
+            Sql("INSERT INTO dtSpDpln92001 (AccNm, dpln, pre, sblng, trk, RtngDscn, rtng, lngrtng, enbld) VALUES ('TelAccount', '<1>(xxxxxxx){0}', '1', 7, '0', 0, '', 0, 1), ('TelAccount', '(xxxxxxxxxx){9}', '', 10, '9', 1, '809', 3, 1)")
+            Assert.Equal("15551234", frm.vfullDialString("5551234"))
+            Assert.Equal("98095550101", frm.vfullDialString("8095550101"))
+            Assert.Equal("7875550101", frm.vfullDialString("7875550101"))
         End Using
     End Sub
 
@@ -286,6 +312,19 @@ Public Class TelephonyTests
         End Using
     End Sub
 
+    ' L7: the Queue Activities tab lists the queued calls of the dates and queue chosen.
+    <Fact>
+    Public Sub QueueActivitiesListTheCallsOfTheQueueChosen()
+        Sql("DELETE FROM dtLmCRQu70112 WHERE cllid LIKE 'telq-%'")
+        Sql("INSERT INTO dtLmCRQu70112 (ph, Nm, Grp, sttus, InctmIni, cllid) VALUES ('8095550401', 'Queued One', 'Sales', 'ACCEPTED', ?, 'telq-1'), ('8095550402', 'Queued Two', 'Support', 'ACCEPTED', ?, 'telq-2')", Now, Now)
+        Using frm As frmLanneRo = CreateForm()
+            frm.cmbQueueList.Text = "Sales"
+            Click(frm, "cmdFilterCallsQ")
+            Assert.Equal(1, frm.dgrdQueueCalls.Rows.Cast(Of DataGridViewRow).Count(Function(r) Not r.IsNewRow))
+            Assert.Equal("8095550401", frm.dgrdQueueCalls.Rows(0).Cells("ph").Value.ToString)
+        End Using
+    End Sub
+
     ' L8: a break books the login time so far and takes the phone off; Restart brings it back.
     <Fact>
     Public Sub BreakBooksLoginTimeAndRestartGoesBackOnLine()
@@ -305,6 +344,25 @@ Public Class TelephonyTests
             Click(frm, "btnRestarBreakTime")
             Assert.True(frm.vsuao.IsLineOpen(0))
             Assert.Equal("Registered", StationStatus())
+        End Using
+    End Sub
+
+    ' L8: no break is taken with a call up, nor when the agent has no break time left today.
+    <Fact>
+    Public Sub BreakIsRefusedWithACallUpOrNoBreakTimeLeft()
+        Sql("DELETE FROM dtAgTmBk25120 WHERE slsmid = ?", AgentId)
+        Sql("INSERT INTO dtAgTmBk25120 (slsmid, slsmn, dt, tmlft) VALUES (?, 'Tel Agent', ?, 0)", AgentId, Now.ToString("yyyyMMdd"))
+        Using frm As frmLanneRo = CreateOnlineForm()
+            Dial(frm, "55501")
+            Click(frm, "GoBreakToolStripMenuItem")
+            Click(frm, "btnStartBreak")
+            Assert.True(frm.vsuao.IsLineBusy(0))
+
+            Click(frm, "cmdHangupCall")
+            Click(frm, "GoBreakToolStripMenuItem")
+            Click(frm, "btnStartBreak")
+            Assert.True(frm.vsuao.IsLineOpen(0))
+            Assert.NotEqual("BREAK", StationStatus())
         End Using
     End Sub
 
@@ -347,6 +405,23 @@ Public Class TelephonyTests
                 LanneroForm.CallPrivate(frm, "TimerRefreshUsers_Tick", frm, EventArgs.Empty)
             Next
             Assert.Equal("Restarting", StationStatus())
+        End Using
+    End Sub
+
+    ' L9: a coaching request that cuts the call hands the call on the agent's line to the
+    ' supervisor's extension.
+    <Fact>
+    Public Sub CoachingThatCutsTheCallTransfersItToTheSupervisor()
+        Sql("DELETE FROM dtAgchng20101 WHERE hstnm = ?", HostName)
+        Sql("INSERT INTO dtAgchng20101 (hstnm, ExtNo, enbld, cut) VALUES (?, '300', 1, 1)", HostName)
+        Using frm As frmLanneRo = CreateOnlineForm()
+            Dial(frm, "55501")
+            For i As Integer = 0 To CInt(EvviTixVariables.m_vlongTimeInSecondsForStatusShow) + 1
+                LanneroForm.CallPrivate(frm, "TimerRefreshUsers_Tick", frm, EventArgs.Empty)
+            Next
+            Application.DoEvents()
+            Assert.False(frm.vsuao.IsLineBusy(0))
+            Assert.Equal("Coaching", StationStatus())
         End Using
     End Sub
 

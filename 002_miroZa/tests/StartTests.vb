@@ -13,4 +13,13 @@ Public Class StartTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub LoadPastTheActivationCheckRunsWithoutErrors()
+        MessageBoxes.Shown.Clear()
+        Using frm As frmCMS = CmsForm.Create()
+            Application.DoEvents()
+            Assert.DoesNotContain(MessageBoxes.Shown, Function(m) m.Contains("Error"))
+        End Using
+    End Sub
+
 End Class
