@@ -1,6 +1,6 @@
--- Order taking (L17-L25): a second company, a second store with delivery zones, and a small menu
--- (a pizza with a topping group of minimum 1 and maximum 2, a soda, a kitchen comment item, an
--- offer and a coupon), inserted plainly.
+-- Order taking (L17-L25): a second company, a second store with delivery zones, and a small menu of
+-- the Main Company (a pizza with a meat group of minimum 1 and maximum 2, a soda, a kitchen comment
+-- item, a pasta with a forced question, a POS combo, an offer and two coupons), inserted plainly.
 
 SET sql_mode = 'NO_ENGINE_SUBSTITUTION';
 
@@ -19,13 +19,13 @@ INSERT INTO dtRtOpGr75103 (grp, KeyOpt, dsc, itmcd, IdMnu, ofrs, tppng, pages, C
     ('MAIN', 'PIZZAS', 'Pizzas', '', 1, 0, 0, 0, 1),
     ('MAIN', 'DRINKS', 'Drinks', '', 2, 0, 0, 0, 1),
     ('MAIN', 'OFFERS', 'Offers', '', 3, 1, 0, 0, 1);
-INSERT INTO dtRtLitm75101 (itmcd, ItmDs, ItmDsSH, KeyOpt, grp, sze, prc, tx1, txPymnt, CpnyID) VALUES
-    ('P100', 'Cheese Pizza', 'Cheese Pizza', 'PIZZAS', 'MAIN', '', 10, 10, 1, 1),
-    ('D200', 'Soda', 'Soda', 'DRINKS', 'MAIN', '', 2.5, 0, 0, 1),
-    ('T10', 'Pepperoni', 'Pepperoni', 'MEATS', 'MAIN', '', 1.5, 10, 1, 1),
-    ('T20', 'Ham', 'Ham', 'MEATS', 'MAIN', '', 1.25, 10, 1, 1),
-    ('T30', 'Bacon', 'Bacon', 'MEATS', 'MAIN', '', 1, 10, 1, 1),
-    ('K1', 'Kitchen comment', 'Kitchen comment', 'COMMENTS', 'MAIN', '', 0, 0, 0, 1);
+INSERT INTO dtRtLitm75101 (itmcd, ItmDs, ItmDsSH, KeyOpt, grp, sze, prc, tx1, txPymnt, CpnyID, shincld) VALUES
+    ('P100', 'Cheese Pizza', 'Cheese Pizza', 'PIZZAS', 'MAIN', '', 10, 10, 1, 1, 1),
+    ('D200', 'Soda', 'Soda', 'DRINKS', 'MAIN', '', 2.5, 0, 0, 1, 1),
+    ('T10', 'Pepperoni', 'Pepperoni', 'MEATS', 'MAIN', '', 1.5, 10, 1, 1, 1),
+    ('T20', 'Ham', 'Ham', 'MEATS', 'MAIN', '', 1.25, 10, 1, 1, 1),
+    ('T30', 'Bacon', 'Bacon', 'MEATS', 'MAIN', '', 1, 10, 1, 1, 1),
+    ('K1', 'Kitchen comment', 'Kitchen comment', 'COMMENTS', 'MAIN', '', 0, 0, 0, 1, 1);
 
 -- The pizza's meat group: at least one and at most two.
 INSERT INTO dtRtModL75106 (MdId, mdshnm, mdlngnm, grp, IdMnu, mdvsbld, MdReq, MdAllwd, MdReqAllwd, minimum, maximum, free, pages, CpnyID) VALUES
@@ -46,3 +46,18 @@ INSERT INTO dtRtCitm75109 (itmcd, itmds, prc, qty, free, sze, CpnyID) VALUES
 INSERT INTO dtCfpxGr35006 (itmcd, ItmDs, tp, amnt, TxDsbl, CpnyID) VALUES
     ('CP3', 'Coupon 3 off', 1, 3, 0, 1),
     ('CP10', 'Ten percent', 2, 10, 0, 1);
+
+-- A pasta that asks for its sauce (forced question Q1, one choice of two).
+INSERT INTO dtRtLitm75101 (itmcd, ItmDs, ItmDsSH, KeyOpt, grp, sze, prc, tx1, txPymnt, CpnyID, shincld) VALUES
+    ('P300', 'Pasta', 'Pasta', 'PIZZAS', 'MAIN', '', 9, 0, 0, 1, 1),
+    ('S1', 'Tomato sauce', 'Tomato sauce', 'SAUCES', 'MAIN', '', 0, 0, 0, 1, 1),
+    ('S2', 'Cream sauce', 'Cream sauce', 'SAUCES', 'MAIN', '', 0.5, 0, 0, 1, 1);
+INSERT INTO dtRtQstn75209 (QstnId, QstnNm, QstnDs, NmbrChc, FrChc, DfltChc, CpnyID) VALUES ('Q1', 'Sauce', 'Which sauce?', 1, 0, '', 1);
+INSERT INTO dtRtItCh75207 (itmcd, ItmDs, QstnId, PrcMd, CpnyID) VALUES ('P300', 'Pasta', 'Q1', 1, 1);
+INSERT INTO dtRtFcCh75208 (itmcd, QstnId, PrcMd, FxPrc, CpnyID) VALUES ('S1', 'Q1', 1, 0, 1), ('S2', 'Q1', 1, 0.5, 1);
+
+-- A pizza and drink combo (POS combo C500): its drink is chosen from the soda.
+INSERT INTO dtRtLitm75101 (itmcd, ItmDs, ItmDsSH, KeyOpt, grp, sze, prc, tx1, txPymnt, CpnyID, shincld) VALUES
+    ('C500', 'Pizza and drink', 'Pizza and drink', 'PIZZAS', 'MAIN', '', 12, 0, 0, 1, 1);
+INSERT INTO dtRtPxCb75804 (PrdCboID, PrdLnkNo, ItmCd, OptIdx, seq, PrcMd, FxPrc, CpnyID) VALUES ('500', 'C500', 'D200', 1, 1, 11, 0, 1);
+INSERT INTO dtRtPxCb75805 (PrdCboID, PrdLnkNo, ItmCd, cbogrp, OptIdx, seq, PrcMd, FxPrc, CpnyID) VALUES ('500', 'C500', 'D200', '', -1, 1, 11, 0, 1);

@@ -503,7 +503,7 @@ Namespace AxVAXSIPUSERAGENTOCXLib
             objLine.JoinedTo = -1
         End Sub
 
-        ''' <summary>Answers the ringing call with that call id on an open, free line.</summary>
+        ''' <summary>Answers the ringing call with that call id on an open, free line: OnSuccessToConnect follows.</summary>
         Public Function AcceptCall(ByVal lineNo As Integer, ByVal callId As String, ByVal inputDeviceId As Integer, ByVal outputDeviceId As Integer) As Boolean
             Dim objLine As LineState = GetLine(lineNo)
             If objLine Is Nothing Then Return False
@@ -523,6 +523,7 @@ Namespace AxVAXSIPUSERAGENTOCXLib
             objLine.Busy = True
             objLine.Hold = False
             objLine.RemoteURI = callId
+            Post(Sub() RaiseEvent OnSuccessToConnect(Me, New _DVaxSIPUserAgentOCXEvents_OnSuccessToConnectEvent(lineNo, "", m_intListenPort)))
             Return True
         End Function
 

@@ -281,9 +281,10 @@ Partial Public Class frmLanneRo
 
     ''' <summary>
     ''' Sends one request to the web ordering service: the integration URL from the settings
-    ''' joined with pCommand. pJsonBody, when given, is posted as JSON; otherwise the request is a
-    ''' GET. Returns the answer text, or "" when the call fails; the failure text is kept in
-    ''' m_vStrCancelSendingNewOrderByNoMemberASReasons.
+    ''' (the address orders are posted to) for an empty pCommand, otherwise the service address
+    ''' before its m_vstrWebOrderCommandURL joined with pCommand. pJsonBody, when given, is posted
+    ''' as JSON; otherwise the request is a GET. Returns the answer text, or "" when the call
+    ''' fails; the failure text is kept in m_vStrCancelSendingNewOrderByNoMemberASReasons.
     ''' </summary>
     Private Function SendWebOrderingRequest(ByVal pCommand As String, ByVal pJsonBody As String) As String
         Try
@@ -296,7 +297,11 @@ Partial Public Class frmLanneRo
                 If m_vstrWebOrderIntegrationUserID.Trim <> "" Then
                     wcWebOrdering.Credentials = New System.Net.NetworkCredential(m_vstrWebOrderIntegrationUserID.Trim, m_vstrWebOrderIntegrationUserPWD.Trim)
                 End If
-                Dim vstrUrl As String = m_vstrWebOrderIntegrationURL.Trim.TrimEnd("/"c) & "/" & pCommand.Trim.TrimStart("/"c)
+                Dim vstrService As String = m_vstrWebOrderIntegrationURL.Trim.TrimEnd("/"c)
+                If pCommand.Trim <> "" AndAlso vstrService.EndsWith("/" & m_vstrWebOrderCommandURL.Trim.Trim("/"c), StringComparison.OrdinalIgnoreCase) Then
+                    vstrService = vstrService.Substring(0, vstrService.Length - m_vstrWebOrderCommandURL.Trim.Trim("/"c).Length - 1)
+                End If
+                Dim vstrUrl As String = vstrService & "/" & pCommand.Trim.TrimStart("/"c)
                 If pJsonBody.Trim = "" Then
                     Return wcWebOrdering.DownloadString(vstrUrl)
                 End If
@@ -930,9 +935,11 @@ Partial Public Class frmLanneRo
             For Each objPrediction As Object In CType(dicAnswer("predictions"), Object())
                 cmbAddressClient.Items.Add(CType(objPrediction, Dictionary(Of String, Object))("description").ToString)
             Next
+            ' Dropping the list down selects the first suggestion that starts with the text, so
+            ' the typed text is put back after it.
+            cmbAddressClient.DroppedDown = cmbAddressClient.Items.Count > 0
             cmbAddressClient.Text = vstrTyped
             cmbAddressClient.SelectionStart = vstrTyped.Length
-            cmbAddressClient.DroppedDown = cmbAddressClient.Items.Count > 0
         Catch ex As Exception
             UpdateLog("Error #1000502 " & ex.Message, CurDir.Trim & "\Logfile.txt")
         End Try

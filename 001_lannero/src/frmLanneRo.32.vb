@@ -41,7 +41,7 @@ Partial Public Class frmLanneRo
                         vxmlnodemdid = vxmlMenuDocDetail.GetElementsByTagName("mdid")
                         vxmlnodemax = vxmlMenuDocDetail.GetElementsByTagName("max")
                         vxmlnodemin = vxmlMenuDocDetail.GetElementsByTagName("min")
-                        vxmlnodefree = vxmlMenuDocDetail.GetElementsByTagName("min")
+                        vxmlnodefree = vxmlMenuDocDetail.GetElementsByTagName("free")
 
                         Try
                             vstrLabel = vxmlnodemoddsc.Item(0).InnerText.ToString.Trim  'get text of node item

@@ -145,10 +145,10 @@ Partial Public Class frmLanneRo
                     End If
                 End Try
 
-                ' Maximum arrays are read from index 1 and minimum arrays from index 0. In both
+                ' Maximum and minimum arrays are read from index 0, where their first rule is. In both
                 ' cases an upper bound of 0 counts as no rules.
                 If lngUBoundArray > 0 Then
-                    For lngRows = 1 To lngUBoundArray
+                    For lngRows = 0 To lngUBoundArray
                         If vlngModifiersMaximumItem(lngRows) > 0 Then
                             vlngModifiersItemIdMax = vlngModifiersRequiredItemIdMax(lngRows)
                             vlngModifiersModNameMax = vlngModifiersRequiredModNameMax(lngRows)
@@ -173,7 +173,7 @@ Partial Public Class frmLanneRo
                     ' Second check: for a row of value type 1 the rule must belong to its parent
                     ' in cell 23. For any other value type, one open rule is enough.
                     If boolValidateModifierMaximumReq = True And vboolRestaurantToppingOption Then
-                        For lngRows = 1 To lngUBoundArray
+                        For lngRows = 0 To lngUBoundArray
                             If vlngModifiersMaximumItem(lngRows) > 0 Then
                                 vlngModifiersItemIdMax = vlngModifiersRequiredItemIdMax(lngRows)
                                 vlngModifiersModNameMax = vlngModifiersRequiredModNameMax(lngRows)
@@ -455,7 +455,7 @@ Partial Public Class frmLanneRo
                     End Try
 
                     If lngUBoundArray > 0 Then
-                        For lngRows = 1 To lngUBoundArray
+                        For lngRows = 0 To lngUBoundArray
                             If vlngModifiersMaximumItem(lngRows) > 0 Then
                                 vlngModifiersItemIdMax = vlngModifiersRequiredItemIdMax(lngRows)
                                 vlngModifiersModNameMax = vlngModifiersRequiredModNameMax(lngRows)

@@ -298,18 +298,19 @@ Partial Public Class frmLanneRo
             '*   Getting the last key option selected to know which to displaly
             '*****************************************************************
             Try
-                vlngMenuKeyOptCountGoBack = UBound(vstrLastKeyOptSelectedGoBack)
+                ' The entries fill slots 0 to the bound - 1 and the top slot stays empty, so the
+                ' screen shown now is the entry just below the bound.
+                vlngMenuKeyOptCountGoBack = UBound(vstrLastKeyOptSelectedGoBack) - 1
             Catch ex As Exception
-                ' Only error number 9 sets the count to 1, which makes the next check leave. Any
+                ' Only error number 9 sets the count to 0, which makes the next check leave. Any
                 ' other error keeps the count left by the previous click.
                 If Err.Number = 9 Then
-                    vlngMenuKeyOptCountGoBack = 1
+                    vlngMenuKeyOptCountGoBack = 0
                 End If
             End Try
             '*****************************************************************
-            If vlngMenuKeyOptCountGoBack = 1 Then
-                ' A bound of 1 means two entries remain, and that is treated as nothing to step
-                ' back to.
+            If vlngMenuKeyOptCountGoBack < 1 Then
+                ' A single entry (the screen shown) leaves nothing to step back to.
                 Exit Sub
             End If
             '*****************************************************************
@@ -354,8 +355,8 @@ Partial Public Class frmLanneRo
             '*   Assigning go back values to the go forward array
             '*****************************************************************
             vstrLastMenuGrpIDSelectedGoForward(vlngMenuKeyOptCountGoForward - 1) = vstrLastMenuGrpIDSelectedGoBack(vlngMenuKeyOptCountGoBack)
-            ' This line and the one above copy the top go-back entry, at the index equal to the
-            ' go-back count, before that count is lowered. All four forward arrays share one
+            ' This line and the one above copy the go-back entry shown now, at the index equal to
+            ' the go-back count, before that count is lowered. All four forward arrays share one
             ' index, so they must stay the same size.
             vstrLastKeyOptSelectedGoForward(vlngMenuKeyOptCountGoForward - 1) = vstrLastKeyOptSelectedGoBack(vlngMenuKeyOptCountGoBack)
             vstrLastKeyOptTypeSelectedGoForward(vlngMenuKeyOptCountGoForward - 1) = vstrLastKeyOptTypeSelectedGoBack(vlngMenuKeyOptCountGoBack)
@@ -365,9 +366,9 @@ Partial Public Class frmLanneRo
             '*****************************************************************
             If vlngMenuKeyOptCountGoBack > 0 Then
                 ' Lowering the count pops one step. The entry at the new count is the screen to
-                ' redisplay, and the ReDim Preserve at the end drops the entry just copied
-                ' forward. Example: a bound of 3 becomes 2, so index 2 is shown and index 3 is
-                ' removed.
+                ' redisplay, and the ReDim Preserve at the end makes the slot of the entry just
+                ' copied forward the empty top slot. Example: entries 0 to 2 (bound 3) give a count
+                ' of 2; index 1 is shown and the bound becomes 2.
                 vlngMenuKeyOptCountGoBack = vlngMenuKeyOptCountGoBack - 1
             Else
                 ' A count of 0 cannot be lowered further. -1 makes the next check leave, but the
@@ -473,12 +474,12 @@ Partial Public Class frmLanneRo
             '*****************************************************************
             '*   Resizing the Go Back Arrays Last Key Selected
             '*****************************************************************
-            ReDim Preserve vstrLastKeyOptSelectedGoBack(vlngMenuKeyOptCountGoBack)
+            ReDim Preserve vstrLastKeyOptSelectedGoBack(vlngMenuKeyOptCountGoBack + 1)
             ' Together with the line above, all four go-back arrays are cut to the same bound,
             ' because every lookup reads them with the one shared count.
-            ReDim Preserve vstrLastMenuGrpIDSelectedGoBack(vlngMenuKeyOptCountGoBack)
-            ReDim Preserve vstrLastKeyOptTypeSelectedGoBack(vlngMenuKeyOptCountGoBack)
-            ReDim Preserve vstrLastModGroupIDSelectedGoBack(vlngMenuKeyOptCountGoBack)
+            ReDim Preserve vstrLastMenuGrpIDSelectedGoBack(vlngMenuKeyOptCountGoBack + 1)
+            ReDim Preserve vstrLastKeyOptTypeSelectedGoBack(vlngMenuKeyOptCountGoBack + 1)
+            ReDim Preserve vstrLastModGroupIDSelectedGoBack(vlngMenuKeyOptCountGoBack + 1)
 
             '*****************************************************************
             '*   Building the selection string from the selections made

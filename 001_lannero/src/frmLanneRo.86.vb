@@ -111,6 +111,8 @@ Partial Public Class frmLanneRo
         ' Implicit conversion using the current culture. Non-numeric text throws here, before any
         ' Try block.
         vstrAMOUNT = Me.txtPaymentAmount.Text
+        vstrBluePay_AMOUNT = vstrAMOUNT
+        vstrBluePay_TIP = Me.txtPropinaVoluntaria.Text
         '-------------------------------------------------------------------------------------------
         vintError = 8
         ' A failure to create a folder is ignored here. It surfaces later, when the request file

@@ -359,7 +359,8 @@ Partial Public Class frmLanneRo
     End Sub
 
     ''' <summary>
-    ''' Answers the first waiting call when one is listed and no number is typed. Otherwise dials
+    ''' Answers the first waiting call when one is listed and no number is typed, or only the
+    ''' number of the call that came in (put there on the incoming call). Otherwise dials
     ''' the number on a free line, with the dial plan applied ("*" codes and the messages pick-up
     ''' string go as typed), and shows the customer of that number when no other call is up.
     ''' </summary>
@@ -369,7 +370,7 @@ Partial Public Class frmLanneRo
         Try
             If DialDirect.Enabled = False Then Exit Sub
             varTimeCountForLogoffTimer = 0
-            If cmbNumberToDial.Text.Trim = "" And ListIncomingCall.Items.Count > 0 Then
+            If (cmbNumberToDial.Text.Trim = "" Or cmbNumberToDial.Text.Trim = phonenumberOnCallerId.Trim) And ListIncomingCall.Items.Count > 0 Then
                 If ListIncomingCall.SelectedIndex = -1 Then ListIncomingCall.SelectedIndex = 0
                 LineNo = FindLine()
                 If LineNo = -1 Then
@@ -666,6 +667,7 @@ Partial Public Class frmLanneRo
             lblCallerInfo.Text = "Name " & vCallerName & " Phone " & phonenumberOnCallerId
             If phonenumberOnCallerId <> "NOPHONE" And FindAnyLineBusy() = False Then
                 txtPhoneClient.Text = phonenumberOnCallerId
+                cmbNumberToDial.Text = phonenumberOnCallerId
                 FindClientDataFields(phonenumberOnCallerId)
                 varClientNameIncomingCall = txtClientName.Text.Trim
             End If

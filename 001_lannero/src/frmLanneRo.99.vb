@@ -597,6 +597,8 @@ Partial Public Class frmLanneRo
     ''' Adds a topping of the selected cart item: a modifier line of group pModGroup (pModCode 1
     ''' with, 2 no, 3 extra, 4 side), tied to group parent pGroupParent when pGroupFound is 1, with
     ''' group document id pGroupRndDoc. pGroupParentSel is 1 when the topping starts a group itself.
+    ''' The topping counts against the maximum rule of its item line and group, which is completed
+    ''' when its maximum is reached (AddNewItemOrder then refuses more).
     ''' </summary>
     Private Function AddPizzaItemsModifier(ByVal pItemCode As String, ByVal pQty As Double, ByVal pCategoryId As String, ByVal pCategoryName As String,
                                            ByVal pMenuOpt As String, ByVal pModGroup As String, ByVal pModCode As Integer, ByVal pGroupParent As String,
@@ -605,7 +607,20 @@ Partial Public Class frmLanneRo
         Dim rowParent As DataGridViewRow = FindShoppingCarParentRow()
         If rowParent Is Nothing Then Return -1
         Dim vlngRow As Long = AddPizzaItemsGridRow("2", pItemCode, ShoppingCarCellText(rowParent, 6), "", pQty, FindItemDefaultPriceMode(), -1, pModCode, pModGroup, pGroupParent, pGroupFound, pModifierText, ShoppingCarCellText(rowParent, 27), pGroupRndDoc, CLng(Val(ShoppingCarCellText(rowParent, 29))))
-        If vlngRow >= 0 Then grdShoppingCar.Rows(CInt(vlngRow)).Cells(26).Value = pGroupParentSel.ToString
+        If vlngRow >= 0 Then
+            grdShoppingCar.Rows(CInt(vlngRow)).Cells(26).Value = pGroupParentSel.ToString
+            Try
+                For vintRule As Integer = 0 To UBound(vlngModifiersMaximumItem)
+                    If vlngModifiersMaximumItem(vintRule) > 0 AndAlso Not vlngModifiersMaximumItemCompleted(vintRule) AndAlso vlngModifiersRequiredItemIdMax(vintRule).Trim = ShoppingCarCellText(rowParent, 6) _
+                        AndAlso vstrModifiersRequiredRndDocMax(vintRule).Trim = ShoppingCarCellText(rowParent, 27) AndAlso vlngModifiersRequiredGroupIdMax(vintRule).Trim = pModGroup.Trim Then
+                        vlngModifiersMaximumItemAdded(vintRule) = vlngModifiersMaximumItemAdded(vintRule) + 1
+                        vlngModifiersMaximumItemCompleted(vintRule) = (vlngModifiersMaximumItemAdded(vintRule) >= vlngModifiersMaximumItem(vintRule))
+                        Exit For
+                    End If
+                Next
+            Catch ex As Exception
+            End Try
+        End If
         Return vlngRow
     End Function
 

@@ -19,7 +19,22 @@ Public Class OrderSaveTests
             tmrBoxes.Start()
         End Sub
 
+        ''' <summary>
+        ''' The watch of MessageBoxes, which closes every box (Cancel) after a moment: it waits
+        ''' while these answers are given.
+        ''' </summary>
+        Private Shared Sub PauseWatch(ByVal pPause As Boolean)
+            Dim tmrWatch As Threading.Timer = CType(GetType(MessageBoxes).GetField("m_tmrWatch", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).GetValue(Nothing), Threading.Timer)
+            If tmrWatch Is Nothing Then Exit Sub
+            If pPause Then
+                tmrWatch.Change(Threading.Timeout.Infinite, Threading.Timeout.Infinite)
+            Else
+                tmrWatch.Change(200, 200)
+            End If
+        End Sub
+
         Private Sub tmrBoxes_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles tmrBoxes.Tick
+            PauseWatch(True)
             For Each frmBox As Form In Application.OpenForms.Cast(Of Form).ToList
                 Dim fldText = frmBox.GetType.GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
                 If fldText IsNot Nothing Then
@@ -34,6 +49,7 @@ Public Class OrderSaveTests
         Public Sub Dispose() Implements IDisposable.Dispose
             tmrBoxes.Stop()
             tmrBoxes.Dispose()
+            PauseWatch(False)
         End Sub
     End Class
 
@@ -60,16 +76,23 @@ Public Class OrderSaveTests
     End Function
 
     ''' <summary>
-    ''' A caller on pPhone orders a cheese pizza for delivery from the first store: the pizzas are
-    ''' chosen in the menu and the first product is clicked.
+    ''' A caller on pPhone orders a pizza (the cheese pizza unless told) for delivery from the
+    ''' first store.
     ''' </summary>
-    Private Shared Sub TakeOrder(ByVal frm As frmLanneRo, ByVal pPhone As String)
+    Private Shared Sub TakeOrder(ByVal frm As frmLanneRo, ByVal pPhone As String, Optional ByVal pItemCode As String = "P100")
         frm.txtPhoneClient.Text = pPhone
         frm.txtClientName.Text = "Ana Perez"
         frm.cmbOrderType.SelectedIndex = 0
         frm.cmbStores.SelectedIndex = 0
+        AddPizza(frm, pItemCode)
+    End Sub
+
+    ''' <summary>
+    ''' The pizzas are chosen in the menu and the product button of pItemCode is clicked.
+    ''' </summary>
+    Private Shared Sub AddPizza(ByVal frm As frmLanneRo, Optional ByVal pItemCode As String = "P100")
         frm.ctToolBarTelephony.Items.OfType(Of ToolStripButton).First(Function(b) CStr(b.Tag) = "PIZZAS").PerformClick()
-        Click(frm.btnPrd01)
+        Click(Enumerable.Range(1, 61).Select(Function(i) frm.Controls.Find("btnPrd" & i.ToString("00"), True)(0)).First(Function(c) CStr(c.Tag) = pItemCode))
     End Sub
 
     ''' <summary>
@@ -78,6 +101,34 @@ Public Class OrderSaveTests
     ''' </summary>
     Private Shared Sub Click(ByVal ctl As Control)
         GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(ctl, {EventArgs.Empty})
+    End Sub
+
+    ''' <summary>
+    ''' One tick of a timer of the form: its Tick handlers run.
+    ''' </summary>
+    Private Shared Sub Tick(ByVal tmr As Timer)
+        GetType(Timer).GetMethod("OnTick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(tmr, {EventArgs.Empty})
+    End Sub
+
+    ''' <summary>
+    ''' What Load sets up for the web ordering interface (4, with web integration 9): its policies
+    ''' and the address of the service, here pUrl on this machine. With pUrl "" the policies go
+    ''' back to the plain interface.
+    ''' </summary>
+    Private Shared Sub UseWebOrdering(ByVal frm As frmLanneRo, ByVal pUrl As String)
+        EvviTixVariables.m_gvintPOSOnlineInterfaceInUse = If(pUrl = "", 0, 4)
+        EvviTixVariables.m_vboolPolicyEnabledSubPosOptionWebIntegreation = pUrl <> ""
+        EvviTixVariables.m_gvintPolicyWebIPOSOnlineInterfaceInUse = 9
+        If pUrl <> "" Then GetType(frmLanneRo).GetField("m_vstrWebOrderIntegrationURL", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).SetValue(frm, pUrl)
+    End Sub
+
+    ''' <summary>
+    ''' A web member calls: email, member id and address.
+    ''' </summary>
+    Private Shared Sub WebMemberCalls(ByVal frm As frmLanneRo)
+        frm.txtSelectedEmail.Text = "ana@example.com"
+        frm.vTextBoxASMemberID.Text = "15"
+        frm.cmbAddressClient.Text = "12 Main Street"
     End Sub
 
     ''' <summary>
@@ -100,6 +151,154 @@ Public Class OrderSaveTests
     Private Shared Function OrderOf(ByVal pPhone As String) As DataTable
         Return Rows("SELECT * FROM dtSoRtOh20109 WHERE Ph = ? ORDER BY id", pPhone)
     End Function
+
+#Region "L26 payment"
+
+    ''' <summary>
+    ''' The card payment of an order: the payment type chosen, the caller's email and member id, and
+    ''' the payment frame opened for the order total.
+    ''' </summary>
+    Private Shared Sub OpenPayment(ByVal frm As frmLanneRo, ByVal pPhone As String)
+        TakeOrder(frm, pPhone)
+        frm.tsbCreditCard.PerformClick()
+        frm.txtSelectedEmail.Text = "ana@example.com"
+        frm.vTextBoxASMemberID.Text = "15"
+        Click(frm.btnMenu1Payment)
+    End Sub
+
+    <Fact>
+    Public Sub TheCardTerminalGetsTheRequestFileAndItsApprovalGoesWithTheOrder()
+        Dim vstrFolder As String = IO.Path.Combine(IO.Directory.GetCurrentDirectory, "ECRI")
+        If IO.Directory.Exists(vstrFolder) Then IO.Directory.Delete(vstrFolder, True)
+        Using bx As New Boxes, frm As frmLanneRo = OrderScreen()
+            OpenPayment(frm, "8095550110")
+            Assert.Equal("11.00", frm.txtPaymentAmount.Text)
+            Click(frm.btnProccessPayment)
+            Dim xmlRequest As New Xml.XmlDocument
+            xmlRequest.Load(IO.Path.Combine(vstrFolder, "request", "request.xml"))
+            Assert.Equal("11.00", xmlRequest.SelectSingleNode("/CRDREQUEST/PAYMENT/AMOUNT").InnerText)
+            IO.File.WriteAllText(IO.Path.Combine(vstrFolder, "response", "response.xml"),
+                                 "<CRDRESPONSE><Result>APPROVED</Result><ApprovalNo>123456</ApprovalNo><Cardno>XXXXXXXXXXXX1111</Cardno><Messages>OK</Messages></CRDRESPONSE>")
+            Tick(frm.TimerEcri)
+            Assert.Equal("123456", frm.txtApprovalNo.Text)
+            Assert.False(frm.TimerEcri.Enabled)
+            Assert.False(frm.btnProccessPayment.Enabled)
+            Assert.False(IO.File.Exists(IO.Path.Combine(vstrFolder, "response", "response.xml")))
+            frm.tstbtnSend.PerformClick()
+            Dim dtOrder As DataTable = OrderOf("8095550110")
+            Assert.Equal("123456", dtOrder.Rows(0)("CrdOrdCfrmNo").ToString)
+            Assert.Equal(0, CInt(dtOrder.Rows(0)("PymtTp")))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub WithoutAnAnswerTheTerminalTimesOutAndTheRequestIsWithdrawn()
+        Dim vstrFolder As String = IO.Path.Combine(IO.Directory.GetCurrentDirectory, "ECRI")
+        Using bx As New Boxes, frm As frmLanneRo = OrderScreen()
+            OpenPayment(frm, "8095550111")
+            Click(frm.btnProccessPayment)
+            For vintTick As Integer = 1 To 120
+                Tick(frm.TimerEcri)
+            Next
+            Assert.False(frm.TimerEcri.Enabled)
+            Assert.Contains("Timeout...", frm.lstPaymentProgress.Items.Cast(Of Object).Select(Function(o) o.ToString))
+            Assert.False(IO.File.Exists(IO.Path.Combine(vstrFolder, "request", "request.xml")))
+            Assert.Equal("", frm.txtApprovalNo.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TheTcpGatewayOfCardnetIniApprovesThePayment()
+        Dim lsnGateway As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        lsnGateway.Start()
+        Dim vstrRequest As String = ""
+        Dim thrGateway As New Threading.Thread(Sub()
+                                                    Using cliPos As Net.Sockets.TcpClient = lsnGateway.AcceptTcpClient()
+                                                        Dim vbytRequest(4095) As Byte
+                                                        Dim vintRead As Integer = cliPos.GetStream.Read(vbytRequest, 0, vbytRequest.Length)
+                                                        vstrRequest = Text.Encoding.UTF8.GetString(vbytRequest, 0, vintRead)
+                                                        Dim vbytAnswer() As Byte = Text.Encoding.ASCII.GetBytes("<CRDRESPONSE><Result>APPROVED</Result><ApprovalNo>654321</ApprovalNo><Cardno>XXXXXXXXXXXX2222</Cardno><Messages>OK</Messages></CRDRESPONSE>")
+                                                        cliPos.GetStream.Write(vbytAnswer, 0, vbytAnswer.Length)
+                                                    End Using
+                                                End Sub)
+        thrGateway.Start()
+        Dim vstrIni As String = IO.Path.Combine(IO.Directory.GetCurrentDirectory, "cardnet.ini")
+        IO.File.WriteAllLines(vstrIni, {"EnabledTCPIPPayment=True", "TCPIPPaymentServer=127.0.0.1", "TCPIPPaymentPort=" & CType(lsnGateway.LocalEndpoint, Net.IPEndPoint).Port, "ECRIDefaultPath=ECRI", "ECRITimeout=60"})
+        Try
+            Using bx As New Boxes, frm As frmLanneRo = OrderScreen()
+                ' What Load reads from cardnet.ini.
+                Dim objIni As New ClassDataControles
+                For Each vstrKey As String() In {New String() {"mvboolInterfaceTCPIPCreditCardEnabled", "EnabledTCPIPPayment"}, New String() {"mvstrInterfaceTCPIPServerCreditCard", "TCPIPPaymentServer"}, New String() {"mvintInterfaceTCPIPPortCreditCard", "TCPIPPaymentPort"}}
+                    Dim fldSetting As Reflection.FieldInfo = GetType(frmLanneRo).GetField(vstrKey(0), Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+                    fldSetting.SetValue(frm, Convert.ChangeType(objIni.GetSeccionINICCDX(vstrKey(1), vstrIni), fldSetting.FieldType))
+                Next
+                OpenPayment(frm, "8095550112")
+                Click(frm.btnProccessPayment)
+                thrGateway.Join(5000)
+                Assert.Contains("<AMOUNT>11.00</AMOUNT>", vstrRequest)
+                Assert.Equal("654321", frm.txtApprovalNo.Text)
+                Assert.Contains("APROBACION 654321  CREDITCARD 2222", frm.txtCustomerProfileInf64Addr3.Text)
+                Assert.DoesNotContain(bx.Texts, Function(s) s.Contains("441323"))
+            End Using
+        Finally
+            IO.File.Delete(vstrIni)
+            lsnGateway.Stop()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AWebPaymentLinkIsSentAndItsBluePayAnswerGivesTheToken()
+        Using web As New WebService, bx As New Boxes, frm As frmLanneRo = OrderScreen()
+            ' What Load sets up for BluePay payments: their policies and the MySQL connection of
+            ' the settings, on this machine.
+            UseWebOrdering(frm, web.Url)
+            EvviTixVariables.m_gvboolPolicyEnabledBluePayPaymentProccess = True
+            Dim vstrPort As String = IO.File.ReadAllLines(Environment.GetEnvironmentVariable("ODBCINI")).First(Function(s) s.StartsWith("PORT=")).Substring(5)
+            ModuloConexion.StartConEvviTixMysql("127.0.0.1; port=" & vstrPort, m_gvSTRWorkingDatabase_SQLServer_DSNuid, m_gvSTRWorkingDatabase_SQLServer_DSNpwd, "c2kbluepay")
+            Try
+                WebMemberCalls(frm)
+                OpenPayment(frm, "8095550118")
+                Click(frm.btnProccessPayment)
+                Assert.Contains(web.Requests, Function(s) s.StartsWith("/members/notification {"))
+                Dim dtLink As DataTable = Rows("SELECT * FROM dtSoBlup20130 WHERE ph = '8095550118'")
+                Assert.Equal(1, dtLink.Rows.Count)
+                Assert.Equal(15, CInt(dtLink.Rows(0)("MmbrID")))
+                Assert.Equal(11.0, CDbl(dtLink.Rows(0)("AMOUNT")))
+                Assert.True(frm.TimerEcri.Enabled)
+                ' The customer pays the link; BluePay's answer is kept under the link's reference and
+                ' the lookup of the pending links reads it.
+                Rows("INSERT INTO myasdb.c2kbluepay (CUSTOM_ID, CUSTOM_ID2, INVOICE_ID, PAYMENT_ACCOUNT, Result) VALUES (?, '', 'TKN77', 'xxxxxxxxxxxx1111', 'APPROVED')", dtLink.Rows(0)("Custom_ID").ToString)
+                Assert.True(frm.GetMySQLBluePayResponse(dtLink.Rows(0)("Custom_ID").ToString, "", False, 0))
+            Finally
+                UseWebOrdering(frm, "")
+                EvviTixVariables.m_gvboolPolicyEnabledBluePayPaymentProccess = False
+            End Try
+            Assert.Equal("Token: TKN77", frm.tstLabelBPToken.Text)
+            Dim dtPaid As DataTable = Rows("SELECT * FROM dtSoBlup20130 WHERE ph = '8095550118'")
+            Assert.Equal("TKN77", dtPaid.Rows(0)("INVOICE_ID").ToString)
+            Assert.Equal("APPROVED", dtPaid.Rows(0)("Result").ToString)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ThePaymentTypeChosenIsTheOneSavedWithTheOrder()
+        Using bx As New Boxes, frm As frmLanneRo = OrderScreen()
+            TakeOrder(frm, "8095550113")
+            frm.tsbCreditCard.PerformClick()
+            frm.tsbCash.PerformClick()
+            Assert.False(frm.tsbCreditCard.Checked)
+            frm.tstbtnSend.PerformClick()
+            TakeOrder(frm, "8095550113")
+            frm.tsbeCheck.PerformClick()
+            frm.tstbtnSend.PerformClick()
+            Dim dtOrder As DataTable = OrderOf("8095550113")
+            Assert.Equal(1, CInt(dtOrder.Rows(0)("PymtTp")))
+            Assert.Equal(2, CInt(dtOrder.Rows(1)("PymtTp")))
+            Assert.False(frm.tsbeCheck.Checked)
+        End Using
+    End Sub
+
+#End Region
 
 #Region "L27 save and send"
 
@@ -159,6 +358,97 @@ Public Class OrderSaveTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' A web service on this machine that keeps the path and body of each request it gets and
+    ''' answers {}.
+    ''' </summary>
+    Private Class WebService
+        Implements IDisposable
+        Public ReadOnly Url As String
+        Public ReadOnly Requests As New Concurrent.ConcurrentQueue(Of String)
+        Private ReadOnly lsnWeb As New Net.HttpListener
+
+        Public Sub New()
+            Dim lsnPort As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+            lsnPort.Start()
+            Url = "http://127.0.0.1:" & CType(lsnPort.LocalEndpoint, Net.IPEndPoint).Port & "/"
+            lsnPort.Stop()
+            lsnWeb.Prefixes.Add(Url)
+            lsnWeb.Start()
+            lsnWeb.BeginGetContext(AddressOf Answer, Nothing)
+        End Sub
+
+        Private Sub Answer(ByVal ar As IAsyncResult)
+            Try
+                Dim ctxRequest As Net.HttpListenerContext = lsnWeb.EndGetContext(ar)
+                lsnWeb.BeginGetContext(AddressOf Answer, Nothing)
+                Using rdBody As New IO.StreamReader(ctxRequest.Request.InputStream)
+                    Requests.Enqueue(ctxRequest.Request.Url.AbsolutePath & " " & rdBody.ReadToEnd)
+                End Using
+                Dim vbytAnswer() As Byte = Text.Encoding.UTF8.GetBytes("{}")
+                ctxRequest.Response.OutputStream.Write(vbytAnswer, 0, vbytAnswer.Length)
+                ctxRequest.Response.Close()
+            Catch ex As Exception
+            End Try
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            lsnWeb.Close()
+        End Sub
+    End Class
+
+    <Fact>
+    Public Sub ASaleGoesToTheWebPrinterAsJson()
+        Dim fldPrinterUrl As Reflection.FieldInfo = GetType(frmLanneRo).GetField("m_vstrWebPrinterURL", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+        Using web As New WebService, bx As New Boxes, frm As frmLanneRo = OrderScreen()
+            ' What Load reads from [WEBPRINTER] of EvviTix.ini.
+            EvviTixVariables.m_vboolEnabledWebOrderPrinter = True
+            fldPrinterUrl.SetValue(frm, web.Url & "print")
+            Try
+                TakeOrder(frm, "8095550114")
+                frm.tsbCash.PerformClick()
+                frm.tstbtnSend.PerformClick()
+            Finally
+                EvviTixVariables.m_vboolEnabledWebOrderPrinter = False
+            End Try
+            Dim vstrOrderNo As String = OrderOf("8095550114").Rows(0)("IdOrd").ToString
+            Assert.Equal(1, web.Requests.Count)
+            Dim vstrRequest As String = web.Requests.First
+            Assert.StartsWith("/print {", vstrRequest)
+            Dim dicOrder = CType(New Web.Script.Serialization.JavaScriptSerializer().DeserializeObject(vstrRequest.Substring(7)), Dictionary(Of String, Object))
+            Dim dicData = CType(dicOrder("data"), Dictionary(Of String, Object))
+            Assert.Equal(vstrOrderNo, dicData("Order_No"))
+            Assert.Equal("8095550114", dicData("Customer_Phone"))
+            Assert.Equal("CASH", dicData("Payment_Option"))
+            Assert.Equal("Cheese Pizza", CType(CType(dicData("Order"), Object())(0), Dictionary(Of String, Object))("Food_Name"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub WithWebOrderingTheSaleIsPostedToTheWebOrderingService()
+        ' The web ordering service knows its items by number.
+        TestDb.Connect()
+        Rows("INSERT INTO dtRtLitm75101 (itmcd, ItmDs, ItmDsSH, KeyOpt, grp, sze, prc, tx1, txPymnt, CpnyID, shincld) VALUES ('1001', 'Web Pizza', 'Web Pizza', 'PIZZAS', 'MAIN', '', 12, 0, 0, 1, 1)")
+        Try
+            Using web As New WebService, bx As New Boxes, frm As frmLanneRo = OrderScreen()
+                UseWebOrdering(frm, web.Url & "api/c2k/members/purchases/orders")
+                Try
+                    WebMemberCalls(frm)
+                    TakeOrder(frm, "8095550115", "1001")
+                    frm.tstbtnSend.PerformClick()
+                Finally
+                    UseWebOrdering(frm, "")
+                End Try
+                Dim vstrOrder As String = web.Requests.Single(Function(r) r.StartsWith("/api/c2k/members/purchases/orders/ {"))
+                Dim dicOrder = CType(New Web.Script.Serialization.JavaScriptSerializer().DeserializeObject(vstrOrder.Substring(vstrOrder.IndexOf("{"c))), Dictionary(Of String, Object))
+                Assert.Equal(15, dicOrder("member_id"))
+                Assert.Equal(1001, CType(CType(dicOrder("items"), Object())(0), Dictionary(Of String, Object))("item_id"))
+            End Using
+        Finally
+            Rows("DELETE FROM dtRtLitm75101 WHERE itmcd = '1001'")
+        End Try
+    End Sub
+
 #End Region
 
 #Region "L30 today's orders, last order, edit, complaint"
@@ -176,7 +466,7 @@ Public Class OrderSaveTests
             Assert.True(Shown(frm.tlpFN6LastOrderInfo))
             Assert.Equal(vstrOrderNo, frm.txtCPInfo46LOFOrderID.Text.Trim)
             Assert.Equal("NEW", frm.txtCPInfo51LOFStatus.Text.Trim)
-            frm.cmbCPInf11CustomerComplian.Text = "Late delivery"
+            frm.cmbCPInf11CustomerComplian.SelectedIndex = frm.cmbCPInf11CustomerComplian.Items.IndexOf("Late delivery")
             Click(frm.btnMenu29SendToBranchOLF)
             Assert.Equal("Late delivery", Rows("SELECT dsc FROM dtSoCmplOrd20511 WHERE IdOrd = ?", vstrOrderNo).Rows(0)(0).ToString)
         End Using
@@ -193,8 +483,7 @@ Public Class OrderSaveTests
             Assert.True(frm.rdbOrderModeDraft.Checked)
             Assert.Equal(1, frm.grdShoppingCar.Rows.Count)
             Assert.Equal("8095550105", frm.txtPhoneClient.Text.Trim)
-            frm.ctToolBarTelephony.Items.OfType(Of ToolStripButton).First(Function(b) CStr(b.Tag) = "PIZZAS").PerformClick()
-            Click(frm.btnPrd02)
+            AddPizza(frm)
             frm.rdbOrderModeSales.Checked = True
             frm.tstbtnSend.PerformClick()
             Dim dtOrder As DataTable = OrderOf("8095550105")
@@ -221,8 +510,7 @@ Public Class OrderSaveTests
             EvviTixVariables.vboolPolicyEnabledUpdateSalesOrder = True
             Try
                 EditFromTodaysOrders(frm, vstrOrderNo)
-                frm.ctToolBarTelephony.Items.OfType(Of ToolStripButton).First(Function(b) CStr(b.Tag) = "PIZZAS").PerformClick()
-            Click(frm.btnPrd02)
+                AddPizza(frm)
                 frm.tstbtnSend.PerformClick()
             Finally
                 EvviTixVariables.vboolPolicyEnabledUpdateSalesOrder = False
@@ -279,6 +567,80 @@ Public Class OrderSaveTests
             Assert.Equal("8095550108", frm.txtPhoneClient.Text.Trim)
             Assert.Equal(1, frm.grdShoppingCar.Rows.Count)
             Assert.Equal("P100", frm.grdShoppingCar.Rows(0).Cells(6).Value.ToString.Trim)
+        End Using
+    End Sub
+
+#End Region
+
+#Region "L31 phone book"
+
+    <Fact>
+    Public Sub ThePhoneBookListsThePhonesOfTheCaller()
+        Using bx As New Boxes, frm As frmLanneRo = OrderScreen()
+            frm.txtPhoneClient.Text = "8095550116"
+            frm.txtMobilePhone.Text = "8295550116"
+            Click(frm.btnMenu24PhoneBook)
+            Assert.True(Shown(frm.tlpFN15PhoneBook))
+            Assert.Equal({"8095550116 Phone", "8295550116 Mobile"}, frm.dgvctListActivities1.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) r.Cells(0).Value.ToString & " " & r.Cells(1).Value.ToString).ToArray)
+        End Using
+    End Sub
+
+#End Region
+
+#Region "L32 exit"
+
+    ''' <summary>
+    ''' The main form is being closed by the agent: its FormClosing handlers run.
+    ''' </summary>
+    Private Shared Function Closing(ByVal frm As frmLanneRo) As FormClosingEventArgs
+        Dim eClosing As New FormClosingEventArgs(CloseReason.UserClosing, False)
+        GetType(Form).GetMethod("OnFormClosing", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm, {eClosing})
+        Return eClosing
+    End Function
+
+    Private Shared Function Station(ByVal pHost As String) As DataRow
+        Return Rows("SELECT * FROM dtLmSttn70101 WHERE hstnm = ?", pHost).Rows(0)
+    End Function
+
+    <Fact>
+    Public Sub ExitAskedNoStaysAndYesTakesTheStationOffLineAndRecordsTheLoginTime()
+        Using bx As New Boxes, frm As frmLanneRo = OrderScreen()
+            Rows("INSERT INTO dtLmSttn70101 (hstnm, oln, sttus) VALUES ('ORDERS-PC', 1, 'Idle')")
+            EvviTixVariables.varStrStationHostNameMonitoring = "ORDERS-PC"
+            Try
+                bx.Answer = DialogResult.No
+                Assert.True(Closing(frm).Cancel)
+                Assert.Equal(1, CInt(Station("ORDERS-PC")("oln")))
+                bx.Answer = DialogResult.Yes
+                Assert.False(Closing(frm).Cancel)
+                Assert.Equal(0, CInt(Station("ORDERS-PC")("oln")))
+                Assert.Equal("Off line", Station("ORDERS-PC")("sttus").ToString)
+                Assert.Contains(bx.Texts, Function(s) s.StartsWith("Are you sure you want to exit?"))
+                GetType(Form).GetMethod("OnFormClosed", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm, {New FormClosedEventArgs(CloseReason.UserClosing)})
+                Assert.Equal(1, Rows("SELECT * FROM dtLmLgTm70125 WHERE hstnm = 'ORDERS-PC' AND lgds = 'In/out'").Rows.Count)
+            Finally
+                EvviTixVariables.varStrStationHostNameMonitoring = ""
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ExitWithAWebPaymentStartedSavesTheOrderAsADraft()
+        Using web As New WebService, bx As New Boxes, frm As frmLanneRo = OrderScreen()
+            UseWebOrdering(frm, web.Url)
+            Try
+                WebMemberCalls(frm)
+                TakeOrder(frm, "8095550117")
+                ' The payment link was sent and the order is not saved yet.
+                GetType(frmLanneRo).GetField("m_vboolBluePayPaymentProccessInitialized", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).SetValue(frm, True)
+                Assert.False(Closing(frm).Cancel)
+            Finally
+                UseWebOrdering(frm, "")
+            End Try
+            Assert.Contains(bx.Texts, Function(s) s.StartsWith("Payment Proccess Initialized."))
+            Dim dtOrder As DataTable = OrderOf("8095550117")
+            Assert.Equal(1, dtOrder.Rows.Count)
+            Assert.Equal("DRAFT", dtOrder.Rows(0)("sttus").ToString)
         End Using
     End Sub
 

@@ -1,100 +1,407 @@
+''' <summary>
+''' Taking the order on frmLanneRo: company, store, order type and delivery zone (L17), the menu
+''' (L18), items (L19), modifiers and their minimum and maximum (L20), forced questions (L21), offers
+''' (L22), coupons, discounts, service charge and tip (L23), changing and removing lines (L24), and
+''' notes and kitchen comments (L25). The menu is the one of db/40_ordering.sql.
+''' </summary>
 Public Class OrderingTests
 
-    Private Class Boxes
-        Implements IDisposable
-        Public ReadOnly Texts As New List(Of String)
-        Private WithEvents tmrBoxes As New Timer With {.Interval = 100}
-        Public Sub New()
-            tmrBoxes.Start()
-        End Sub
-        Private Sub tmrBoxes_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles tmrBoxes.Tick
-            For Each frmBox As Form In Application.OpenForms.Cast(Of Form).ToList
-                Dim fldText = frmBox.GetType.GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
-                If fldText IsNot Nothing Then
-                    Texts.Add(CStr(fldText.GetValue(frmBox)))
-                    frmBox.DialogResult = DialogResult.Yes
-                End If
-            Next
-        End Sub
-        Public Sub Dispose() Implements IDisposable.Dispose
-            tmrBoxes.Stop()
-            tmrBoxes.Dispose()
-        End Sub
-    End Class
+    ''' <summary>
+    ''' The form past the start with a caller on the line, the first order type and the main store
+    ''' picked; the message boxes of the start are forgotten.
+    ''' </summary>
+    Private Shared Function NewOrder() As frmLanneRo
+        Dim frm As frmLanneRo = LanneroForm.Create()
+        frm.txtPhoneClient.Text = "5550100001"
+        frm.cmbOrderType.SelectedIndex = 0
+        frm.cmbStores.SelectedIndex = 0
+        LanneroForm.CallPrivate(frm, "cmbStores_SelectionChangeCommitted", frm.cmbStores, EventArgs.Empty)
+        SyncLock MessageBoxes.Shown
+            MessageBoxes.Shown.Clear()
+        End SyncLock
+        Return frm
+    End Function
 
-    Private Shared Sub Dump(frm As frmLanneRo, boxes As Boxes)
-        For Each r As DataGridViewRow In frm.grdShoppingCar.Rows
-            Dim s As String = ""
-            For i As Integer = 0 To 34
-                s &= i & "=" & Convert.ToString(r.Cells(i).Value) & "|"
-            Next
-            Console.WriteLine("ROW " & s)
-        Next
-        Console.WriteLine("sub=" & frm.txtOrderGranSubTotal.Text & " tax=" & frm.txtOrderGranTotalTax.Text & " tot=" & frm.txtOrderGranTotal.Text & " disc=" & frm.txtOtherCharges1.Text)
-        For Each it As ToolStripItem In frm.ctToolBarModifiers.Items
-            Console.WriteLine("mod: " & it.Text & " tag=" & CStr(it.Tag))
-        Next
-        For Each t In boxes.Texts
-            Console.WriteLine("BOX: " & t)
-        Next
+    ''' <summary>
+    ''' What the message boxes told the agent since the order was started.
+    ''' </summary>
+    Private Shared Function Told() As String()
+        SyncLock MessageBoxes.Shown
+            Return MessageBoxes.Shown.ToArray
+        End SyncLock
+    End Function
+
+    Private Shared Sub Category(ByVal frm As frmLanneRo, ByVal pKeyOpt As String)
+        frm.ctToolBarTelephony.Items.Cast(Of ToolStripItem).First(Function(btn) CStr(btn.Tag) = pKeyOpt).PerformClick()
     End Sub
 
-    Private Shared Sub Hist(frm As frmLanneRo, t As String)
-        Dim f = frm.GetType.GetField("vstrLastKeyOptSelectedGoBack", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-        Dim a As String() = f.GetValue(frm)
-        Console.WriteLine(t & " HIST=" & If(a Is Nothing, "nothing", String.Join("|", a)))
+    ''' <summary>
+    ''' Clicks the product button that shows item pItemCode.
+    ''' </summary>
+    Private Shared Sub Product(ByVal frm As frmLanneRo, ByVal pItemCode As String)
+        Dim btnProduct As Button = Enumerable.Range(1, 61).Select(Function(i) CType(frm.Controls.Find("btnPrd" & i.ToString("00"), True)(0), Button)).First(Function(btn) CStr(btn.Tag) = pItemCode)
+        LanneroForm.CallPrivate(frm, "btnPrd_Click", btnProduct, EventArgs.Empty)
     End Sub
 
-    Private Shared Sub Cat(frm As frmLanneRo, key As String)
-        For Each it As ToolStripItem In frm.ctToolBarTelephony.Items
-            If CStr(it.Tag) = key Then it.PerformClick()
-        Next
+    Private Shared Function Cell(ByVal frm As frmLanneRo, ByVal pRow As Integer, ByVal pCell As Integer) As String
+        Return Convert.ToString(frm.grdShoppingCar.Rows(pRow).Cells(pCell).Value, Globalization.CultureInfo.InvariantCulture).Trim
+    End Function
+
+    Private Shared Function Lines(ByVal frm As frmLanneRo) As String()
+        Return frm.grdShoppingCar.Rows.Cast(Of DataGridViewRow).Select(Function(r) Convert.ToString(r.Cells(2).Value).Trim).ToArray
+    End Function
+
+    Private Shared Sub SelectLine(ByVal frm As frmLanneRo, ByVal pRow As Integer)
+        frm.grdShoppingCar.CurrentCell = frm.grdShoppingCar.Rows(pRow).Cells(2)
+    End Sub
+
+    ''' <summary>
+    ''' A pizza with a meat: the minimum of its meat group is met.
+    ''' </summary>
+    Private Shared Sub PizzaWithPepperoni(ByVal frm As frmLanneRo)
+        Category(frm, "PIZZAS")
+        Product(frm, "P100")
+        Product(frm, "T10")
+    End Sub
+
+#Region "L17 company, store, order type and delivery zone"
+
+    <Fact>
+    Public Sub ChoosingADeliveryZoneSendsTheOrderToTheStoreThatServesIt()
+        Using frm As frmLanneRo = NewOrder()
+            LanneroForm.CallPrivate(frm, "btnRefreshZones_Click", frm.btnRefreshZones, EventArgs.Empty)
+            Assert.Equal({"Downtown", "Hillside"}, frm.ctCmbDeliveryZone.Items.Cast(Of String).ToArray)
+            frm.ctCmbDeliveryZone.SelectedIndex = 1
+            LanneroForm.CallPrivate(frm, "ctCmbDeliveryZone_SelectionChangeCommitted", frm.ctCmbDeliveryZone, EventArgs.Empty)
+            Assert.Equal("North Store", frm.cmbStores.Text)
+            Assert.Equal("002", frm.cmbStoresId.Text)
+            Assert.Equal("Hillside", frm.ctCmbDeliveryZone.Text)
+        End Using
     End Sub
 
     <Fact>
-    Public Sub Explore()
-        Using boxes As New Boxes, frm As frmLanneRo = LanneroForm.Create()
-            frm.txtPhoneClient.Text = "5550100001"
-            frm.cmbOrderType.SelectedIndex = 0
-            Console.WriteLine("stores=" & frm.cmbStores.Items.Count & " zones=" & frm.ctCmbDeliveryZone.Items.Count)
-            LanneroForm.CallPrivate(frm, "btnRefreshZones_Click", frm.btnRefreshZones, EventArgs.Empty)
-            Console.WriteLine("zones=" & frm.ctCmbDeliveryZone.Items.Count)
-            frm.ctCmbDeliveryZone.SelectedIndex = 1
-            LanneroForm.CallPrivate(frm, "ctCmbDeliveryZone_SelectionChangeCommitted", frm.ctCmbDeliveryZone, EventArgs.Empty)
-            Console.WriteLine("store=" & frm.cmbStores.Text & " id=" & frm.cmbStoresId.Text & " zone=" & frm.ctCmbDeliveryZone.Text)
-            frm.cmbStores.SelectedIndex = 0
+    Public Sub ChoosingAStoreKeepsItsCodeForTheOrderAndListsOnlyItsZones()
+        Using frm As frmLanneRo = NewOrder()
+            frm.cmbStores.SelectedIndex = 1
             LanneroForm.CallPrivate(frm, "cmbStores_SelectionChangeCommitted", frm.cmbStores, EventArgs.Empty)
-            Console.WriteLine("store=" & frm.cmbStores.Text & " id=" & frm.cmbStoresId.Text & " zones=" & frm.ctCmbDeliveryZone.Items.Count)
-            Hist(frm, "start")
-            Cat(frm, "DRINKS")
-            Hist(frm, "drinks")
-            Console.WriteLine("prd01=" & frm.btnPrd01.Text & " tag=" & CStr(frm.btnPrd01.Tag) & " prd02=" & frm.btnPrd02.Text)
-            LanneroForm.CallPrivate(frm, "btnMenu16GoBack_Click", frm.btnMenu16GoBack, EventArgs.Empty)
-            Hist(frm, "back")
-            Console.WriteLine("back prd01=" & frm.btnPrd01.Text & " tag=" & CStr(frm.btnPrd01.Tag) & " prd02=" & frm.btnPrd02.Text)
-            Cat(frm, "PIZZAS")
-            LanneroForm.CallPrivate(frm, "btnPrd_Click", frm.btnPrd01, EventArgs.Empty)
-            Console.WriteLine("MAX=" & If(vlngModifiersMaximumItem Is Nothing, "nothing", String.Join(",", vlngModifiersMaximumItem)) & " ids=" & If(vlngModifiersRequiredItemIdMax Is Nothing, "nothing", String.Join(",", vlngModifiersRequiredItemIdMax)))
-            frm.ctToolBarModifiers.Items(0).PerformClick()
-            Console.WriteLine("topping=" & CStr(frm.GetType.GetField("vboolRestaurantToppingOption", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(frm)))
-            Console.WriteLine("prd01=" & frm.btnPrd01.Text & " prd02=" & frm.btnPrd02.Text & " prd03=" & frm.btnPrd03.Text)
-            LanneroForm.CallPrivate(frm, "btnPrd_Click", frm.btnPrd01, EventArgs.Empty)
-            LanneroForm.CallPrivate(frm, "btnPrd_Click", frm.btnPrd02, EventArgs.Empty)
-            LanneroForm.CallPrivate(frm, "btnPrd_Click", frm.btnPrd03, EventArgs.Empty)
-            Dump(frm, boxes)
-            Cat(frm, "OFFERS")
-            Console.WriteLine("offers=" & frm.ctToolBarOfertas.Items.Count)
-            If frm.ctToolBarOfertas.Items.Count > 0 Then frm.ctToolBarOfertas.Items(0).PerformClick()
-            Console.WriteLine("grid0=" & frm.grdItemsMod0.Rows.Count & " vis=" & frm.tlpFN6ModifiersGrid.Visible)
-            LanneroForm.CallPrivate(frm, "btnMenu19OkModifierGrids_Click", frm.btnMenu19OkModifierGrids, EventArgs.Empty)
-            Dump(frm, boxes)
-            LanneroForm.CallPrivate(frm, "btnDiscountList_Click", frm.btnDiscountList, EventArgs.Empty)
-            Console.WriteLine("coupons=" & frm.lstPaymentMethodPixel5.Items.Count)
-            frm.lstPaymentMethodPixel5.SelectedIndex = 0
-            LanneroForm.CallPrivate(frm, "btnApplyDiscountList44_Click", frm.btnApplyDiscountList44, EventArgs.Empty)
-            frm.txtPropinaVoluntaria.Text = "2"
-            Dump(frm, boxes)
+            Assert.Equal("002", frm.cmbStoresId.Text)
+            Assert.Equal({"Hillside"}, frm.ctCmbDeliveryZone.Items.Cast(Of String).ToArray)
+            Assert.Equal({"Delivery", "Pick Up"}, frm.cmbOrderType.Items.Cast(Of String).ToArray)
+            Category(frm, "DRINKS")
+            Product(frm, "D200")
+            Assert.Equal("002", Cell(frm, 0, 8))
         End Using
     End Sub
+
+    <Fact>
+    Public Sub ChoosingACompanyLoadsItsSettings()
+        Using frm As frmLanneRo = NewOrder()
+            LanneroForm.CallPrivate(frm, "btnSelCompany_Click", frm.btnSelCompanyOrd, EventArgs.Empty)
+            frm.cmbCompanySelected.SelectedIndex = frm.cmbCompanySelected.Items.IndexOf("Second Company")
+            LanneroForm.CallPrivate(frm, "btnCloseCompanySel_Click", frm.btnCloseCompanySel, EventArgs.Empty)
+            Assert.Equal("Second Company", EvviTixVariables.m_gvstrCompanyDefaultCompanyName)
+            Assert.Equal("Welcome to Second", EvviTixVariables.m_gvstrCompanyDefaultWelcomeMsg)
+        End Using
+    End Sub
+
+#End Region
+
+#Region "L18 browse the menu"
+
+    <Fact>
+    Public Sub TheCategoryChosenShowsItsProductsOnTheButtons()
+        Using frm As frmLanneRo = NewOrder()
+            Assert.Equal({"PIZZAS", "DRINKS", "OFFERS"}, frm.ctToolBarTelephony.Items.Cast(Of ToolStripItem).Select(Function(btn) btn.Text).ToArray)
+            Category(frm, "DRINKS")
+            Assert.Equal("Soda", frm.btnPrd01.Text)
+            Assert.Equal("D200", CStr(frm.btnPrd01.Tag))
+            Assert.Equal("", frm.btnPrd02.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub GoBackReturnsFromTheMeatsOfAPizzaToThePizzas()
+        Using frm As frmLanneRo = NewOrder()
+            Category(frm, "PIZZAS")
+            Product(frm, "P100")
+            Assert.Equal("Pepperoni", frm.btnPrd01.Text)
+            LanneroForm.CallPrivate(frm, "btnMenu16GoBack_Click", frm.btnMenu16GoBack, EventArgs.Empty)
+            Assert.Equal("Cheese Pizza", frm.btnPrd01.Text)
+            Assert.Equal("Pasta", frm.btnPrd02.Text)
+            Assert.Empty(Told())
+        End Using
+    End Sub
+
+#End Region
+
+#Region "L19 add an item"
+
+    <Fact>
+    Public Sub AProductClickedGoesToTheOrderWithItsPriceAndTax()
+        Using frm As frmLanneRo = NewOrder()
+            Category(frm, "PIZZAS")
+            Product(frm, "P100")
+            Assert.Equal({"Cheese Pizza"}, Lines(frm))
+            Assert.Equal("1", Cell(frm, 0, 0))
+            Assert.Equal("10", Cell(frm, 0, 4))
+            Assert.Equal("1", Cell(frm, 0, 5))
+            Assert.Equal("001", Cell(frm, 0, 8))
+            Assert.Equal("10.00", frm.txtOrderGranSubTotal.Text)
+            Assert.Equal("1.00", frm.txtOrderGranTotalTax.Text)
+            Assert.Equal("11.00", frm.txtOrderGranTotal.Text)
+            Assert.Empty(Told())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub NoItemGoesInBeforeTheCallerIsKnown()
+        Using frm As frmLanneRo = NewOrder()
+            frm.txtPhoneClient.Text = ""
+            Category(frm, "DRINKS")
+            Product(frm, "D200")
+            Assert.Empty(Lines(frm))
+            Assert.Contains(Told(), Function(t) t.Contains("Please select a valid customer prior to add items."))
+        End Using
+    End Sub
+
+#End Region
+
+#Region "L20 modifiers, minimum and maximum"
+
+    <Fact>
+    Public Sub AMeatChosenForThePizzaGoesUnderItAtItsPrice()
+        Using frm As frmLanneRo = NewOrder()
+            Category(frm, "PIZZAS")
+            Product(frm, "P100")
+            Category(frm, "PIZZAS")
+            SelectLine(frm, 0)
+            LanneroForm.CallPrivate(frm, "grdShoppingCar_DoubleClick", frm.grdShoppingCar, EventArgs.Empty)
+            Assert.Equal({"Meats"}, frm.ctToolBarModifiers.Items.Cast(Of ToolStripItem).Select(Function(btn) btn.Text).ToArray)
+            frm.ctToolBarModifiers.Items(0).PerformClick()
+            Product(frm, "T20")
+            Assert.Equal({"Cheese Pizza", "Ham"}, Lines(frm))
+            Assert.Equal("2", Cell(frm, 1, 16))
+            Assert.Equal("P100", Cell(frm, 1, 6))
+            Assert.Equal("T20", Cell(frm, 1, 20))
+            Assert.Equal("1.25", Cell(frm, 1, 4))
+            Assert.Equal("12.37", frm.txtOrderGranTotal.Text)
+            Assert.Empty(Told())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub APizzaWithoutItsMinimumMeatHoldsBackTheNextItem()
+        Using frm As frmLanneRo = NewOrder()
+            Category(frm, "PIZZAS")
+            Product(frm, "P100")
+            Category(frm, "DRINKS")
+            Product(frm, "D200")
+            Assert.Equal({"Cheese Pizza"}, Lines(frm))
+            Assert.Contains(Told(), Function(t) t.Contains("Modifier requirements not met ITEM: P100"))
+            frm.ctToolBarModifiers.Items(0).PerformClick()
+            Product(frm, "T10")
+            Category(frm, "DRINKS")
+            Product(frm, "D200")
+            Assert.Equal({"Cheese Pizza", "Pepperoni", "Soda"}, Lines(frm))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub APizzaTakesNoMoreMeatsThanItsMaximum()
+        Using frm As frmLanneRo = NewOrder()
+            PizzaWithPepperoni(frm)
+            Product(frm, "T20")
+            Product(frm, "T30")
+            Assert.Equal({"Cheese Pizza", "Pepperoni", "Ham"}, Lines(frm))
+            Assert.Contains(Told(), Function(t) t.Contains("Exceeds maximum requeriments"))
+        End Using
+    End Sub
+
+#End Region
+
+#Region "L21 forced questions and combos"
+
+    <Fact>
+    Public Sub TheAnswerToTheForcedQuestionGoesUnderTheItemAtItsPrice()
+        EvviTixVariables.m_gvintPOSOnlineInterfaceInUse = 2
+        Try
+            Using frm As frmLanneRo = NewOrder()
+                Category(frm, "PIZZAS")
+                Product(frm, "P300")
+                Assert.Equal({"Tomato sauce", "Cream sauce"}, {frm.btnPrdFC01.Text, frm.btnPrdFC02.Text})
+                LanneroForm.CallPrivate(frm, "btnPrdFC_Click", frm.btnPrdFC02, EventArgs.Empty)
+                Assert.Equal({"Pasta", "Cream sauce"}, Lines(frm))
+                Assert.Equal("S2", Cell(frm, 1, 20))
+                Assert.Equal("1", Cell(frm, 1, 33))
+                Assert.Equal("9.50", frm.txtOrderGranTotal.Text)
+                Assert.Empty(Told())
+            End Using
+        Finally
+            EvviTixVariables.m_gvintPOSOnlineInterfaceInUse = 0
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TheDrinkChosenForAComboGoesUnderItAtTheComboPrice()
+        EvviTixVariables.m_gvintPOSOnlineInterfaceInUse = 2
+        Try
+            Using frm As frmLanneRo = NewOrder()
+                Category(frm, "PIZZAS")
+                Product(frm, "C500")
+                Assert.StartsWith("Combo:", frm.lblLabe268FCQuestionHdr.Text)
+                Assert.Equal("D200", CStr(frm.btnPrdFC01.Tag))
+                LanneroForm.CallPrivate(frm, "btnPrdFC_Click", frm.btnPrdFC01, EventArgs.Empty)
+                Assert.Equal({"Pizza and drink", "Soda"}, Lines(frm))
+                Assert.Equal("0", Cell(frm, 1, 4))
+                Assert.Equal("500", Cell(frm, 1, 34))
+                Assert.Equal("12.00", frm.txtOrderGranTotal.Text)
+                Assert.Empty(Told())
+            End Using
+        Finally
+            EvviTixVariables.m_gvintPOSOnlineInterfaceInUse = 0
+        End Try
+    End Sub
+
+#End Region
+
+#Region "L22 offers"
+
+    <Fact>
+    Public Sub AnOfferShownWithItsItemsGoesInAtOfferPrices()
+        Using frm As frmLanneRo = NewOrder()
+            Category(frm, "OFFERS")
+            Assert.Equal({"FAMILY"}, frm.ctToolBarOfertas.Items.Cast(Of ToolStripItem).Select(Function(btn) btn.Text).ToArray)
+            frm.ctToolBarOfertas.Items(0).PerformClick()
+            Assert.Equal(2, frm.grdItemsMod0.Rows.Count)
+            Assert.Empty(Lines(frm))
+            LanneroForm.CallPrivate(frm, "btnMenu19OkModifierGrids_Click", frm.btnMenu19OkModifierGrids, EventArgs.Empty)
+            Assert.Equal({"Cheese Pizza (family)", "Soda (family)"}, Lines(frm))
+            Assert.Equal("2", Cell(frm, 0, 0))
+            Assert.Equal("20.00", frm.txtOrderGranSubTotal.Text)
+            Assert.Empty(Told())
+        End Using
+    End Sub
+
+#End Region
+
+#Region "L23 coupons, discounts, service charge and tip"
+
+    <Fact>
+    Public Sub ACouponFromTheDiscountListComesOffTheTotal()
+        Using frm As frmLanneRo = NewOrder()
+            Category(frm, "PIZZAS")
+            Product(frm, "P300")
+            LanneroForm.CallPrivate(frm, "btnDiscountList_Click", frm.btnDiscountList, EventArgs.Empty)
+            frm.lstPaymentMethodPixel5.SelectedIndex = frm.lstPaymentMethodPixel5.Items.IndexOf("Coupon 3 off")
+            LanneroForm.CallPrivate(frm, "btnApplyDiscountList44_Click", frm.btnApplyDiscountList44, EventArgs.Empty)
+            Assert.Equal({"Pasta", "Coupon 3 off"}, Lines(frm))
+            Assert.Equal("-3", Cell(frm, 1, 4))
+            Assert.Equal("9.00", frm.txtOrderGranSubTotal.Text)
+            Assert.Equal("3.00", frm.txtOtherCharges1.Text)
+            Assert.Equal("6.00", frm.txtOrderGranTotal.Text)
+            Assert.Empty(Told())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TheTotalTakesThePercentDiscountOffAndAddsTaxServiceChargeAndTip()
+        Using frm As frmLanneRo = NewOrder()
+            PizzaWithPepperoni(frm)
+            LanneroForm.CallPrivate(frm, "btnDiscountList_Click", frm.btnDiscountList, EventArgs.Empty)
+            frm.lstPaymentMethodPixel5.SelectedIndex = frm.lstPaymentMethodPixel5.Items.IndexOf("Ten percent")
+            frm.chkCPInfEnbldDiscountPercent.Checked = True
+            LanneroForm.CallPrivate(frm, "btnApplyDiscountList44_Click", frm.btnApplyDiscountList44, EventArgs.Empty)
+            frm.txtOtherCharges2.Text = "2.00"
+            frm.txtPropinaVoluntaria.Text = "1"
+            Assert.Equal("11.50", frm.txtOrderGranSubTotal.Text)
+            Assert.Equal("1.15", frm.txtOtherCharges1.Text)
+            Assert.Equal("1.15", frm.txtOrderGranTotalTax.Text)
+            Assert.Equal("14.50", frm.txtOrderGranTotal.Text)
+            LanneroForm.CallPrivate(frm, "btnDeleteDiscount_Click", frm.btnDeleteDiscount, EventArgs.Empty)
+            Assert.Equal({"Cheese Pizza", "Pepperoni"}, Lines(frm))
+            Assert.Equal("15.65", frm.txtOrderGranTotal.Text)
+        End Using
+    End Sub
+
+#End Region
+
+#Region "L24 change price or quantity, remove a line"
+
+    <Fact>
+    Public Sub ANewQuantityAndPriceForALineRecalculateTheOrder()
+        Using frm As frmLanneRo = NewOrder()
+            Category(frm, "PIZZAS")
+            Product(frm, "P300")
+            SelectLine(frm, 0)
+            LanneroForm.CallPrivate(frm, "btnChanceProduct_Click", frm.btnChanceProduct, EventArgs.Empty)
+            Assert.Equal("Pasta", frm.txtCPInf62SelProdNewPrice.Text)
+            frm.txtCPInf87QtyProdNewQty.Text = "2"
+            frm.txtCPInf88PriceProdNewPrice.Text = "8"
+            LanneroForm.CallPrivate(frm, "btnMenu55OkChangePrd_Click", frm.btnMenu55OkChangePrd, EventArgs.Empty)
+            Assert.Equal("2", Cell(frm, 0, 0))
+            Assert.Equal("16", Cell(frm, 0, 4))
+            Assert.Equal("16.00", frm.txtOrderGranTotal.Text)
+            Assert.Empty(Told())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CutRemovesAnItemTogetherWithItsModifiers()
+        Using frm As frmLanneRo = NewOrder()
+            PizzaWithPepperoni(frm)
+            Category(frm, "DRINKS")
+            Product(frm, "D200")
+            SelectLine(frm, 0)
+            LanneroForm.CallPrivate(frm, "tstbtnCut_Click", frm.tstbtnCut, EventArgs.Empty)
+            Assert.Equal({"Soda"}, Lines(frm))
+            Assert.Equal("2.50", frm.txtOrderGranTotal.Text)
+        End Using
+    End Sub
+
+#End Region
+
+#Region "L25 notes and kitchen comments"
+
+    <Fact>
+    Public Sub AProductNoteStaysWithTheLineChosen()
+        Using frm As frmLanneRo = NewOrder()
+            Category(frm, "PIZZAS")
+            Product(frm, "P300")
+            SelectLine(frm, 0)
+            frm.tsbtnProductNote.PerformClick()
+            frm.txtOrderNote0Products.Text = "no cheese"
+            LanneroForm.CallPrivate(frm, "btnMenu6ProductNote_Click", frm.btnMenu6ProductNote, EventArgs.Empty)
+            Assert.Equal("no cheese", Cell(frm, 0, 15))
+            frm.tsbtnProductNote.PerformClick()
+            frm.txtOrderNote0Products.Text = "a very long product note"
+            LanneroForm.CallPrivate(frm, "btnMenu6ProductNote_Click", frm.btnMenu6ProductNote, EventArgs.Empty)
+            Assert.Equal("no cheese", Cell(frm, 0, 15))
+            Assert.Contains(Told(), Function(t) t.Contains("The note exceed the maximum length available."))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AKitchenCommentGoesInAsALineOfTheOrder()
+        Dim vstrKitchenCode As String = m_gvstrPixelCustomKitchenCommentCode
+        m_gvstrPixelCustomKitchenCommentCode = "K1"
+        Try
+            Using frm As frmLanneRo = NewOrder()
+                Category(frm, "PIZZAS")
+                Product(frm, "P300")
+                frm.tsbtnCustomNote.PerformClick()
+                LanneroForm.CallPrivate(frm, "btnKitchenComment_Click", frm.btnKitchenComment, EventArgs.Empty)
+                frm.txtPixelCustomNote.Text = "well done"
+                LanneroForm.CallPrivate(frm, "btnClosePixelCustomNote_Click", frm.btnClosePixelCustomNote, EventArgs.Empty)
+                Assert.Equal({"Pasta", "well done"}, Lines(frm))
+                Assert.Equal("K1", Cell(frm, 1, 6))
+                Assert.Equal("well done", Cell(frm, 1, 15))
+                Assert.Empty(Told())
+            End Using
+        Finally
+            m_gvstrPixelCustomKitchenCommentCode = vstrKitchenCode
+        End Try
+    End Sub
+
+#End Region
 
 End Class

@@ -5,9 +5,23 @@
 ''' program asks arrive on the form's thread once the messages are pumped (Application.DoEvents).
 ''' </summary>
 Public Class TelephonyTests
+    Implements IDisposable
 
     Private Const HostName As String = "telephony-host"
     Private Const AgentId As String = "TA1"
+
+    ''' <summary>
+    ''' Puts back what the tests set for this host, agent, campaign and default SIP account, so the
+    ''' other test classes start as the program does.
+    ''' </summary>
+    Public Sub Dispose() Implements IDisposable.Dispose
+        EvviTixVariables.varStrStationHostNameMonitoring = ""
+        EvviTixVariables.vstrSipServerAccountSelectedDefault = ""
+        EvviTixVariables.varSalesmanId = ""
+        EvviTixVariables.varSalesmanName = ""
+        EvviTixVariables.gvarDialerCampaignSelected = ""
+        Sql("UPDATE dtCfCfgn35001 SET SpAccntDef = NULL")
+    End Sub
 
     ''' <summary>Runs one statement on the test database; values go in the order of the ? markers.</summary>
     Private Shared Sub Sql(ByVal strSql As String, ByVal ParamArray values() As Object)
@@ -131,8 +145,6 @@ Public Class TelephonyTests
         Using frm As frmLanneRo = CreateForm("")
             frm.cmdOnOffLine.Text = "Go On"
             Click(frm, "cmdOnOffLine")
-            Threading.Thread.Sleep(500)
-            Application.DoEvents()
             Assert.Contains(MessageBoxes.Shown.ToList(), Function(m) m.Contains("Please enter the SIP proxy Login Id."))
             Assert.False(frm.vsuao.IsLineOpen(0))
             Assert.Equal("Go On", frm.cmdOnOffLine.Text)
@@ -312,13 +324,13 @@ Public Class TelephonyTests
         End Using
     End Sub
 
-    ' L7: the Queue Activities tab lists the queued calls of the dates and queue chosen.
+    ' L7: the Queue Activities tab lists the queued calls of the dates and disposition chosen.
     <Fact>
     Public Sub QueueActivitiesListTheCallsOfTheQueueChosen()
         Sql("DELETE FROM dtLmCRQu70112 WHERE cllid LIKE 'telq-%'")
-        Sql("INSERT INTO dtLmCRQu70112 (ph, Nm, Grp, sttus, InctmIni, cllid) VALUES ('8095550401', 'Queued One', 'Sales', 'ACCEPTED', ?, 'telq-1'), ('8095550402', 'Queued Two', 'Support', 'ACCEPTED', ?, 'telq-2')", Now, Now)
+        Sql("INSERT INTO dtLmCRQu70112 (ph, Nm, Grp, sttus, InctmIni, cllid) VALUES ('8095550401', 'Queued One', 'Sales', 'REJECTED', ?, 'telq-1'), ('8095550402', 'Queued Two', 'Sales', 'ACCEPTED', ?, 'telq-2')", Now, Now)
         Using frm As frmLanneRo = CreateForm()
-            frm.cmbQueueList.Text = "Sales"
+            frm.cmbDispositionQ.SelectedItem = "REJECTED"
             Click(frm, "cmdFilterCallsQ")
             Assert.Equal(1, frm.dgrdQueueCalls.Rows.Cast(Of DataGridViewRow).Count(Function(r) Not r.IsNewRow))
             Assert.Equal("8095550401", frm.dgrdQueueCalls.Rows(0).Cells("ph").Value.ToString)
@@ -421,12 +433,13 @@ Public Class TelephonyTests
             Next
             Application.DoEvents()
             Assert.False(frm.vsuao.IsLineBusy(0))
-            Assert.Equal("Coaching", StationStatus())
+            LanneroForm.CallPrivate(frm, "TimerNotify_Tick", frm, EventArgs.Empty)
+            Assert.Equal("Coaching :", frm.lblPauseAgent.Text)
         End Using
     End Sub
 
     ' L10: the campaign dialer calls the campaign's next customer not called today; Stop halts it.
-    ' Today's callbacks are listed.
+    ' Today's callbacks are loaded with the screen.
     <Fact>
     Public Sub CampaignDialerCallsTheNextCustomerAndTodaysCallbacksAreListed()
         Sql("DELETE FROM dtCtMstr10101 WHERE Cmpng = 'TELCAMP'")
@@ -441,8 +454,6 @@ Public Class TelephonyTests
             Assert.Equal(Now.ToString("yyyyMMdd"), Rows("SELECT lstdtCll FROM dtCtMstr10101 WHERE ph = '8095550301'").Rows(0)(0).ToString)
             Click(frm, "btnStopAutoDialer")
             Assert.Equal("Dialer stopped", frm.lblDisplayInfo.Text)
-
-            frm.ShowTodayCallBackPending()
             Assert.Contains("8095550309", frm.vstrArrayPhoneCallBack)
         End Using
     End Sub

@@ -739,6 +739,10 @@ Partial Public Class frmCMS
                         vstrAgentId = vstrArrayAgentIdCallBack(vintReminderCallBackTimeIndex)
                         vstrDescriptionStatus = vstrArrayStatusCallBack(vintReminderCallBackTimeIndex)
                         vstrTimeToCall = vstrArrayTimeToCallCallBack(vintReminderCallBackTimeIndex)
+                        ' The agent is reminded of the callback: phone, name and time to call.
+                        If vstrCallerId <> "" Then
+                            lblDisplayInfo.Text = "Call back " & vstrCallerId & " " & vstrCallerName & " " & vstrTimeToCall
+                        End If
                     End If
 
                     vintReminderCallBackTimeIndex = vintReminderCallBackTimeIndex + 1

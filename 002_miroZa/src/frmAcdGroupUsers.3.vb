@@ -438,6 +438,10 @@ Partial Public Class frmAcdGroupUsers
     ''' </summary>
     Public Sub StartLoadSection()
         Dim clctrl As New ClassDataControles
+        ' The authorization log of the users added to or removed from the groups is kept by day in
+        ' the working folder, beside the program's other logs.
+        If g_vStrPathToRecordCallToSaveLog.Trim = "" Then g_vStrPathToRecordCallToSaveLog = CurDir.Trim
+        If gvstrTextMsgLogAuthorizationFileName.Trim = "" Then gvstrTextMsgLogAuthorizationFileName = "LogAuthorization" & Now.ToString("yyyyMMdd") & ".log"
         Try
             If m_gvintWorkingDatabaseType_SQLServer_Access = 1 Then
                 clctrl.FillTreeveiewSql(TreeViewQueue, "GrpNm", "spGetagntgrpspdtAcAGrp55106Lst", 2, "Groups", sqlConncnConEvviTix2)

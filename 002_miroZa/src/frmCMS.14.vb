@@ -349,6 +349,8 @@ Partial Public Class frmCMS
                 If (m_gvintPOSOnlineInterfaceInUse = 2) Then
                     boolVarLoginNivel = 16
                     boolLoginNivelAutorizado = False
+                    Dim vfrmAuthorization As New frmAuthorization()
+                    vfrmAuthorization.ShowDialog()
                     If Not boolLoginNivelAutorizado Then
                         Exit Sub
                     End If

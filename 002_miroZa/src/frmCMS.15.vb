@@ -499,7 +499,7 @@ Partial Public Class frmCMS
                 vboolTransferCallDone = True
                 BnTransferDial_Click(sender, e)
             ElseIf vboolTransferConferenceCallActivate = 2 Then
-                vboolTransferCallDone = True
+                vboolCallConferenceDone = True
             Else
                 Me.DialDirect_Click(sender, e)
             End If

@@ -534,6 +534,7 @@ Partial Public Class frmCMS
                         m_vdteIncomingCallAgentStartTime(cboLineSel.SelectedIndex) = gArrayRingingStartIncomingCallListSelected(gIncomingCallSelectedItemIndexArray)
                         m_vdteIncomingCallAgentEndTime(cboLineSel.SelectedIndex) = gArrayRingingEndIncomingCallListSelected(gIncomingCallSelectedItemIndexArray)
                         m_vStrIncomingCallAgentResult(cboLineSel.SelectedIndex) = gArrayResultIncomingCallListSelected(gIncomingCallSelectedItemIndexArray)
+                        m_vStrIncomingCallAgentCallId(cboLineSel.SelectedIndex) = gArrayCallIdIncomingCallList(gIncomingCallSelectedItemIndexArray)
 
                         ' The dialer status is filled from the call result only when it is empty,
                         ' and falls back to ABANDONED.

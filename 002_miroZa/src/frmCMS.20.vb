@@ -91,11 +91,11 @@ Partial Public Class frmCMS
 
             'Define what phone number is going to be used is user is dialing
             If LCase(Trim(varCallTypeRecordingCallNow(srcdLineNo))) = "inbound" Then
-                ' After this branch the inbound phone is either the trimmed text box value or
-                ' "NOPHONE", and strPH takes the same value.
+                ' After this branch the inbound phone is the caller's number kept for the line,
+                ' else the trimmed text box value, else "NOPHONE", and strPH takes the same value.
                 If (varPDPhoneClientCallingInboundNow(srcdLineNo) = "" Or varPDPhoneClientCallingNow(srcdLineNo) = "NOPHONE") And txtPhoneClient.Text.Trim <> "" Then
                     varPDPhoneClientCallingInboundNow(srcdLineNo) = txtPhoneClient.Text.Trim
-                Else
+                ElseIf varPDPhoneClientCallingInboundNow(srcdLineNo) = "" Then
                     varPDPhoneClientCallingInboundNow(srcdLineNo) = "NOPHONE"
                 End If
                 strPH = varPDPhoneClientCallingInboundNow(srcdLineNo).Trim

@@ -223,10 +223,9 @@ Partial Public Class frmCMS
             Else
             End If 'DialogResult takes any value you want to cancel, ok, abort etc.. 
 
-            ' Rows are read until indexing past the last row throws, which ends the loop. Any
-            ' other failure, such as a name already present in the folder, also ends it and skips
-            ' the remaining rows.
-            While sw
+            ' Rows are read up to the last row listed. Any failure, such as a name already
+            ' present in the folder, ends the loop and skips the remaining rows.
+            While sw And i < dv(0).Count
                 Try
                     If Not String.IsNullOrEmpty(dgrdCallList.Item(i, 15).ToString) Then
                         strFilePath = dgrdCallList.Item(i, 15).ToString.Trim
@@ -288,10 +287,10 @@ Partial Public Class frmCMS
 
             currentColumn = 0
             Try
-                ' Rows are read until indexing past the end throws, which clears v. Header text
-                ' goes in sheet row 1, so grid row i lands in sheet row i+2 and grid column c in
-                ' sheet column c+1. Grid cell (0,0) becomes sheet cell (2,1).
-                While (v)
+                ' Rows are read up to the last row listed; a failure clears v. Header text goes
+                ' in sheet row 1, so grid row i lands in sheet row i+2 and grid column c in sheet
+                ' column c+1. Grid cell (0,0) becomes sheet cell (2,1).
+                While (v) And i < dv(0).Count
                     Try
                         currentColumn = 0
                         While (currentColumn <= 15)

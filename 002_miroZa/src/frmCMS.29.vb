@@ -598,10 +598,9 @@ ExitFunction:
             End If
 
             tmpColIndex = 0
-            ' The grid's row count is never read. Rows are read until indexing throws past the
-            ' last row, and that exception is the only way out of this loop. An exception in the
-            ' middle of a row also ends the export at that point.
-            Do While tmpBolExit
+            ' Rows are read up to the last row listed. An exception in the middle of a row ends
+            ' the export at that point.
+            Do While tmpBolExit And tmpRowY < dv(2).Count
                 Try
                     tmpColIndex = 0
 

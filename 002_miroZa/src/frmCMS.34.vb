@@ -133,8 +133,9 @@ Partial Public Class frmCMS
                 Exit Sub
             End If
 
-            ' Without the filter a search value is required. With the filter, the value, which may
-            ' be empty, goes to the query with the location, and the grid search is skipped.
+            ' Without the filter a search value is required. With the filter, the complaints of the
+            ' location are listed again with only those whose chosen field starts with the value,
+            ' which may be empty, and the grid search is skipped.
             If Not chkUsefilterComplain.Checked Then
                 If cmbComplainParams.Text = "" Then
                     MsgBox("Must to select the correct parameter", vbCritical + vbOKOnly)
@@ -143,7 +144,9 @@ Partial Public Class frmCMS
 
             ElseIf chkUsefilterComplain.Checked Then
 
-                Call StartQueryProductsOutofSales(cmbComplainParams.Text.Trim, cmbGeneralLocationId.Text.Trim)
+                varComboIndicesReales3.SelectedIndex = cmbComplainFind.SelectedIndex
+                Call btnRefreshComplain_Click(sender, e)
+                dv2.RowFilter = varComboIndicesReales3.Text.Trim & " like '" & cmbComplainParams.Text.Trim.Replace("'", "''") & "%'"
 
                 Exit Sub
             End If

@@ -456,7 +456,8 @@ Partial Public Class frmCMS
 
     ''' <summary>
     ''' Removes a call id from the incoming-call lists kept in EvviTixVariables (id, caller id,
-    ''' name, rings), keeping the four lists, their spare last slot and their counters in step.
+    ''' name, rings, ringing start), keeping the lists, their spare last slot and their counters in
+    ''' step.
     ''' </summary>
     Private Sub RemoveCallIdFromListFailed(ByVal CallId As String)
         Dim vintFound As Integer = -1
@@ -474,6 +475,7 @@ Partial Public Class frmCMS
                 gArrayCallerIdIncomingCallList(vintIdx) = gArrayCallerIdIncomingCallList(vintIdx + 1)
                 gArrayCallerNameIncomingCallList(vintIdx) = gArrayCallerNameIncomingCallList(vintIdx + 1)
                 gArrayRingingIncomingCallList(vintIdx) = gArrayRingingIncomingCallList(vintIdx + 1)
+                gArrayRingingStartIncomingCallList(vintIdx) = gArrayRingingStartIncomingCallList(vintIdx + 1)
             Next
             gIdxCallIdICall = Math.Max(UBound(gArrayCallIdIncomingCallList) - 1, 0)
             gIdxCallerIdICall = gIdxCallIdICall
@@ -483,6 +485,7 @@ Partial Public Class frmCMS
             ReDim Preserve gArrayCallerIdIncomingCallList(gIdxCallIdICall)
             ReDim Preserve gArrayCallerNameIncomingCallList(gIdxCallIdICall)
             ReDim Preserve gArrayRingingIncomingCallList(gIdxCallIdICall)
+            ReDim Preserve gArrayRingingStartIncomingCallList(gIdxCallIdICall)
         Catch ex As Exception
             UpdateLog("Error 3603003 " & ex.Message, CurDir().Trim & "\Logfile.txt")
         End Try
@@ -849,6 +852,7 @@ Partial Public Class frmCMS
             txtUserdefined6.Text = CustomerField(rowCustomer, "usrdfndfld6")
             If vintLine >= 0 And Not varPDNameClientCallingNow Is Nothing AndAlso vintLine <= UBound(varPDNameClientCallingNow) Then
                 varPDNameClientCallingNow(vintLine) = ClearInvalidCharFromName(txtClientName.Text.Trim)
+                varPDNameClientCallingInboundNow(vintLine) = txtClientName.Text.Trim
                 varPDStateClientCallingNow(vintLine) = CustomerField(rowCustomer, "St")
                 varPDZipCodeClientCallingNow(vintLine) = CustomerField(rowCustomer, "zpcd")
                 varPDAddressClientCallingNow(vintLine) = CustomerField(rowCustomer, "Addr")

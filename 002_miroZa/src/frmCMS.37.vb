@@ -593,8 +593,9 @@ Partial Public Class frmCMS
     ''' <summary>
     ''' The choices of the search and filter lists and the layout (table, columns, titles, widths,
     ''' formats, order) of the query grids: 0 recorded calls (column 15 is the recording file), 1
-    ''' queue calls, 2 supervised calls, 3 products, 4 products out of sales (item, name,
-    ''' location first). Each hidden combo holds the column names in the order of its list.
+    ''' queue calls, 2 supervised calls (11 columns, as the export reads them), 3 products, 4
+    ''' products out of sales (item, name, location first). Each hidden combo holds the column
+    ''' names in the order of its list.
     ''' </summary>
     Private Sub SetQueryParams()
         Dim vstrChoices()() As String = New String()() { _
@@ -650,10 +651,10 @@ Partial Public Class frmCMS
         strFormatoColumnasTabla(1) = ";;;;;;;;G;G;;;;;"
         strTabla(2) = "dtLmSpCl70118"
         strIndiceTabla(2) = "dt"
-        strCamposTabla(2) = "dt,ph,nm,slsmn,cab,ExtNo,Grp,spvsrn,vltn,nte,"
-        strTitulosColumnasTabla(2) = "Date,Phone,Name,User,Station,Extension,Queue,Supervisor,Valuation,Note,"
-        strSizeColumnasTabla(2) = "120,90,140,120,80,60,100,120,70,250,"
-        strFormatoColumnasTabla(2) = "G;;;;;;;;;;"
+        strCamposTabla(2) = "dt,ph,nm,slsmn,cab,ExtNo,Grp,spvsrn,vltn,nte,hstnm,"
+        strTitulosColumnasTabla(2) = "Date,Phone,Name,User,Station,Extension,Queue,Supervisor,Valuation,Note,Host,"
+        strSizeColumnasTabla(2) = "120,90,140,120,80,60,100,120,70,250,100,"
+        strFormatoColumnasTabla(2) = "G;;;;;;;;;;;"
         strTabla(3) = "dtRtLitm75101"
         strIndiceTabla(3) = "itmcd"
         strCamposTabla(3) = "itmcd,ItmDs,"

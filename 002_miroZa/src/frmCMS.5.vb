@@ -442,7 +442,7 @@ Partial Public Class frmCMS
         ' with inline SQL against OledbConnEvviTix3. The complaint lists and break options are
         ' filled only on the stored-procedure path.
         If m_gvintWorkingStoreProc_SQLServer_Enabled = 1 And m_gvintWorkingDatabaseType_SQLServer_Access = 1 Then
-            FillComboSqlSpUsersInfLocal("spGetSQLAgentAgSctylst", 2, "", sqlConncnConEvviTix, 0)
+            FillComboSqlSpUsersInfLocal("{call spGetSQLAgentAgSctylst}", 2, "", sqlConncnConEvviTix, 0)
 
             clsClassData.Fill2ComboSqlSp(Me.cmbOrderBranch, Me.cmbcmbOrderBranchID, "rxnm", "rxcd", _
                     "ALL", "ALL", "spGetSQLSpdtIvWhse15111Lst", 2, "", sqlConncnConEvviTix, 0)
@@ -457,7 +457,7 @@ Partial Public Class frmCMS
             clsClassData.FillComboSqlSp(Me.cmbDisposition, "sttus", _
            "select prfle,sttus from dtCfstts35108", 1, "", sqlConncnConEvviTix, 0)
 
-            FillComboSqlSpQueueInfLocal("spGetSQLAllACDMnu55101", 2, "", sqlConncnConEvviTix, 0)
+            FillComboSqlSpQueueInfLocal("{call spGetSQLAllACDMnu55101}", 2, "", sqlConncnConEvviTix, 0)
 
             clsClassData.FillComboSqlSp(Me.cmbQueueStatistics, "MnuNm", _
             "spGetSQLAllACDMnu55101", 2, "", sqlConncnConEvviTix, 0)

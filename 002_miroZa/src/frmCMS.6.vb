@@ -648,7 +648,12 @@ Partial Public Class frmCMS
         ' SND_NODEFAULT (&H2) and SND_ASYNC (&H1) added together. The tone keeps looping until
         ' StopTone is called.
         Dim flags As Long = 131083 ' Plays the sound file asynchronously and loops it
-        PlaySound(alarm, 0, flags)
+        ' winmm.dll is a Windows library: where it is missing the call throws and no tone plays,
+        ' and the call handlers that ring or stop the tone go on.
+        Try
+            PlaySound(alarm, 0, flags)
+        Catch ex As Exception
+        End Try
 
     End Sub
 
@@ -658,7 +663,10 @@ Partial Public Class frmCMS
     Private Sub StopTone()
         Dim alarm As String = Nothing ' path to audio file
         Dim flags As Long = 0 ' this must be set to 0 to stop sounds
-        PlaySound(alarm, 0, flags)
+        Try
+            PlaySound(alarm, 0, flags)
+        Catch ex As Exception
+        End Try
 
     End Sub
 

@@ -299,8 +299,9 @@ Partial Public Class frmCMS
 
                         gArrayRingingIncomingCallList(gIdxRingCountICall - 1) = varRingingIncomingCall
 
-                        ' This list is not resized here. If it is too short, the catch swallows
-                        ' the error after the other three lists have already been written.
+                        ' The ringing start of each waiting call, read when the call is answered,
+                        ' rejected or abandoned.
+                        ReDim Preserve gArrayRingingStartIncomingCallList(gIdxCallerIdICall)
                         gArrayRingingStartIncomingCallList(gIdxCallerIdICall - 1) = Now
 
                     Catch ex As Exception

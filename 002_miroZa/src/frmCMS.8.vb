@@ -467,6 +467,7 @@ Partial Public Class frmCMS
                             End If
                             ' Once the invalid-entry count reaches its limit, goodbye is played
                             ' instead of asking again.
+                            EvviTixVariables.vintCounterTimeOutInvalidDataVisaIvr = EvviTixVariables.vintCounterTimeOutInvalidDataVisaIvr + 1
                             If EvviTixVariables.vintCounterTimeOutInvalidDataVisaIvr >= EvviTixVariables.vintTimeOutInvalidDataVisaIvr Then
                                 Call fnPlayFileCreditCard(CInt(e.lineNo), 9)
                                 Exit Sub
@@ -480,6 +481,10 @@ Partial Public Class frmCMS
 
                         End If
                         EvviTixVariables.vgboolCreditCardNumberVisaIvrValidated = True
+                        ' The stage is complete: the expiry date is asked next.
+                        EvviTixVariables.vgboolStartCreditCardNumberVisaIvr = False
+                        Call fnPlayFileCreditCard(CInt(e.lineNo), 3)
+                        Exit Sub
                     Else
                         ' Concatening the digit dialed to get the full credit card number
                         EvviTixVariables.vgstrCreditCardNumberVisaIvr = EvviTixVariables.vgstrCreditCardNumberVisaIvr.Trim & e.digit.Trim
@@ -494,6 +499,7 @@ Partial Public Class frmCMS
                     If e.digit.Trim = "#" Then
                         ' Verifying if the expiration date is correct
                         If EvviTixVariables.vgstrExpirationDateVisaIvr.Trim.Length <> 4 Then
+                            EvviTixVariables.vintCounterTimeOutInvalidDataVisaIvr = EvviTixVariables.vintCounterTimeOutInvalidDataVisaIvr + 1
                             If EvviTixVariables.vintCounterTimeOutInvalidDataVisaIvr >= EvviTixVariables.vintTimeOutInvalidDataVisaIvr Then
                                 Call fnPlayFileCreditCard(CInt(e.lineNo), 9)
                                 Exit Sub
@@ -504,6 +510,10 @@ Partial Public Class frmCMS
                             Exit Sub
                         End If
                         EvviTixVariables.vgboolExpirationDateVisaIvrValidated = True
+                        ' The stage is complete: the security code is asked next.
+                        EvviTixVariables.vgboolStartExpirationDateVisaIvr = False
+                        Call fnPlayFileCreditCard(CInt(e.lineNo), 4)
+                        Exit Sub
 
                     Else
                         'Concatenate the expiration date digit dialed to get the full exp date number
@@ -517,6 +527,7 @@ Partial Public Class frmCMS
                     If e.digit.Trim = "#" Then
                         'Verifying if the security number exp is correct
                         If EvviTixVariables.vgstrCvvVisaIvr.Trim.Length < 3 Or EvviTixVariables.vgstrCvvVisaIvr.Trim.Length > 4 Then
+                            EvviTixVariables.vintCounterTimeOutInvalidDataVisaIvr = EvviTixVariables.vintCounterTimeOutInvalidDataVisaIvr + 1
                             If EvviTixVariables.vintCounterTimeOutInvalidDataVisaIvr >= EvviTixVariables.vintTimeOutInvalidDataVisaIvr Then
                                 Call fnPlayFileCreditCard(CInt(e.lineNo), 9)
                                 Exit Sub
@@ -527,6 +538,10 @@ Partial Public Class frmCMS
                             Exit Sub
                         End If
                         EvviTixVariables.vgboolCvvVisaIvrValidated = True
+                        ' The stage is complete: the caller is thanked.
+                        EvviTixVariables.vgboolStartCvvVisaIvr = False
+                        Call fnPlayFileCreditCard(CInt(e.lineNo), 9)
+                        Exit Sub
                     Else
                         ' Concatening the digit pressed to get the total number of the security code
                         EvviTixVariables.vgstrCvvVisaIvr = EvviTixVariables.vgstrCvvVisaIvr.Trim & e.digit.Trim

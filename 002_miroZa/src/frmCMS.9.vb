@@ -332,7 +332,7 @@ ExitFunctionWithoutExit:
                     cPrmtr = cCmd.Parameters.Add("@usrAcc", OdbcType.NVarChar, 80)
                     cPrmtr.Value = pstrUserAccion.Trim
                     cPrmtr = cCmd.Parameters.Add("@InctmFin", OdbcType.DateTime)
-                    cPrmtr.Value = Now.ToString("hh:mm:ss")
+                    cPrmtr.Value = Now.ToString("HH:mm:ss")
                     cPrmtr = cCmd.Parameters.Add("@InctmDur", OdbcType.NVarChar, 50)
                     cPrmtr.Value = pstrCllLmFns.Trim
                     cPrmtr = cCmd.Parameters.Add("@Incsttus", OdbcType.NVarChar, 60)
@@ -377,7 +377,7 @@ ExitFunctionWithoutExit:
             strAcdQueueLevelCalcStr = strAcdQueueLevelCalcStr & ", slsmn = ?"
             strAcdQueueLevelCalcStr = strAcdQueueLevelCalcStr & ", sttus = ?"
             strAcdQueueLevelCalcStr = strAcdQueueLevelCalcStr & ", usrAcc = ?"
-            strAcdQueueLevelCalcStr = strAcdQueueLevelCalcStr & ", InctmFin = '" & Now.ToString("hh:mm:ss") & "'"
+            strAcdQueueLevelCalcStr = strAcdQueueLevelCalcStr & ", InctmFin = '" & Now.ToString("HH:mm:ss") & "'"
             strAcdQueueLevelCalcStr = strAcdQueueLevelCalcStr & ", InctmDur = '" & pstrCllLmFns.Trim & "'"
             strAcdQueueLevelCalcStr = strAcdQueueLevelCalcStr & ", Incsttus = ?"
             strAcdQueueLevelCalcStr = strAcdQueueLevelCalcStr & ", hh = '" & Strings.Left(pstrCllLmFns, 2) & "'"
