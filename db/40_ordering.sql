@@ -1,6 +1,7 @@
 -- Order taking (L17-L25): a second company, a second store with delivery zones, and a small menu of
 -- the Main Company (a pizza with a meat group of minimum 1 and maximum 2, a soda, a kitchen comment
--- item, a pasta with a forced question, a POS combo, an offer and two coupons), inserted plainly.
+-- item, a pasta with a forced question, a POS combo, a half and half pizza, a sub with allowed
+-- condiments, an offer, two coupons and a comment), inserted plainly.
 
 SET sql_mode = 'NO_ENGINE_SUBSTITUTION';
 
@@ -61,3 +62,45 @@ INSERT INTO dtRtLitm75101 (itmcd, ItmDs, ItmDsSH, KeyOpt, grp, sze, prc, tx1, tx
     ('C500', 'Pizza and drink', 'Pizza and drink', 'PIZZAS', 'MAIN', '', 12, 0, 0, 1, 1);
 INSERT INTO dtRtPxCb75804 (PrdCboID, PrdLnkNo, ItmCd, OptIdx, seq, PrcMd, FxPrc, CpnyID) VALUES ('500', 'C500', 'D200', 1, 1, 11, 0, 1);
 INSERT INTO dtRtPxCb75805 (PrdCboID, PrdLnkNo, ItmCd, cbogrp, OptIdx, seq, PrcMd, FxPrc, CpnyID) VALUES ('500', 'C500', 'D200', '', -1, 1, 11, 0, 1);
+
+-- A half and half pizza (Pixel feature code 202): its two halves are chosen from the pages (modifier
+-- groups) in shft1 and shft2. The ham half asks whether to add cheese (forced question Q2).
+ALTER TABLE dtRtLitm75101 ADD COLUMN IF NOT EXISTS shft1 VARCHAR(20) NULL;
+ALTER TABLE dtRtLitm75101 ADD COLUMN IF NOT EXISTS shft2 VARCHAR(20) NULL;
+INSERT INTO dtRtLitm75101 (itmcd, ItmDs, ItmDsSH, KeyOpt, grp, sze, prc, tx1, txPymnt, CpnyID, shincld, ftrdCde, shft1, shft2) VALUES
+    ('H100', 'Pizza half and half', 'Pizza half and half', 'PIZZAS', 'MAIN', '', 11, 0, 0, 1, 1, '202', 'HL', 'HR');
+INSERT INTO dtRtLitm75101 (itmcd, ItmDs, ItmDsSH, KeyOpt, grp, sze, prc, tx1, txPymnt, CpnyID, shincld) VALUES
+    ('HPE', 'Pepperoni half', 'Pepperoni half', 'HALVES', 'MAIN', '', 0.75, 0, 0, 1, 1),
+    ('HHA', 'Ham half', 'Ham half', 'HALVES', 'MAIN', '', 0.5, 0, 0, 1, 1),
+    ('XC', 'Extra cheese', 'Extra cheese', 'HALVES', 'MAIN', '', 0.25, 0, 0, 1, 1);
+INSERT INTO dtRtModf75105 (MdId, mdshnm, ItmCd, ItmShNm, ItmLngNm, CpnyID) VALUES
+    ('HL', 'Left half', 'HPE', 'Pepperoni half', 'Pepperoni half', 1),
+    ('HL', 'Left half', 'HHA', 'Ham half', 'Ham half', 1),
+    ('HR', 'Right half', 'HPE', 'Pepperoni half', 'Pepperoni half', 1),
+    ('HR', 'Right half', 'HHA', 'Ham half', 'Ham half', 1);
+INSERT INTO dtRtQstn75209 (QstnId, QstnNm, QstnDs, NmbrChc, FrChc, DfltChc, CpnyID) VALUES ('Q2', 'Cheese', 'Add cheese?', 1, 0, '', 1);
+INSERT INTO dtRtItCh75207 (itmcd, ItmDs, QstnId, PrcMd, CpnyID) VALUES ('HHA', 'Ham half', 'Q2', 1, 1);
+INSERT INTO dtRtFcCh75208 (itmcd, QstnId, PrcMd, FxPrc, CpnyID) VALUES ('XC', 'Q2', 1, 0.25, 1);
+
+-- A Micros sub sandwich whose allowed condiments (set 5) are the group A1: its name, SAUCES MENU, is
+-- the menu of the choices offered (tool bars 4 and 5); the choice BBQ sauce brings the sauces.
+ALTER TABLE dtRtLitm75101 ADD COLUMN IF NOT EXISTS MdReq INT NULL;
+ALTER TABLE dtRtLitm75101 ADD COLUMN IF NOT EXISTS MdAllwd INT NULL;
+INSERT INTO dtRtLitm75101 (itmcd, ItmDs, ItmDsSH, KeyOpt, grp, sze, prc, tx1, txPymnt, CpnyID, shincld, MdAllwd) VALUES
+    ('U800', 'Sub sandwich', 'Sub sandwich', 'PIZZAS', 'MAIN', '', 7, 0, 0, 1, 1, 5);
+INSERT INTO dtRtLitm75101 (itmcd, ItmDs, ItmDsSH, KeyOpt, grp, sze, prc, tx1, txPymnt, CpnyID, shincld) VALUES
+    ('S900', 'BBQ sauce', 'BBQ sauce', 'SAUCES', 'SAUCES MENU', '', 0.3, 0, 0, 1, 1),
+    ('S910', 'Hot sauce', 'Hot sauce', 'SAUCES', 'SAUCES MENU', '', 0.2, 0, 0, 1, 1);
+INSERT INTO dtRtMdMi75110 (MdId, mdshnm, mdlngnm, MdReqAllwd, CpnyID) VALUES ('A1', 'Sauces', 'SAUCES MENU', 5, 1);
+INSERT INTO dtRtModL75106 (MdId, mdshnm, mdlngnm, grp, IdMnu, mdvsbld, minimum, maximum, free, pages, CpnyID) VALUES
+    ('A1', 'Sauces', 'SAUCES MENU', 'MAIN', 0, 1, 0, 0, 0, 0, 1);
+INSERT INTO dtRtModf75105 (MdId, mdshnm, ItmCd, ItmShNm, ItmLngNm, CpnyID) VALUES
+    ('A1', 'Sauces', 'S900', 'BBQ sauce', 'BBQ sauce', 1),
+    ('A1', 'Sauces', 'S910', 'Hot sauce', 'Hot sauce', 1);
+INSERT INTO dtRtOpGr75103 (grp, KeyOpt, dsc, itmcd, IdMnu, ofrs, tppng, pages, CpnyID) VALUES
+    ('SAUCES MENU', 'SAUCES', 'Sauces', 'S900', 7, 0, 0, 0, 1);
+
+-- A comment item for the custom comment buttons (their code and name come from the payment comment
+-- settings).
+INSERT INTO dtRtLitm75101 (itmcd, ItmDs, ItmDsSH, KeyOpt, grp, sze, prc, tx1, txPymnt, CpnyID, shincld) VALUES
+    ('N1', 'Call on arrival', 'Call on arrival', 'COMMENTS', 'MAIN', '', 0, 0, 0, 1, 1);

@@ -500,8 +500,9 @@ Partial Public Class frmLanneRo
 
 #Region "DisplayDNIS"
     ''' <summary>
-    ''' Looks up the dialed-number entry for a routing id. With several matching rows the last row's
-    ''' values remain, and an empty RtnId resets the selected action to "".
+    ''' Looks up the dialed-number entry for a routing id and adds its number and routing id to the
+    ''' caller info. With several matching rows the last row's values are shown, and an empty RtnId
+    ''' resets the selected action to "".
     ''' </summary>
     Public Sub DisplayDNIS(ByVal uagRtngId As String)
         Dim statReadDNIS As String = ""
@@ -549,6 +550,7 @@ Partial Public Class frmLanneRo
                                 End If
 
                             Loop
+                            lblCallerInfo.Text = lblCallerInfo.Text & "    DNIS " & StrNewPhoneNumber & " " & StrNewDNISActionIDSelected
                         End If
 
                         sqlConncnConEvviTix.Close()
@@ -588,6 +590,7 @@ Partial Public Class frmLanneRo
                         End If
 
                     Loop
+                    lblCallerInfo.Text = lblCallerInfo.Text & "    DNIS " & StrNewPhoneNumber & " " & StrNewDNISActionIDSelected
                 End If
 
                 OledbConnEvviTix1.Close()

@@ -27,8 +27,9 @@ Partial Public Class frmLanneRo
     Friend WithEvents pictImgLine7 As System.Windows.Forms.PictureBox
 
     ''' <summary>
-    ''' Fills the six parallel callback arrays with today's callbacks. Type 1 uses the ODBC stored
-    ''' procedure; any other type queries the Access table directly.
+    ''' Fills the six parallel callback arrays with today's callbacks and lists their phones in the
+    ''' number to dial, to be called back from there. Type 1 uses the ODBC stored procedure; any
+    ''' other type queries the Access table directly.
     ''' </summary>
     Public Function ShowTodayCallBackPending() As Boolean
         Dim varStrSqlCallBacksSql As String = ""
@@ -118,6 +119,7 @@ Partial Public Class frmLanneRo
                             vstrArrayAgentIdCallBack(Intcount) = varstrSlsmid.Trim
                             vstrArrayStatusCallBack(Intcount) = varstrStts.Trim
                             vstrArrayTimeToCallCallBack(Intcount) = varstrTmcall.Trim
+                            cmbNumberToDial.Items.Add(varstrPh.Trim)
                             Intcount = Intcount + 1
                         End While
 
@@ -207,6 +209,7 @@ Partial Public Class frmLanneRo
                         vstrArrayAgentIdCallBack(Intcount) = varstrSlsmid.Trim
                         vstrArrayStatusCallBack(Intcount) = varstrStts.Trim
                         vstrArrayTimeToCallCallBack(Intcount) = varstrTmcall.Trim
+                        cmbNumberToDial.Items.Add(varstrPh.Trim)
                         Intcount = Intcount + 1
                     End If
                     OledbConnEvviTix1.Close()

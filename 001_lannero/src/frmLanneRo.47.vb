@@ -43,7 +43,7 @@ Partial Public Class frmLanneRo
         Dim vstrRowCatReqMin As String
         Dim vstrSeatNumber As String
         Dim vboolRowModifierFound As Boolean
-        Dim vstrRowItemKeyGrpId As String
+        Dim vstrRowItemKeyGrpId As String = ""
         Dim lintRowFreeItem As Integer
         Dim vstrKeyOptModID As String
         Dim vintComboModType As Integer
@@ -54,8 +54,8 @@ Partial Public Class frmLanneRo
 
 
         Dim tmpItemCode As String
-        Dim tmpCatId As String
-        Dim tmpCatDescription As String
+        Dim tmpCatId As String = ""
+        Dim tmpCatDescription As String = ""
         Dim vstrTmpFoundItem As String
         Dim dblActualQty As Double
         Dim vlngModCost As Double

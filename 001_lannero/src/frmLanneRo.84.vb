@@ -481,7 +481,7 @@ Partial Public Class frmLanneRo
             'OVERALL LINE KEY OPTION SELECTED
             Try
                 'EXCEPTION IF THE FIRST VALUE TO SAVE GO BACK OPTION
-                vlngMenuKeyOptCountGoBack = UBound(vstrLastKeyOptSelectedGoBack)
+                vlngMenuKeyOptCountGoBack = UBound(vstrLastKeyOptSelectedGoBack) + 1
             Catch ex As Exception
                 ' Error 9 starts the go-back count at 1 so the first entry lands in slot 0. Any
                 ' other error adds one to the count left from the previous selection.

@@ -247,6 +247,17 @@ Partial Public Class frmLanneRo
         BtnPlayScript_Click(3)
     End Sub
 
+    ''' <summary>
+    ''' Ok: the disposition chosen is kept for the call and saved with its recorded call.
+    ''' </summary>
+    Private Sub btnCloseDisposition_Click(sender As System.Object, e As System.EventArgs) Handles btnCloseDisposition.Click
+        If lstCallDisposition.SelectedIndex >= 0 Then
+            varStrStatusCampaingFromDispositioning = lstCallDisposition.Text.Trim
+            vboolStatusCampaingFromDispositioningDone = True
+        End If
+        tlpCallDispositions.Visible = False
+    End Sub
+
     Private Sub TableLayoutPanel10_Paint(sender As System.Object, e As System.Windows.Forms.PaintEventArgs)
 
     End Sub

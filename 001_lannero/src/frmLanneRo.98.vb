@@ -638,7 +638,8 @@ Partial Public Class frmLanneRo
 
     ''' <summary>
     ''' A call is offered: the caller is listed (grid, incoming list and the shared lists) and, when
-    ''' no other call is up, shown on screen with the customer's data. The Dial button answers it
+    ''' no other call is up, shown on screen with the customer's data. The caller info shows the
+    ''' routing entry of the number dialed. The Dial button answers it
     ''' and the Hang up button rejects it.
     ''' </summary>
     Private Sub vsuao_OnIncomingCall(ByVal sender As Object, ByVal e As AxVAXSIPUSERAGENTOCXLib._DVaxSIPUserAgentOCXEvents_OnIncomingCallEvent) Handles vsuao.OnIncomingCall
@@ -665,6 +666,13 @@ Partial Public Class frmLanneRo
             vstrLastphonenumberOnIncomingCall = phonenumberOnCallerId
             PhoneNumberOnCllerIdMissed = phonenumberOnCallerId
             lblCallerInfo.Text = "Name " & vCallerName & " Phone " & phonenumberOnCallerId
+            ' The number dialed (DNIS, the user of the to address) is looked up in the DNIS list,
+            ' loaded with the first call, and its routing entry is shown with the caller.
+            m_vstrToURIDNISCallStation = Microsoft.VisualBasic.Split(e.toURI.Trim.Replace("sip:", ""), "@")(0)
+            If vstrArraySkillSetDNISPhones Is Nothing Then fnFillDNIS()
+            If vstrArraySkillSetDNISPhones IsNot Nothing AndAlso Array.IndexOf(vstrArraySkillSetDNISPhones, m_vstrToURIDNISCallStation) >= 0 Then
+                DisplayDNIS(vstrArraySkillSetDNISMenus(Array.IndexOf(vstrArraySkillSetDNISPhones, m_vstrToURIDNISCallStation)))
+            End If
             If phonenumberOnCallerId <> "NOPHONE" And FindAnyLineBusy() = False Then
                 txtPhoneClient.Text = phonenumberOnCallerId
                 cmbNumberToDial.Text = phonenumberOnCallerId
@@ -743,7 +751,8 @@ Partial Public Class frmLanneRo
 
     ''' <summary>
     ''' A call is up on lineNo: call buttons on, talk time starts, the line icon shows and the call
-    ''' is recorded (inbound unless it was marked not to be).
+    ''' is recorded (inbound unless it was marked not to be). The campaign's script of the call's
+    ''' direction starts, and its dispositions are listed when the campaign binds one to the call.
     ''' </summary>
     Private Sub vsuao_OnSuccessToConnect(ByVal sender As System.Object, ByVal e As AxVAXSIPUSERAGENTOCXLib._DVaxSIPUserAgentOCXEvents_OnSuccessToConnectEvent) Handles vsuao.OnSuccessToConnect
         Try
@@ -766,6 +775,26 @@ Partial Public Class frmLanneRo
             m_gvlngTotalLinesOpenNow = m_gvlngTotalLinesOpenNow + 1
             varStation(e.lineNo) = lblStationInf.Text.Trim
             varAgentName(e.lineNo) = lblUserInf.Text.Trim
+            ' The campaign's script of the call's direction starts with the call.
+            If gmboolvarDialerOnOutBoundCall And vboolActivateCampaignScriptOutBound Then
+                vstrCampaignScriptId = vstrCampaignScriptIdOutBound
+                vstrCampaignScriptDescription = vstrCampaignScriptDescriptionOutBound
+                RunCampaignScript()
+            ElseIf Not gmboolvarDialerOnOutBoundCall And vboolActivateCampaignScriptInBound Then
+                vstrCampaignScriptId = vstrCampaignScriptIdInBound
+                vstrCampaignScriptDescription = vstrCampaignScriptDescriptionInBound
+                RunCampaignScript()
+            End If
+            ' A campaign that binds a disposition to its calls asks for one while the call is up,
+            ' from the statuses of its profile; Ok keeps it for the call, saved when the call ends.
+            If vboolcampngEnabledBindingDisposition Then
+                lstCallDisposition.Items.Clear()
+                For Each rowStatus As DataRow In FindDataRowsSpOledb(Nothing, "{call spGetSQLlstdtCfstts35108 (?)}", "select prfle, sttus from dtCfstts35108 where prfle = ? order by sttus", vboolProfileCampaign.Trim).Rows
+                    lstCallDisposition.Items.Add(RowText(rowStatus, "sttus"))
+                Next
+                tlpCallDispositions.BringToFront()
+                tlpCallDispositions.Visible = True
+            End If
             If gmboolvarDialerOnOutBoundCall Then
                 State = 3
                 m_vStrIncomingCallAgentResult(e.lineNo) = "CONNECTED"

@@ -511,12 +511,12 @@ Partial Public Class frmCMS
     End Sub
 
     ''' <summary>
-    ''' Acts only when the caption, trimmed, equals "restart" exactly. It ends wrap-up the same way
-    ''' the timer does when time runs out.
+    ''' Acts only when the caption, trimmed, is "Restart" (in any case). It ends wrap-up the same
+    ''' way the timer does when time runs out.
     ''' </summary>
     Private Sub btnRestartWrap_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnRestartWrap.Click
         Try
-            If btnRestartWrap.Text.Trim = "restart" Then
+            If btnRestartWrap.Text.Trim.ToLower = "restart" Then
                 m_vboolAgentWrapupTimeOn = False
                 m_vboolAgentWrapupTimeAllreadyStarted = False
                 tlpWrapTime.Visible = False

@@ -973,7 +973,7 @@ Partial Public Class frmCMS
 
     ''' <summary>
     ''' Refreshes the list of calls waiting in the monitored queue (dgrdListQueueTime: phone,
-    ''' line, name, seconds waiting, call id, internal call) from one read of the queue: rows of
+    ''' name, seconds waiting; the row's Tag is the call id) from one read of the queue: rows of
     ''' calls still waiting get their waiting time, new calls are added and calls no longer
     ''' waiting are removed.
     ''' </summary>
@@ -1001,19 +1001,19 @@ Partial Public Class frmCMS
                 lblQueueWaiting.Text = "Waiting: " & CustomerField(rowCall, "ph") & " " & CustomerField(rowCall, "nm")
                 Dim vboolFound As Boolean = False
                 For Each rowGrid As DataGridViewRow In dgrdListQueueTime.Rows
-                    If Not rowGrid.Cells(4).Value Is Nothing AndAlso rowGrid.Cells(4).Value.ToString.Trim.ToUpper = vstrCallId.ToUpper Then
-                        rowGrid.Cells(3).Value = vstrWait
+                    If Not rowGrid.Tag Is Nothing AndAlso rowGrid.Tag.ToString.Trim.ToUpper = vstrCallId.ToUpper Then
+                        rowGrid.Cells(2).Value = vstrWait
                         vboolFound = True
                         Exit For
                     End If
                 Next
                 If Not vboolFound Then
-                    dgrdListQueueTime.Rows.Add(CustomerField(rowCall, "ph"), CustomerField(rowCall, "lne"), CustomerField(rowCall, "nm"), vstrWait, vstrCallId, CustomerField(rowCall, "Intcll"))
+                    dgrdListQueueTime.Rows(dgrdListQueueTime.Rows.Add(CustomerField(rowCall, "ph"), CustomerField(rowCall, "nm"), vstrWait)).Tag = vstrCallId
                 End If
             Next
             For vintRow As Integer = dgrdListQueueTime.Rows.Count - 1 To 0 Step -1
                 Dim rowGrid As DataGridViewRow = dgrdListQueueTime.Rows(vintRow)
-                If Not rowGrid.IsNewRow AndAlso (rowGrid.Cells(4).Value Is Nothing OrElse Not lstCallIds.Contains(rowGrid.Cells(4).Value.ToString.Trim.ToUpper)) Then
+                If Not rowGrid.IsNewRow AndAlso (rowGrid.Tag Is Nothing OrElse Not lstCallIds.Contains(rowGrid.Tag.ToString.Trim.ToUpper)) Then
                     dgrdListQueueTime.Rows.RemoveAt(vintRow)
                 End If
             Next

@@ -1187,8 +1187,8 @@ Partial Public Class frmCMS
     ''' Removes the waiting call chosen from the queue (it no longer waits) and lists the queue.
     ''' </summary>
     Private Sub tstQRemove_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tstQRemove.Click
-        If dgrdListQueueTime.CurrentRow Is Nothing OrElse dgrdListQueueTime.CurrentRow.Cells(4).Value Is Nothing Then Exit Sub
-        Dim vstrCallId As String = dgrdListQueueTime.CurrentRow.Cells(4).Value.ToString.Trim
+        If dgrdListQueueTime.CurrentRow Is Nothing OrElse dgrdListQueueTime.CurrentRow.Tag Is Nothing Then Exit Sub
+        Dim vstrCallId As String = dgrdListQueueTime.CurrentRow.Tag.ToString.Trim
         If vstrCallId = "" Then Exit Sub
         If MsgBox("Remove the call of " & dgrdListQueueTime.CurrentRow.Cells(0).Value.ToString.Trim & " from the queue?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "Queue") = MsgBoxResult.No Then Exit Sub
         ExecuteSpOledb("{call spUpdateSQLTable70112QueueRemove (?,?)}", "update dtLmCRQu70112 set QueueEnbld = 0, usrAcc = ? where cllid = ?", "REMOVED", vstrCallId)

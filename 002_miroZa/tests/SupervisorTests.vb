@@ -49,6 +49,14 @@ Public Class SupervisorTests
     ''' form has them (a grid's current row is set only on its window).
     ''' </summary>
     Private Shared Function CreateConsole() As frmCMS
+        StopEarlierConsoles()
+        Sql("DELETE FROM dtSpSrvr92101 WHERE AccNm = 'SupAccount'")
+        Dim strRecordings As String = IO.Path.Combine(IO.Path.GetTempPath(), "sup-recordings")
+        IO.Directory.CreateDirectory(strRecordings)
+        Sql("INSERT INTO dtSpSrvr92101 (AccNm, LgUsr, Pwd, DplyNm, LocDom, VopSpPxy, TtGrlLn, OnRgstrSipPxy, OnGrlUsrSip, OnDplyNmGrl, AnsMshOn, CallRecPath) VALUES ('SupAccount', '301', '301', 'Supervisor 301', '127.0.0.1', '127.0.0.1', 2, 1, 1, 1, 0, ?)", strRecordings)
+        Sql("UPDATE dtCfCfgn35001 SET SpAccntDef = 'SupAccount'")
+        EvviTixVariables.vstrSipServerAccountSelectedDefault = ""
+        EvviTixVariables.vstrSipServerAccountSelected = ""
         EvviTixVariables.varStrStationHostNameMonitoring = HostName
         EvviTixVariables.varSalesmanId = "SUP1"
         EvviTixVariables.varSalesmanName = "Sara Supervisor"
@@ -62,11 +70,70 @@ Public Class SupervisorTests
         For Each cmbAll As ComboBox In {frm.cmbUserFilter, frm.cmbUserFilterQ, frm.cmbQueueList, frm.cmbQueueQV, frm.cmbUserFilterQV, frm.cmbSupervFilterQV}
             cmbAll.SelectedIndex = cmbAll.Items.Count - 1
         Next
-        For Each grdQuery As DataGrid In {frm.dgrdCallList, frm.dgrdQueueCalls, frm.dgrdSupervisions}
-            grdQuery.CreateControl()
-            Dim hGrid As IntPtr = grdQuery.Handle
+        For Each ctl As Control In {frm.dgrdCallList, frm.dgrdQueueCalls, frm.dgrdSupervisions, frm.vsuao}
+            ctl.CreateControl()
+            Dim hCtl As IntPtr = ctl.Handle
         Next
+        m_lstConsoles.Add(frm)
         Return frm
+    End Function
+
+    Private Shared ReadOnly m_lstConsoles As New List(Of frmCMS)
+
+    ''' <summary>
+    ''' Stops the timers of the consoles of earlier tests: the form has no Dispose of its
+    ''' components, so they would go on ticking and write this station's state.
+    ''' </summary>
+    Private Shared Sub StopEarlierConsoles()
+        For Each frmOld As frmCMS In m_lstConsoles
+            Dim objComponents As ComponentModel.IContainer = CType(GetType(frmCMS).GetField("components", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(frmOld), ComponentModel.IContainer)
+            For Each tmrOld As Timer In objComponents.Components.OfType(Of Timer)()
+                tmrOld.Enabled = False
+            Next
+        Next
+        m_lstConsoles.Clear()
+    End Sub
+
+    ''' <summary>The console of CreateConsole, gone on line with the Go On button.</summary>
+    Private Shared Function CreateOnlineConsole() As frmCMS
+        Dim frm As frmCMS = CreateConsole()
+        frm.cmdOnOffLine.Text = "Go On"
+        CmsForm.CallPrivate(frm, "cmdOnOffLine_Click", frm.cmdOnOffLine, EventArgs.Empty)
+        Application.DoEvents()
+        Return frm
+    End Function
+
+    ''' <summary>
+    ''' Agents on line for the status board, one per state, an agent off line and the supervisor's
+    ''' own station.
+    ''' </summary>
+    Private Shared Sub StationsOnLine()
+        Sql("DELETE FROM dtLmSttn70101")
+        For Each vAgent As Object() In {New Object() {"PC-ALBA", "A1", "Alba Agent", "201", "Idle", 1, "", "", "", "00:10:00"}, _
+                                        New Object() {"PC-BETO", "A2", "Beto Agent", "202", "busy", 1, "8095550101", "Ana Diaz", "00:03:27", "00:20:00"}, _
+                                        New Object() {"PC-CARLA", "A3", "Carla Agent", "203", "Break", 1, "", "", "", "00:30:00"}, _
+                                        New Object() {"PC-DANI", "A4", "Dani Agent", "204", "Offline Queue", 1, "", "", "", "00:40:00"}, _
+                                        New Object() {"PC-EVA", "A5", "Eva Agent", "205", "Off line", 0, "", "", "", ""}, _
+                                        New Object() {HostName, "SUP1", "Sara Supervisor", "301", "Idle", 1, "", "", "", "00:50:00"}}
+            Sql("INSERT INTO dtLmSttn70101 (hstnm, slsmid, slsmn, usrExt, sttus, oln, ph, nm, clldur, tmLgDur, cab, GrpNm, dt) VALUES (?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, 'Sales', ?)", _
+                vAgent(0), vAgent(1), vAgent(2), vAgent(3), vAgent(4), vAgent(5), vAgent(6), vAgent(7), vAgent(8), vAgent(9), "ST-" & CStr(vAgent(3)), Today.ToString("yyyy-MM-dd"))
+        Next
+    End Sub
+
+    ''' <summary>The status board refreshed by its timer.</summary>
+    Private Shared Sub RefreshBoard(ByVal frm As frmCMS)
+        CmsForm.CallPrivate(frm, "TimerRefreshUsers_Tick", frm.TimerRefreshUsers, EventArgs.Empty)
+    End Sub
+
+    ''' <summary>The agent of the board chosen with a double click on its row.</summary>
+    Private Shared Sub ChooseAgent(ByVal frm As frmCMS, ByVal pAgent As String)
+        frm.dgrdListCallStatus.ClearSelection()
+        frm.dgrdListCallStatus.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(0).Value) = pAgent).Selected = True
+        CmsForm.CallPrivate(frm, "dgrdListCallStatus_DoubleClick", frm.dgrdListCallStatus, EventArgs.Empty)
+    End Sub
+
+    Private Shared Function BoardColumn(ByVal frm As frmCMS, ByVal pColumn As Integer) As String()
+        Return frm.dgrdListCallStatus.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells(pColumn).Value)).ToArray
     End Function
 
     ''' <summary>
@@ -118,6 +185,44 @@ Public Class SupervisorTests
         Public Sub Dispose() Implements IDisposable.Dispose
             tmrDialogs.Stop()
             tmrDialogs.Dispose()
+        End Sub
+    End Class
+
+    ''' <summary>
+    ''' Answers the message boxes the code opens with Yes (the watch of MessageBoxes, which closes
+    ''' every box, waits meanwhile) and keeps their text.
+    ''' </summary>
+    Private Class YesToBoxes
+        Implements IDisposable
+        Public ReadOnly Texts As New List(Of String)
+        Private WithEvents tmrBoxes As New Timer With {.Interval = 100}
+
+        Public Sub New()
+            Watch(False)
+            tmrBoxes.Start()
+        End Sub
+
+        Private Shared Sub Watch(ByVal pOn As Boolean)
+            Dim tmrWatch As Threading.Timer = CType(GetType(MessageBoxes).GetField("m_tmrWatch", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).GetValue(Nothing), Threading.Timer)
+            If tmrWatch IsNot Nothing Then tmrWatch.Change(If(pOn, 200, Threading.Timeout.Infinite), If(pOn, 200, Threading.Timeout.Infinite))
+        End Sub
+
+        Private Sub tmrBoxes_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles tmrBoxes.Tick
+            For Each frmBox As Form In Application.OpenForms.Cast(Of Form).ToList
+                Dim fldText = frmBox.GetType.GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+                If fldText IsNot Nothing Then
+                    Texts.Add(CStr(fldText.GetValue(frmBox)))
+                    Dim btnYes As Button = frmBox.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.Text = "Yes")
+                    If btnYes Is Nothing Then btnYes = frmBox.Controls.OfType(Of Button).First
+                    btnYes.PerformClick()
+                End If
+            Next
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            tmrBoxes.Stop()
+            tmrBoxes.Dispose()
+            Watch(True)
         End Sub
     End Class
 
@@ -280,6 +385,372 @@ Public Class SupervisorTests
         Dim strStats()() As String = Workbook(strExport, "Qsrpt")
         Assert.Equal("Status", strStats(0)(0))
         Assert.True(strStats.Length > 1)
+    End Sub
+
+#End Region
+
+#Region "M15 Live agent status board"
+
+    <Fact>
+    Public Sub StatusBoardListsTheAgentsOnLineWithTheirStateAndCounts()
+        StationsOnLine()
+        Using frm As frmCMS = CreateConsole()
+            RefreshBoard(frm)
+            Assert.Equal({"Alba Agent", "Beto Agent", "Carla Agent", "Dani Agent"}, BoardColumn(frm, 0))
+            Assert.Equal({"Idle [10:00]", "busy [03:27]", "Break [30:00]", "Offline Queue [40:00]"}, BoardColumn(frm, 2))
+            Assert.Equal({"", "(8095550101 Ana Diaz)", "", ""}, BoardColumn(frm, 3))
+            Assert.Equal({"201", "202", "203", "204"}, BoardColumn(frm, 4))
+            Assert.Equal("4", frm.lblTotalUsers.Text)
+            Assert.Equal({"1", "1", "1", "1", "2"}, {frm.txtTotalUserIdle.Text, frm.txtTotalUserBusy.Text, frm.txtTotalUsersBreak.Text, frm.txtTotalUserOffline.Text, frm.txtTotalUserQueued.Text})
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub StatusBoardFilterListsOnlyTheStateChosen()
+        StationsOnLine()
+        Using frm As frmCMS = CreateConsole()
+            Click(frm.btnAppllyFilterUsers)
+            frm.rbFilterBusy.Checked = True
+            Click(frm.btnCloseUserFilter)
+            Assert.Equal({"Beto Agent"}, BoardColumn(frm, 0))
+            frm.rbFilterBreak.Checked = True
+            RefreshBoard(frm)
+            Assert.Equal({"Carla Agent"}, BoardColumn(frm, 0))
+        End Using
+    End Sub
+
+#End Region
+
+#Region "M16 Listen in, barge in, coach"
+
+    <Fact>
+    Public Sub SupervisorListensToTheAgentChosenWithTheMicrophoneMuted()
+        StationsOnLine()
+        Using frm As frmCMS = CreateOnlineConsole()
+            RefreshBoard(frm)
+            ChooseAgent(frm, "Beto Agent")
+            Assert.Equal({"202", "PC-BETO", "8095550101", "Ana Diaz"}, {frm.txtExtensionSelected.Text, frm.txtHostnameSelected.Text, frm.txtPhoneClient.Text, frm.txtClientName.Text})
+            Click(frm.tstbtnStartSession)
+            Assert.Equal("Stop", frm.tstbtnStartSession.Text)
+            Assert.True(frm.vsuao.IsLineBusy(0))
+            Assert.True(frm.CheckMuteMic.Checked)
+            Click(frm.tstbtnStartSession)
+            Assert.Equal("Start", frm.tstbtnStartSession.Text)
+            Assert.False(frm.vsuao.IsLineBusy(0))
+            Assert.False(frm.CheckMuteMic.Checked)
+            Assert.Equal("", frm.txtPhoneClient.Text)
+        End Using
+    End Sub
+
+    Private Shared Function Coaching(ByVal pHost As String) As DataTable
+        Return Rows("SELECT ExtNo, cut, enbld FROM dtAgchng20101 WHERE hstnm = ?", pHost)
+    End Function
+
+    <Fact>
+    Public Sub CoachingBargeInInterceptAndBreakReachTheAgentsStation()
+        StationsOnLine()
+        Sql("DELETE FROM dtAgchng20101")
+        Sql("DELETE FROM dtLmInfo70102")
+        Sql("INSERT INTO dtLmInfo70102 (hstnm) VALUES ('PC-BETO')")
+        Using frm As frmCMS = CreateOnlineConsole()
+            RefreshBoard(frm)
+            ChooseAgent(frm, "Beto Agent")
+            Click(frm.tstbtnWhisper)
+            Assert.Equal(1, CInt(Coaching("PC-BETO").Rows.Cast(Of DataRow).Single()("enbld")))
+            Click(frm.tstbtnWhisper)
+            Assert.Equal(0, Coaching("PC-BETO").Rows.Count)
+
+            Click(frm.tstbtnStartSession)
+            Click(frm.tstbtnBargeIn)
+            Assert.False(frm.vsuao.IsLineBusy(0))
+            Assert.False(frm.CheckMuteMic.Checked)
+            Dim rowInfo As DataRow = Rows("SELECT trnfrExt, trnfrCll, trnfrCllMnOn FROM dtLmInfo70102 WHERE hstnm = 'PC-BETO'").Rows(0)
+            Assert.Equal({"301", "1", "1"}, {rowInfo(0).ToString, rowInfo(1).ToString, rowInfo(2).ToString})
+            Click(frm.tstbtnIntercept)
+            rowInfo = Rows("SELECT trnfrExt, trnfrCll, trnfrCllMnOn FROM dtLmInfo70102 WHERE hstnm = 'PC-BETO'").Rows(0)
+            Assert.Equal({"301", "1", "0"}, {rowInfo(0).ToString, rowInfo(1).ToString, rowInfo(2).ToString})
+
+            Click(frm.tstbtnEndSession)
+            Assert.Equal(3, CInt(Coaching("PC-BETO").Rows.Cast(Of DataRow).Single()("enbld")))
+        End Using
+    End Sub
+
+#End Region
+
+#Region "M17 Quality review of supervised calls"
+
+    ''' <summary>Reviews the call of agent pAgent of the board with valuation pValuation.</summary>
+    Private Shared Sub ReviewCall(ByVal frm As frmCMS, ByVal pAgent As String, ByVal pValuation As String, ByVal pNote As String)
+        ChooseAgent(frm, pAgent)
+        frm.cmbValuation.Text = pValuation
+        frm.txtNote.Text = pNote
+        Click(frm.tstSave)
+    End Sub
+
+    <Fact>
+    Public Sub ReviewOfASupervisedCallIsSavedListedAndFound()
+        StationsOnLine()
+        Sql("UPDATE dtLmSttn70101 SET ph = '8095550303', nm = 'Carla Ruiz' WHERE hstnm = 'PC-ALBA'")
+        Sql("DELETE FROM dtLmSpCl70118")
+        Using frm As frmCMS = CreateConsole()
+            RefreshBoard(frm)
+            ReviewCall(frm, "Beto Agent", "Good", "Greeted the customer by name")
+            ReviewCall(frm, "Alba Agent", "Poor", "Long hold")
+            Click(frm.tstEraser)
+            Assert.Equal({"", ""}, {frm.txtPhoneClient.Text, frm.txtClientName.Text})
+            Click(frm.tstSave)
+
+            Click(frm.cmdFilterCallsQV)
+            frm.cmbSearchByQV.SelectedIndex = 2
+            frm.cmbSearchParamsQV.Text = "beto"
+            Click(frm.btnFindQV)
+            Dim intRow As Integer = frm.dgrdSupervisions.CurrentRowIndex
+            Assert.Equal({"8095550101", "Ana Diaz", "Beto Agent", "Sara Supervisor", "Good"}, _
+                         {1, 2, 3, 7, 8}.Select(Function(c) frm.dgrdSupervisions.Item(intRow, c).ToString).ToArray)
+        End Using
+        Dim dtReviews As DataTable = Rows("SELECT ph, slsmId, cab, hstnm, ExtNo, Grp, spvsrId, vltn, nte FROM dtLmSpCl70118 ORDER BY id")
+        Assert.Equal(2, dtReviews.Rows.Count)
+        Assert.Equal({"8095550101", "A2", "ST-202", "PC-BETO", "202", "Sales", "SUP1", "Good", "Greeted the customer by name"}, dtReviews.Rows(0).ItemArray.Select(Function(v) v.ToString).ToArray)
+    End Sub
+
+    <Fact>
+    Public Sub EverySupervisionListedIsExportedToTheWorkbook()
+        StationsOnLine()
+        Sql("UPDATE dtLmSttn70101 SET ph = '8095550303', nm = 'Carla Ruiz' WHERE hstnm = 'PC-ALBA'")
+        Sql("DELETE FROM dtLmSpCl70118")
+        Dim strExport As String = NewFolder()
+        Using frm As frmCMS = CreateConsole()
+            RefreshBoard(frm)
+            ReviewCall(frm, "Beto Agent", "Good", "Greeted the customer by name")
+            ReviewCall(frm, "Alba Agent", "Poor", "Long hold")
+            Click(frm.cmdFilterCallsQV)
+            Using New FolderChoice(strExport)
+                Click(frm.tstBtnExportQualityViewer)
+            End Using
+        End Using
+        Dim strCells()() As String = Workbook(strExport, "srpt")
+        Assert.Equal(3, strCells.Length)
+        Assert.Equal({"Date", "Phone", "Name", "User"}, strCells(0).Take(4).ToArray)
+        Assert.Equal({"8095550101 Beto Agent Good", "8095550303 Alba Agent Poor"}, _
+                     strCells.Skip(1).Select(Function(r) r(1) & " " & r(3) & " " & r(8)).OrderBy(Function(r) r).ToArray)
+    End Sub
+
+#End Region
+
+#Region "M18 Hand a queued call to an agent"
+
+    ''' <summary>
+    ''' The agents of the board, the queues Sales and Support, two calls waiting in Sales and one
+    ''' in Support, and the supervisor watching Sales.
+    ''' </summary>
+    Private Shared Sub CallsWaitingInQueue()
+        StationsOnLine()
+        Sql("DELETE FROM dtAcaMnu55101")
+        Sql("INSERT INTO dtAcaMnu55101 (MnuNm, ExtNo) VALUES ('Sales', '500'), ('Support', '600')")
+        Sql("DELETE FROM dtLmCRQu70112")
+        For Each vCall As Object() In {New Object() {"8095550909", "Gina Soto", "Sales", "w-1", 40}, New Object() {"8095550808", "Hugo Mora", "Sales", "w-2", 20}, _
+                                       New Object() {"8095550707", "Ines Vega", "Support", "w-3", 30}}
+            Sql("INSERT INTO dtLmCRQu70112 (ph, Nm, CllTp, Grp, sttus, cllid, InctmIni, QueueEnbld, lne, Intcll) VALUES (?, ?, 'Inbound', ?, 'QUEUE', ?, ?, 2, '1', 0)", _
+                vCall(0), vCall(1), vCall(2), vCall(3), Now.AddSeconds(-CInt(vCall(4))))
+        Next
+        EvviTixVariables.gvstrGralUserLoggedInEnployeeGroup = "Sales"
+        EvviTixVariables.gvstrGralUserLoggedInEnployeeGroupMonitoring = "Sales"
+    End Sub
+
+    ''' <summary>The waiting calls listed by the queue timer.</summary>
+    Private Shared Sub RefreshQueue(ByVal frm As frmCMS)
+        CmsForm.CallPrivate(frm, "TimerTickTransfer_Tick", frm.TimerTickTransfer, EventArgs.Empty)
+    End Sub
+
+    <Fact>
+    Public Sub QueuedCallDroppedOnAnAgentIsForwardedToTheAgentsExtension()
+        CallsWaitingInQueue()
+        Sql("DELETE FROM dtLmCFwd70116")
+        Using frm As frmCMS = CreateConsole()
+            RefreshBoard(frm)
+            RefreshQueue(frm)
+            Assert.Equal({"8095550909", "8095550808"}, frm.dgrdListQueueTime.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(0).Value)).ToArray)
+            frm.dgrdListCallStatus.CreateControl()
+            Dim intAgentRow As Integer = Array.IndexOf(BoardColumn(frm, 0), "Alba Agent")
+            Dim rctRow As Drawing.Rectangle = frm.dgrdListCallStatus.GetRowDisplayRectangle(intAgentRow, False)
+            Dim ptDrop As Drawing.Point = frm.dgrdListCallStatus.PointToScreen(New Drawing.Point(rctRow.Left + 20, rctRow.Top + rctRow.Height \ 2))
+            Dim objDrag As New DataObject(frm.dgrdListQueueTime.Rows(1))
+            CmsForm.CallPrivate(frm, "dgrdListCallStatus_DragDrop", frm.dgrdListCallStatus, New DragEventArgs(objDrag, 0, ptDrop.X, ptDrop.Y, DragDropEffects.Copy, DragDropEffects.Copy))
+        End Using
+        Dim dtForwarded As DataTable = Rows("SELECT ph, ExtNo, Grp, frwd, slsmId FROM dtLmCFwd70116")
+        Assert.Equal(1, dtForwarded.Rows.Count)
+        Assert.Equal({"8095550808", "201", "Sales", "1", "SUP1"}, dtForwarded.Rows(0).ItemArray.Select(Function(v) v.ToString).ToArray)
+    End Sub
+
+    <Fact>
+    Public Sub QueuedCallRemovedFromTheQueueNoLongerWaits()
+        CallsWaitingInQueue()
+        Using frm As frmCMS = CreateConsole()
+            RefreshQueue(frm)
+            frm.dgrdListQueueTime.CurrentCell = frm.dgrdListQueueTime.Rows(0).Cells(0)
+            Using New YesToBoxes()
+                Click(frm.tstQRemove)
+            End Using
+            Assert.Equal({"8095550808"}, frm.dgrdListQueueTime.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(0).Value)).ToArray)
+        End Using
+        Dim rowCall As DataRow = Rows("SELECT QueueEnbld, usrAcc FROM dtLmCRQu70112 WHERE cllid = 'w-1'").Rows(0)
+        Assert.Equal({"0", "REMOVED"}, {rowCall(0).ToString, rowCall(1).ToString})
+    End Sub
+
+#End Region
+
+#Region "M19 Pause the queue and breaks"
+
+    Private Shared Function StationStatus() As String
+        Return Rows("SELECT sttus FROM dtLmSttn70101 WHERE hstnm = ? ORDER BY id", HostName).Rows(0)(0).ToString
+    End Function
+
+    <Fact>
+    Public Sub PausingTheQueueShowsTheAgentOffTheQueueUntilRestarted()
+        StationsOnLine()
+        Using frm As frmCMS = CreateOnlineConsole()
+            Click(frm.BnForwardTo)
+            Assert.Equal("Offline Queue", StationStatus())
+            CmsForm.CallPrivate(frm, "TimerNotify_Tick", frm.TimerNotify, EventArgs.Empty)
+            Assert.True(Shown(frm.tlpQueueOffLine))
+            Assert.StartsWith("Elapsed Time : ", frm.lblQueueOffTimer.Text)
+            Click(frm.btnRestartQOff)
+            Assert.Equal("Restarting", StationStatus())
+            Assert.False(Shown(frm.tlpQueueOffLine))
+            Click(frm.BnForwardTo)
+            Assert.Equal("Offline Queue", StationStatus())
+            Click(frm.BnForwardTo)
+            Assert.Equal("Restarting", StationStatus())
+        End Using
+    End Sub
+
+    ''' <summary>The agents of the centre (the users lists of the console).</summary>
+    Private Shared Sub AgentsOfTheCentre()
+        Sql("DELETE FROM dtAgScty25100 WHERE SlsmId LIKE 'A_'")
+        Sql("INSERT INTO dtAgScty25100 (SlsmId, SlsmN, Nm) VALUES ('A1', 'Alba Agent', 'Alba Agent'), ('A2', 'Beto Agent', 'Beto Agent')")
+    End Sub
+
+    <Fact>
+    Public Sub BreakOptionsAreListedOnceAndBreakTimeLeftIsChanged()
+        AgentsOfTheCentre()
+        Sql("DELETE FROM dtCfAcde35144")
+        Sql("DELETE FROM dtAgTmBk25120")
+        Sql("INSERT INTO dtAgTmBk25120 (slsmid, slsmn, dt, tmlft) VALUES ('A2', 'Beto Agent', ?, 900)", Today.ToString("yyyyMMdd"))
+        Using frm As frmCMS = CreateConsole()
+            Click(frm.ToolStripMenuItem1)
+            Assert.True(Shown(frm.tlpBreakOptionList))
+            For Each strOption As String In {"Lunch", "Training", "Lunch"}
+                frm.txtBreakOption.Text = strOption
+                Click(frm.btnAddBkOpt)
+            Next
+            Assert.Equal({"Lunch", "Training"}, frm.lstBreakOptions.Items.Cast(Of Object).Select(Function(o) o.ToString).ToArray)
+            frm.lstBreakOptions.SelectedIndex = 0
+            Using New YesToBoxes()
+                Click(frm.btnDelBkOpt)
+            End Using
+            Assert.Equal({"Training"}, Rows("SELECT acde FROM dtCfAcde35144").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString).ToArray)
+
+            Click(frm.UserBreakTimeToolStripMenuItem)
+            frm.cmbUserBrkTm.SelectedIndex = frm.cmbUserBrkTm.Items.IndexOf("Beto Agent")
+            Assert.Equal("900", frm.txtBreakTime.Text)
+            frm.txtBreakTime.Text = "1200"
+            Click(frm.btnSaveBk)
+        End Using
+        Assert.Equal(1200L, CLng(Rows("SELECT tmlft FROM dtAgTmBk25120 WHERE slsmid = 'A2'").Rows(0)(0)))
+    End Sub
+
+    <Fact>
+    Public Sub RestartAfterABreakPutsThePhoneBackOnLine()
+        StationsOnLine()
+        Using frm As frmCMS = CreateConsole()
+            Assert.False(frm.vsuao.IsLineOpen(0))
+            Click(frm.btnRestarBreakTime)
+            Assert.True(frm.vsuao.IsLineOpen(0))
+            Assert.False(Shown(frm.tlpBreakTime))
+            Assert.Equal(1, CInt(Rows("SELECT oln FROM dtLmSttn70101 WHERE hstnm = ? ORDER BY id", HostName).Rows(0)(0)))
+        End Using
+    End Sub
+
+#End Region
+
+#Region "M20 Wrap-up and disposition"
+
+    ''' <summary>The campaign's wrap-up after every call, of pSeconds.</summary>
+    Private Shared Sub CampaignWithWrapUp(ByVal frm As frmCMS, ByVal pSeconds As Long)
+        frm.m_vboolAgentWrapupTimeEnabledCampaign = True
+        frm.m_vlongAgentWrapupTime = pSeconds
+        EvviTixVariables.m_gvintCampaignAgentWrapupTimeForCallType = 2
+    End Sub
+
+    Private Shared Sub CallAndHangUp(ByVal frm As frmCMS)
+        CallNumber(frm)
+        HangUp(frm)
+    End Sub
+
+    Private Shared Sub CallNumber(ByVal frm As frmCMS)
+        frm.cmbNumberToDial.Text = "55501"
+        CmsForm.CallPrivate(frm, "DialDirect_Click", frm.DialDirect, EventArgs.Empty)
+        Application.DoEvents()
+        Threading.Thread.Sleep(1100)
+    End Sub
+
+    Private Shared Sub HangUp(ByVal frm As frmCMS)
+        CmsForm.CallPrivate(frm, "cmdHangupCall_Click", frm.cmdHangupCall, EventArgs.Empty)
+        Application.DoEvents()
+    End Sub
+
+    Private Shared Sub WrapUpTick(ByVal frm As frmCMS)
+        CmsForm.CallPrivate(frm, "TimerWrapup_Tick", frm.TimerWrapup, EventArgs.Empty)
+    End Sub
+
+    <Fact>
+    Public Sub CallEndsInWrapUpUntilTheAgentRestarts()
+        StationsOnLine()
+        Using frm As frmCMS = CreateOnlineConsole()
+            CampaignWithWrapUp(frm, 300)
+            CallAndHangUp(frm)
+            Assert.Equal("Wrap-up", StationStatus())
+            WrapUpTick(frm)
+            Assert.True(Shown(frm.tlpWrapTime))
+            Assert.StartsWith("Wrap-up Elapsed Time : ", frm.lblWrapTime.Text)
+            Click(frm.btnRestartWrap)
+            Assert.Equal("Restarting", StationStatus())
+            Assert.False(Shown(frm.tlpWrapTime))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub WrapUpEndsByItselfWhenItsTimeIsOver()
+        StationsOnLine()
+        Using frm As frmCMS = CreateOnlineConsole()
+            CampaignWithWrapUp(frm, 1)
+            CallAndHangUp(frm)
+            WrapUpTick(frm)
+            Assert.Equal("Wrap-up", StationStatus())
+            Threading.Thread.Sleep(1100)
+            WrapUpTick(frm)
+            Assert.Equal("Restarting", StationStatus())
+            Assert.False(Shown(frm.tlpWrapTime))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DispositionChosenIsSavedWithTheCall()
+        StationsOnLine()
+        Sql("DELETE FROM dtCfstts35108 WHERE sttus IN ('Sale', 'No interest')")
+        Sql("INSERT INTO dtCfstts35108 (CodeId, prfle, sttus) VALUES (71, 'Sales', 'Sale'), (72, 'Sales', 'No interest')")
+        Sql("DELETE FROM dtLmCRcd70110")
+        Using frm As frmCMS = CreateOnlineConsole()
+            Click(frm.DispositionManagerToolStripMenuItem)
+            Assert.True(Shown(frm.tlpCallDispositions))
+            CallNumber(frm)
+            frm.lstCallDisposition.SelectedIndex = frm.lstCallDisposition.Items.IndexOf("Sale")
+            CmsForm.CallPrivate(frm, "lstCallDisposition_DoubleClick", frm.lstCallDisposition, EventArgs.Empty)
+            Assert.Equal("Disposition: Sale", frm.lblDisplayInfo.Text)
+            Assert.False(Shown(frm.tlpCallDispositions))
+            HangUp(frm)
+        End Using
+        Assert.Equal(71L, CLng(Rows("SELECT idDsptn FROM dtLmCRcd70110").Rows(0)(0)))
     End Sub
 
 #End Region
