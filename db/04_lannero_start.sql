@@ -321,6 +321,12 @@ BEGIN
     SELECT * FROM dtCfpxGr35006 ORDER BY itmcd;
 END //
 
+-- lannero: FillMultiplesCombosSqlSpLocal (frmLanneRo.98.vb): the navigator's addresses shown to the agents
+CREATE PROCEDURE spGetSQLSpdtAgUrls25108Lst()
+BEGIN
+    SELECT * FROM dtAgUrls25108 WHERE vwslsm = -1 ORDER BY id;
+END //
+
 -- lannero: StartLoadSection (frmLanneRo.9.vb)
 CREATE PROCEDURE spGetCSQLTablesdtSpSrvr92101Lst()
 BEGIN

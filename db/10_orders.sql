@@ -207,7 +207,14 @@ END //
 -- lannero: GerneateOrderForwardOdbcPixel (frmLanneRo.56.vb)
 CREATE PROCEDURE spGetSQLQueryOrderResponse20125Px(IN psopno VARCHAR(20))
 BEGIN
-    SELECT * FROM dtSoRtPx20215 WHERE sopnmbr = psopno;
+    -- The order to forward to its store: the header with the caller's email and the store's number,
+    -- code, name, licence and password codes, under the names of the forward table (dtSoRtPx20215).
+    SELECT o.Ph AS ph, (SELECT c.eml FROM dtCtMstr10101 c WHERE c.ph = o.Ph ORDER BY c.id DESC LIMIT 1) AS eml,
+           o.IdOrd AS sopnmbr, o.sttus, o.dt, w.locno AS lctnno, w.rxcd AS lctnid, w.rxnm AS lctnnm,
+           w.liccde AS licensecde, w.pwdcde
+    FROM dtSoRtOh20109 o
+    LEFT JOIN dtIvWhse15111 w ON w.codeID = o.idLcton
+    WHERE o.IdOrd = psopno;
 END //
 
 -- lannero: GerneateOrderForwardOdbcPixel (frmLanneRo.56.vb)

@@ -185,10 +185,16 @@ BEGIN
 END //
 
 -- lannero: CheckIfThereArePendingTransactionFindingBluePayLinkInfo (frmLanneRo.87.vb), GetPendingTransactionFindingBluePayLinkInfo (frmLanneRo.87.vb)
-CREATE PROCEDURE spGetSQLTablesQrydtSoBlup20130OrdrSrcLst(IN pCpnyID INT)
+CREATE PROCEDURE spGetSQLTablesQrydtSoBlup20130OrdrSrcLst()
 BEGIN
     -- Payment links still waiting for their payment.
     SELECT * FROM dtSoBlup20130 WHERE rdy = 0 ORDER BY dt;
+END //
+
+-- lannero: CheckIfThereArePendingTransactionFindingBluePayLinkInfo (frmLanneRo.87.vb), GetPendingTransactionFindingBluePayLinkInfo (frmLanneRo.87.vb)
+CREATE PROCEDURE spGetSQLTablesQrydtSoBlup20130OrdrSrcLstCpny(IN pCpnyID INT)
+BEGIN
+    SELECT * FROM dtSoBlup20130 WHERE rdy = 0 AND CpnyID = pCpnyID ORDER BY dt;
 END //
 
 -- lannero: InsertOrderBluePayLinkInfo (frmLanneRo.86.vb)
@@ -218,6 +224,31 @@ CREATE PROCEDURE SpUpdateImportdtSoBlup20130Srcv2Cpny(IN pCustom_ID VARCHAR(30),
 BEGIN
     UPDATE dtSoBlup20130 SET INVOICE_ID = pINVOICE_ID, PAYMENT_ACCOUNT = pPAYMENT_ACCOUNT, Result = pResult, rdy = 1
     WHERE Custom_ID = pCustom_ID AND CpnyID = pCpnyID;
+END //
+
+-- lannero: UpdateTransactionNumberOrderBluePayLinkInfo (frmLanneRo.87.vb)
+CREATE PROCEDURE SpUpdateImportdtSoBlup20130v2(IN pCustom_ID VARCHAR(30), IN pINVOICE_ID VARCHAR(30), IN pIdOrd VARCHAR(20), IN prdy TINYINT)
+BEGIN
+    -- The saved order tied to its payment link.
+    UPDATE dtSoBlup20130 SET INVOICE_ID = pINVOICE_ID, IdOrd = pIdOrd, rdy = prdy WHERE Custom_ID = pCustom_ID;
+END //
+
+-- lannero: UpdateTransactionNumberOrderBluePayLinkInfo (frmLanneRo.87.vb)
+CREATE PROCEDURE SpUpdateImportdtSoBlup20130v3(IN pCustom_ID VARCHAR(30), IN pINVOICE_ID VARCHAR(30), IN pIdOrd VARCHAR(20), IN prdy TINYINT, IN pPAYMENT_ACCOUNT VARCHAR(30))
+BEGIN
+    UPDATE dtSoBlup20130 SET INVOICE_ID = pINVOICE_ID, IdOrd = pIdOrd, rdy = prdy, PAYMENT_ACCOUNT = pPAYMENT_ACCOUNT WHERE Custom_ID = pCustom_ID;
+END //
+
+-- lannero: UpdateTransactionNumberOrderBluePayLinkInfo (frmLanneRo.87.vb)
+CREATE PROCEDURE SpUpdateImportdtSoBlup20130v2Cpny(IN pCustom_ID VARCHAR(30), IN pINVOICE_ID VARCHAR(30), IN pIdOrd VARCHAR(20), IN prdy TINYINT, IN pCpnyID INT)
+BEGIN
+    UPDATE dtSoBlup20130 SET INVOICE_ID = pINVOICE_ID, IdOrd = pIdOrd, rdy = prdy WHERE Custom_ID = pCustom_ID AND CpnyID = pCpnyID;
+END //
+
+-- lannero: UpdateTransactionNumberOrderBluePayLinkInfo (frmLanneRo.87.vb)
+CREATE PROCEDURE SpUpdateImportdtSoBlup20130v3Cpny(IN pCustom_ID VARCHAR(30), IN pINVOICE_ID VARCHAR(30), IN pIdOrd VARCHAR(20), IN prdy TINYINT, IN pPAYMENT_ACCOUNT VARCHAR(30), IN pCpnyID INT)
+BEGIN
+    UPDATE dtSoBlup20130 SET INVOICE_ID = pINVOICE_ID, IdOrd = pIdOrd, rdy = prdy, PAYMENT_ACCOUNT = pPAYMENT_ACCOUNT WHERE Custom_ID = pCustom_ID AND CpnyID = pCpnyID;
 END //
 
 -- lannero: InsertUpdateCompanyInfo (frmLanneRo.94.vb), ProccessCompanyUpdate (frmLanneRo.94.vb), ValidateIfCompanyExist (frmLanneRo.94.vb)

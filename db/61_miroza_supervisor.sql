@@ -45,6 +45,9 @@ ALTER TABLE dtLmInfo70102 ADD COLUMN IF NOT EXISTS trnfrCllMnOn INT NULL;
 ALTER TABLE dtLmInfo70102 ADD COLUMN IF NOT EXISTS MnPortLstn VARCHAR(10) NULL;
 ALTER TABLE dtLmInfo70102 ADD COLUMN IF NOT EXISTS MnIpAddr VARCHAR(40) NULL;
 
+-- Login time is paid at the staff schedule's rates (CalculateLoginTimeDuration), not the agent's own (PymHrSls off).
+UPDATE dtCfCfgn35001 SET PymHrSls = '0' WHERE PymHrSls IS NULL;
+
 -- Duration of the call a busy station is on (status board, RefreshCalculatedVariablesAndStatus_DS).
 ALTER TABLE dtLmSttn70101 ADD COLUMN IF NOT EXISTS clldur VARCHAR(20) NULL;
 

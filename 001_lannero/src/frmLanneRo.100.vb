@@ -724,7 +724,7 @@ Partial Public Class frmLanneRo
         vintUseItemCategoryPixel = 0
         vstrReportNoItemCatPixel = ""
         If dtFoundRows.Rows.Count = 0 Then Exit Sub
-        vintUseItemCategoryPixel = CInt(Val(RowText(dtFoundRows.Rows(0), "UseItmCat")))
+        vintUseItemCategoryPixel = If(RowText(dtFoundRows.Rows(0), "UseItmCat") = "True", 1, CInt(Val(RowText(dtFoundRows.Rows(0), "UseItmCat"))))
         vstrReportNoItemCatPixel = RowText(dtFoundRows.Rows(0), "RprtNo")
     End Sub
 

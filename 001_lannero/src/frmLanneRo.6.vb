@@ -289,7 +289,7 @@ Partial Public Class frmLanneRo
             End If
 
 
-            If (varPDPhoneClientCallingInboundNow(vsuaoLineNo).Trim = "" Or varPDPhoneClientCallingNow(vsuaoLineNo).Trim = "NOPHONE") And txtPhoneClient.Text.Trim <> "" Then
+            If (varPDPhoneClientCallingInboundNow(vsuaoLineNo).Trim = "" Or varPDPhoneClientCallingInboundNow(vsuaoLineNo).Trim = "NOPHONE") And txtPhoneClient.Text.Trim <> "" Then
                 varPDPhoneClientCallingInboundNow(vsuaoLineNo) = txtPhoneClient.Text.Trim
             ElseIf varPDPhoneClientCallingInboundNow(vsuaoLineNo).Trim = "" Then
                 varPDPhoneClientCallingInboundNow(vsuaoLineNo) = "NOPHONE"

@@ -43,7 +43,7 @@ Partial Public Class frmLanneRo
                     ' The "(?)" placeholder must match the single CpnyID parameter added below.
                     ' ODBC binds by position, so the call text and the parameter list have to
                     ' change together.
-                    mstrSQLCommand = "{call spGetSQLTablesQrydtSoBlup20130OrdrSrcLst(?)}"
+                    mstrSQLCommand = "{call spGetSQLTablesQrydtSoBlup20130OrdrSrcLstCpny(?)}"
                 Else
                     mstrSQLCommand = "{call spGetSQLTablesQrydtSoBlup20130OrdrSrcLst}"
                 End If
@@ -180,7 +180,7 @@ Partial Public Class frmLanneRo
         Try
             Try
                 If apiEnabledCompany Then
-                    mstrSQLCommand = "{call spGetSQLTablesQrydtSoBlup20130OrdrSrcLst(?)}"
+                    mstrSQLCommand = "{call spGetSQLTablesQrydtSoBlup20130OrdrSrcLstCpny(?)}"
                 Else
                     mstrSQLCommand = "{call spGetSQLTablesQrydtSoBlup20130OrdrSrcLst}"
                 End If

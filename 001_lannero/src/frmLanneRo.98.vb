@@ -1668,16 +1668,21 @@ Partial Public Class frmLanneRo
     End Sub
 
     ''' <summary>
-    ''' Credit card types: names in cmbCreditCardType, codes in cmbCodCreditCardType.
+    ''' Credit card types: names in cmbCreditCardType and in the payment frame's cmbPymCreditCardType,
+    ''' codes in cmbCodCreditCardType and cmbPymCodCreditCardType.
     ''' </summary>
     Public Sub FillCreditCardCombo()
         Try
             cmbCreditCardType.Items.Clear()
             cmbCodCreditCardType.Items.Clear()
+            cmbPymCreditCardType.Items.Clear()
+            cmbPymCodCreditCardType.Items.Clear()
             For Each vdrCard As DataRow In FindListRows(dtCfCrTp35060CreditCardTypeList_DT, "dtCfCrTp35060", "id", 0, 0)
                 If RowText(vdrCard, "ds") = "" Then Continue For
                 cmbCreditCardType.Items.Add(RowText(vdrCard, "ds"))
                 cmbCodCreditCardType.Items.Add(RowText(vdrCard, "CodeId"))
+                cmbPymCreditCardType.Items.Add(RowText(vdrCard, "ds"))
+                cmbPymCodCreditCardType.Items.Add(RowText(vdrCard, "CodeId"))
             Next
         Catch ex As Exception
             UpdateLog("Error 2209443 " & ex.Message, CurDir.Trim & "\Logfile.txt")
@@ -1774,7 +1779,8 @@ Partial Public Class frmLanneRo
 
     ''' <summary>
     ''' On ODBC, fills the lists the file database fills one by one at load: agents of the three
-    ''' query tabs, branches (with ALL), companies, cities and complaint reasons.
+    ''' query tabs, branches (with ALL), companies, cities, complaint reasons and the navigator's
+    ''' addresses shown to the agents.
     ''' </summary>
     Public Sub FillMultiplesCombosSqlSpLocal(ByVal rgStrConexion As Odbc.OdbcConnection, ByVal pImgType As Integer)
         Dim vDataControles As New ClassDataControles
@@ -1785,6 +1791,7 @@ Partial Public Class frmLanneRo
         vDataControles.Fill2ComboSqlSp(cmbCompanySelected, cmbCompanySelectedID, "CpnyNm", "CpnyID", "", "", "", 2, "dtLCfgQu70215", rgStrConexion, pImgType)
         vDataControles.FillComboSqlSp(cmbCityClient0, "nm", "", 2, "dtCrCty060203", rgStrConexion, pImgType)
         vDataControles.FillComboSqlSp(cmbCPInf11CustomerComplian, "dsc", "", 2, "dtSoCmpl20510", rgStrConexion, pImgType)
+        vDataControles.FillComboSqlSp(cboAddress.ComboBox, "Url", "spGetSQLSpdtAgUrls25108Lst", 2, "", rgStrConexion, pImgType)
     End Sub
 
     ''' <summary>

@@ -1291,7 +1291,8 @@ Partial Public Class frmLanneRo
     ''' order takes the next order number; an order loaded for editing keeps its number and its lines
     ''' are replaced, except a sent sale sent again as a sale while the policy does not let sales
     ''' orders be updated: that one is saved as a new order. The header, the item lines (dtSoRtOd20108) with their modifiers
-    ''' (dtSoRtMd20116), the report header and lines are written; then a Pixel sales order is
+    ''' (dtSoRtMd20116), the report header and lines are written, a payment link sent for the order is
+    ''' tied to it (dtSoBlup20130); then a Pixel sales order is
     ''' forwarded to the store, the order goes to the web ordering service and the web printer when
     ''' they are in use, and the screen is cleared for the next order.
     ''' </summary>
@@ -1416,6 +1417,9 @@ Partial Public Class frmLanneRo
             vintStep = 7
             If vgboolConnectionPlaceOrderOnlineEnabled And vgboolConnectionPlaceOrderServerOnline Then
                 UpdateCustomerInfoCloud(cmbIdAddress.Text.Trim, CInt(vlngIDCustCallOrderNm), sqlConncnConEvviTixOnlineMSA14, sqlConncnConEvviTixOnlineMSA15, sqlConncnConEvviTixOnlineMSA16)
+            End If
+            If m_vboolBluePayPaymentProccessInitialized Then
+                UpdateTransactionNumberOrderBluePayLinkInfo(m_vstrBluePayLinkingProccessReferenceNo, m_vstrBluePayLinkingProccessLinkNo, vstrOrderNo, m_vstrBluePayLinkingPayment_Account, m_vboolEnabledCompanyID, vintSelectedDefaultCpnyID, sqlConnEvviTixOdbcUpdate19_2)
             End If
             If vintTrxTp = 1 AndAlso m_gvintWorkingDatabaseType_SQLServer_Access = 1 AndAlso m_gvintPOSOnlineInterfaceInUse = 2 Then
                 GerneateOrderForwardOdbcPixel(vstrOrderNo, sqlConncnConEvviTix14, sqlConncnConEvviTix15, sqlConncnConEvviTix15, pTypeMultiCpny, pCpnyID)

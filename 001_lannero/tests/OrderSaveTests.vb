@@ -173,10 +173,12 @@ Public Class OrderSaveTests
         Using bx As New Boxes, frm As frmLanneRo = OrderScreen()
             OpenPayment(frm, "8095550110")
             Assert.Equal("11.00", frm.txtPaymentAmount.Text)
+            frm.cmbPymCreditCardType.SelectedIndex = frm.cmbPymCreditCardType.Items.IndexOf("MasterCard")
             Click(frm.btnProccessPayment)
             Dim xmlRequest As New Xml.XmlDocument
             xmlRequest.Load(IO.Path.Combine(vstrFolder, "request", "request.xml"))
             Assert.Equal("11.00", xmlRequest.SelectSingleNode("/CRDREQUEST/PAYMENT/AMOUNT").InnerText)
+            Assert.Equal("2", xmlRequest.SelectSingleNode("/CRDREQUEST/PAYMENT/TYPE").InnerText)
             IO.File.WriteAllText(IO.Path.Combine(vstrFolder, "response", "response.xml"),
                                  "<CRDRESPONSE><Result>APPROVED</Result><ApprovalNo>123456</ApprovalNo><Cardno>XXXXXXXXXXXX1111</Cardno><Messages>OK</Messages></CRDRESPONSE>")
             Tick(frm.TimerEcri)
@@ -247,12 +249,13 @@ Public Class OrderSaveTests
     End Sub
 
     <Fact>
-    Public Sub AWebPaymentLinkIsSentAndItsBluePayAnswerGivesTheToken()
+    Public Sub AWebPaymentLinkIsSentItsBluePayAnswerFoundByThePollGivesTheTokenAndTheOrderIsTiedToIt()
         Using web As New WebService, bx As New Boxes, frm As frmLanneRo = OrderScreen()
             ' What Load sets up for BluePay payments: their policies and the MySQL connection of
             ' the settings, on this machine.
             UseWebOrdering(frm, web.Url)
             EvviTixVariables.m_gvboolPolicyEnabledBluePayPaymentProccess = True
+            EvviTixVariables.m_gvboolPolicyEnabledBluePayGetPaymentResponse = True
             Dim vstrPort As String = IO.File.ReadAllLines(Environment.GetEnvironmentVariable("ODBCINI")).First(Function(s) s.StartsWith("PORT=")).Substring(5)
             ModuloConexion.StartConEvviTixMysql("127.0.0.1; port=" & vstrPort, m_gvSTRWorkingDatabase_SQLServer_DSNuid, m_gvSTRWorkingDatabase_SQLServer_DSNpwd, "c2kbluepay")
             Try
@@ -266,17 +269,25 @@ Public Class OrderSaveTests
                 Assert.Equal(11.0, CDbl(dtLink.Rows(0)("AMOUNT")))
                 Assert.True(frm.TimerEcri.Enabled)
                 ' The customer pays the link; BluePay's answer is kept under the link's reference and
-                ' the lookup of the pending links reads it.
+                ' the timer's lookup of the pending links (every 90 ticks) reads it.
                 Rows("INSERT INTO myasdb.c2kbluepay (CUSTOM_ID, CUSTOM_ID2, INVOICE_ID, PAYMENT_ACCOUNT, Result) VALUES (?, '', 'TKN77', 'xxxxxxxxxxxx1111', 'APPROVED')", dtLink.Rows(0)("Custom_ID").ToString)
-                Assert.True(frm.GetMySQLBluePayResponse(dtLink.Rows(0)("Custom_ID").ToString, "", False, 0))
+                For vintTick As Integer = 1 To 90
+                    Tick(frm.TimerEcri)
+                Next
             Finally
                 UseWebOrdering(frm, "")
                 EvviTixVariables.m_gvboolPolicyEnabledBluePayPaymentProccess = False
+                EvviTixVariables.m_gvboolPolicyEnabledBluePayGetPaymentResponse = False
             End Try
+            Assert.DoesNotContain(bx.Texts, Function(s) s.Contains("Error #"))
             Assert.Equal("Token: TKN77", frm.tstLabelBPToken.Text)
+            ' The order sent is tied to its payment link.
+            frm.tstbtnSend.PerformClick()
             Dim dtPaid As DataTable = Rows("SELECT * FROM dtSoBlup20130 WHERE ph = '8095550118'")
             Assert.Equal("TKN77", dtPaid.Rows(0)("INVOICE_ID").ToString)
             Assert.Equal("APPROVED", dtPaid.Rows(0)("Result").ToString)
+            Assert.Equal(OrderOf("8095550118").Rows(0)("IdOrd").ToString, dtPaid.Rows(0)("IdOrd").ToString)
+            Assert.Equal("xxxxxxxxxxxx1111", dtPaid.Rows(0)("PAYMENT_ACCOUNT").ToString)
         End Using
     End Sub
 
@@ -356,6 +367,27 @@ Public Class OrderSaveTests
             Assert.Contains(bx.Texts, Function(s) s.Contains("valid customer"))
             Assert.Equal(1, frm.grdShoppingCar.Rows.Count)
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub ASaleOnTheStoreInterfaceIsForwardedToItsStore()
+        EvviTixVariables.m_gvintPOSOnlineInterfaceInUse = 2
+        Try
+            Using bx As New Boxes, frm As frmLanneRo = OrderScreen()
+                TakeOrder(frm, "8095550119")
+                frm.tstbtnSend.PerformClick()
+            End Using
+        Finally
+            EvviTixVariables.m_gvintPOSOnlineInterfaceInUse = 0
+        End Try
+        Dim dtForward As DataTable = Rows("SELECT * FROM dtSoRtPx20215 WHERE sopnmbr = ?", OrderOf("8095550119").Rows(0)("IdOrd").ToString)
+        Assert.Equal(1, dtForward.Rows.Count)
+        Assert.Equal("8095550119", dtForward.Rows(0)("ph").ToString)
+        Assert.Equal("NEW", dtForward.Rows(0)("sttus").ToString)
+        Assert.Equal(Today.ToString("yyyyMMdd"), dtForward.Rows(0)("dt").ToString)
+        Assert.Equal("001", dtForward.Rows(0)("lctnid").ToString)
+        Assert.Equal("Main Store", dtForward.Rows(0)("lctnnm").ToString)
+        Assert.Equal(1, CInt(dtForward.Rows(0)("lctnno")))
     End Sub
 
     ''' <summary>
@@ -572,7 +604,20 @@ Public Class OrderSaveTests
 
 #End Region
 
-#Region "L31 phone book"
+#Region "L31 navigator and phone book"
+
+    <Fact>
+    Public Sub TheNavigatorListsTheAddressesShownToTheAgents()
+        TestDb.Connect()
+        Rows("INSERT INTO dtAgUrls25108 (Url, vwslsm) VALUES ('http://127.0.0.1/private/', 0)")
+        Try
+            Using bx As New Boxes, frm As frmLanneRo = OrderScreen()
+                Assert.Equal({"http://127.0.0.1/"}, frm.cboAddress.Items.Cast(Of Object).Select(Function(o) o.ToString).ToArray)
+            End Using
+        Finally
+            Rows("DELETE FROM dtAgUrls25108 WHERE vwslsm = 0")
+        End Try
+    End Sub
 
     <Fact>
     Public Sub ThePhoneBookListsThePhonesOfTheCaller()

@@ -1,8 +1,9 @@
 ''' <summary>
-''' Taking the order on frmLanneRo: company, store, order type and delivery zone (L17), the menu
-''' (L18), items (L19), modifiers and their minimum and maximum (L20), forced questions (L21), offers
-''' (L22), coupons, discounts, service charge and tip (L23), changing and removing lines (L24), and
-''' notes and kitchen comments (L25). The menu is the one of db/40_ordering.sql.
+''' Taking the order on frmLanneRo: company, store, order type and delivery zone (L17), the menu and
+''' its tool bars (L18), items (L19), modifiers and their minimum and maximum, half and half (L20),
+''' forced questions, combos and feature codes (L21), offers (L22), coupons, discounts, service
+''' charge and tip (L23), changing and removing lines (L24), and notes, kitchen and custom comments
+''' (L25). The menu is the one of db/40_ordering.sql.
 ''' </summary>
 Public Class OrderingTests
 
@@ -130,6 +131,41 @@ Public Class OrderingTests
             Assert.Equal("Pasta", frm.btnPrd02.Text)
             Assert.Empty(Told())
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub GoBackReturnsFromOneCategoryToTheOneBefore()
+        Using frm As frmLanneRo = NewOrder()
+            Category(frm, "PIZZAS")
+            Category(frm, "DRINKS")
+            LanneroForm.CallPrivate(frm, "btnMenu16GoBack_Click", frm.btnMenu16GoBack, EventArgs.Empty)
+            Assert.Equal("Cheese Pizza", frm.btnPrd01.Text)
+            Assert.Empty(Told())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TheAllowedCondimentsOfAMicrosItemAreChosenFromToolBars4And5()
+        EvviTixVariables.m_gvintPOSOnlineInterfaceInUse = 1
+        Try
+            Using frm As frmLanneRo = NewOrder()
+                Category(frm, "PIZZAS")
+                Product(frm, "U800")
+                Assert.Equal({"SAUCES MENU"}, frm.ctToolBarGral4.Items.Cast(Of ToolStripItem).Select(Function(btn) btn.Text).ToArray)
+                frm.ctToolBarGral4.Items(0).PerformClick()
+                Assert.Equal({"SAUCES"}, frm.ctToolBarGral5.Items.Cast(Of ToolStripItem).Select(Function(btn) btn.Text).ToArray)
+                frm.ctToolBarGral5.Items(0).PerformClick()
+                Assert.Equal({"BBQ sauce", "Hot sauce"}, {frm.btnPrd01.Text, frm.btnPrd02.Text})
+                Product(frm, "S910")
+                Assert.Equal({"Sub sandwich", "BBQ sauce", "Hot sauce"}, Lines(frm))
+                Assert.Equal("U800", Cell(frm, 2, 6))
+                Assert.Equal("2", Cell(frm, 2, 16))
+                Assert.Equal("7.50", frm.txtOrderGranTotal.Text)
+                Assert.Empty(Told())
+            End Using
+        Finally
+            EvviTixVariables.m_gvintPOSOnlineInterfaceInUse = 0
+        End Try
     End Sub
 
 #End Region
@@ -264,6 +300,54 @@ Public Class OrderingTests
 
 #End Region
 
+#Region "L20 and L21 half and half, feature codes"
+
+    <Fact>
+    Public Sub AHalfChosenForAHalfAndHalfPizzaGoesUnderItAtItsPrice()
+        EvviTixVariables.m_gvintPOSOnlineInterfaceInUse = 2
+        Try
+            Using frm As frmLanneRo = NewOrder()
+                Category(frm, "PIZZAS")
+                Product(frm, "H100")
+                Assert.Equal("Half & Half:  Split ( 1 of 2 )", frm.lblLabe268FCQuestionHdr.Text)
+                Assert.Equal({"HPE", "HHA"}, {CStr(frm.btnPrdFC01.Tag), CStr(frm.btnPrdFC02.Tag)})
+                LanneroForm.CallPrivate(frm, "btnPrdFC_Click", frm.btnPrdFC01, EventArgs.Empty)
+                Assert.Equal({"Pizza half and half", "Pepperoni half"}, Lines(frm))
+                Assert.Equal("H100", Cell(frm, 1, 6))
+                Assert.Equal("HL", Cell(frm, 1, 19))
+                Assert.Equal(Cell(frm, 0, 29), Cell(frm, 1, 30))
+                Assert.Equal("11.75", frm.txtOrderGranTotal.Text)
+                Assert.Empty(Told())
+            End Using
+        Finally
+            EvviTixVariables.m_gvintPOSOnlineInterfaceInUse = 0
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TheAnswerToTheForcedQuestionOfAHalfGoesUnderThatHalf()
+        EvviTixVariables.m_gvintPOSOnlineInterfaceInUse = 2
+        Try
+            Using frm As frmLanneRo = NewOrder()
+                Category(frm, "PIZZAS")
+                Product(frm, "H100")
+                LanneroForm.CallPrivate(frm, "btnPrdFC_Click", frm.btnPrdFC02, EventArgs.Empty)
+                Assert.StartsWith("Question:", frm.lblLabe268FCQuestionHdr.Text)
+                Assert.Equal("XC", CStr(frm.btnPrdFC01.Tag))
+                LanneroForm.CallPrivate(frm, "btnPrdFC_Click", frm.btnPrdFC01, EventArgs.Empty)
+                Assert.Equal({"Pizza half and half", "Ham half", "Extra cheese"}, Lines(frm))
+                Assert.Equal(Cell(frm, 1, 29), Cell(frm, 2, 30))
+                Assert.Equal("1", Cell(frm, 2, 33))
+                Assert.Equal("11.75", frm.txtOrderGranTotal.Text)
+                Assert.Empty(Told())
+            End Using
+        Finally
+            EvviTixVariables.m_gvintPOSOnlineInterfaceInUse = 0
+        End Try
+    End Sub
+
+#End Region
+
 #Region "L22 offers"
 
     <Fact>
@@ -360,7 +444,7 @@ Public Class OrderingTests
 
 #End Region
 
-#Region "L25 notes and kitchen comments"
+#Region "L25 notes, kitchen and custom comments"
 
     <Fact>
     Public Sub AProductNoteStaysWithTheLineChosen()
@@ -399,6 +483,47 @@ Public Class OrderingTests
             End Using
         Finally
             m_gvstrPixelCustomKitchenCommentCode = vstrKitchenCode
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Custom comment button 5 labelled as MainForm_Load labels it from a payment comment setting
+    ''' (N1), clicked with the amount request policy pRequestAmount.
+    ''' </summary>
+    Private Shared Sub CustomComment5(ByVal frm As frmLanneRo, ByVal pRequestAmount As Integer)
+        frm.btnCustomComments5.Text = frm.FindItemNameInfo2("N1")
+        frm.btnCustomComments5.Tag = "N1"
+        m_vintPolicyEnabledRequestTypeCustomAmount5 = pRequestAmount
+        LanneroForm.CallPrivate(frm, "btnCustomComments5_Click", frm.btnCustomComments5, EventArgs.Empty)
+    End Sub
+
+    <Fact>
+    Public Sub ACustomCommentButtonPutsItsCommentInTheOrder()
+        Try
+            Using frm As frmLanneRo = NewOrder()
+                Category(frm, "PIZZAS")
+                Product(frm, "P300")
+                CustomComment5(frm, 0)
+                Assert.Equal({"Pasta", "Call on arrival"}, Lines(frm))
+                Assert.Equal("N1", Cell(frm, 1, 6))
+                Assert.Equal("Call on arrival", Cell(frm, 1, 15))
+                Assert.Empty(Told())
+            End Using
+        Finally
+            m_vintPolicyEnabledRequestTypeCustomAmount5 = 0
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ACustomCommentThatAsksForAnAmountOpensTheAmountPanelInstead()
+        Try
+            Using frm As frmLanneRo = NewOrder()
+                CustomComment5(frm, 1)
+                Assert.Empty(Lines(frm))
+                Assert.Equal({"N1", "Call on arrival", "0.00"}, {frm.txtCustomAmountItemCode.Text, frm.txtCustomAmountDescript.Text, frm.txtCustomAmountValue.Text})
+            End Using
+        Finally
+            m_vintPolicyEnabledRequestTypeCustomAmount5 = 0
         End Try
     End Sub
 

@@ -9,6 +9,7 @@ Public Class TelephonyTests
 
     Private Const HostName As String = "telephony-host"
     Private Const AgentId As String = "TA1"
+    Private Const Campaign As String = "TELGAPS"
 
     ''' <summary>
     ''' Puts back what the tests set for this host, agent, campaign and default SIP account, so the
@@ -21,6 +22,14 @@ Public Class TelephonyTests
         EvviTixVariables.varSalesmanName = ""
         EvviTixVariables.gvarDialerCampaignSelected = ""
         Sql("UPDATE dtCfCfgn35001 SET SpAccntDef = NULL")
+        Sql("DELETE FROM dtcfCmpg35100 WHERE Cmpng = ?", Campaign)
+        EvviTixVariables.vboolActivateCampaignScriptOutBound = False
+        EvviTixVariables.vboolActivateCampaignScriptInBound = False
+        EvviTixVariables.vboolcampngEnabledBindingDisposition = False
+        EvviTixVariables.vboolCampignScriptIsRunning = False
+        EvviTixVariables.vintScriptNextQuestionNumber = 0
+        EvviTixVariables.vstrCampaignScriptId = ""
+        EvviTixVariables.m_vstrToURIDNISCallStation = ""
     End Sub
 
     ''' <summary>Runs one statement on the test database; values go in the order of the ? markers.</summary>
@@ -97,6 +106,32 @@ Public Class TelephonyTests
         Dim ctls() As Control = frm.Controls.Find(strControl, True)
         LanneroForm.CallPrivate(frm, strControl & "_Click", If(ctls.Length > 0, ctls(0), CObj(frm)), EventArgs.Empty)
         Application.DoEvents()
+    End Sub
+
+    ''' <summary>A click on a control through its Click event, so that what the event is joined to runs.</summary>
+    Private Shared Sub RaiseClick(ByVal ctl As Control)
+        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(ctl, {EventArgs.Empty})
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>
+    ''' Whether the control itself was made visible (the form is not shown, so Visible, which also
+    ''' asks the form, is False for all of its controls).
+    ''' </summary>
+    Private Shared Function VisibleSet(ByVal ctl As Control) As Boolean
+        Return CBool(GetType(Control).GetField("is_visible", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(ctl))
+    End Function
+
+    ''' <summary>
+    ''' The campaign chosen for the station, read when the screen loads: profile TELPROF, outbound
+    ''' script TSO and inbound script TSI (each on or off), dispositions bound to its calls or not.
+    ''' </summary>
+    Private Shared Sub SelectCampaign(ByVal intScriptOut As Integer, ByVal intScriptIn As Integer, ByVal intBindDisposition As Integer)
+        Sql("DELETE FROM dtcfCmpg35100 WHERE Cmpng = ?", Campaign)
+        Sql("INSERT INTO dtcfCmpg35100 (Cmpng, prfle, ScrptngOnOut, IdScrptngOut, DsScrptngOut, ScrptngOnIn, IdScrptngIn, DsScrptngIn, EnbldBdngDisp) VALUES (?, 'TELPROF', ?, 'TSO', 'Outbound offer', ?, 'TSI', 'Inbound welcome', ?)", Campaign, intScriptOut, intScriptIn, intBindDisposition)
+        Sql("DELETE FROM dtcfScrp35102 WHERE IdScrptng IN ('TSO', 'TSI')")
+        Sql("INSERT INTO dtcfScrp35102 (IdScrptng, QstnNo, Qstn, AnswRqrd, NxtNoAnsw, Answ1, NxtQstn1, Answ2, NxtQstn2) VALUES ('TSO', 1, 'Would you like to hear our offer?', 1, 0, 'Yes', 2, 'No', 3), ('TSO', 2, 'Two pizzas for one today.', 0, 3, NULL, NULL, NULL, NULL), ('TSO', 3, 'Thank you for your time.', 0, 0, NULL, NULL, NULL, NULL), ('TSI', 1, 'Welcome, what would you like today?', 0, 0, NULL, NULL, NULL, NULL)")
+        EvviTixVariables.gvarDialerCampaignSelected = Campaign
     End Sub
 
     Private Shared Sub PressEnterInNumberToDial(ByVal frm As frmLanneRo)
@@ -232,6 +267,23 @@ Public Class TelephonyTests
             Application.DoEvents()
             Assert.Equal(0, frm.ListIncomingCall.Items.Count)
             Assert.Equal(0, frm.dgrdGrdIncomingCall.Rows.Count)
+        End Using
+    End Sub
+
+    ' L4: the number a call was made to (DNIS) shows with the caller when it is in the DNIS list,
+    ' with its routing entry; a call to a number not in the list shows none.
+    <Fact>
+    Public Sub IncomingCallShowsTheRoutingOfTheNumberDialed()
+        Sql("DELETE FROM dtAcDnis55115 WHERE RtnId = 'TELPIZZA'")
+        Sql("INSERT INTO dtAcDnis55115 (PH, RtnId) VALUES ('8095551000', 'TELPIZZA')")
+        Using frm As frmLanneRo = CreateOnlineForm()
+            frm.vsuao.RaiseIncomingCall("call-dnis-1", "Ana", "8095550101", "sip:8095550101@127.0.0.1", "sip:8095551000@127.0.0.1")
+            Application.DoEvents()
+            Assert.EndsWith("DNIS 8095551000 TELPIZZA", frm.lblCallerInfo.Text)
+
+            frm.vsuao.RaiseIncomingCall("call-dnis-2", "Ana", "8095550101", "sip:8095550101@127.0.0.1", "sip:101@127.0.0.1")
+            Application.DoEvents()
+            Assert.DoesNotContain("DNIS", frm.lblCallerInfo.Text)
         End Using
     End Sub
 
@@ -445,7 +497,9 @@ Public Class TelephonyTests
         Sql("DELETE FROM dtCtMstr10101 WHERE Cmpng = 'TELCAMP'")
         Sql("INSERT INTO dtCtMstr10101 (ph, nm, Cmpng) VALUES ('8095550301', 'First Customer', 'TELCAMP'), ('8095550302', 'Second Customer', 'TELCAMP')")
         Sql("DELETE FROM dtCrAtty60100 WHERE ph = '8095550309'")
+        Sql("DELETE FROM dtCrAtty60100 WHERE ph = '8095550308'")
         Sql("INSERT INTO dtCrAtty60100 (ph, nm, SlsmId, slsmn, sttus, dt, tmcall) VALUES ('8095550309', 'Call Back', ?, 'Tel Agent', 'CALLBACK', ?, '10:00:00')", AgentId, Now.ToString("yyyyMMdd"))
+        Sql("INSERT INTO dtCrAtty60100 (ph, nm, SlsmId, slsmn, sttus, dt, tmcall) VALUES ('8095550308', 'Old Call Back', ?, 'Tel Agent', 'CALLBACK', ?, '10:00:00')", AgentId, Now.AddDays(-1).ToString("yyyyMMdd"))
         EvviTixVariables.gvarDialerCampaignSelected = "TELCAMP"
         Using frm As frmLanneRo = CreateOnlineForm()
             Click(frm, "btnStartAutoDial")
@@ -454,7 +508,75 @@ Public Class TelephonyTests
             Assert.Equal(Now.ToString("yyyyMMdd"), Rows("SELECT lstdtCll FROM dtCtMstr10101 WHERE ph = '8095550301'").Rows(0)(0).ToString)
             Click(frm, "btnStopAutoDialer")
             Assert.Equal("Dialer stopped", frm.lblDisplayInfo.Text)
-            Assert.Contains("8095550309", frm.vstrArrayPhoneCallBack)
+            Assert.Contains("8095550309", frm.cmbNumberToDial.Items.Cast(Of String))
+            Assert.DoesNotContain("8095550308", frm.cmbNumberToDial.Items.Cast(Of String))
+        End Using
+    End Sub
+
+    ' L10: the campaign's outbound script starts when its call connects; an answer leads to its
+    ' next question (none chosen on a question that needs one: the agent is told), Back returns to
+    ' the question before and Stop ends the script.
+    <Fact>
+    Public Sub CampaignCallRunsTheOutboundScript()
+        SelectCampaign(1, 0, 0)
+        Using frm As frmLanneRo = CreateOnlineForm()
+            Dial(frm, "55501")
+            Assert.True(VisibleSet(frm.tlpContanerScripting))
+            Assert.Equal("Campaign Script - Outbound offer", frm.lblShowContainer.Text)
+            Assert.Equal("Would you like to hear our offer?", frm.txtQuestion.Text)
+            Assert.Equal({"Yes", "No"}, frm.lstResponse.Items.Cast(Of String).ToArray())
+
+            RaiseClick(frm.btnPlayScript1)
+            Assert.Contains(MessageBoxes.Shown.ToList(), Function(m) m.Contains("Please select an answer."))
+            Assert.Equal("Would you like to hear our offer?", frm.txtQuestion.Text)
+            frm.lstResponse.SelectedIndex = 1
+            RaiseClick(frm.btnPlayScript1)
+            Assert.Equal("Thank you for your time.", frm.txtQuestion.Text)
+            RaiseClick(frm.btnPlayScript0)
+            Assert.Equal("Would you like to hear our offer?", frm.txtQuestion.Text)
+            RaiseClick(frm.btnPlayScript3)
+            Assert.False(VisibleSet(frm.tlpContanerScripting))
+        End Using
+    End Sub
+
+    ' L10: an answered incoming call starts the campaign's inbound script; a campaign that binds no
+    ' disposition to its calls asks for none.
+    <Fact>
+    Public Sub AnsweredCallRunsTheInboundScriptWithoutDisposition()
+        SelectCampaign(0, 1, 0)
+        Using frm As frmLanneRo = CreateOnlineForm()
+            frm.vsuao.RaiseIncomingCall("call-script", "Ana", "8095550101", "sip:8095550101@127.0.0.1", "sip:101@127.0.0.1")
+            Application.DoEvents()
+            Click(frm, "DialDirect")
+            Assert.True(frm.vsuao.IsLineBusy(0))
+            Assert.True(VisibleSet(frm.tlpContanerScripting))
+            Assert.Equal("Campaign Script - Inbound welcome", frm.lblShowContainer.Text)
+            Assert.Equal("Welcome, what would you like today?", frm.txtQuestion.Text)
+            Assert.False(VisibleSet(frm.tlpCallDispositions))
+        End Using
+    End Sub
+
+    ' L10: a campaign that binds dispositions to its calls lists those of its profile when a call
+    ' connects; the one chosen with Ok is saved with the recorded call.
+    <Fact>
+    Public Sub CampaignCallAsksForADispositionAndSavesIt()
+        SelectCampaign(0, 0, 1)
+        Sql("DELETE FROM dtCfstts35108 WHERE sttus LIKE 'Tel%'")
+        Sql("INSERT INTO dtCfstts35108 (prfle, sttus) VALUES ('TELPROF', 'TelSold'), ('TELPROF', 'TelNoInterest'), ('TELOTHER', 'TelWrongNumber')")
+        Sql("DELETE FROM dtLmCRcd70110 WHERE slsmid = ?", AgentId)
+        Using frm As frmLanneRo = CreateOnlineForm()
+            Dial(frm, "55501")
+            Assert.True(VisibleSet(frm.tlpCallDispositions))
+            Assert.Equal({"TelSold", "TelNoInterest"}, frm.lstCallDisposition.Items.Cast(Of String).ToArray())
+            frm.lstCallDisposition.SelectedItem = "TelSold"
+            RaiseClick(frm.btnCloseDisposition)
+            Assert.False(VisibleSet(frm.tlpCallDispositions))
+
+            Threading.Thread.Sleep(1100)
+            Click(frm, "cmdHangupCall")
+            Dim dtCalls As DataTable = Rows("SELECT idDsptn FROM dtLmCRcd70110 WHERE slsmid = ?", AgentId)
+            Assert.Equal(1, dtCalls.Rows.Count)
+            Assert.Equal(CInt(Rows("SELECT id FROM dtCfstts35108 WHERE sttus = 'TelSold'").Rows(0)(0)), CInt(dtCalls.Rows(0)(0)))
         End Using
     End Sub
 

@@ -178,7 +178,7 @@ Partial Public Class frmCMS
                         aa = 443
                         vDbLstrSQL = "{call spGetSQLAgentdStfftCmStff85125 }"
                         ' Crea comando Odbc
-                        varOdbcProvStff = New Odbc.OdbcCommand(vDbLstrSQL, sqlConncnConEvviTix)
+                        varOdbcProvStff = New Odbc.OdbcCommand(vDbLstrSQL, sqlConncnConCallCenterDEx)
                         ' The {call} escape in the text needs this command type for the ODBC
                         ' driver to run it as a procedure.
                         varOdbcProvStff.CommandType = CommandType.StoredProcedure
@@ -188,7 +188,7 @@ Partial Public Class frmCMS
                         End Try
                         Try
                             ' Abre Coneccion, ejecuta SP, cierra conección.
-                            sqlConncnConEvviTix.Open()
+                            sqlConncnConCallCenterDEx.Open()
                             ' The connection is closed on success and on failure alike. A
                             ' failure is not reported and leaves the amounts as last set,
                             ' which is 0 if no row was handled.
@@ -202,20 +202,20 @@ Partial Public Class frmCMS
                                     ' Flag 1 means the login time lies inside ntmIni..ntmFin
                                     ' with both ends included, 2 means before ntmIni and 3
                                     ' means after ntmFin.
-                                    If varLoginDialerStartTime.ToString("hh:mm:ss") >= varRsDtCmStff("ntmIni") And varLoginDialerStartTime.ToString("hh:mm:ss") <= varRsDtCmStff("ntmFin") Then
+                                    If varLoginDialerStartTime.ToString("HH:mm:ss") >= varRsDtCmStff("ntmIni") And varLoginDialerStartTime.ToString("HH:mm:ss") <= varRsDtCmStff("ntmFin") Then
                                         varErrorflag1 = 1
-                                    ElseIf varLoginDialerStartTime.ToString("hh:mm:ss") < varRsDtCmStff("ntmIni") Then
+                                    ElseIf varLoginDialerStartTime.ToString("HH:mm:ss") < varRsDtCmStff("ntmIni") Then
                                         varErrorflag1 = 2
-                                    ElseIf varLoginDialerStartTime.ToString("hh:mm:ss") > varRsDtCmStff("ntmfin") Then
+                                    ElseIf varLoginDialerStartTime.ToString("HH:mm:ss") > varRsDtCmStff("ntmfin") Then
                                         varErrorflag1 = 3
                                     End If
                                     ' The same test classifies the logout time into
                                     ' varErrorflag2.
-                                    If varLoginDialerEndTime.ToString("hh:mm:ss") >= varRsDtCmStff("ntmIni") And varLoginDialerEndTime.ToString("hh:mm:ss") <= varRsDtCmStff("ntmFin") Then
+                                    If varLoginDialerEndTime.ToString("HH:mm:ss") >= varRsDtCmStff("ntmIni") And varLoginDialerEndTime.ToString("HH:mm:ss") <= varRsDtCmStff("ntmFin") Then
                                         varErrorflag2 = 1
-                                    ElseIf varLoginDialerEndTime.ToString("hh:mm:ss") < varRsDtCmStff("ntmIni") Then
+                                    ElseIf varLoginDialerEndTime.ToString("HH:mm:ss") < varRsDtCmStff("ntmIni") Then
                                         varErrorflag2 = 2
-                                    ElseIf varLoginDialerEndTime.ToString("hh:mm:ss") > varRsDtCmStff("ntmfin") Then
+                                    ElseIf varLoginDialerEndTime.ToString("HH:mm:ss") > varRsDtCmStff("ntmfin") Then
                                         varErrorflag2 = 3
                                     End If
                                     ' Both ends are on the same side of the shift. Both inside
@@ -333,12 +333,12 @@ Partial Public Class frmCMS
                                         End If
                                     ElseIf varErrorflag1 = 1 And (varErrorflag2 = 2 Or varErrorflag2 = 3) Then
                                         ' Start inside and end outside the shift: the session
-                                        ' is split at ntmfin. Time up to the split is priced
-                                        ' at hPrc and the rest at hePrc. When ntmfin is empty,
-                                        ' varDateRgeForSchLge keeps the value set by an
-                                        ' earlier row.
+                                        ' is split at ntmfin of the login day. Time up to the
+                                        ' split is priced at hPrc and the rest at hePrc. When
+                                        ' ntmfin is empty, varDateRgeForSchLge keeps the value
+                                        ' set by an earlier row.
                                         If Not String.IsNullOrEmpty(varRsDtCmStff("ntmfin").ToString) Then
-                                            varDateRgeForSchLge = varRsDtCmStff("ntmfin")
+                                            varDateRgeForSchLge = varLoginDialerStartTime.Date.Add(CDate(varRsDtCmStff("ntmfin")).TimeOfDay)
                                         End If
                                         If FindIdFieldValueVariant("PymHrSls", 0) = True Then
                                             varDoubleSlsmnPrcsAm = FindSalesmanPrices(Trim(varSalesmanId), "hPrc")
@@ -429,12 +429,12 @@ Partial Public Class frmCMS
                                         varDblTotalMTOAmount = varDblAcumulateMTOAmountForSalesman + varDblAcumulateMTOAmountForSalesmanExtrTime
                                     ElseIf varErrorflag2 = 1 And (varErrorflag1 = 2 Or varErrorflag1 = 3) Then
                                         ' End inside and start outside the shift: the session
-                                        ' is split at ntmIni. The part from ntmIni to logout
-                                        ' is regular and the part from login to ntmIni is
-                                        ' extra. When ntmIni is empty, the value from an
-                                        ' earlier row is used.
+                                        ' is split at ntmIni of the logout day. The part from
+                                        ' ntmIni to logout is regular and the part from login
+                                        ' to ntmIni is extra. When ntmIni is empty, the value
+                                        ' from an earlier row is used.
                                         If Not String.IsNullOrEmpty(varRsDtCmStff("ntmIni").ToString) Then
-                                            varDateRgeForSchLge = varRsDtCmStff("ntmIni")
+                                            varDateRgeForSchLge = varLoginDialerEndTime.Date.Add(CDate(varRsDtCmStff("ntmIni")).TimeOfDay)
                                         End If
                                         If FindIdFieldValueVariant("PymHrSls", 0) = True Then
                                             varDoubleSlsmnPrcsAm = FindSalesmanPrices(varSalesmanId.Trim, "hPrc")
@@ -578,9 +578,9 @@ Partial Public Class frmCMS
                                     End If
                                 End While
                             End If
-                            sqlConncnConEvviTix.Close()
+                            sqlConncnConCallCenterDEx.Close()
                         Catch ex As Exception
-                            sqlConncnConEvviTix.Close()
+                            sqlConncnConCallCenterDEx.Close()
                         End Try
                         aa = 450
                         GoTo goterminar
@@ -607,18 +607,18 @@ Partial Public Class frmCMS
                             While varDtRdr_dtCmStff.Read()
                                 ' Flags as above: 1 inside the shift, 2 before ntmIni, 3 after
                                 ' ntmFin.
-                                If varLoginDialerStartTime.ToString("hh:mm:ss") >= varDtRdr_dtCmStff("ntmIni") And varLoginDialerStartTime.ToString("hh:mm:ss") <= varDtRdr_dtCmStff("ntmFin") Then
+                                If varLoginDialerStartTime.ToString("HH:mm:ss") >= varDtRdr_dtCmStff("ntmIni") And varLoginDialerStartTime.ToString("HH:mm:ss") <= varDtRdr_dtCmStff("ntmFin") Then
                                     varErrorflag1 = 1
-                                ElseIf varLoginDialerStartTime.ToString("hh:mm:ss") < varDtRdr_dtCmStff("ntmIni") Then
+                                ElseIf varLoginDialerStartTime.ToString("HH:mm:ss") < varDtRdr_dtCmStff("ntmIni") Then
                                     varErrorflag1 = 2
-                                ElseIf varLoginDialerStartTime.ToString("hh:mm:ss") > varDtRdr_dtCmStff("ntmfin") Then
+                                ElseIf varLoginDialerStartTime.ToString("HH:mm:ss") > varDtRdr_dtCmStff("ntmfin") Then
                                     varErrorflag1 = 3
                                 End If
-                                If varLoginDialerEndTime.ToString("hh:mm:ss") >= varDtRdr_dtCmStff("ntmIni") And varLoginDialerEndTime.ToString("hh:mm:ss") <= varDtRdr_dtCmStff("ntmFin") Then
+                                If varLoginDialerEndTime.ToString("HH:mm:ss") >= varDtRdr_dtCmStff("ntmIni") And varLoginDialerEndTime.ToString("HH:mm:ss") <= varDtRdr_dtCmStff("ntmFin") Then
                                     varErrorflag2 = 1
-                                ElseIf varLoginDialerEndTime.ToString("hh:mm:ss") < varDtRdr_dtCmStff("ntmIni") Then
+                                ElseIf varLoginDialerEndTime.ToString("HH:mm:ss") < varDtRdr_dtCmStff("ntmIni") Then
                                     varErrorflag2 = 2
-                                ElseIf varLoginDialerEndTime.ToString("hh:mm:ss") > varDtRdr_dtCmStff("ntmfin") Then
+                                ElseIf varLoginDialerEndTime.ToString("HH:mm:ss") > varDtRdr_dtCmStff("ntmfin") Then
                                     varErrorflag2 = 3
                                 End If
                                 ' Both ends inside the shift means all regular time. Both
@@ -724,7 +724,7 @@ Partial Public Class frmCMS
                                     ' Start inside and end outside: split at ntmfin, as in the
                                     ' ODBC branch. An empty ntmfin keeps the earlier value.
                                     If Not String.IsNullOrEmpty(varDtRdr_dtCmStff("ntmfin").ToString) Then
-                                        varDateRgeForSchLge = varDtRdr_dtCmStff("ntmfin")
+                                        varDateRgeForSchLge = varLoginDialerStartTime.Date.Add(CDate(varDtRdr_dtCmStff("ntmfin")).TimeOfDay)
                                     End If
                                     If FindIdFieldValueVariant("PymHrSls", 0) = True Then
                                         varDoubleSlsmnPrcsAm = FindSalesmanPrices(Trim(varSalesmanId), "hPrc")
@@ -807,7 +807,7 @@ Partial Public Class frmCMS
                                     ' End inside and start outside: split at ntmIni, as in the
                                     ' ODBC branch. An empty ntmIni keeps the earlier value.
                                     If Not String.IsNullOrEmpty(varDtRdr_dtCmStff("ntmIni").ToString) Then
-                                        varDateRgeForSchLge = varDtRdr_dtCmStff("ntmIni")
+                                        varDateRgeForSchLge = varLoginDialerEndTime.Date.Add(CDate(varDtRdr_dtCmStff("ntmIni")).TimeOfDay)
                                     End If
                                     If FindIdFieldValueVariant("PymHrSls", 0) = True Then
                                         varDoubleSlsmnPrcsAm = FindSalesmanPrices(varSalesmanId.Trim, "hPrc")

@@ -311,7 +311,7 @@ Public Class SupervisorTests
 
     ''' <summary>Queue calls of today: two of the queue Sales, one of Support.</summary>
     Private Shared Sub QueueThreeCalls()
-        Sql("DELETE FROM dtAcaMnu55101")
+        Sql("DELETE FROM dtAcaMnu55101 WHERE MnuNm IN ('Sales', 'Support')")
         Sql("INSERT INTO dtAcaMnu55101 (MnuNm, ExtNo) VALUES ('Sales', '500'), ('Support', '600')")
         Sql("DELETE FROM dtLmCRQu70112")
         For Each vCall As Object() In {New Object() {"8095550101", "Ana Diaz", "Sales", "ACCEPTED", "q-1", 9}, New Object() {"8095550202", "Bruno Perez", "Support", "ACCEPTED", "q-2", 10}, _
@@ -385,6 +385,26 @@ Public Class SupervisorTests
         Dim strStats()() As String = Workbook(strExport, "Qsrpt")
         Assert.Equal("Status", strStats(0)(0))
         Assert.True(strStats.Length > 1)
+    End Sub
+
+    <Fact>
+    Public Sub OrdersListedAreExportedToAWorkbook()
+        Sql("DELETE FROM dtIvWhse15111 WHERE rxcd = 'SUPB'")
+        Sql("INSERT INTO dtIvWhse15111 (rxcd, rxnm, codeID) VALUES ('SUPB', 'Supervisor Branch', 9901)")
+        Dim intBranch As Integer = 9901
+        Sql("DELETE FROM dtSoRtOh20109")
+        Sql("INSERT INTO dtSoRtOh20109 (IdOrd, sttus, slsmId, dt, tm, Ph, nm, idLcton) VALUES ('SP1', 'RECEIVED', 'A1', ?, ?, '8095550101', 'Ana Diaz', ?), ('SP2', 'RECEIVED', 'A2', ?, ?, '8095550202', 'Bruno Perez', ?)", _
+            Today, Now, intBranch, Today, Now, intBranch)
+        Dim strExport As String = NewFolder()
+        Using frm As frmCMS = CreateConsole()
+            Click(frm.cmdFilterCallsQO)
+            Using New FolderChoice(strExport)
+                Click(frm.tstbtnExportOrder)
+            End Using
+        End Using
+        Dim strCells()() As String = Workbook(strExport, "orpt")
+        Assert.Equal({"id", "IdOrd", "sttus"}, strCells(0).Take(3).ToArray)
+        Assert.Equal({"SP1", "SP2"}, strCells.Skip(1).Select(Function(r) r(1)).OrderBy(Function(o) o).ToArray)
     End Sub
 
 #End Region
@@ -545,7 +565,7 @@ Public Class SupervisorTests
     ''' </summary>
     Private Shared Sub CallsWaitingInQueue()
         StationsOnLine()
-        Sql("DELETE FROM dtAcaMnu55101")
+        Sql("DELETE FROM dtAcaMnu55101 WHERE MnuNm IN ('Sales', 'Support')")
         Sql("INSERT INTO dtAcaMnu55101 (MnuNm, ExtNo) VALUES ('Sales', '500'), ('Support', '600')")
         Sql("DELETE FROM dtLmCRQu70112")
         For Each vCall As Object() In {New Object() {"8095550909", "Gina Soto", "Sales", "w-1", 40}, New Object() {"8095550808", "Hugo Mora", "Sales", "w-2", 20}, _
@@ -751,6 +771,79 @@ Public Class SupervisorTests
             HangUp(frm)
         End Using
         Assert.Equal(71L, CLng(Rows("SELECT idDsptn FROM dtLmCRcd70110").Rows(0)(0)))
+    End Sub
+
+#End Region
+
+#Region "M21 Login time and pay"
+
+    ''' <summary>
+    ''' The login time of today from pStart to pEnd (hours) of the agent, priced by the staff
+    ''' schedule: 08:00 to 18:00 at 10.00 an hour, extra time at 15.00; returns the row stored.
+    ''' </summary>
+    Private Shared Function LoginTime(ByVal pStart As Double, ByVal pEnd As Double) As DataRow
+        Sql("DELETE FROM dtCmStff85125")
+        Sql("INSERT INTO dtCmStff85125 (hPrc, hePrc, ntmIni, ntmFin) VALUES (10, 15, '08:00:00', '18:00:00')")
+        Sql("DELETE FROM dtCrHlDt60234")
+        Sql("DELETE FROM dtLmLgTm70125")
+        Using frm As frmCMS = CreateConsole()
+            frm.varLoginDialerStartTime = Today.AddHours(pStart)
+            frm.varLoginDialerEndTime = Today.AddHours(pEnd)
+            frm.CalculateLoginTimeDuration()
+        End Using
+        Return Rows("SELECT SlsmId, tmDur, tmeDur, tmtDur, hPrc, hePrc, hmto, hemto, ttMto FROM dtLmLgTm70125").Rows.Cast(Of DataRow).Single()
+    End Function
+
+    <Fact>
+    Public Sub LoginTimeWithinTheShiftIsPaidAtTheHourlyRate()
+        Dim rowTime As DataRow = LoginTime(13, 15.5)
+        Assert.Equal({"SUP1", "02:30:00", "", "02:30:00"}, {rowTime("SlsmId").ToString, rowTime("tmDur").ToString, rowTime("tmeDur").ToString, rowTime("tmtDur").ToString})
+        Assert.Equal({10.0, 0.0, 25.0, 0.0, 25.0}, {"hPrc", "hePrc", "hmto", "hemto", "ttMto"}.Select(Function(c) CDbl(rowTime(c))).ToArray)
+    End Sub
+
+    <Fact>
+    Public Sub LoginTimeAfterTheShiftIsPaidAsExtraTime()
+        Dim rowTime As DataRow = LoginTime(16, 20)
+        Assert.Equal({"02:00:00", "02:00:00", "04:00:00"}, {rowTime("tmDur").ToString, rowTime("tmeDur").ToString, rowTime("tmtDur").ToString})
+        Assert.Equal({10.0, 15.0, 20.0, 30.0, 50.0}, {"hPrc", "hePrc", "hmto", "hemto", "ttMto"}.Select(Function(c) CDbl(rowTime(c))).ToArray)
+        rowTime = LoginTime(19, 21)
+        Assert.Equal({"", "02:00:00", "02:00:00"}, {rowTime("tmDur").ToString, rowTime("tmeDur").ToString, rowTime("tmtDur").ToString})
+        Assert.Equal({0.0, 15.0, 0.0, 30.0, 30.0}, {"hPrc", "hePrc", "hmto", "hemto", "ttMto"}.Select(Function(c) CDbl(rowTime(c))).ToArray)
+    End Sub
+
+#End Region
+
+#Region "M22 Station presence and keep-alive"
+
+    Private Shared Function StationRow() As DataRow
+        Return Rows("SELECT sttus, bsy, kpalve FROM dtLmSttn70101 WHERE hstnm = ? ORDER BY id", HostName).Rows(0)
+    End Function
+
+    ''' <summary>A second of the console: its line and status clock, and its keep-alive.</summary>
+    Private Shared Sub ClockTick(ByVal frm As frmCMS)
+        CmsForm.CallPrivate(frm, "TimerTick_Tick", frm.TimerTick, EventArgs.Empty)
+        CmsForm.CallPrivate(frm, "TimerKeepAliveAgent_Tick", frm.TimerKeepAliveAgent, EventArgs.Empty)
+    End Sub
+
+    <Fact>
+    Public Sub StationShowsTheStateOfItsLinesAndStaysAlive()
+        StationsOnLine()
+        EvviTixVariables.m_gvboolEnabledUpdatedAgentStatusLiveMonitoring = True
+        Try
+            Using frm As frmCMS = CreateOnlineConsole()
+                Sql("UPDATE dtLmSttn70101 SET kpalve = 0 WHERE hstnm = ?", HostName)
+                CallNumber(frm)
+                ClockTick(frm)
+                Assert.Equal({"busy", "free"}, {frm.ListViewLineStatus.Items(0).SubItems(1).Text, frm.ListViewLineStatus.Items(1).SubItems(1).Text})
+                Assert.Equal({"busy", "1", "1"}, StationRow().ItemArray.Select(Function(v) v.ToString).ToArray)
+                HangUp(frm)
+                ClockTick(frm)
+                Assert.Equal("free", frm.ListViewLineStatus.Items(0).SubItems(1).Text)
+                Assert.Equal({"Idle", "0", "1"}, StationRow().ItemArray.Select(Function(v) v.ToString).ToArray)
+            End Using
+        Finally
+            EvviTixVariables.m_gvboolEnabledUpdatedAgentStatusLiveMonitoring = False
+        End Try
     End Sub
 
 #End Region
