@@ -1884,30 +1884,7 @@ Partial Public Class frmLanneRo
     ''' same parameters in the same order.
     ''' </summary>
     Private Function FindRowsSpOrOledb(ByVal pStoredProc As String, ByVal pOledbText As String, ByVal pOdbcConnection As Odbc.OdbcConnection, ByVal pValues() As Object) As DataTable
-        Dim vdtRows As New DataTable
-        Dim vintIdx As Integer
-        Try
-            If m_gvintWorkingDatabaseType_SQLServer_Access = 1 Then
-                Dim cmdRows As New Odbc.OdbcCommand(pStoredProc, pOdbcConnection)
-                cmdRows.CommandType = CommandType.StoredProcedure
-                For vintIdx = 0 To pValues.Length - 1
-                    cmdRows.Parameters.AddWithValue("@p" & CStr(vintIdx), pValues(vintIdx))
-                Next
-                Dim daRows As New Odbc.OdbcDataAdapter(cmdRows)
-                daRows.Fill(vdtRows)
-            Else
-                OledbConnEvviTix1 = New OleDb.OleDbConnection(gStrConnectionStringDB1)
-                Dim cmdRowsOle As New OleDb.OleDbCommand(pOledbText, OledbConnEvviTix1)
-                For vintIdx = 0 To pValues.Length - 1
-                    cmdRowsOle.Parameters.AddWithValue("@p" & CStr(vintIdx), pValues(vintIdx))
-                Next
-                Dim daRowsOle As New OleDb.OleDbDataAdapter(cmdRowsOle)
-                daRowsOle.Fill(vdtRows)
-            End If
-        Catch ex As Exception
-            UpdateLog("Error 220010 " & ex.Message, CurDir.Trim & "\Logfile.txt")
-        End Try
-        Return vdtRows
+        Return FindDataRowsSpOledb(pOdbcConnection, pStoredProc, pOledbText, pValues)
     End Function
 
     ''' <summary>
