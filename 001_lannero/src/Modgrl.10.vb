@@ -1042,4 +1042,104 @@ Partial Public Module Modgrl
         Return 0
     End Function
 
+#Region "Lookups over a stored procedure or a file-database query"
+
+    ''' <summary>
+    ''' Runs one lookup and returns its rows. Database type 1 runs pSpCall through ODBC (a stored
+    ''' procedure when it starts with "{call", otherwise SQL text) on pOdbcConnection or, when that
+    ''' is Nothing, on a connection of its own to the working DSN. Any other type runs the Access
+    ''' query pOleSql through OLE DB. The values bind by position to the ? markers. A failure is
+    ''' logged and gives an empty table.
+    ''' </summary>
+    Public Function FindDataRowsSpOledb(ByVal pOdbcConnection As Odbc.OdbcConnection, ByVal pSpCall As String, ByVal pOleSql As String, ByVal ParamArray pValues() As Object) As DataTable
+        Dim dtFoundRows As New DataTable
+        Try
+            If m_gvintWorkingDatabaseType_SQLServer_Access = 1 Then
+                Dim vboolOwnConnection As Boolean = pOdbcConnection Is Nothing
+                If vboolOwnConnection Then
+                    pOdbcConnection = New Odbc.OdbcConnection("DSN=" & m_gvSTRWorkingDatabase_SQLServer_DSNname.Trim & ";uid=" & m_gvSTRWorkingDatabase_SQLServer_DSNuid.Trim & ";pwd=" & m_gvSTRWorkingDatabase_SQLServer_DSNpwd.Trim & ";")
+                End If
+                Dim odbcCmd As New Odbc.OdbcCommand(pSpCall, pOdbcConnection)
+                If pSpCall.Trim.StartsWith("{call") Then odbcCmd.CommandType = CommandType.StoredProcedure
+                For Each vValue As Object In pValues
+                    odbcCmd.Parameters.AddWithValue("@p" & odbcCmd.Parameters.Count, vValue)
+                Next
+                Try
+                    pOdbcConnection.Open()
+                    dtFoundRows.Load(odbcCmd.ExecuteReader())
+                    pOdbcConnection.Close()
+                Catch ex As Exception
+                    pOdbcConnection.Close()
+                    UpdateLog("Error 3601001 " & ex.Message & " " & pSpCall, CurDir.Trim & "\Logfile.txt")
+                End Try
+                If vboolOwnConnection Then pOdbcConnection.Dispose()
+            Else
+                Using oleConn As New OleDb.OleDbConnection(gStrConnectionStringDB1)
+                    Dim oleCmd As New OleDb.OleDbCommand(pOleSql, oleConn)
+                    For Each vValue As Object In pValues
+                        oleCmd.Parameters.AddWithValue("@p" & oleCmd.Parameters.Count, vValue)
+                    Next
+                    oleConn.Open()
+                    dtFoundRows.Load(oleCmd.ExecuteReader())
+                End Using
+            End If
+        Catch ex As Exception
+            UpdateLog("Error 3601002 " & ex.Message & " " & pSpCall, CurDir.Trim & "\Logfile.txt")
+        End Try
+        Return dtFoundRows
+    End Function
+
+    ''' <summary>
+    ''' Runs a stored procedure or SQL text (ODBC) or an Access statement (OLE DB) that returns no
+    ''' rows, on a connection of its own. Returns False when it fails; the failure is logged.
+    ''' </summary>
+    Public Function ExecuteSpOledb(ByVal pSpCall As String, ByVal pOleSql As String, ByVal ParamArray pValues() As Object) As Boolean
+        Try
+            If m_gvintWorkingDatabaseType_SQLServer_Access = 1 Then
+                Using odbcConn As New Odbc.OdbcConnection("DSN=" & m_gvSTRWorkingDatabase_SQLServer_DSNname.Trim & ";uid=" & m_gvSTRWorkingDatabase_SQLServer_DSNuid.Trim & ";pwd=" & m_gvSTRWorkingDatabase_SQLServer_DSNpwd.Trim & ";")
+                    Dim odbcCmd As New Odbc.OdbcCommand(pSpCall, odbcConn)
+                    If pSpCall.Trim.StartsWith("{call") Then odbcCmd.CommandType = CommandType.StoredProcedure
+                    For Each vValue As Object In pValues
+                        odbcCmd.Parameters.AddWithValue("@p" & odbcCmd.Parameters.Count, vValue)
+                    Next
+                    odbcConn.Open()
+                    odbcCmd.ExecuteNonQuery()
+                End Using
+            Else
+                Using oleConn As New OleDb.OleDbConnection(gStrConnectionStringDB1)
+                    Dim oleCmd As New OleDb.OleDbCommand(pOleSql, oleConn)
+                    For Each vValue As Object In pValues
+                        oleCmd.Parameters.AddWithValue("@p" & oleCmd.Parameters.Count, vValue)
+                    Next
+                    oleConn.Open()
+                    oleCmd.ExecuteNonQuery()
+                End Using
+            End If
+            Return True
+        Catch ex As Exception
+            UpdateLog("Error 3601003 " & ex.Message & " " & pSpCall, CurDir.Trim & "\Logfile.txt")
+            Return False
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' Column pColumn of the row as trimmed text; "" for a null value or a missing column.
+    ''' </summary>
+    Public Function RowText(ByVal pRow As DataRow, ByVal pColumn As String) As String
+        If pRow Is Nothing OrElse Not pRow.Table.Columns.Contains(pColumn) Then Return ""
+        Return pRow(pColumn).ToString.Trim
+    End Function
+
+    ''' <summary>
+    ''' Returns column pField of the last row the lookup gives, trimmed, or "" when there is no
+    ''' row or no such column.
+    ''' </summary>
+    Public Function FindFieldSpOledb(ByVal pField As String, ByVal pSpCall As String, ByVal pOleSql As String, ByVal ParamArray pValues() As Object) As String
+        Dim dtFoundRows As DataTable = FindDataRowsSpOledb(Nothing, pSpCall, pOleSql, pValues)
+        If dtFoundRows.Rows.Count = 0 Then Return ""
+        Return RowText(dtFoundRows.Rows(dtFoundRows.Rows.Count - 1), pField)
+    End Function
+
+#End Region
+
 End Module

@@ -15,7 +15,7 @@ Public Class dlgFindContact
     ''' </summary>
     Private Sub btnFind_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFind.Click
         Dim vstrPattern As String = "%" & txtFindValue.Text.Trim & "%"
-        dgrdContacts.DataSource = frmLanneRo.FindDataRowsSpOledb(Nothing, "{call spGetSQLSContactpdtctMstr10101SrcNm (?,?)}", _
+        dgrdContacts.DataSource = FindDataRowsSpOledb(Nothing, "{call spGetSQLSContactpdtctMstr10101SrcNm (?,?)}", _
             "SELECT ph, nm, addr, cty FROM dtCtMstr10101 WHERE nm LIKE ? OR ph LIKE ? ORDER BY nm", vstrPattern, vstrPattern)
     End Sub
 

@@ -1558,16 +1558,6 @@ Partial Public Class frmLanneRo
 #Region "Lists of the order screen"
 
     ''' <summary>
-    ''' Text of column pColumn of pRow, "" when the table has no such column or it is empty.
-    ''' </summary>
-    Private Function RowText(ByVal pRow As DataRow, ByVal pColumn As String) As String
-        If pRow.Table.Columns.Contains(pColumn) Then
-            Return pRow(pColumn).ToString.Trim
-        End If
-        Return ""
-    End Function
-
-    ''' <summary>
     ''' Rows of a list table for the lists below: the cached DataTable on ODBC, the table itself on
     ''' the file database (order column pOrder), only those of company pCpnyID when pTypeMultiCpny
     ''' is not 0.

@@ -370,6 +370,9 @@ Partial Public Class frmCMS
                 vgboolPDIncomingcallDetectedTimerRejectCall = False
                 vboolPDIncomingcallDetectedDialogBoxLoaded = False
 
+                ' The call connected next is an auto-answered one: OnSuccessToConnect plays the
+                ' greeting and OnPlayWaveDone records the caller's message.
+                vBoolOnAutoAnsweringCall = True
                 RemoteAnswerOnIncomingCallv2(e.callId)
                 Return
             End If
