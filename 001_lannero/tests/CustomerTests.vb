@@ -5,19 +5,6 @@
 ''' </summary>
 Public Class CustomerTests
 
-    Private Shared Function Rows(ByVal pSql As String, ByVal ParamArray pValues() As Object) As DataTable
-        Dim dtRows As New DataTable
-        Using cn As New Odbc.OdbcConnection("DSN=" & m_gvSTRWorkingDatabase_SQLServer_DSNname & ";uid=" & m_gvSTRWorkingDatabase_SQLServer_DSNuid & ";pwd=" & m_gvSTRWorkingDatabase_SQLServer_DSNpwd & ";")
-            Dim cmd As New Odbc.OdbcCommand(pSql, cn)
-            For Each vValue As Object In pValues
-                cmd.Parameters.AddWithValue("@p" & cmd.Parameters.Count, vValue)
-            Next
-            Dim da As New Odbc.OdbcDataAdapter(cmd)
-            da.Fill(dtRows)
-        End Using
-        Return dtRows
-    End Function
-
     Private Shared Sub AddCustomer(ByVal pPhone As String, ByVal pName As String, ByVal pAddress As String, ByVal pCity As String)
         Rows("DELETE FROM dtCtMstr10101 WHERE ph = ?", pPhone)
         Rows("INSERT INTO dtCtMstr10101 (ph, nm, addr, cty, Crtetm) VALUES (?, ?, ?, ?, NOW())", pPhone, pName, pAddress, pCity)

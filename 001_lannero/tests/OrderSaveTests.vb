@@ -53,19 +53,6 @@ Public Class OrderSaveTests
         End Sub
     End Class
 
-    Private Shared Function Rows(ByVal pSql As String, ByVal ParamArray pValues() As Object) As DataTable
-        Dim dtRows As New DataTable
-        Using cn As New Odbc.OdbcConnection("DSN=" & m_gvSTRWorkingDatabase_SQLServer_DSNname & ";uid=" & m_gvSTRWorkingDatabase_SQLServer_DSNuid & ";pwd=" & m_gvSTRWorkingDatabase_SQLServer_DSNpwd & ";")
-            Dim cmd As New Odbc.OdbcCommand(pSql, cn)
-            For Each vValue As Object In pValues
-                cmd.Parameters.AddWithValue("@p" & cmd.Parameters.Count, vValue)
-            Next
-            Dim da As New Odbc.OdbcDataAdapter(cmd)
-            da.Fill(dtRows)
-        End Using
-        Return dtRows
-    End Function
-
     ''' <summary>
     ''' The order screen as Load leaves it past the licence checks, with the log file it names.
     ''' </summary>

@@ -19,30 +19,6 @@ Public Class SupervisorTests
         Return New Odbc.OdbcConnection("DSN=" & m_gvSTRWorkingDatabase_SQLServer_DSNname & ";uid=" & m_gvSTRWorkingDatabase_SQLServer_DSNuid & ";pwd=" & m_gvSTRWorkingDatabase_SQLServer_DSNpwd & ";")
     End Function
 
-    Private Shared Sub Sql(ByVal pSql As String, ByVal ParamArray pValues() As Object)
-        Using cnSql As Odbc.OdbcConnection = Cn()
-            Dim cmd As New Odbc.OdbcCommand(pSql, cnSql)
-            For Each vValue As Object In pValues
-                cmd.Parameters.AddWithValue("@p" & cmd.Parameters.Count, vValue)
-            Next
-            cnSql.Open()
-            cmd.ExecuteNonQuery()
-        End Using
-    End Sub
-
-    Private Shared Function Rows(ByVal pSql As String, ByVal ParamArray pValues() As Object) As DataTable
-        Dim dtRows As New DataTable
-        Using cnSql As Odbc.OdbcConnection = Cn()
-            Dim cmd As New Odbc.OdbcCommand(pSql, cnSql)
-            For Each vValue As Object In pValues
-                cmd.Parameters.AddWithValue("@p" & cmd.Parameters.Count, vValue)
-            Next
-            cnSql.Open()
-            dtRows.Load(cmd.ExecuteReader())
-        End Using
-        Return dtRows
-    End Function
-
     ''' <summary>
     ''' The console as Load leaves it past the activation check, with the agent lists and the "ALL"
     ''' choices of the search panels that Load fills, and the windows of the query grids as a shown
