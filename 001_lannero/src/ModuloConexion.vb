@@ -4,7 +4,7 @@ Imports System.Data.Odbc
 Imports System.Data.OleDb
 Imports MySql.Data.MySqlClient
 
-Module ModuloConexion
+Public Module ModuloConexion
 
     'Conexion a Dynamics Great Plains
     Public sqlConnDefault As SqlConnection

@@ -983,6 +983,7 @@ Partial Public Class frmCMS
             If vboolExecutingChangeInSIPAccount = True Then
                 vboolExecutingChangeInSIPAccount = False
                 TimerQuery.Enabled = False
+                If Not dtSpSrvr92101SIPServerAccount_DT Is Nothing Then dtSpSrvr92101SIPServerAccount_DT.Clear()
                 SetConfigurationSipServerSettings(vstrSipServerAccountSelected.Trim)
                 vstrUserExtension = vstrVoIpSipLoginUserId.Trim
                 lblProxyInf.Text = vstrSipServerAccountSelected.Trim & " : " & vstrVoIpSIPProxyServer.Trim

@@ -82,6 +82,11 @@ Partial Public Class frmCMS
 
             StartConEvviTixOdbc(EvviTixVariables.m_gvSTRWorkingDatabase_SQLServer_DSNname, _
             EvviTixVariables.m_gvSTRWorkingDatabase_SQLServer_DSNuid, EvviTixVariables.m_gvSTRWorkingDatabase_SQLServer_DSNpwd)
+            ' The forms miroZa shares with lannero (activation, authorization, SIP settings) use lannero's connections.
+            Global.lannero.ModuloConexion.StartConEvviTixOdbc(EvviTixVariables.m_gvSTRWorkingDatabase_SQLServer_DSNname, _
+            EvviTixVariables.m_gvSTRWorkingDatabase_SQLServer_DSNuid, EvviTixVariables.m_gvSTRWorkingDatabase_SQLServer_DSNpwd)
+            Global.lannero.ModuloConexion.StartConEvviTixOnlineLicense(EvviTixVariables.m_gvSTRWorkingDatabase_SQLServer_DSNname, _
+            EvviTixVariables.m_gvSTRWorkingDatabase_SQLServer_DSNuid, EvviTixVariables.m_gvSTRWorkingDatabase_SQLServer_DSNpwd)
 
             StartConEvviTixOnlineMSA(EvviTixVariables.m_gvSTRDBCloudDatabase_SQLServer_DSNname, _
                 EvviTixVariables.m_gvSTRDBCloudDatabase_SQLServer_DSNuid, EvviTixVariables.m_gvSTRDBCloudDatabase_SQLServer_DSNpwd)

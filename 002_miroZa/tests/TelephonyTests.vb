@@ -1,0 +1,549 @@
+''' <summary>
+''' The telephony jobs of the console (M2-M12): on/off line, the SIP account, dialing and the dial
+''' plan, incoming calls, missed and abandoned calls, overflow and answering machine, hang-up, hold,
+''' transfer with a note, three-way and the recording of every call. The softphone is the VaxSIP
+''' stand-in; the events it posts for what the program asks arrive on the form's thread once the
+''' messages are pumped (Application.DoEvents).
+''' </summary>
+Public Class TelephonyTests
+
+    Private Const HostName As String = "cms-telephony-host"
+    Private Const AgentId As String = "CT1"
+
+    ''' <summary>Runs one statement on the test database; values go in the order of the ? markers.</summary>
+    Private Shared Sub Sql(ByVal strSql As String, ByVal ParamArray values() As Object)
+        Using cn As New Odbc.OdbcConnection("DSN=EvviTix;UID=evvitix;PWD=evvitix")
+            cn.Open()
+            Using cmd As New Odbc.OdbcCommand(strSql, cn)
+                For Each v In values
+                    cmd.Parameters.AddWithValue("@p" & cmd.Parameters.Count, v)
+                Next
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+    End Sub
+
+    ''' <summary>The rows of a query on the test database.</summary>
+    Private Shared Function Rows(ByVal strSql As String, ByVal ParamArray values() As Object) As DataTable
+        Dim dt As New DataTable
+        Using cn As New Odbc.OdbcConnection("DSN=EvviTix;UID=evvitix;PWD=evvitix")
+            Using cmd As New Odbc.OdbcCommand(strSql, cn)
+                For Each v In values
+                    cmd.Parameters.AddWithValue("@p" & cmd.Parameters.Count, v)
+                Next
+                Using da As New Odbc.OdbcDataAdapter(cmd)
+                    da.Fill(dt)
+                End Using
+            End Using
+        End Using
+        Return dt
+    End Function
+
+    Private Shared Function RecordFolder() As String
+        Dim strFolder As String = Path.Combine(Path.GetTempPath(), "miroza-recordings")
+        Directory.CreateDirectory(strFolder)
+        Return strFolder
+    End Function
+
+    Private Shared Function MessageFolder() As String
+        Dim strFolder As String = Path.Combine(RecordFolder(), "messages")
+        Directory.CreateDirectory(strFolder)
+        Return strFolder
+    End Function
+
+    ''' <summary>A silent greeting of half a second (8 kHz, 16-bit, mono PCM) for the answering machine.</summary>
+    Private Shared Sub WriteGreeting()
+        Using bw As New BinaryWriter(File.Create(Path.Combine(RecordFolder(), "greeting.wav")))
+            bw.Write(Text.Encoding.ASCII.GetBytes("RIFF"))
+            bw.Write(36 + 8000)
+            bw.Write(Text.Encoding.ASCII.GetBytes("WAVEfmt "))
+            bw.Write(16)
+            bw.Write(CShort(1))
+            bw.Write(CShort(1))
+            bw.Write(8000)
+            bw.Write(16000)
+            bw.Write(CShort(2))
+            bw.Write(CShort(16))
+            bw.Write(Text.Encoding.ASCII.GetBytes("data"))
+            bw.Write(8000)
+            bw.Write(New Byte(7999) {})
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' The default SIP account (two lines, registering to the proxy on this machine, general login),
+    ''' the station's monitoring row, then the console as Load leaves it, with the windows of the
+    ''' softphone and of the incoming-call list made as a shown form makes them.
+    ''' </summary>
+    Private Shared Function CreateForm(Optional ByVal strLoginId As String = "201", Optional ByVal bAnswerMachine As Boolean = False) As frmCMS
+        Sql("DELETE FROM dtSpSrvr92101 WHERE AccNm = 'CmsAccount'")
+        Sql("INSERT INTO dtSpSrvr92101 (AccNm, LgUsr, Pwd, DplyNm, LocDom, VopSpPxy, TtGrlLn, OnRgstrSipPxy, OnGrlUsrSip, OnDplyNmGrl, AnsMshOn, CallRecPath, FileWavPb, MsgRecPath) VALUES ('CmsAccount', ?, '201', 'Agent 201', '127.0.0.1', '127.0.0.1', 2, 1, 1, 1, ?, ?, ?, ?)",
+            strLoginId, If(bAnswerMachine, 1, 0), RecordFolder(), Path.Combine(RecordFolder(), "greeting.wav"), MessageFolder())
+        Sql("DELETE FROM dtSpDpln92001 WHERE AccNm = 'CmsAccount'")
+        Sql("INSERT INTO dtSpDpln92001 (AccNm, dpln, strsb, sb, sblng, strtrk, trk, trklng, RtngDscn, enbld) VALUES ('CmsAccount', '(xxxxxxxxxxxx){0}', '(|)', 'xxxxxxxxxxxx', 12, '{|}', '0', 1, 0, 1)")
+        Sql("UPDATE dtCfCfgn35001 SET SpAccntDef = 'CmsAccount'")
+        Sql("DELETE FROM dtLmSttn70101 WHERE hstnm = ?", HostName)
+        Sql("INSERT INTO dtLmSttn70101 (hstnm, oln, sttus) VALUES (?, 0, '')", HostName)
+        ' A popup left by an earlier console, and the flags it hands to the incoming-call timer.
+        For Each dlg As dlgIncomingCall In Application.OpenForms.OfType(Of dlgIncomingCall)().ToList()
+            dlg.Close()
+        Next
+        EvviTixVariables.vgboolPDIncomingcallDetectedTimerStarted = False
+        EvviTixVariables.vgboolPDIncomingcallProcessingTimerStarted = False
+        EvviTixVariables.varStrStatusUserAccionFromDialerAuto = ""
+        EvviTixVariables.varStrStationHostNameMonitoring = HostName
+        EvviTixVariables.vstrSipServerAccountSelectedDefault = ""
+        EvviTixVariables.vstrSipServerAccountSelected = ""
+        EvviTixVariables.varSalesmanId = AgentId
+        EvviTixVariables.varSalesmanName = "Cms Agent"
+        EvviTixVariables.gvstrGralUserLoggedInEnployeeGroup = "Main Queue"
+        Dim frm As frmCMS = CmsForm.Create()
+        For Each ctl As Control In {frm.vsuao, frm.dgrdGrdIncomingCall}
+            ctl.CreateControl()
+            Dim h As IntPtr = ctl.Handle
+        Next
+        Return frm
+    End Function
+
+    ''' <summary>The console of CreateForm, gone on line with the Go On button.</summary>
+    Private Shared Function CreateOnlineForm() As frmCMS
+        Dim frm As frmCMS = CreateForm()
+        frm.cmdOnOffLine.Text = "Go On"
+        Click(frm, "cmdOnOffLine")
+        Return frm
+    End Function
+
+    ''' <summary>
+    ''' A click on a control or menu item of the form, through the handler its Click event is joined
+    ''' to (the form is not shown, so PerformClick would not reach it), then the posted events.
+    ''' </summary>
+    Private Shared Sub Click(ByVal frm As Form, ByVal strControl As String)
+        Dim ctls() As Control = frm.Controls.Find(strControl, True)
+        CmsForm.CallPrivate(frm, strControl & "_Click", If(ctls.Length > 0, ctls(0), CObj(frm)), EventArgs.Empty)
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>
+    ''' Answers the next dialog of type T the program shows modally (its message loop runs this
+    ''' form timer): fills and confirms it with the given action.
+    ''' </summary>
+    Private Shared Sub AnswerDialog(Of T As Form)(ByVal answer As Action(Of T))
+        Dim tmr As New Timer With {.Interval = 100}
+        AddHandler tmr.Tick, Sub()
+                                 Dim dlg As T = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) f.Visible)
+                                 If dlg Is Nothing Then Exit Sub
+                                 tmr.Stop()
+                                 tmr.Dispose()
+                                 answer(dlg)
+                             End Sub
+        tmr.Start()
+    End Sub
+
+    ''' <summary>A supervisor whose level lets the console go off line (16).</summary>
+    Private Shared Sub AddSupervisor()
+        Sql("DELETE FROM dtAgScty25100 WHERE usr = 'CMSSUP'")
+        Sql("INSERT INTO dtAgScty25100 (SlsmId, SlsmN, Nm, usr, pass, Levl) VALUES ('CS1', 'Cms Supervisor', 'Cms Supervisor', 'CMSSUP', 'SECRET', 16)")
+    End Sub
+
+    Private Shared Function StationRow() As DataRow
+        Return Rows("SELECT * FROM dtLmSttn70101 WHERE hstnm = ?", HostName).Rows(0)
+    End Function
+
+    Private Shared Sub PressEnterInNumberToDial(ByVal frm As frmCMS)
+        CmsForm.CallPrivate(frm, "cmbNumberToDial_KeyDown", frm.cmbNumberToDial, New KeyEventArgs(Keys.Enter))
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>Types a number in the number to dial and dials it with Dial.</summary>
+    Private Shared Sub Dial(ByVal frm As frmCMS, ByVal strNumber As String)
+        frm.cmbNumberToDial.Text = strNumber
+        Click(frm, "DialDirect")
+    End Sub
+
+    ''' <summary>A waiting call of the queue (as the queue server writes it) that rings at this station.</summary>
+    Private Shared Sub RingQueueCall(ByVal frm As frmCMS, ByVal strCallId As String, ByVal strPhone As String)
+        Sql("DELETE FROM dtLmCRQu70112 WHERE cllid = ?", strCallId)
+        Sql("INSERT INTO dtLmCRQu70112 (ph, cllid, Grp, sttus, InctmIni) VALUES (?, ?, 'Main Queue', 'QUEUED', ?)", strPhone, strCallId, Now)
+        Sql("DELETE FROM dtLmCRcd70110 WHERE cllid = ?", strCallId)
+        frm.vsuao.RaiseIncomingCall(strCallId, "", strPhone, "sip:" & strPhone & "@127.0.0.1", "sip:201@127.0.0.1")
+        Application.DoEvents()
+    End Sub
+
+    Private Shared Function QueueStatus(ByVal strCallId As String) As String
+        Return Rows("SELECT sttus FROM dtLmCRQu70112 WHERE cllid = ?", strCallId).Rows(0)(0).ToString
+    End Function
+
+    Private Shared Function RecordedCalls(ByVal strCallId As String) As DataTable
+        Return Rows("SELECT * FROM dtLmCRcd70110 WHERE cllid = ?", strCallId)
+    End Function
+
+    ''' <summary>A queue call rung at this station and answered in the incoming-call popup.</summary>
+    Private Shared Sub AnswerQueueCall(ByVal frm As frmCMS, ByVal strCallId As String, ByVal strPhone As String)
+        RingQueueCall(frm, strCallId, strPhone)
+        CmsForm.CallPrivate(frm, "TimerIncomingCall_Tick", frm, EventArgs.Empty)
+        Application.OpenForms.OfType(Of dlgIncomingCall)().Single().btnAnswer.PerformClick()
+        CmsForm.CallPrivate(frm, "TimerIncomingCall_Tick", frm, EventArgs.Empty)
+        Application.DoEvents()
+    End Sub
+
+    Private Shared Function TaggedControl(ByVal ctlParent As Control, ByVal strTagEnd As String) As Control
+        For Each ctl As Control In ctlParent.Controls
+            If ctl.Tag IsNot Nothing AndAlso ctl.Tag.ToString.EndsWith(strTagEnd, StringComparison.OrdinalIgnoreCase) Then Return ctl
+            Dim ctlFound As Control = TaggedControl(ctl, strTagEnd)
+            If ctlFound IsNot Nothing Then Return ctlFound
+        Next
+        Return Nothing
+    End Function
+
+    ' M2: Go On opens the lines of the default account and registers; Go Off takes the station off line.
+    <Fact>
+    Public Sub GoOnLineRegistersAndGoOffLineUnregisters()
+        Using frm As frmCMS = CreateForm()
+            frm.cmdOnOffLine.Text = "Go On"
+            Click(frm, "cmdOnOffLine")
+            Assert.Equal("Go Off", frm.cmdOnOffLine.Text)
+            Assert.True(frm.DialDirect.Enabled)
+            Assert.Equal(2, frm.cboLineSel.Items.Count)
+            Assert.True(frm.vsuao.IsLineOpen(1))
+            Assert.Equal(1, CInt(StationRow()("oln")))
+            Assert.Equal("Registered", StationRow()("sttus").ToString)
+
+            AddSupervisor()
+            AnswerDialog(Of frmAuthorization)(Sub(dlg)
+                                                  dlg.txtUser.Text = "cmssup"
+                                                  dlg.txtPassword.Text = "secret"
+                                                  dlg.btnOk.PerformClick()
+                                              End Sub)
+            Click(frm, "cmdOnOffLine")
+            Assert.Equal("Go On", frm.cmdOnOffLine.Text)
+            Assert.False(frm.DialDirect.Enabled)
+            Assert.False(frm.vsuao.IsLineOpen(0))
+            Assert.Equal(0, CInt(StationRow()("oln")))
+        End Using
+    End Sub
+
+    ' M2: going off line needs a supervisor's authorization; cancelled, the console stays on line.
+    ' An account without a login id is not put on line, and the agent is told what is missing.
+    <Fact>
+    Public Sub GoOffLineNeedsASupervisorAndGoOnNeedsALoginId()
+        Using frm As frmCMS = CreateOnlineForm()
+            AnswerDialog(Of frmAuthorization)(Sub(dlg) dlg.btnCancel.PerformClick())
+            Click(frm, "cmdOnOffLine")
+            Assert.Equal("Go Off", frm.cmdOnOffLine.Text)
+            Assert.True(frm.vsuao.IsLineOpen(0))
+            Assert.Equal(1, CInt(StationRow()("oln")))
+        End Using
+        MessageBoxes.Shown.Clear()
+        Using frm As frmCMS = CreateForm("")
+            frm.cmdOnOffLine.Text = "Go On"
+            Click(frm, "cmdOnOffLine")
+            Threading.Thread.Sleep(500)
+            Application.DoEvents()
+            Assert.Contains(MessageBoxes.Shown.ToList(), Function(m) m.Contains("Please enter the SIP proxy Login Id."))
+            Assert.False(frm.vsuao.IsLineOpen(0))
+            Assert.Equal("Go On", frm.cmdOnOffLine.Text)
+        End Using
+    End Sub
+
+    ' M3: the SIP account button opens the account in use; a change saved there is written back
+    ' and, on exit, taken up by the phone, which goes on line again with it.
+    <Fact>
+    Public Sub SipAccountSettingsLoadAndSaveTheAccount()
+        Using frm As frmCMS = CreateOnlineForm()
+            Click(frm, "tstbtnServerPROXY")
+            Dim frmSip As frmSipSettingslte = Application.OpenForms.OfType(Of frmSipSettingslte)().Single()
+            Try
+                Application.DoEvents()
+                Dim txtDisplayName As Control = TaggedControl(frmSip, "dtSpSrvr92101@DplyNm")
+                Assert.Equal("CmsAccount", frmSip.txtSipAccount.Text)
+                Assert.Equal("Agent 201", txtDisplayName.Text)
+                txtDisplayName.Text = "Agent 201 Desk"
+                Click(frmSip, "tstbSave")
+                Click(frmSip, "tstbExit")
+            Finally
+                frmSip.Dispose()
+            End Try
+            Assert.Equal("Agent 201 Desk", Rows("SELECT DplyNm FROM dtSpSrvr92101 WHERE AccNm = 'CmsAccount'").Rows(0)(0).ToString)
+            CmsForm.CallPrivate(frm, "TimerQuery_Tick", frm, EventArgs.Empty)
+            Application.DoEvents()
+            Assert.Equal("Agent 201 Desk", frm.vstrVoIpSipDisplayName)
+            Assert.Equal("Registered", StationRow()("sttus").ToString)
+        End Using
+    End Sub
+
+    ' M4: the dial pad builds the number and Enter in the number box dials it on the first free
+    ' line; the call connects. The next call takes the next line, and with both busy none goes.
+    <Fact>
+    Public Sub DialPadAndEnterDialTheNumberOnAFreeLine()
+        Using frm As frmCMS = CreateOnlineForm()
+            frm.cmbNumberToDial.Text = ""
+            For Each strKey As String In {"5", "5", "5", "0", "1"}
+                Click(frm, "BtnDialPad" & strKey)
+            Next
+            Assert.Equal("55501", frm.cmbNumberToDial.Text)
+
+            PressEnterInNumberToDial(frm)
+            Assert.True(frm.vsuao.IsLineBusy(0))
+            Assert.Equal("Line 1", frm.lblDisplayLine.Text)
+            Assert.Equal("Call connected", StationRow()("sttus").ToString)
+
+            Dial(frm, "55502")
+            Assert.True(frm.vsuao.IsLineBusy(1))
+            Dial(frm, "55503")
+            Assert.Equal("No line is free", frm.lblDisplayInfo.Text)
+        End Using
+    End Sub
+
+    ' M4: the dial plan of the account adds the prefix and trunk of the first entry whose length
+    ' (or leading digits, for a routing entry) matches the number; a trunk of 0 is no trunk, and
+    ' other numbers go as typed.
+    <Fact>
+    Public Sub DialPlanAddsThePrefixAndTrunkOfTheMatchingEntry()
+        Using frm As frmCMS = CreateForm()
+            Sql("INSERT INTO dtSpDpln92001 (AccNm, dpln, pre, sblng, trk, RtngDscn, rtng, lngrtng, enbld) VALUES ('CmsAccount', '<1>(xxxxxxx){0}', '1', 7, '0', 0, '', 0, 1), ('CmsAccount', '(xxxxxxxxxx){9}', '', 10, '9', 1, '809', 3, 1)")
+            Assert.Equal("15551234", frm.vfullDialString("5551234"))
+            Assert.Equal("98095550101", frm.vfullDialString("8095550101"))
+            Assert.Equal("7875550101", frm.vfullDialString("7875550101"))
+        End Using
+    End Sub
+
+    ' M5: a call comes in: it is listed with the customer of its number and the incoming-call
+    ' dialog pops up; Answer there takes it on a free line and books it ACCEPTED in its queue row.
+    <Fact>
+    Public Sub IncomingCallPopsUpAndIsAnswered()
+        Sql("DELETE FROM dtCtMstr10101 WHERE ph = '8095550101'")
+        Sql("INSERT INTO dtCtMstr10101 (ph, nm) VALUES ('8095550101', 'Ana Perez')")
+        Sql("DELETE FROM dtLmCRQu70112 WHERE cllid = 'cms-call-1'")
+        Sql("INSERT INTO dtLmCRQu70112 (ph, cllid, sttus) VALUES ('8095550101', 'cms-call-1', 'QUEUED')")
+        Using frm As frmCMS = CreateOnlineForm()
+            frm.vsuao.RaiseIncomingCall("cms-call-1", "Ana", "8095550101", "sip:8095550101@127.0.0.1", "sip:201@127.0.0.1")
+            Application.DoEvents()
+            Assert.Equal(1, frm.dgrdGrdIncomingCall.Rows.Count)
+            Assert.Equal("Ana Perez", frm.dgrdGrdIncomingCall.Rows(0).Cells(1).Value)
+
+            CmsForm.CallPrivate(frm, "TimerIncomingCall_Tick", frm, EventArgs.Empty)
+            Dim dlg As dlgIncomingCall = Application.OpenForms.OfType(Of dlgIncomingCall)().Single()
+            Assert.Equal("8095550101", dlg.lblCallerPhone.Text)
+            Assert.Equal("Ana Perez", dlg.lblCallerName.Text)
+            dlg.btnAnswer.PerformClick()
+            CmsForm.CallPrivate(frm, "TimerIncomingCall_Tick", frm, EventArgs.Empty)
+            Application.DoEvents()
+
+            Assert.True(frm.vsuao.IsLineBusy(0))
+            Assert.Equal(0, frm.dgrdGrdIncomingCall.Rows.Count)
+            Assert.Equal("ACCEPTED", Rows("SELECT sttus FROM dtLmCRQu70112 WHERE cllid = 'cms-call-1'").Rows(0)(0).ToString)
+        End Using
+    End Sub
+
+    ' M5: Reject in the incoming-call dialog turns the call down: it leaves the list, its queue
+    ' row is REJECTED and the agent's calls keep it; a dialog closed without a choice books the
+    ' next call as abandoned (REJECTED by the agent) the same way.
+    <Fact>
+    Public Sub IncomingCallRejectedOrLeftInThePopupIsBooked()
+        Using frm As frmCMS = CreateOnlineForm()
+            RingQueueCall(frm, "cms-call-2", "8095550102")
+            CmsForm.CallPrivate(frm, "TimerIncomingCall_Tick", frm, EventArgs.Empty)
+            Application.OpenForms.OfType(Of dlgIncomingCall)().Single().btnReject.PerformClick()
+            CmsForm.CallPrivate(frm, "TimerIncomingCall_Tick", frm, EventArgs.Empty)
+            Assert.Equal(0, frm.dgrdGrdIncomingCall.Rows.Count)
+            Assert.False(frm.vsuao.AcceptCall(0, "cms-call-2", -1, -1))
+            Assert.Equal("REJECTED", QueueStatus("cms-call-2"))
+            Assert.Equal("8095550102", RecordedCalls("cms-call-2").Rows(0)("ph").ToString)
+
+            RingQueueCall(frm, "cms-call-3", "8095550103")
+            CmsForm.CallPrivate(frm, "TimerIncomingCall_Tick", frm, EventArgs.Empty)
+            Application.OpenForms.OfType(Of dlgIncomingCall)().Single().Close()
+            CmsForm.CallPrivate(frm, "TimerIncomingCall_Tick", frm, EventArgs.Empty)
+            Assert.Equal("REJECTED", QueueStatus("cms-call-3"))
+            Assert.Equal("8095550103", RecordedCalls("cms-call-3").Rows(0)("ph").ToString)
+        End Using
+    End Sub
+
+    ' M6: a caller who gives up while the call rings leaves the list; the queue row is closed
+    ' DISCONNECTED and the call is kept as a missed call of the agent.
+    <Fact>
+    Public Sub CallerWhoGivesUpIsLoggedAsMissed()
+        Using frm As frmCMS = CreateOnlineForm()
+            RingQueueCall(frm, "cms-call-4", "8095550104")
+            frm.vsuao.RaiseIncomingCallCancelled("cms-call-4")
+            Application.DoEvents()
+            Assert.Equal(0, frm.dgrdGrdIncomingCall.Rows.Count)
+            Assert.Equal("DISCONNECTED", QueueStatus("cms-call-4"))
+            Dim dteEnd As Date = CDate(Rows("SELECT InctmFin FROM dtLmCRQu70112 WHERE cllid = 'cms-call-4'").Rows(0)(0))
+            Assert.True(Math.Abs((Now - dteEnd).TotalMinutes) < 2, dteEnd.ToString("s"))
+            Dim dtCalls As DataTable = RecordedCalls("cms-call-4")
+            Assert.Equal(1, dtCalls.Rows.Count)
+            Assert.Equal("8095550104", dtCalls.Rows(0)("ph").ToString)
+            Assert.Equal(AgentId, dtCalls.Rows(0)("slsmid").ToString)
+        End Using
+    End Sub
+
+    ' M7: a call that comes in while the agent is on a call overflows: with a forward-on-busy
+    ' extension it is taken on the free line and handed to that extension; without one it is
+    ' turned down, booked REJECTED BUSY and kept as a call the agent missed.
+    <Fact>
+    Public Sub CallOnBusyIsForwardedOrTurnedDown()
+        Using frm As frmCMS = CreateOnlineForm()
+            Dial(frm, "55501")
+            frm.vstrForwardOnBusyExtension = "300"
+            RingQueueCall(frm, "cms-call-5", "8095550105")
+            Assert.True(frm.vsuao.IsLineBusy(0))
+            Assert.False(frm.vsuao.IsLineBusy(1))
+            Assert.False(frm.vsuao.RejectCall("cms-call-5"))
+            Assert.Equal("QUEUED", QueueStatus("cms-call-5"))
+
+            frm.vstrForwardOnBusyExtension = ""
+            RingQueueCall(frm, "cms-call-6", "8095550106")
+            Assert.False(frm.vsuao.IsLineBusy(1))
+            Assert.Equal("REJECTED BUSY", QueueStatus("cms-call-6"))
+            Assert.Equal("8095550106", RecordedCalls("cms-call-6").Rows(0)("ph").ToString)
+        End Using
+    End Sub
+
+    ' M7: while a predictive campaign runs, an incoming call is answered at once on a free line.
+    <Fact>
+    Public Sub PredictiveCampaignAnswersTheIncomingCall()
+        Using frm As frmCMS = CreateOnlineForm()
+            EvviTixVariables.vgBoolPredictiveDialerCampaignStarted = True
+            Try
+                RingQueueCall(frm, "cms-call-7", "8095550107")
+            Finally
+                EvviTixVariables.vgBoolPredictiveDialerCampaignStarted = False
+            End Try
+            Assert.True(frm.vsuao.IsLineBusy(0))
+            Assert.Equal(0, frm.dgrdGrdIncomingCall.Rows.Count)
+        End Using
+    End Sub
+
+    ' M7: with the answering machine on, a call is answered at once and greeted; when the greeting
+    ' ends the call is held and the caller's message is recorded into the messages folder, named
+    ' after the caller and the number.
+    <Fact>
+    Public Sub AnsweringMachineGreetsAndRecordsTheMessage()
+        WriteGreeting()
+        Dim strMessage As String = Path.Combine(MessageFolder(), "Luis Gomez~8095550111.wav")
+        If File.Exists(strMessage) Then File.Delete(strMessage)
+        Sql("DELETE FROM dtCtMstr10101 WHERE ph = '8095550111'")
+        Sql("INSERT INTO dtCtMstr10101 (ph, nm) VALUES ('8095550111', 'Luis Gomez')")
+        Using frm As frmCMS = CreateForm(bAnswerMachine:=True)
+            frm.cmdOnOffLine.Text = "Go On"
+            Click(frm, "cmdOnOffLine")
+            RingQueueCall(frm, "cms-call-11", "8095550111")
+            Assert.True(frm.vsuao.IsLineBusy(0))
+            Assert.False(frm.vsuao.IsLineHold(0))
+            Dim dteEnd As Date = Now.AddSeconds(5)
+            Do While Not frm.vsuao.IsLineHold(0) And Now < dteEnd
+                Threading.Thread.Sleep(50)
+                Application.DoEvents()
+            Loop
+            Assert.True(frm.vsuao.IsRecording(0))
+            Click(frm, "cmdHangupCall")
+        End Using
+        Assert.True(File.Exists(strMessage), strMessage)
+    End Sub
+
+    ' M8: Hang up ends the call on the selected line, the station shows it and Dial is offered
+    ' again.
+    <Fact>
+    Public Sub HangUpEndsTheCall()
+        Using frm As frmCMS = CreateOnlineForm()
+            Dial(frm, "55501")
+            Click(frm, "cmdHangupCall")
+            Assert.False(frm.vsuao.IsLineBusy(0))
+            Assert.True(frm.DialDirect.Enabled)
+            Assert.Equal("", frm.lblDisplayLine.Text)
+            Assert.Equal("Hangup", StationRow()("sttus").ToString)
+        End Using
+    End Sub
+
+    ' M9: Hold puts the call on hold and the button offers UnHold; UnHold takes it back.
+    <Fact>
+    Public Sub HoldAndUnholdTheCall()
+        Using frm As frmCMS = CreateOnlineForm()
+            Dial(frm, "55501")
+            Click(frm, "cmdHold")
+            Assert.True(frm.vsuao.IsLineHold(0))
+            Assert.Equal("UnHold", frm.cmdHold.Text)
+            Click(frm, "cmdHold")
+            Assert.False(frm.vsuao.IsLineHold(0))
+            Assert.Equal("Hold", frm.cmdHold.Text)
+        End Using
+    End Sub
+
+    ' M10: a caller on hold is handed to the extension dialed on the second line, with an urgent
+    ' note for the agent there (the station at that extension).
+    <Fact>
+    Public Sub TransferLeavesAnUrgentNoteForTheAgentCalled()
+        Sql("DELETE FROM dtLmTrNt70117 WHERE ph = '8095550108'")
+        Sql("DELETE FROM dtLmSttn70101 WHERE hstnm = 'cms-target-host'")
+        Sql("INSERT INTO dtLmSttn70101 (hstnm, usrExt, slsmid, oln, sttus) VALUES ('cms-target-host', '300', 'CT2', 1, 'Idle')")
+        Using frm As frmCMS = CreateOnlineForm()
+            AnswerQueueCall(frm, "cms-call-8", "8095550108")
+            Click(frm, "cmdHold")
+            Dial(frm, "300")
+            frm.txtCallUrgentNote.Text = "Wants a refund"
+            Click(frm, "BnTransferDial")
+            Assert.False(frm.vsuao.IsLineBusy(0))
+            Assert.False(frm.vsuao.IsLineBusy(1))
+            Dim dtNotes As DataTable = Rows("SELECT * FROM dtLmTrNt70117 WHERE ph = '8095550108'")
+            Assert.Equal(1, dtNotes.Rows.Count)
+            Assert.Equal("300", dtNotes.Rows(0)("ExtTo").ToString)
+            Assert.Equal("201", dtNotes.Rows(0)("ExtFrm").ToString)
+            Assert.StartsWith("Wants a refund", dtNotes.Rows(0)("nte").ToString)
+        End Using
+    End Sub
+
+    ' M10: when the agent the note was left for takes the call, the note shows.
+    <Fact>
+    Public Sub UrgentNoteShowsWhenTheTransferredCallIsTaken()
+        Sql("DELETE FROM dtLmTrNt70117 WHERE ph = '8095550109'")
+        Sql("INSERT INTO dtLmTrNt70117 (ntky, ph, ExtTo, slsmIdTo, hstnmTo, ExtFrm, nte, dt) VALUES ('cms-note-9', '8095550109', '201', '', '', '300', 'Call back after six', ?)", Now)
+        Using frm As frmCMS = CreateOnlineForm()
+            AnswerQueueCall(frm, "cms-call-9", "8095550109")
+            CmsForm.CallPrivate(frm, "ProgressTimer_Tick", frm, EventArgs.Empty)
+            Assert.Equal("Call back after six", frm.txtCallUrgentNote.Text)
+            Assert.Equal("8095550109", frm.txtTransferNotePhone.Text)
+        End Using
+    End Sub
+
+    ' M11: Three-way dials the number typed on a free line and joins it to the call up, both live.
+    <Fact>
+    Public Sub ThreeWayAddsACallerWithBothCallsLive()
+        Using frm As frmCMS = CreateOnlineForm()
+            Dial(frm, "55501")
+            Click(frm, "BnThreeWay")
+            Assert.Equal("Conference to", frm.lblScrDisplay.Text)
+            frm.cmbNumberToDial.Text = "55503"
+            PressEnterInNumberToDial(frm)
+            Click(frm, "BnThreeWay")
+            Assert.True(frm.vsuao.IsLineBusy(0))
+            Assert.True(frm.vsuao.IsLineBusy(1))
+            Assert.False(frm.vsuao.IsLineHold(0))
+            Assert.False(frm.vsuao.IsLineHold(1))
+            Assert.Equal("Dial to", frm.lblScrDisplay.Text)
+        End Using
+    End Sub
+
+    ' M12: every call is recorded: a dialed call and an answered one each leave a wave file of
+    ' their length and a row in the agent's recorded calls.
+    <Fact>
+    Public Sub EveryCallIsRecorded()
+        Sql("DELETE FROM dtLmCRcd70110 WHERE slsmid = ?", AgentId)
+        Using frm As frmCMS = CreateOnlineForm()
+            Dial(frm, "55501")
+            Threading.Thread.Sleep(1100)
+            Click(frm, "cmdHangupCall")
+            AnswerQueueCall(frm, "cms-call-10", "8095550110")
+            Threading.Thread.Sleep(1100)
+            Click(frm, "cmdHangupCall")
+        End Using
+        Dim dtCalls As DataTable = Rows("SELECT * FROM dtLmCRcd70110 WHERE slsmid = ? ORDER BY id", AgentId)
+        Assert.Equal({"55501", "8095550110"}, dtCalls.Rows.Cast(Of DataRow).Select(Function(r) r("ph").ToString).ToArray())
+        For Each r As DataRow In dtCalls.Rows
+            Dim strFile As String = r("Pthflenm").ToString.Replace("\", "/")
+            Assert.True(File.Exists(strFile), strFile)
+            Assert.True(New FileInfo(strFile).Length > 8000, strFile)
+        Next
+    End Sub
+
+End Class
