@@ -1128,6 +1128,39 @@ Partial Public Class frmLanneRo
     End Sub
 
     ''' <summary>
+    ''' Half and half: shows the next split page of the item; the page shown so far stays chosen.
+    ''' </summary>
+    Private Sub btnMenu22ForwardFC_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnMenu22ForwardFC.Click
+        ShowPixelFeatureCodePage(GetFeatureCodeCountByType(1))
+    End Sub
+
+    ''' <summary>
+    ''' Half and half: shows the previous split page; the page left counts as not shown again.
+    ''' </summary>
+    Private Sub btnMenu21BackFC_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnMenu21BackFC.Click
+        ShowPixelFeatureCodePage(GetFeatureCodeCountByType(1) - 2)
+    End Sub
+
+    ''' <summary>
+    ''' Opens split page pPage (0 is the first) of the half and half being chosen, when there is
+    ''' one: the pages before it count as shown and the ones after it as not shown.
+    ''' </summary>
+    Private Sub ShowPixelFeatureCodePage(ByVal pPage As Integer)
+        If Not lblLabe268FCQuestionHdr.Text.StartsWith("Half & Half:") Or pPage < 0 Or pPage >= myPixelFeatureCodeList.Count Then Exit Sub
+        For i As Integer = 0 To myPixelFeatureCodeList.Count - 1
+            myPixelFeatureCodeList.Item(i).proccessed = (i <= pPage)
+        Next
+        CycleItemHasPixelFeatureCode(myPixelFeatureCodeList.Item(pPage).productCode, myPixelFeatureCodeList.Item(pPage).shiftPageMod, 1, 0, CInt(IIf(m_vboolEnabledCompanyID, 1, 0)), vintSelectedCallCpnyID)
+    End Sub
+
+    ''' <summary>
+    ''' Closes the choice panel without adding anything.
+    ''' </summary>
+    Private Sub btnMenu32CancelFC_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnMenu32CancelFC.Click
+        grpCtFrame24FC.Visible = False
+    End Sub
+
+    ''' <summary>
     ''' Saves and sends the order in the mode selected (sales, draft or future).
     ''' </summary>
     Private Sub tstbtnSend_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tstbtnSend.Click

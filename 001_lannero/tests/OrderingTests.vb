@@ -52,6 +52,20 @@ Public Class OrderingTests
         Return frm.grdShoppingCar.Rows.Cast(Of DataGridViewRow).Select(Function(r) Convert.ToString(r.Cells(2).Value).Trim).ToArray
     End Function
 
+    ''' <summary>
+    ''' Raises the button's Click the way a click does, through the handlers joined to it.
+    ''' </summary>
+    Private Shared Sub RaiseClick(ByVal ctl As Control)
+        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(ctl, {EventArgs.Empty})
+    End Sub
+
+    ''' <summary>
+    ''' Whether the control itself was made visible (the form is not shown).
+    ''' </summary>
+    Private Shared Function VisibleSet(ByVal ctl As Control) As Boolean
+        Return CBool(GetType(Control).GetField("is_visible", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(ctl))
+    End Function
+
     Private Shared Sub SelectLine(ByVal frm As frmLanneRo, ByVal pRow As Integer)
         frm.grdShoppingCar.CurrentCell = frm.grdShoppingCar.Rows(pRow).Cells(2)
     End Sub
@@ -311,12 +325,26 @@ Public Class OrderingTests
                 Product(frm, "H100")
                 Assert.Equal("Half & Half:  Split ( 1 of 2 )", frm.lblLabe268FCQuestionHdr.Text)
                 Assert.Equal({"HPE", "HHA"}, {CStr(frm.btnPrdFC01.Tag), CStr(frm.btnPrdFC02.Tag)})
+                RaiseClick(frm.btnMenu22ForwardFC)
+                Assert.Equal("Half & Half:  Split ( 2 of 2 )", frm.lblLabe268FCQuestionHdr.Text)
+                RaiseClick(frm.btnMenu21BackFC)
+                Assert.Equal("Half & Half:  Split ( 1 of 2 )", frm.lblLabe268FCQuestionHdr.Text)
                 LanneroForm.CallPrivate(frm, "btnPrdFC_Click", frm.btnPrdFC01, EventArgs.Empty)
                 Assert.Equal({"Pizza half and half", "Pepperoni half"}, Lines(frm))
                 Assert.Equal("H100", Cell(frm, 1, 6))
                 Assert.Equal("HL", Cell(frm, 1, 19))
                 Assert.Equal(Cell(frm, 0, 29), Cell(frm, 1, 30))
                 Assert.Equal("11.75", frm.txtOrderGranTotal.Text)
+
+                ' The right half is chosen on the next page; Cancel then closes the panel.
+                RaiseClick(frm.btnMenu22ForwardFC)
+                LanneroForm.CallPrivate(frm, "btnPrdFC_Click", frm.btnPrdFC01, EventArgs.Empty)
+                Assert.Equal("HR", Cell(frm, 2, 19))
+                Assert.Equal("12.50", frm.txtOrderGranTotal.Text)
+                Assert.True(VisibleSet(frm.grpCtFrame24FC))
+                RaiseClick(frm.btnMenu32CancelFC)
+                Assert.False(VisibleSet(frm.grpCtFrame24FC))
+                Assert.Equal(3, frm.grdShoppingCar.Rows.Count)
                 Assert.Empty(Told())
             End Using
         Finally
