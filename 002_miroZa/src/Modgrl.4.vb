@@ -172,10 +172,9 @@ Found_It_Now:
             If (m_gvintWorkingDatabaseType_SQLServer_Access = 1) Then
                 'select single value instead of a whole record
                 counter = 443
-                ' This calls the same procedure name as FindExtensionHostName but passes only the
-                ' extension, on its own connection. Its result set must carry both an hstnm and an
-                ' slsmId column.
-                strActionProcedure = "{call spGet70101HstNmFromAgntExt (?)}"
+                ' Unlike FindExtensionHostName it passes only the extension, on its own connection.
+                ' Its result set must carry both an hstnm and an slsmId column.
+                strActionProcedure = "{call spGet70101HstNmAgntIdFromExt (?)}"
                 sqlCmdSelect = New OdbcCommand(strActionProcedure, sqlConncnConEvviTixExtHstn)
                 sqlCmdSelect.CommandType = CommandType.StoredProcedure
                 Try

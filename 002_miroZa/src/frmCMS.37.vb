@@ -530,7 +530,8 @@ Partial Public Class frmCMS
     ''' Reads SIP server account pAccount from the account list (dtSpSrvr92101): proxy, domain,
     ''' outbound proxy, port, registration, line count, the general user and display name, the
     ''' recording and message folders, answering and the dial plan account; the host's own SIP user
-    ''' (dtLgnVopHstNm) replaces the login when the account does not use the general one.
+    ''' (dtLgnVopHstNm) gives the forward-on-busy extension and replaces the login when the account does
+    ''' not use the general one.
     ''' </summary>
     Public Sub SetConfigurationSipServerSettings(ByVal pAccount As String)
         Dim rowsAccount() As DataRow = New DataRow() {}
@@ -570,13 +571,14 @@ Partial Public Class frmCMS
             vStrEdPlayBackWaveFileName = RowText(rowAccount, "FileWavPB")
             gmboolvarAnswerMachineOn = (RowText(rowAccount, "AnsMshOn") = "1" Or RowText(rowAccount, "AnsMshOn").ToUpper = "TRUE")
             vstrMessagesPickupString = RowText(rowAccount, "MsgPckup")
+            Dim rowsHost() As DataRow = New DataRow() {}
+            If Not dtLgnVopHstNmHostNameSipExtension_DT Is Nothing AndAlso dtLgnVopHstNmHostNameSipExtension_DT.Columns.Contains("hstnm") Then
+                rowsHost = dtLgnVopHstNmHostNameSipExtension_DT.Select("hstnm = '" & varStrStationHostNameMonitoring.Trim.Replace("'", "''") & "'")
+            Else
+                rowsHost = FindDataRowsSpOledb(Nothing, "{call spGetCLognInfVopByHostNm (?)}", "select * from dtLgnVopHstNm where hstnm = ?", varStrStationHostNameMonitoring.Trim).Select()
+            End If
+            If rowsHost.Length > 0 Then vstrForwardOnBusyExtension = RowText(rowsHost(0), "fwdbsy")
             If Not vboolUseGeneralVoIpSipLoginParameters Then
-                Dim rowsHost() As DataRow = New DataRow() {}
-                If Not dtLgnVopHstNmHostNameSipExtension_DT Is Nothing AndAlso dtLgnVopHstNmHostNameSipExtension_DT.Columns.Contains("hstnm") Then
-                    rowsHost = dtLgnVopHstNmHostNameSipExtension_DT.Select("hstnm = '" & varStrStationHostNameMonitoring.Trim.Replace("'", "''") & "'")
-                Else
-                    rowsHost = FindDataRowsSpOledb(Nothing, "{call spGetCLognInfVopByHostNm (?)}", "select * from dtLgnVopHstNm where hstnm = ?", varStrStationHostNameMonitoring.Trim).Select()
-                End If
                 If rowsHost.Length > 0 Then
                     vstrVoIpSipLoginUserId = RowText(rowsHost(0), "lgusr")
                     vstrVoIpSipAuthorizedUserId = RowText(rowsHost(0), "lgauth")

@@ -592,8 +592,9 @@ Partial Public Class frmCMS
     End Sub
 
     ''' <summary>
-    ''' Every finished wave counts as a delivered voice mail. The line is put on hold first, and if
-    ''' auto-answer is on, a message is then recorded from it.
+    ''' When the card menu's welcome prompt ends, the card-number prompt follows. Every other finished
+    ''' wave counts as a delivered voice mail. The line is put on hold first, and if auto-answer is
+    ''' on, a message is then recorded from it.
     ''' </summary>
     Private Sub vsuao_OnPlayWaveDone(ByVal sender As System.Object, ByVal e As AxVAXSIPUSERAGENTOCXLib._DVaxSIPUserAgentOCXEvents_OnPlayWaveDoneEvent) Handles vsuao.OnPlayWaveDone
         Dim blnRetVal As Boolean
@@ -607,6 +608,8 @@ Partial Public Class frmCMS
                 If vgboolStartWelcomeVisaIvr = True Then
                     vgboolStartWelcomeVisaIvr = False
                     vgboolStoppedWelcomeVisaIvr = True
+                    Call fnPlayFileCreditCard(CInt(e.lineNo), 2)
+                    Exit Sub
                 End If
             End If
 

@@ -31,7 +31,7 @@ Public Class ManagementTests
 
     ''' <summary>
     ''' A call in progress on line 0 of the softphone, and the card voice menu back at its start
-    ''' (no stage begun, nothing keyed).
+    ''' (no stage begun, nothing keyed), its welcome prompt (a short wave) played to its end.
     ''' </summary>
     Private Shared Sub StartCardCall(ByVal frm As frmCMS)
         frm.vsuao.InitializeEx(False, "127.0.0.1", 5060, "101", "101", "101", "Agent 101", "127.0.0.1", "127.0.0.1", "", True, 2)
@@ -50,8 +50,25 @@ Public Class ManagementTests
         EvviTixVariables.vgstrExpirationDateVisaIvr = ""
         EvviTixVariables.vgstrCvvVisaIvr = ""
         EvviTixVariables.vintTimeOutInvalidDataVisaIvr = 0
+        EvviTixVariables.vgboolStoppedWelcomeVisaIvr = False
+        EvviTixVariables.vStrWelcomePlayWaveFile = Path.Combine(Path.GetTempPath(), "cms-card-welcome.wav")
+        Using bw As New BinaryWriter(File.Create(EvviTixVariables.vStrWelcomePlayWaveFile))
+            bw.Write(Text.Encoding.ASCII.GetBytes("RIFF"))
+            bw.Write(36 + 1600)
+            bw.Write(Text.Encoding.ASCII.GetBytes("WAVEfmt "))
+            For Each intValue As Integer In {16, &H10001, 8000, 16000, &H100002}
+                bw.Write(intValue)
+            Next
+            bw.Write(Text.Encoding.ASCII.GetBytes("data"))
+            bw.Write(1600)
+            bw.Write(New Byte(1599) {})
+        End Using
         CmsForm.CallPrivate(frm, "fnPlayFileCreditCard", 0L, 1)
-        CmsForm.CallPrivate(frm, "fnPlayFileCreditCard", 0L, 2)
+        Dim dteEnd As Date = Now.AddSeconds(5)
+        Do While Not EvviTixVariables.vgboolStoppedWelcomeVisaIvr And Now < dteEnd
+            Threading.Thread.Sleep(50)
+            Application.DoEvents()
+        Loop
     End Sub
 
     ''' <summary>The caller presses the keys on the phone, one by one.</summary>

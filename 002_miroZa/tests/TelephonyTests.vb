@@ -379,20 +379,23 @@ Public Class TelephonyTests
     End Sub
 
     ' M7: a call that comes in while the agent is on a call overflows: with a forward-on-busy
-    ' extension it is taken on the free line and handed to that extension; without one it is
-    ' turned down, booked REJECTED BUSY and kept as a call the agent missed.
+    ' extension (the host's fwdbsy) it is taken on the free line and handed to that extension;
+    ' without one it is turned down, booked REJECTED BUSY and kept as a call the agent missed.
     <Fact>
     Public Sub CallOnBusyIsForwardedOrTurnedDown()
+        Sql("DELETE FROM dtLgnVopHstNm WHERE hstnm = ?", HostName)
+        Sql("INSERT INTO dtLgnVopHstNm (hstnm, lgusr, fwdbsy) VALUES (?, '201', '300')", HostName)
         Using frm As frmCMS = CreateOnlineForm()
             Dial(frm, "55501")
-            frm.vstrForwardOnBusyExtension = "300"
             RingQueueCall(frm, "cms-call-5", "8095550105")
             Assert.True(frm.vsuao.IsLineBusy(0))
             Assert.False(frm.vsuao.IsLineBusy(1))
             Assert.False(frm.vsuao.RejectCall("cms-call-5"))
             Assert.Equal("QUEUED", QueueStatus("cms-call-5"))
-
-            frm.vstrForwardOnBusyExtension = ""
+        End Using
+        Sql("DELETE FROM dtLgnVopHstNm WHERE hstnm = ?", HostName)
+        Using frm As frmCMS = CreateOnlineForm()
+            Dial(frm, "55501")
             RingQueueCall(frm, "cms-call-6", "8095550106")
             Assert.False(frm.vsuao.IsLineBusy(1))
             Assert.Equal("REJECTED BUSY", QueueStatus("cms-call-6"))
@@ -489,6 +492,8 @@ Public Class TelephonyTests
             Assert.Equal(1, dtNotes.Rows.Count)
             Assert.Equal("300", dtNotes.Rows(0)("ExtTo").ToString)
             Assert.Equal("201", dtNotes.Rows(0)("ExtFrm").ToString)
+            Assert.Equal("CT2", dtNotes.Rows(0)("slsmIdTo").ToString)
+            Assert.Equal("cms-target-host", dtNotes.Rows(0)("hstnmTo").ToString)
             Assert.StartsWith("Wants a refund", dtNotes.Rows(0)("nte").ToString)
         End Using
     End Sub
