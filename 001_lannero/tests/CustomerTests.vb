@@ -72,14 +72,6 @@ Public Class CustomerTests
         End Sub
     End Class
 
-    ''' <summary>
-    ''' Whether the control itself was made visible. The main form is never shown in these tests, so
-    ''' Visible, which also asks the form, is False for all of its controls.
-    ''' </summary>
-    Private Shared Function VisibleSet(ByVal ctl As Control) As Boolean
-        Return CBool(GetType(Control).GetField("is_visible", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(ctl))
-    End Function
-
     Private Shared Function GridRows(ByVal pGrid As DataGridView) As Integer
         Return pGrid.Rows.Cast(Of DataGridViewRow).Count(Function(r) Not r.IsNewRow)
     End Function
@@ -96,11 +88,11 @@ Public Class CustomerTests
             MessageBoxes.Shown.Clear()
             AddCustomer("5550101201", "Greta Findley", "14 Elm Road", "Main City")
             frm.txtClientName.Text = "Findley"
-            LanneroForm.CallPrivate(frm, "btnFindCustomer_Click", frm.btnFindCustomer, EventArgs.Empty)
+            CallPrivate(frm, "btnFindCustomer_Click", frm.btnFindCustomer, EventArgs.Empty)
             Dim dlg As dlgFindContact = OpenForm(Of dlgFindContact)()
             Assert.Equal(1, dlg.dgrdContacts.Rows.Count)
             dlg.btnOK.PerformClick()
-            LanneroForm.CallPrivate(frm, "TimerQuery_Tick", frm.TimerQuery, EventArgs.Empty)
+            CallPrivate(frm, "TimerQuery_Tick", frm.TimerQuery, EventArgs.Empty)
             Assert.Equal("5550101201", frm.txtPhoneClient.Text)
             Assert.Equal("Greta Findley", frm.txtClientName.Text)
             Assert.Equal("14 Elm Road", frm.cmbAddressClient.Text)
@@ -115,7 +107,7 @@ Public Class CustomerTests
             Dim lstRefused As New List(Of Char)
             For Each chrKey As Char In {"5"c, "."c, ChrW(8), "a"c, "+"c, " "c}
                 Dim evKey As New KeyPressEventArgs(chrKey)
-                LanneroForm.CallPrivate(frm, "txtPhoneClient_KeyPress", frm.txtPhoneClient, evKey)
+                CallPrivate(frm, "txtPhoneClient_KeyPress", frm.txtPhoneClient, evKey)
                 If evKey.Handled Then lstRefused.Add(chrKey)
             Next
             Assert.Equal({"a"c, "+"c, " "c}, lstRefused.ToArray)
@@ -130,7 +122,7 @@ Public Class CustomerTests
             Rows("DELETE FROM dtCtAddr10105 WHERE ph = ?", "5550101401")
             TypeCustomer(frm, "5550101401", "Sam Saver", "9 Quay Street")
             MessageBoxes.Shown.Clear()
-            LanneroForm.CallPrivate(frm, "cmdSaveAddress_Click", frm.cmdSaveAddress, EventArgs.Empty)
+            CallPrivate(frm, "cmdSaveAddress_Click", frm.cmdSaveAddress, EventArgs.Empty)
             Dim dtCustomer As DataTable = Rows("SELECT nm, IdAddr FROM dtCtMstr10101 WHERE ph = ?", "5550101401")
             Dim dtAddress As DataTable = Rows("SELECT IdAddr, addr, cty, rxcd FROM dtCtAddr10105 WHERE ph = ?", "5550101401")
             Assert.Equal("Sam Saver", dtCustomer.Rows(0)("nm"))
@@ -152,13 +144,13 @@ Public Class CustomerTests
             Rows("DELETE FROM dtCtMstr10101 WHERE ph = ?", "5550101402")
             Rows("DELETE FROM dtCtAddr10105 WHERE ph = ?", "5550101402")
             TypeCustomer(frm, "5550101402", "Rita Repeat", "1 First Street")
-            LanneroForm.CallPrivate(frm, "cmdSaveAddress_Click", frm.cmdSaveAddress, EventArgs.Empty)
+            CallPrivate(frm, "cmdSaveAddress_Click", frm.cmdSaveAddress, EventArgs.Empty)
             Dim strFirstId As String = frm.cmbIdAddress.Text
             frm.txtClientName.Text = "Rita Renamed"
-            LanneroForm.CallPrivate(frm, "cmdSaveAddress_Click", frm.cmdSaveAddress, EventArgs.Empty)
+            CallPrivate(frm, "cmdSaveAddress_Click", frm.cmdSaveAddress, EventArgs.Empty)
             Assert.Equal(strFirstId, frm.cmbIdAddress.Text)
             frm.cmbAddressClient.Text = "2 Second Street"
-            LanneroForm.CallPrivate(frm, "cmdSaveAddress_Click", frm.cmdSaveAddress, EventArgs.Empty)
+            CallPrivate(frm, "cmdSaveAddress_Click", frm.cmdSaveAddress, EventArgs.Empty)
 
             Dim dtCustomer As DataTable = Rows("SELECT nm, addr FROM dtCtMstr10101 WHERE ph = ?", "5550101402")
             Assert.Equal(1, dtCustomer.Rows.Count)
@@ -186,9 +178,9 @@ Public Class CustomerTests
             Assert.False(frm.btnSavePhones.Enabled)
 
             TypeCustomer(frm, "5550101403", "Pia Phones", "5 Bell Road")
-            LanneroForm.CallPrivate(frm, "cmdSaveAddress_Click", frm.cmdSaveAddress, EventArgs.Empty)
+            CallPrivate(frm, "cmdSaveAddress_Click", frm.cmdSaveAddress, EventArgs.Empty)
             frm.txtMobilePhone.Text = "5550109403"
-            LanneroForm.CallPrivate(frm, "btnSavePhones_Click", frm.btnSavePhones, EventArgs.Empty)
+            CallPrivate(frm, "btnSavePhones_Click", frm.btnSavePhones, EventArgs.Empty)
             Dim dtPhones As DataTable = Rows("SELECT Rsdtlph, celPh FROM dtCtMstr10101 WHERE ph = ?", "5550101403")
             Assert.Equal("5550101403", dtPhones.Rows(0)("Rsdtlph"))
             Assert.Equal("5550109403", dtPhones.Rows(0)("celPh"))
@@ -197,7 +189,7 @@ Public Class CustomerTests
             frm.FindClientDataFields("5550101403")
             Assert.Equal("Pia Phones", frm.txtClientName.Text)
             Assert.True(frm.btnSavePhones.Enabled)
-            LanneroForm.CallPrivate(frm, "btnAddnewPhone_Click", Nothing, EventArgs.Empty)
+            CallPrivate(frm, "btnAddnewPhone_Click", Nothing, EventArgs.Empty)
             Assert.Equal("5550109403", frm.txtMobilePhone.Text)
         End Using
     End Sub
@@ -216,12 +208,12 @@ Public Class CustomerTests
             m_vstrDefaulCitySelected = "Main City"
             Try
                 frm.cmbAddressClient.Text = "12"
-                LanneroForm.CallPrivate(frm, "cmbAddressClient_TextUpdate", frm.cmbAddressClient, EventArgs.Empty)
-                LanneroForm.CallPrivate(frm, "TimerGoogleComplete_Tick", frm.TimerGoogleComplete, EventArgs.Empty)
+                CallPrivate(frm, "cmbAddressClient_TextUpdate", frm.cmbAddressClient, EventArgs.Empty)
+                CallPrivate(frm, "TimerGoogleComplete_Tick", frm.TimerGoogleComplete, EventArgs.Empty)
                 Assert.Empty(svcMaps.Requests)
                 frm.cmbAddressClient.Text = "12 Harb"
-                LanneroForm.CallPrivate(frm, "cmbAddressClient_TextUpdate", frm.cmbAddressClient, EventArgs.Empty)
-                LanneroForm.CallPrivate(frm, "TimerGoogleComplete_Tick", frm.TimerGoogleComplete, EventArgs.Empty)
+                CallPrivate(frm, "cmbAddressClient_TextUpdate", frm.cmbAddressClient, EventArgs.Empty)
+                CallPrivate(frm, "TimerGoogleComplete_Tick", frm.TimerGoogleComplete, EventArgs.Empty)
                 Assert.Equal(2, frm.cmbAddressClient.Items.Count)
                 Assert.Equal("12 Harbour Street, Main City", frm.cmbAddressClient.Items(0).ToString)
                 Assert.Equal("12 Harb", frm.cmbAddressClient.Text)
@@ -251,7 +243,7 @@ Public Class CustomerTests
                 Rows("DELETE FROM dtCtAddr10105 WHERE ph = ?", "5550101501")
                 TypeCustomer(frm, "5550101501", "Wendy Webmember", "8 Web Street")
                 frm.txtSelectedEmail.Text = "wendy@example.com"
-                LanneroForm.CallPrivate(frm, "cmdSaveAddress_Click", frm.cmdSaveAddress, EventArgs.Empty)
+                CallPrivate(frm, "cmdSaveAddress_Click", frm.cmdSaveAddress, EventArgs.Empty)
 
                 Assert.Equal({"GET /api/c2k/members?phone=5550101501", "POST /api/c2k/members", "POST /api/c2k/members/4711/addresses"}, svcWeb.Requests.Select(Function(r) r(0) & " " & r(1)).ToArray)
                 Dim dicMember As Dictionary(Of String, Object) = New Web.Script.Serialization.JavaScriptSerializer().DeserializeObject(svcWeb.Requests(1)(2))
@@ -282,10 +274,10 @@ Public Class CustomerTests
             frm.txtPhoneClient.Text = "5550101502"
             frm.txtSelectedEmail.Text = "ann@example.com"
             frm.vTextBoxASMemberID.Text = "12"
-            LanneroForm.CallPrivate(frm, "btnFindASMemberList_Click", frm.btnFindASMemberList, EventArgs.Empty)
+            CallPrivate(frm, "btnFindASMemberList_Click", frm.btnFindASMemberList, EventArgs.Empty)
             For Each rdbKind As RadioButton In {frm.rdbSrcAsPhone, frm.rdbSrcAsEmail, frm.rdbSrcAsMemberID}
                 rdbKind.Checked = True
-                LanneroForm.CallPrivate(frm, "btnSearchASMembers_Click", frm.btnSearchASMembers, EventArgs.Empty)
+                CallPrivate(frm, "btnSearchASMembers_Click", frm.btnSearchASMembers, EventArgs.Empty)
             Next
             Assert.Equal({"/api/c2k/members?phone=5550101502", "/api/c2k/members?email=ann%40example.com", "/api/c2k/members/12"}, svcWeb.Requests.Select(Function(r) r(1)).ToArray)
 
@@ -293,7 +285,7 @@ Public Class CustomerTests
             frm.vTextBoxASMemberID.Text = ""
             frm.txtSelectedEmail.Text = ""
             frm.dgrdListQueueTime.CurrentCell = frm.dgrdListQueueTime.Rows(0).Cells(0)
-            LanneroForm.CallPrivate(frm, "btnSelectAsSrc_Click", frm.btnSelectAsSrc, EventArgs.Empty)
+            CallPrivate(frm, "btnSelectAsSrc_Click", frm.btnSelectAsSrc, EventArgs.Empty)
             Assert.Equal("12", frm.vTextBoxASMemberID.Text)
             Assert.Equal("ann@example.com", frm.txtSelectedEmail.Text)
             Assert.Equal("Ann Lee", frm.txtClientName.Text)
@@ -309,7 +301,7 @@ Public Class CustomerTests
             Rows("INSERT INTO dtSoBlup20130 (IdOrd, INVOICE_ID, PAYMENT_ACCOUNT, ph, nm, dt) VALUES ('A1', 'TK-OLD', 'xxxx1111', ?, 'Tom Token', '2026-01-01'), ('A2', 'TK-NEW', 'xxxx2222', ?, 'Tom Token', '2026-02-01')", "5550101503", "5550101503")
             frm.txtPhoneClient.Text = "5550101503"
             frm.txtClientName.Text = "Tom Token"
-            LanneroForm.CallPrivate(frm, "tstBtnShowTokens_Click", frm.tstBtnShowTokens, EventArgs.Empty)
+            CallPrivate(frm, "tstBtnShowTokens_Click", frm.tstBtnShowTokens, EventArgs.Empty)
             Assert.Equal(2, GridRows(frm.dgrdMemberTokenList))
             Assert.Equal("TK-NEW", frm.vTextBoxMemberLastTokenNo.Text)
         End Using
@@ -328,7 +320,7 @@ Public Class CustomerTests
             Using frm As frmLanneRo = LanneroForm.Create()
                 Assert.Equal({"Consumer Invoice", "Tax Credit Invoice"}, frm.lstFiscalDocTypes.Items.Cast(Of Object).Select(Function(o) o.ToString).ToArray)
                 frm.chkUseTaxID.Checked = True
-                LanneroForm.CallPrivate(frm, "chkUseTaxID_Click", frm.chkUseTaxID, EventArgs.Empty)
+                CallPrivate(frm, "chkUseTaxID_Click", frm.chkUseTaxID, EventArgs.Empty)
                 Assert.True(VisibleSet(frm.tlpPanelTaxIDInfo))
                 frm.lstFiscalDocTypes.SelectedIndex = 1
                 Assert.Equal("14", frm.lstFiscalDocTypeID.Text)
@@ -361,7 +353,7 @@ Public Class CustomerTests
             Rows("INSERT INTO dtSoRtOh20109 (IdOrd, sttus, dt, Ph) VALUES ('900301', 'DRAFT', NOW(), ?)", "5550101301")
             frmMain.txtPhoneClient.Text = "5550101301"
             MessageBoxes.Shown.Clear()
-            LanneroForm.CallPrivate(frmMain, "btnClientProfile_Click", frmMain.btnClientProfile, EventArgs.Empty)
+            CallPrivate(frmMain, "btnClientProfile_Click", frmMain.btnClientProfile, EventArgs.Empty)
             Using frm As frmContacts = OpenForm(Of frmContacts)()
                 Application.DoEvents()
                 Assert.Equal("Carl Contact", frm.txtCustomerName.Text)
@@ -385,13 +377,13 @@ Public Class CustomerTests
             Rows("INSERT INTO dtSoRtOh20109 (IdOrd, sttus, dt, Ph) VALUES ('900304', 'DRAFT', NOW(), ?)", "5550101304")
             frmMain.txtPhoneClient.Text = "5550101304"
             frmMain.rdbOrderModeSales.Checked = True
-            LanneroForm.CallPrivate(frmMain, "btnClientProfile_Click", frmMain.btnClientProfile, EventArgs.Empty)
+            CallPrivate(frmMain, "btnClientProfile_Click", frmMain.btnClientProfile, EventArgs.Empty)
             Dim frm As frmContacts = OpenForm(Of frmContacts)()
             Application.DoEvents()
             frm.dgrdMyOrders.CurrentCell = frm.dgrdMyOrders.Rows(0).Cells(0)
-            LanneroForm.CallPrivate(frm, "btnCopyOrder_Click", frm.btnCopyOrder, EventArgs.Empty)
+            CallPrivate(frm, "btnCopyOrder_Click", frm.btnCopyOrder, EventArgs.Empty)
             Assert.True(frm.IsDisposed)
-            LanneroForm.CallPrivate(frmMain, "TimerQuery_Tick", frmMain.TimerQuery, EventArgs.Empty)
+            CallPrivate(frmMain, "TimerQuery_Tick", frmMain.TimerQuery, EventArgs.Empty)
             Assert.True(frmMain.rdbOrderModeDraft.Checked)
             Assert.False(frmMain.TimerQuery.Enabled)
         End Using
@@ -440,10 +432,10 @@ Public Class CustomerTests
         AddCustomer("5550101303", "Ada Addressbook", "", "")
         Rows("DELETE FROM dtCtAddr10105 WHERE ph = ?", "5550101303")
         Using frm As frmContacts = ShowContact("5550101303")
-            LanneroForm.CallPrivate(frm, "btnAddNewAddress_Click", frm.btnAddNewAddress, EventArgs.Empty)
+            CallPrivate(frm, "btnAddNewAddress_Click", frm.btnAddNewAddress, EventArgs.Empty)
             frm.txtAddressClientNew.Text = "77 Harbour Street"
             frm.cmbCityClient0.Text = "Main City"
-            LanneroForm.CallPrivate(frm, "cmdSaveAddress_Click", frm.cmdSaveAddress, EventArgs.Empty)
+            CallPrivate(frm, "cmdSaveAddress_Click", frm.cmdSaveAddress, EventArgs.Empty)
             Dim dtBook As DataTable = Rows("SELECT IdAddr, addr, cty FROM dtCtAddr10105 WHERE ph = ?", "5550101303")
             Assert.Equal(1, dtBook.Rows.Count)
             Assert.Equal("77 Harbour Street", dtBook.Rows(0)("addr"))
@@ -451,7 +443,7 @@ Public Class CustomerTests
             Assert.Equal(dtBook.Rows(0)("IdAddr").ToString, frm.cmbIdAddress.Items(0).ToString)
 
             frm.dgvGridQuery.CurrentCell = frm.dgvGridQuery.Rows(0).Cells(0)
-            LanneroForm.CallPrivate(frm, "btnDeleteAddressBook_Click", frm.btnDeleteAddressBook, EventArgs.Empty)
+            CallPrivate(frm, "btnDeleteAddressBook_Click", frm.btnDeleteAddressBook, EventArgs.Empty)
             Assert.Equal(0, Rows("SELECT IdAddr FROM dtCtAddr10105 WHERE ph = ?", "5550101303").Rows.Count)
             Assert.Equal(0, GridRows(frm.dgvGridQuery))
         End Using
@@ -467,9 +459,9 @@ Public Class CustomerTests
                                             New Object() {frm.btnAddCategory, frm.cmbCategory, "dtCrCtgr60199", "des"}, New Object() {frm.btnAddskillPriority, frm.cmbPriority, "dtAcSkll55116", "Dsc"}}
                 Rows("DELETE FROM " & objList(2).ToString & " WHERE " & objList(3).ToString & " = 'Riverside North'")
                 For intTimes As Integer = 1 To 2
-                    LanneroForm.CallPrivate(frm, "btnAddTerritory_Click", objList(0), EventArgs.Empty)
+                    CallPrivate(frm, "btnAddTerritory_Click", objList(0), EventArgs.Empty)
                     frm.txtAddValueField.Text = "Riverside North"
-                    LanneroForm.CallPrivate(frm, "btnSaveNew_Click", frm.btnSaveNew, EventArgs.Empty)
+                    CallPrivate(frm, "btnSaveNew_Click", frm.btnSaveNew, EventArgs.Empty)
                 Next
                 Assert.Equal(1, Rows("SELECT * FROM " & objList(2).ToString & " WHERE " & objList(3).ToString & " = 'Riverside North'").Rows.Count)
                 Assert.Contains("Riverside North", CType(objList(1), ComboBox).Items.Cast(Of Object).Select(Function(o) o.ToString))
@@ -486,10 +478,10 @@ Public Class CustomerTests
         AddCustomer("5550101305", "Fiona Findme", "6 Oak Lane", "Main City")
         Using frm As frmContacts = ShowContact("")
             frm.txtCustomerName.Text = "Findme"
-            LanneroForm.CallPrivate(frm, "btnFind_Click", frm.btnFind, EventArgs.Empty)
+            CallPrivate(frm, "btnFind_Click", frm.btnFind, EventArgs.Empty)
             Dim dlg As dlgFindContact = OpenForm(Of dlgFindContact)()
             dlg.btnOK.PerformClick()
-            LanneroForm.CallPrivate(frm, "TimerQuery_Tick", frm.TimerQuery, EventArgs.Empty)
+            CallPrivate(frm, "TimerQuery_Tick", frm.TimerQuery, EventArgs.Empty)
             Assert.Equal("5550101305", frm.txtCustomerPhone.Text)
             Assert.Equal("Fiona Findme", frm.txtCustomerName.Text)
         End Using
@@ -500,9 +492,9 @@ Public Class CustomerTests
     <Fact>
     Public Sub CustomLabelIsKeptForTheNextOpening()
         Using frm As frmContacts = ShowContact("")
-            LanneroForm.CallPrivate(frm, "LabelCustom_Click", frm.Label79, EventArgs.Empty)
+            CallPrivate(frm, "LabelCustom_Click", frm.Label79, EventArgs.Empty)
             frm.txtCustomNewLabel.Text = "Allergies:"
-            LanneroForm.CallPrivate(frm, "btnSaveNewLabel_Click", frm.btnSaveNewLabel, EventArgs.Empty)
+            CallPrivate(frm, "btnSaveNewLabel_Click", frm.btnSaveNewLabel, EventArgs.Empty)
         End Using
         Using frm As frmContacts = ShowContact("")
             Assert.Equal("Allergies:", frm.Label79.Text)

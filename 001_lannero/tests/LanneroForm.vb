@@ -25,12 +25,4 @@ Public Module LanneroForm
         Return frm
     End Function
 
-    ''' <summary>
-    ''' Calls a member that the form keeps Private, as its own controls' events would.
-    ''' </summary>
-    Public Function CallPrivate(ByVal obj As Object, ByVal strName As String, ByVal ParamArray args() As Object) As Object
-        Dim m = obj.GetType().GetMethod(strName, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public)
-        Return m.Invoke(obj, args)
-    End Function
-
 End Module

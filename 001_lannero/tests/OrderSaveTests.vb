@@ -481,7 +481,7 @@ Public Class OrderSaveTests
             Click(frm.cmdFilterCallsQV)
             Dim rowOrder As DataGridViewRow = frm.dgrdMyOrders.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells("IdOrd").Value.ToString = vstrOrderNo)
             frm.dgrdMyOrders.CurrentCell = rowOrder.Cells("IdOrd")
-            LanneroForm.CallPrivate(frm, "dgrdMyOrders_CellDoubleClick", frm.dgrdMyOrders, New DataGridViewCellEventArgs(0, rowOrder.Index))
+            CallPrivate(frm, "dgrdMyOrders_CellDoubleClick", frm.dgrdMyOrders, New DataGridViewCellEventArgs(0, rowOrder.Index))
             Assert.True(Shown(frm.tlpFN6LastOrderInfo))
             Assert.Equal(vstrOrderNo, frm.txtCPInfo46LOFOrderID.Text.Trim)
             Assert.Equal("NEW", frm.txtCPInfo51LOFStatus.Text.Trim)

@@ -16,7 +16,7 @@ Public Class OrderingTests
         frm.txtPhoneClient.Text = "5550100001"
         frm.cmbOrderType.SelectedIndex = 0
         frm.cmbStores.SelectedIndex = 0
-        LanneroForm.CallPrivate(frm, "cmbStores_SelectionChangeCommitted", frm.cmbStores, EventArgs.Empty)
+        CallPrivate(frm, "cmbStores_SelectionChangeCommitted", frm.cmbStores, EventArgs.Empty)
         SyncLock MessageBoxes.Shown
             MessageBoxes.Shown.Clear()
         End SyncLock
@@ -41,7 +41,7 @@ Public Class OrderingTests
     ''' </summary>
     Private Shared Sub Product(ByVal frm As frmLanneRo, ByVal pItemCode As String)
         Dim btnProduct As Button = Enumerable.Range(1, 61).Select(Function(i) CType(frm.Controls.Find("btnPrd" & i.ToString("00"), True)(0), Button)).First(Function(btn) CStr(btn.Tag) = pItemCode)
-        LanneroForm.CallPrivate(frm, "btnPrd_Click", btnProduct, EventArgs.Empty)
+        CallPrivate(frm, "btnPrd_Click", btnProduct, EventArgs.Empty)
     End Sub
 
     Private Shared Function Cell(ByVal frm As frmLanneRo, ByVal pRow As Integer, ByVal pCell As Integer) As String
@@ -50,20 +50,6 @@ Public Class OrderingTests
 
     Private Shared Function Lines(ByVal frm As frmLanneRo) As String()
         Return frm.grdShoppingCar.Rows.Cast(Of DataGridViewRow).Select(Function(r) Convert.ToString(r.Cells(2).Value).Trim).ToArray
-    End Function
-
-    ''' <summary>
-    ''' Raises the button's Click the way a click does, through the handlers joined to it.
-    ''' </summary>
-    Private Shared Sub RaiseClick(ByVal ctl As Control)
-        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(ctl, {EventArgs.Empty})
-    End Sub
-
-    ''' <summary>
-    ''' Whether the control itself was made visible (the form is not shown).
-    ''' </summary>
-    Private Shared Function VisibleSet(ByVal ctl As Control) As Boolean
-        Return CBool(GetType(Control).GetField("is_visible", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(ctl))
     End Function
 
     Private Shared Sub SelectLine(ByVal frm As frmLanneRo, ByVal pRow As Integer)
@@ -84,10 +70,10 @@ Public Class OrderingTests
     <Fact>
     Public Sub ChoosingADeliveryZoneSendsTheOrderToTheStoreThatServesIt()
         Using frm As frmLanneRo = NewOrder()
-            LanneroForm.CallPrivate(frm, "btnRefreshZones_Click", frm.btnRefreshZones, EventArgs.Empty)
+            CallPrivate(frm, "btnRefreshZones_Click", frm.btnRefreshZones, EventArgs.Empty)
             Assert.Equal({"Downtown", "Hillside"}, frm.ctCmbDeliveryZone.Items.Cast(Of String).ToArray)
             frm.ctCmbDeliveryZone.SelectedIndex = 1
-            LanneroForm.CallPrivate(frm, "ctCmbDeliveryZone_SelectionChangeCommitted", frm.ctCmbDeliveryZone, EventArgs.Empty)
+            CallPrivate(frm, "ctCmbDeliveryZone_SelectionChangeCommitted", frm.ctCmbDeliveryZone, EventArgs.Empty)
             Assert.Equal("North Store", frm.cmbStores.Text)
             Assert.Equal("002", frm.cmbStoresId.Text)
             Assert.Equal("Hillside", frm.ctCmbDeliveryZone.Text)
@@ -98,7 +84,7 @@ Public Class OrderingTests
     Public Sub ChoosingAStoreKeepsItsCodeForTheOrderAndListsOnlyItsZones()
         Using frm As frmLanneRo = NewOrder()
             frm.cmbStores.SelectedIndex = 1
-            LanneroForm.CallPrivate(frm, "cmbStores_SelectionChangeCommitted", frm.cmbStores, EventArgs.Empty)
+            CallPrivate(frm, "cmbStores_SelectionChangeCommitted", frm.cmbStores, EventArgs.Empty)
             Assert.Equal("002", frm.cmbStoresId.Text)
             Assert.Equal({"Hillside"}, frm.ctCmbDeliveryZone.Items.Cast(Of String).ToArray)
             Assert.Equal({"Delivery", "Pick Up"}, frm.cmbOrderType.Items.Cast(Of String).ToArray)
@@ -111,9 +97,9 @@ Public Class OrderingTests
     <Fact>
     Public Sub ChoosingACompanyLoadsItsSettings()
         Using frm As frmLanneRo = NewOrder()
-            LanneroForm.CallPrivate(frm, "btnSelCompany_Click", frm.btnSelCompanyOrd, EventArgs.Empty)
+            CallPrivate(frm, "btnSelCompany_Click", frm.btnSelCompanyOrd, EventArgs.Empty)
             frm.cmbCompanySelected.SelectedIndex = frm.cmbCompanySelected.Items.IndexOf("Second Company")
-            LanneroForm.CallPrivate(frm, "btnCloseCompanySel_Click", frm.btnCloseCompanySel, EventArgs.Empty)
+            CallPrivate(frm, "btnCloseCompanySel_Click", frm.btnCloseCompanySel, EventArgs.Empty)
             Assert.Equal("Second Company", EvviTixVariables.m_gvstrCompanyDefaultCompanyName)
             Assert.Equal("Welcome to Second", EvviTixVariables.m_gvstrCompanyDefaultWelcomeMsg)
         End Using
@@ -140,7 +126,7 @@ Public Class OrderingTests
             Category(frm, "PIZZAS")
             Product(frm, "P100")
             Assert.Equal("Pepperoni", frm.btnPrd01.Text)
-            LanneroForm.CallPrivate(frm, "btnMenu16GoBack_Click", frm.btnMenu16GoBack, EventArgs.Empty)
+            CallPrivate(frm, "btnMenu16GoBack_Click", frm.btnMenu16GoBack, EventArgs.Empty)
             Assert.Equal("Cheese Pizza", frm.btnPrd01.Text)
             Assert.Equal("Pasta", frm.btnPrd02.Text)
             Assert.Empty(Told())
@@ -152,7 +138,7 @@ Public Class OrderingTests
         Using frm As frmLanneRo = NewOrder()
             Category(frm, "PIZZAS")
             Category(frm, "DRINKS")
-            LanneroForm.CallPrivate(frm, "btnMenu16GoBack_Click", frm.btnMenu16GoBack, EventArgs.Empty)
+            CallPrivate(frm, "btnMenu16GoBack_Click", frm.btnMenu16GoBack, EventArgs.Empty)
             Assert.Equal("Cheese Pizza", frm.btnPrd01.Text)
             Assert.Empty(Told())
         End Using
@@ -225,7 +211,7 @@ Public Class OrderingTests
             Product(frm, "P100")
             Category(frm, "PIZZAS")
             SelectLine(frm, 0)
-            LanneroForm.CallPrivate(frm, "grdShoppingCar_DoubleClick", frm.grdShoppingCar, EventArgs.Empty)
+            CallPrivate(frm, "grdShoppingCar_DoubleClick", frm.grdShoppingCar, EventArgs.Empty)
             Assert.Equal({"Meats"}, frm.ctToolBarModifiers.Items.Cast(Of ToolStripItem).Select(Function(btn) btn.Text).ToArray)
             frm.ctToolBarModifiers.Items(0).PerformClick()
             Product(frm, "T20")
@@ -279,7 +265,7 @@ Public Class OrderingTests
                 Category(frm, "PIZZAS")
                 Product(frm, "P300")
                 Assert.Equal({"Tomato sauce", "Cream sauce"}, {frm.btnPrdFC01.Text, frm.btnPrdFC02.Text})
-                LanneroForm.CallPrivate(frm, "btnPrdFC_Click", frm.btnPrdFC02, EventArgs.Empty)
+                CallPrivate(frm, "btnPrdFC_Click", frm.btnPrdFC02, EventArgs.Empty)
                 Assert.Equal({"Pasta", "Cream sauce"}, Lines(frm))
                 Assert.Equal("S2", Cell(frm, 1, 20))
                 Assert.Equal("1", Cell(frm, 1, 33))
@@ -300,7 +286,7 @@ Public Class OrderingTests
                 Product(frm, "C500")
                 Assert.StartsWith("Combo:", frm.lblLabe268FCQuestionHdr.Text)
                 Assert.Equal("D200", CStr(frm.btnPrdFC01.Tag))
-                LanneroForm.CallPrivate(frm, "btnPrdFC_Click", frm.btnPrdFC01, EventArgs.Empty)
+                CallPrivate(frm, "btnPrdFC_Click", frm.btnPrdFC01, EventArgs.Empty)
                 Assert.Equal({"Pizza and drink", "Soda"}, Lines(frm))
                 Assert.Equal("0", Cell(frm, 1, 4))
                 Assert.Equal("500", Cell(frm, 1, 34))
@@ -329,7 +315,7 @@ Public Class OrderingTests
                 Assert.Equal("Half & Half:  Split ( 2 of 2 )", frm.lblLabe268FCQuestionHdr.Text)
                 RaiseClick(frm.btnMenu21BackFC)
                 Assert.Equal("Half & Half:  Split ( 1 of 2 )", frm.lblLabe268FCQuestionHdr.Text)
-                LanneroForm.CallPrivate(frm, "btnPrdFC_Click", frm.btnPrdFC01, EventArgs.Empty)
+                CallPrivate(frm, "btnPrdFC_Click", frm.btnPrdFC01, EventArgs.Empty)
                 Assert.Equal({"Pizza half and half", "Pepperoni half"}, Lines(frm))
                 Assert.Equal("H100", Cell(frm, 1, 6))
                 Assert.Equal("HL", Cell(frm, 1, 19))
@@ -338,7 +324,7 @@ Public Class OrderingTests
 
                 ' The right half is chosen on the next page; Cancel then closes the panel.
                 RaiseClick(frm.btnMenu22ForwardFC)
-                LanneroForm.CallPrivate(frm, "btnPrdFC_Click", frm.btnPrdFC01, EventArgs.Empty)
+                CallPrivate(frm, "btnPrdFC_Click", frm.btnPrdFC01, EventArgs.Empty)
                 Assert.Equal("HR", Cell(frm, 2, 19))
                 Assert.Equal("12.50", frm.txtOrderGranTotal.Text)
                 Assert.True(VisibleSet(frm.grpCtFrame24FC))
@@ -359,10 +345,10 @@ Public Class OrderingTests
             Using frm As frmLanneRo = NewOrder()
                 Category(frm, "PIZZAS")
                 Product(frm, "H100")
-                LanneroForm.CallPrivate(frm, "btnPrdFC_Click", frm.btnPrdFC02, EventArgs.Empty)
+                CallPrivate(frm, "btnPrdFC_Click", frm.btnPrdFC02, EventArgs.Empty)
                 Assert.StartsWith("Question:", frm.lblLabe268FCQuestionHdr.Text)
                 Assert.Equal("XC", CStr(frm.btnPrdFC01.Tag))
-                LanneroForm.CallPrivate(frm, "btnPrdFC_Click", frm.btnPrdFC01, EventArgs.Empty)
+                CallPrivate(frm, "btnPrdFC_Click", frm.btnPrdFC01, EventArgs.Empty)
                 Assert.Equal({"Pizza half and half", "Ham half", "Extra cheese"}, Lines(frm))
                 Assert.Equal(Cell(frm, 1, 29), Cell(frm, 2, 30))
                 Assert.Equal("1", Cell(frm, 2, 33))
@@ -386,7 +372,7 @@ Public Class OrderingTests
             frm.ctToolBarOfertas.Items(0).PerformClick()
             Assert.Equal(2, frm.grdItemsMod0.Rows.Count)
             Assert.Empty(Lines(frm))
-            LanneroForm.CallPrivate(frm, "btnMenu19OkModifierGrids_Click", frm.btnMenu19OkModifierGrids, EventArgs.Empty)
+            CallPrivate(frm, "btnMenu19OkModifierGrids_Click", frm.btnMenu19OkModifierGrids, EventArgs.Empty)
             Assert.Equal({"Cheese Pizza (family)", "Soda (family)"}, Lines(frm))
             Assert.Equal("2", Cell(frm, 0, 0))
             Assert.Equal("20.00", frm.txtOrderGranSubTotal.Text)
@@ -403,9 +389,9 @@ Public Class OrderingTests
         Using frm As frmLanneRo = NewOrder()
             Category(frm, "PIZZAS")
             Product(frm, "P300")
-            LanneroForm.CallPrivate(frm, "btnDiscountList_Click", frm.btnDiscountList, EventArgs.Empty)
+            CallPrivate(frm, "btnDiscountList_Click", frm.btnDiscountList, EventArgs.Empty)
             frm.lstPaymentMethodPixel5.SelectedIndex = frm.lstPaymentMethodPixel5.Items.IndexOf("Coupon 3 off")
-            LanneroForm.CallPrivate(frm, "btnApplyDiscountList44_Click", frm.btnApplyDiscountList44, EventArgs.Empty)
+            CallPrivate(frm, "btnApplyDiscountList44_Click", frm.btnApplyDiscountList44, EventArgs.Empty)
             Assert.Equal({"Pasta", "Coupon 3 off"}, Lines(frm))
             Assert.Equal("-3", Cell(frm, 1, 4))
             Assert.Equal("9.00", frm.txtOrderGranSubTotal.Text)
@@ -419,17 +405,17 @@ Public Class OrderingTests
     Public Sub TheTotalTakesThePercentDiscountOffAndAddsTaxServiceChargeAndTip()
         Using frm As frmLanneRo = NewOrder()
             PizzaWithPepperoni(frm)
-            LanneroForm.CallPrivate(frm, "btnDiscountList_Click", frm.btnDiscountList, EventArgs.Empty)
+            CallPrivate(frm, "btnDiscountList_Click", frm.btnDiscountList, EventArgs.Empty)
             frm.lstPaymentMethodPixel5.SelectedIndex = frm.lstPaymentMethodPixel5.Items.IndexOf("Ten percent")
             frm.chkCPInfEnbldDiscountPercent.Checked = True
-            LanneroForm.CallPrivate(frm, "btnApplyDiscountList44_Click", frm.btnApplyDiscountList44, EventArgs.Empty)
+            CallPrivate(frm, "btnApplyDiscountList44_Click", frm.btnApplyDiscountList44, EventArgs.Empty)
             frm.txtOtherCharges2.Text = "2.00"
             frm.txtPropinaVoluntaria.Text = "1"
             Assert.Equal("11.50", frm.txtOrderGranSubTotal.Text)
             Assert.Equal("1.15", frm.txtOtherCharges1.Text)
             Assert.Equal("1.15", frm.txtOrderGranTotalTax.Text)
             Assert.Equal("14.50", frm.txtOrderGranTotal.Text)
-            LanneroForm.CallPrivate(frm, "btnDeleteDiscount_Click", frm.btnDeleteDiscount, EventArgs.Empty)
+            CallPrivate(frm, "btnDeleteDiscount_Click", frm.btnDeleteDiscount, EventArgs.Empty)
             Assert.Equal({"Cheese Pizza", "Pepperoni"}, Lines(frm))
             Assert.Equal("15.65", frm.txtOrderGranTotal.Text)
         End Using
@@ -445,11 +431,11 @@ Public Class OrderingTests
             Category(frm, "PIZZAS")
             Product(frm, "P300")
             SelectLine(frm, 0)
-            LanneroForm.CallPrivate(frm, "btnChanceProduct_Click", frm.btnChanceProduct, EventArgs.Empty)
+            CallPrivate(frm, "btnChanceProduct_Click", frm.btnChanceProduct, EventArgs.Empty)
             Assert.Equal("Pasta", frm.txtCPInf62SelProdNewPrice.Text)
             frm.txtCPInf87QtyProdNewQty.Text = "2"
             frm.txtCPInf88PriceProdNewPrice.Text = "8"
-            LanneroForm.CallPrivate(frm, "btnMenu55OkChangePrd_Click", frm.btnMenu55OkChangePrd, EventArgs.Empty)
+            CallPrivate(frm, "btnMenu55OkChangePrd_Click", frm.btnMenu55OkChangePrd, EventArgs.Empty)
             Assert.Equal("2", Cell(frm, 0, 0))
             Assert.Equal("16", Cell(frm, 0, 4))
             Assert.Equal("16.00", frm.txtOrderGranTotal.Text)
@@ -464,7 +450,7 @@ Public Class OrderingTests
             Category(frm, "DRINKS")
             Product(frm, "D200")
             SelectLine(frm, 0)
-            LanneroForm.CallPrivate(frm, "tstbtnCut_Click", frm.tstbtnCut, EventArgs.Empty)
+            CallPrivate(frm, "tstbtnCut_Click", frm.tstbtnCut, EventArgs.Empty)
             Assert.Equal({"Soda"}, Lines(frm))
             Assert.Equal("2.50", frm.txtOrderGranTotal.Text)
         End Using
@@ -482,11 +468,11 @@ Public Class OrderingTests
             SelectLine(frm, 0)
             frm.tsbtnProductNote.PerformClick()
             frm.txtOrderNote0Products.Text = "no cheese"
-            LanneroForm.CallPrivate(frm, "btnMenu6ProductNote_Click", frm.btnMenu6ProductNote, EventArgs.Empty)
+            CallPrivate(frm, "btnMenu6ProductNote_Click", frm.btnMenu6ProductNote, EventArgs.Empty)
             Assert.Equal("no cheese", Cell(frm, 0, 15))
             frm.tsbtnProductNote.PerformClick()
             frm.txtOrderNote0Products.Text = "a very long product note"
-            LanneroForm.CallPrivate(frm, "btnMenu6ProductNote_Click", frm.btnMenu6ProductNote, EventArgs.Empty)
+            CallPrivate(frm, "btnMenu6ProductNote_Click", frm.btnMenu6ProductNote, EventArgs.Empty)
             Assert.Equal("no cheese", Cell(frm, 0, 15))
             Assert.Contains(Told(), Function(t) t.Contains("The note exceed the maximum length available."))
         End Using
@@ -501,9 +487,9 @@ Public Class OrderingTests
                 Category(frm, "PIZZAS")
                 Product(frm, "P300")
                 frm.tsbtnCustomNote.PerformClick()
-                LanneroForm.CallPrivate(frm, "btnKitchenComment_Click", frm.btnKitchenComment, EventArgs.Empty)
+                CallPrivate(frm, "btnKitchenComment_Click", frm.btnKitchenComment, EventArgs.Empty)
                 frm.txtPixelCustomNote.Text = "well done"
-                LanneroForm.CallPrivate(frm, "btnClosePixelCustomNote_Click", frm.btnClosePixelCustomNote, EventArgs.Empty)
+                CallPrivate(frm, "btnClosePixelCustomNote_Click", frm.btnClosePixelCustomNote, EventArgs.Empty)
                 Assert.Equal({"Pasta", "well done"}, Lines(frm))
                 Assert.Equal("K1", Cell(frm, 1, 6))
                 Assert.Equal("well done", Cell(frm, 1, 15))
@@ -522,7 +508,7 @@ Public Class OrderingTests
         frm.btnCustomComments5.Text = frm.FindItemNameInfo2("N1")
         frm.btnCustomComments5.Tag = "N1"
         m_vintPolicyEnabledRequestTypeCustomAmount5 = pRequestAmount
-        LanneroForm.CallPrivate(frm, "btnCustomComments5_Click", frm.btnCustomComments5, EventArgs.Empty)
+        CallPrivate(frm, "btnCustomComments5_Click", frm.btnCustomComments5, EventArgs.Empty)
     End Sub
 
     <Fact>

@@ -70,30 +70,6 @@ Public Class TelephonyTests
     End Function
 
     ''' <summary>
-    ''' A click on a control or menu item of a form, through the handler its Click event is joined
-    ''' to (the form is not shown, so PerformClick would not reach it), then the posted events.
-    ''' </summary>
-    Private Shared Sub Click(ByVal frm As Form, ByVal strControl As String)
-        Dim ctls() As Control = frm.Controls.Find(strControl, True)
-        LanneroForm.CallPrivate(frm, strControl & "_Click", If(ctls.Length > 0, ctls(0), CObj(frm)), EventArgs.Empty)
-        Application.DoEvents()
-    End Sub
-
-    ''' <summary>A click on a control through its Click event, so that what the event is joined to runs.</summary>
-    Private Shared Sub RaiseClick(ByVal ctl As Control)
-        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(ctl, {EventArgs.Empty})
-        Application.DoEvents()
-    End Sub
-
-    ''' <summary>
-    ''' Whether the control itself was made visible (the form is not shown, so Visible, which also
-    ''' asks the form, is False for all of its controls).
-    ''' </summary>
-    Private Shared Function VisibleSet(ByVal ctl As Control) As Boolean
-        Return CBool(GetType(Control).GetField("is_visible", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(ctl))
-    End Function
-
-    ''' <summary>
     ''' The campaign chosen for the station, read when the screen loads: profile TELPROF, outbound
     ''' script TSO and inbound script TSI (each on or off), dispositions bound to its calls or not.
     ''' </summary>
@@ -106,7 +82,7 @@ Public Class TelephonyTests
     End Sub
 
     Private Shared Sub PressEnterInNumberToDial(ByVal frm As frmLanneRo)
-        LanneroForm.CallPrivate(frm, "cmbNumberToDial_KeyDown", frm.cmbNumberToDial, New KeyEventArgs(Keys.Enter))
+        CallPrivate(frm, "cmbNumberToDial_KeyDown", frm.cmbNumberToDial, New KeyEventArgs(Keys.Enter))
         Application.DoEvents()
     End Sub
 
@@ -271,7 +247,7 @@ Public Class TelephonyTests
             Assert.Equal("Hold", frm.cmdHold.Text)
 
             frm.SliderSpkVol.Value = 8
-            LanneroForm.CallPrivate(frm, "SliderSpkVol_Scroll", frm.SliderSpkVol, EventArgs.Empty)
+            CallPrivate(frm, "SliderSpkVol_Scroll", frm.SliderSpkVol, EventArgs.Empty)
             Assert.Equal(200, frm.vsuao.GetSpkVolume())
             frm.chkMuteSpk.Checked = True
             Assert.Equal("x", frm.lblimgspk.Text)
@@ -428,16 +404,16 @@ Public Class TelephonyTests
         Sql("INSERT INTO dtAgchng20101 (hstnm, ExtNo, enbld, cut) VALUES (?, '', 1, 0)", HostName)
         Using frm As frmLanneRo = CreateOnlineForm()
             For i As Integer = 0 To CInt(EvviTixVariables.m_vlongTimeInSecondsForStatusShow) + 1
-                LanneroForm.CallPrivate(frm, "TimerRefreshUsers_Tick", frm, EventArgs.Empty)
+                CallPrivate(frm, "TimerRefreshUsers_Tick", frm, EventArgs.Empty)
             Next
             Assert.Equal("Coaching", StationStatus())
             Assert.Equal(0, CInt(Rows("SELECT enbld FROM dtAgchng20101 WHERE hstnm = ?", HostName).Rows(0)(0)))
-            LanneroForm.CallPrivate(frm, "TimerNotify_Tick", frm, EventArgs.Empty)
+            CallPrivate(frm, "TimerNotify_Tick", frm, EventArgs.Empty)
             Assert.Equal("Coaching :", frm.lblPauseAgent.Text)
 
             Sql("DELETE FROM dtAgchng20101 WHERE hstnm = ?", HostName)
             For i As Integer = 0 To CInt(EvviTixVariables.m_vlongTimeInSecondsForStatusShow) + 1
-                LanneroForm.CallPrivate(frm, "TimerRefreshUsers_Tick", frm, EventArgs.Empty)
+                CallPrivate(frm, "TimerRefreshUsers_Tick", frm, EventArgs.Empty)
             Next
             Assert.Equal("Restarting", StationStatus())
         End Using
@@ -452,11 +428,11 @@ Public Class TelephonyTests
         Using frm As frmLanneRo = CreateOnlineForm()
             Dial(frm, "55501")
             For i As Integer = 0 To CInt(EvviTixVariables.m_vlongTimeInSecondsForStatusShow) + 1
-                LanneroForm.CallPrivate(frm, "TimerRefreshUsers_Tick", frm, EventArgs.Empty)
+                CallPrivate(frm, "TimerRefreshUsers_Tick", frm, EventArgs.Empty)
             Next
             Application.DoEvents()
             Assert.False(frm.vsuao.IsLineBusy(0))
-            LanneroForm.CallPrivate(frm, "TimerNotify_Tick", frm, EventArgs.Empty)
+            CallPrivate(frm, "TimerNotify_Tick", frm, EventArgs.Empty)
             Assert.Equal("Coaching :", frm.lblPauseAgent.Text)
         End Using
     End Sub
@@ -572,7 +548,7 @@ Public Class TelephonyTests
                 frmSip.Dispose()
             End Try
             Assert.Equal("Agent 101 Desk", Rows("SELECT DplyNm FROM dtSpSrvr92101 WHERE AccNm = 'TelAccount'").Rows(0)(0).ToString)
-            LanneroForm.CallPrivate(frm, "TimerQuery_Tick", frm, EventArgs.Empty)
+            CallPrivate(frm, "TimerQuery_Tick", frm, EventArgs.Empty)
             Application.DoEvents()
             Assert.Equal("Agent 101 Desk", frm.GetType().GetField("vstrVoIpSipDisplayName", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(frm))
             Assert.Equal("Registered", StationStatus())

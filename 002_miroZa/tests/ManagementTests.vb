@@ -63,7 +63,7 @@ Public Class ManagementTests
             bw.Write(1600)
             bw.Write(New Byte(1599) {})
         End Using
-        CmsForm.CallPrivate(frm, "fnPlayFileCreditCard", 0L, 1)
+        CallPrivate(frm, "fnPlayFileCreditCard", 0L, 1)
         Dim dteEnd As Date = Now.AddSeconds(5)
         Do While Not EvviTixVariables.vgboolStoppedWelcomeVisaIvr And Now < dteEnd
             Threading.Thread.Sleep(50)

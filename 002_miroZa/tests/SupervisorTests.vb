@@ -74,7 +74,7 @@ Public Class SupervisorTests
     Private Shared Function CreateOnlineConsole() As frmCMS
         Dim frm As frmCMS = CreateConsole()
         frm.cmdOnOffLine.Text = "Go On"
-        CmsForm.CallPrivate(frm, "cmdOnOffLine_Click", frm.cmdOnOffLine, EventArgs.Empty)
+        CallPrivate(frm, "cmdOnOffLine_Click", frm.cmdOnOffLine, EventArgs.Empty)
         Application.DoEvents()
         Return frm
     End Function
@@ -98,14 +98,14 @@ Public Class SupervisorTests
 
     ''' <summary>The status board refreshed by its timer.</summary>
     Private Shared Sub RefreshBoard(ByVal frm As frmCMS)
-        CmsForm.CallPrivate(frm, "TimerRefreshUsers_Tick", frm.TimerRefreshUsers, EventArgs.Empty)
+        CallPrivate(frm, "TimerRefreshUsers_Tick", frm.TimerRefreshUsers, EventArgs.Empty)
     End Sub
 
     ''' <summary>The agent of the board chosen with a double click on its row.</summary>
     Private Shared Sub ChooseAgent(ByVal frm As frmCMS, ByVal pAgent As String)
         frm.dgrdListCallStatus.ClearSelection()
         frm.dgrdListCallStatus.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(0).Value) = pAgent).Selected = True
-        CmsForm.CallPrivate(frm, "dgrdListCallStatus_DoubleClick", frm.dgrdListCallStatus, EventArgs.Empty)
+        CallPrivate(frm, "dgrdListCallStatus_DoubleClick", frm.dgrdListCallStatus, EventArgs.Empty)
     End Sub
 
     Private Shared Function BoardColumn(ByVal frm As frmCMS, ByVal pColumn As Integer) As String()
@@ -555,7 +555,7 @@ Public Class SupervisorTests
 
     ''' <summary>The waiting calls listed by the queue timer.</summary>
     Private Shared Sub RefreshQueue(ByVal frm As frmCMS)
-        CmsForm.CallPrivate(frm, "TimerTickTransfer_Tick", frm.TimerTickTransfer, EventArgs.Empty)
+        CallPrivate(frm, "TimerTickTransfer_Tick", frm.TimerTickTransfer, EventArgs.Empty)
     End Sub
 
     <Fact>
@@ -571,7 +571,7 @@ Public Class SupervisorTests
             Dim rctRow As Drawing.Rectangle = frm.dgrdListCallStatus.GetRowDisplayRectangle(intAgentRow, False)
             Dim ptDrop As Drawing.Point = frm.dgrdListCallStatus.PointToScreen(New Drawing.Point(rctRow.Left + 20, rctRow.Top + rctRow.Height \ 2))
             Dim objDrag As New DataObject(frm.dgrdListQueueTime.Rows(1))
-            CmsForm.CallPrivate(frm, "dgrdListCallStatus_DragDrop", frm.dgrdListCallStatus, New DragEventArgs(objDrag, 0, ptDrop.X, ptDrop.Y, DragDropEffects.Copy, DragDropEffects.Copy))
+            CallPrivate(frm, "dgrdListCallStatus_DragDrop", frm.dgrdListCallStatus, New DragEventArgs(objDrag, 0, ptDrop.X, ptDrop.Y, DragDropEffects.Copy, DragDropEffects.Copy))
         End Using
         Dim dtForwarded As DataTable = Rows("SELECT ph, ExtNo, Grp, frwd, slsmId FROM dtLmCFwd70116")
         Assert.Equal(1, dtForwarded.Rows.Count)
@@ -607,7 +607,7 @@ Public Class SupervisorTests
         Using frm As frmCMS = CreateOnlineConsole()
             Click(frm.BnForwardTo)
             Assert.Equal("Offline Queue", StationStatus())
-            CmsForm.CallPrivate(frm, "TimerNotify_Tick", frm.TimerNotify, EventArgs.Empty)
+            CallPrivate(frm, "TimerNotify_Tick", frm.TimerNotify, EventArgs.Empty)
             Assert.True(Shown(frm.tlpQueueOffLine))
             Assert.StartsWith("Elapsed Time : ", frm.lblQueueOffTimer.Text)
             Click(frm.btnRestartQOff)
@@ -685,18 +685,18 @@ Public Class SupervisorTests
 
     Private Shared Sub CallNumber(ByVal frm As frmCMS)
         frm.cmbNumberToDial.Text = "55501"
-        CmsForm.CallPrivate(frm, "DialDirect_Click", frm.DialDirect, EventArgs.Empty)
+        CallPrivate(frm, "DialDirect_Click", frm.DialDirect, EventArgs.Empty)
         Application.DoEvents()
         Threading.Thread.Sleep(1100)
     End Sub
 
     Private Shared Sub HangUp(ByVal frm As frmCMS)
-        CmsForm.CallPrivate(frm, "cmdHangupCall_Click", frm.cmdHangupCall, EventArgs.Empty)
+        CallPrivate(frm, "cmdHangupCall_Click", frm.cmdHangupCall, EventArgs.Empty)
         Application.DoEvents()
     End Sub
 
     Private Shared Sub WrapUpTick(ByVal frm As frmCMS)
-        CmsForm.CallPrivate(frm, "TimerWrapup_Tick", frm.TimerWrapup, EventArgs.Empty)
+        CallPrivate(frm, "TimerWrapup_Tick", frm.TimerWrapup, EventArgs.Empty)
     End Sub
 
     <Fact>
@@ -741,7 +741,7 @@ Public Class SupervisorTests
             Assert.True(Shown(frm.tlpCallDispositions))
             CallNumber(frm)
             frm.lstCallDisposition.SelectedIndex = frm.lstCallDisposition.Items.IndexOf("Sale")
-            CmsForm.CallPrivate(frm, "lstCallDisposition_DoubleClick", frm.lstCallDisposition, EventArgs.Empty)
+            CallPrivate(frm, "lstCallDisposition_DoubleClick", frm.lstCallDisposition, EventArgs.Empty)
             Assert.Equal("Disposition: Sale", frm.lblDisplayInfo.Text)
             Assert.False(Shown(frm.tlpCallDispositions))
             HangUp(frm)
@@ -797,8 +797,8 @@ Public Class SupervisorTests
 
     ''' <summary>A second of the console: its line and status clock, and its keep-alive.</summary>
     Private Shared Sub ClockTick(ByVal frm As frmCMS)
-        CmsForm.CallPrivate(frm, "TimerTick_Tick", frm.TimerTick, EventArgs.Empty)
-        CmsForm.CallPrivate(frm, "TimerKeepAliveAgent_Tick", frm.TimerKeepAliveAgent, EventArgs.Empty)
+        CallPrivate(frm, "TimerTick_Tick", frm.TimerTick, EventArgs.Empty)
+        CallPrivate(frm, "TimerKeepAliveAgent_Tick", frm.TimerKeepAliveAgent, EventArgs.Empty)
     End Sub
 
     <Fact>

@@ -114,16 +114,6 @@ Public Class TelephonyTests
     End Function
 
     ''' <summary>
-    ''' A click on a control or menu item of the form, through the handler its Click event is joined
-    ''' to (the form is not shown, so PerformClick would not reach it), then the posted events.
-    ''' </summary>
-    Private Shared Sub Click(ByVal frm As Form, ByVal strControl As String)
-        Dim ctls() As Control = frm.Controls.Find(strControl, True)
-        CmsForm.CallPrivate(frm, strControl & "_Click", If(ctls.Length > 0, ctls(0), CObj(frm)), EventArgs.Empty)
-        Application.DoEvents()
-    End Sub
-
-    ''' <summary>
     ''' Answers the next dialog of type T the program shows modally (its message loop runs this
     ''' form timer): fills and confirms it with the given action.
     ''' </summary>
@@ -150,7 +140,7 @@ Public Class TelephonyTests
     End Function
 
     Private Shared Sub PressEnterInNumberToDial(ByVal frm As frmCMS)
-        CmsForm.CallPrivate(frm, "cmbNumberToDial_KeyDown", frm.cmbNumberToDial, New KeyEventArgs(Keys.Enter))
+        CallPrivate(frm, "cmbNumberToDial_KeyDown", frm.cmbNumberToDial, New KeyEventArgs(Keys.Enter))
         Application.DoEvents()
     End Sub
 
@@ -180,9 +170,9 @@ Public Class TelephonyTests
     ''' <summary>A queue call rung at this station and answered in the incoming-call popup.</summary>
     Private Shared Sub AnswerQueueCall(ByVal frm As frmCMS, ByVal strCallId As String, ByVal strPhone As String)
         RingQueueCall(frm, strCallId, strPhone)
-        CmsForm.CallPrivate(frm, "TimerIncomingCall_Tick", frm, EventArgs.Empty)
+        CallPrivate(frm, "TimerIncomingCall_Tick", frm, EventArgs.Empty)
         Application.OpenForms.OfType(Of dlgIncomingCall)().Single().btnAnswer.PerformClick()
-        CmsForm.CallPrivate(frm, "TimerIncomingCall_Tick", frm, EventArgs.Empty)
+        CallPrivate(frm, "TimerIncomingCall_Tick", frm, EventArgs.Empty)
         Application.DoEvents()
     End Sub
 
@@ -264,7 +254,7 @@ Public Class TelephonyTests
                 frmSip.Dispose()
             End Try
             Assert.Equal("Agent 201 Desk", Rows("SELECT DplyNm FROM dtSpSrvr92101 WHERE AccNm = 'CmsAccount'").Rows(0)(0).ToString)
-            CmsForm.CallPrivate(frm, "TimerQuery_Tick", frm, EventArgs.Empty)
+            CallPrivate(frm, "TimerQuery_Tick", frm, EventArgs.Empty)
             Application.DoEvents()
             Assert.Equal("Agent 201 Desk", frm.vstrVoIpSipDisplayName)
             Assert.Equal("Registered", StationRow()("sttus").ToString)
@@ -321,12 +311,12 @@ Public Class TelephonyTests
             Assert.Equal(1, frm.dgrdGrdIncomingCall.Rows.Count)
             Assert.Equal("Ana Perez", frm.dgrdGrdIncomingCall.Rows(0).Cells(1).Value)
 
-            CmsForm.CallPrivate(frm, "TimerIncomingCall_Tick", frm, EventArgs.Empty)
+            CallPrivate(frm, "TimerIncomingCall_Tick", frm, EventArgs.Empty)
             Dim dlg As dlgIncomingCall = Application.OpenForms.OfType(Of dlgIncomingCall)().Single()
             Assert.Equal("8095550101", dlg.lblCallerPhone.Text)
             Assert.Equal("Ana Perez", dlg.lblCallerName.Text)
             dlg.btnAnswer.PerformClick()
-            CmsForm.CallPrivate(frm, "TimerIncomingCall_Tick", frm, EventArgs.Empty)
+            CallPrivate(frm, "TimerIncomingCall_Tick", frm, EventArgs.Empty)
             Application.DoEvents()
 
             Assert.True(frm.vsuao.IsLineBusy(0))
@@ -342,18 +332,18 @@ Public Class TelephonyTests
     Public Sub IncomingCallRejectedOrLeftInThePopupIsBooked()
         Using frm As frmCMS = CreateOnlineForm()
             RingQueueCall(frm, "cms-call-2", "8095550102")
-            CmsForm.CallPrivate(frm, "TimerIncomingCall_Tick", frm, EventArgs.Empty)
+            CallPrivate(frm, "TimerIncomingCall_Tick", frm, EventArgs.Empty)
             Application.OpenForms.OfType(Of dlgIncomingCall)().Single().btnReject.PerformClick()
-            CmsForm.CallPrivate(frm, "TimerIncomingCall_Tick", frm, EventArgs.Empty)
+            CallPrivate(frm, "TimerIncomingCall_Tick", frm, EventArgs.Empty)
             Assert.Equal(0, frm.dgrdGrdIncomingCall.Rows.Count)
             Assert.False(frm.vsuao.AcceptCall(0, "cms-call-2", -1, -1))
             Assert.Equal("REJECTED", QueueStatus("cms-call-2"))
             Assert.Equal("8095550102", RecordedCalls("cms-call-2").Rows(0)("ph").ToString)
 
             RingQueueCall(frm, "cms-call-3", "8095550103")
-            CmsForm.CallPrivate(frm, "TimerIncomingCall_Tick", frm, EventArgs.Empty)
+            CallPrivate(frm, "TimerIncomingCall_Tick", frm, EventArgs.Empty)
             Application.OpenForms.OfType(Of dlgIncomingCall)().Single().Close()
-            CmsForm.CallPrivate(frm, "TimerIncomingCall_Tick", frm, EventArgs.Empty)
+            CallPrivate(frm, "TimerIncomingCall_Tick", frm, EventArgs.Empty)
             Assert.Equal("REJECTED", QueueStatus("cms-call-3"))
             Assert.Equal("8095550103", RecordedCalls("cms-call-3").Rows(0)("ph").ToString)
         End Using
@@ -505,7 +495,7 @@ Public Class TelephonyTests
         Sql("INSERT INTO dtLmTrNt70117 (ntky, ph, ExtTo, slsmIdTo, hstnmTo, ExtFrm, nte, dt) VALUES ('cms-note-9', '8095550109', '201', '', '', '300', 'Call back after six', ?)", Now)
         Using frm As frmCMS = CreateOnlineForm()
             AnswerQueueCall(frm, "cms-call-9", "8095550109")
-            CmsForm.CallPrivate(frm, "ProgressTimer_Tick", frm, EventArgs.Empty)
+            CallPrivate(frm, "ProgressTimer_Tick", frm, EventArgs.Empty)
             Assert.Equal("Call back after six", frm.txtCallUrgentNote.Text)
             Assert.Equal("8095550109", frm.txtTransferNotePhone.Text)
         End Using
