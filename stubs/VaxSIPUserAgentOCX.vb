@@ -7,7 +7,6 @@
 ' registered, wave played to its end -> play-wave-done). Public Raise* methods let a test or a run
 ' play the far end: an incoming call, a caller who gives up, a remote hang-up, a keypad digit.
 ' SetLicenceKey only records the key: no licence is granted or checked here.
-Imports System.ComponentModel
 
 Namespace AxVAXSIPUSERAGENTOCXLib
 
