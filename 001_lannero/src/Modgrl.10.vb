@@ -1142,4 +1142,55 @@ Partial Public Module Modgrl
 
 #End Region
 
+#Region "Station monitoring (dtLmSttn70101, dtLmSttc70103)"
+
+    ''' <summary>
+    ''' Puts this station on line (oln 1) or off line (oln 0) in the monitor, with its state, agent
+    ''' name and station; going off line passes empty agent and station.
+    ''' </summary>
+    Public Sub SetOffOnLineCallStationMon(ByVal pOnLine As Boolean, ByVal pStatus As String, ByVal pAgentName As String, ByVal pStation As String)
+        Dim vintOnLine As Integer = 0
+        If pOnLine Then vintOnLine = 1
+        If varStrStationHostNameMonitoring.Trim = "" Then Exit Sub
+        If m_gvintWorkingDatabaseType_SQLServer_Access = 1 Then
+            ExecuteSpOledb("{call spUpdateSQLSttnOlndtLmSttn70101 (?,?,?,?,?)}", "", varStrStationHostNameMonitoring.Trim, vintOnLine, pStatus.Trim, pAgentName.Trim, pStation.Trim)
+        Else
+            ExecuteSpOledb("", "Update dtLmSttn70101 set oln = ?, sttus = ?, slsmn = ?, cab = ? where hstnm = ?", vintOnLine, pStatus.Trim, pAgentName.Trim, pStation.Trim, varStrStationHostNameMonitoring.Trim)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Today's statistics row of this station (dtLmSttc70103), read as UpdateLoginDurationCallStationMon
+    ''' reads it; Nothing when there is none.
+    ''' </summary>
+    Public Function FindCallStationMonStatisticRow() As DataRow
+        Dim dtStatistic As DataTable = FindDataRowsSpOledb(Nothing, "{call spGetlogdurcllsttonMondtLmSttc70103 (?, ?)}", "select * from dtLmSttc70103 where hstnm = ? and dt = ?", _
+                                                           varStrStationHostNameMonitoring.Trim, Now.ToString("yyyyMMdd"))
+        If dtStatistic.Rows.Count > 0 Then Return dtStatistic.Rows(0)
+        Return Nothing
+    End Function
+
+    ''' <summary>
+    ''' Keeps today's statistics row of this station: with pCreate it is made when missing (login
+    ''' start now, no logins yet); its state, agent and station follow the monitor.
+    ''' </summary>
+    Public Sub SetOffOnLineCallStationMonStatistic(ByVal pCreate As Boolean, ByVal pStatus As String, ByVal pAgentName As String, ByVal pStation As String)
+        If varStrStationHostNameMonitoring.Trim = "" Then Exit Sub
+        If FindCallStationMonStatisticRow() Is Nothing Then
+            If pCreate Then
+                ExecuteSpOledb("{call spInsertSQLSttcHstnmdtLmSttc70103 (?,?,?,?,?,?)}", _
+                               "Insert into dtLmSttc70103 (hstnm, dt, tmLgSt, sttus, slsmn, cab, ttlg) values (?,?,?,?,?,?,0)", _
+                               varStrStationHostNameMonitoring.Trim, Now.ToString("yyyyMMdd"), Now.ToString("HH:mm:ss"), pStatus.Trim, pAgentName.Trim, pStation.Trim)
+            End If
+        ElseIf m_gvintWorkingDatabaseType_SQLServer_Access = 1 Then
+            ExecuteSpOledb("{call spUpdateSQLSttcSttusdtLmSttc70103 (?,?,?,?,?)}", "", _
+                           varStrStationHostNameMonitoring.Trim, Now.ToString("yyyyMMdd"), pStatus.Trim, pAgentName.Trim, pStation.Trim)
+        Else
+            ExecuteSpOledb("", "Update dtLmSttc70103 set sttus = ?, slsmn = ?, cab = ? where hstnm = ? and dt = ?", _
+                           pStatus.Trim, pAgentName.Trim, pStation.Trim, varStrStationHostNameMonitoring.Trim, Now.ToString("yyyyMMdd"))
+        End If
+    End Sub
+
+#End Region
+
 End Module

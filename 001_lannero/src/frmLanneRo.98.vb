@@ -1046,23 +1046,6 @@ Partial Public Class frmLanneRo
     End Sub
 
     ''' <summary>
-    ''' Puts this station on line (oln 1) or off line (oln 0) in the monitor, with its state, agent
-    ''' name and station; going off line passes empty agent and station.
-    ''' </summary>
-    Public Sub SetOffOnLineCallStationMon(ByVal pOnLine As Boolean, ByVal pStatus As String, ByVal pAgentName As String, ByVal pStation As String)
-        Dim vintOnLine As Integer = 0
-        If pOnLine Then vintOnLine = 1
-        If varStrStationHostNameMonitoring.Trim = "" Then Exit Sub
-        If m_gvintWorkingDatabaseType_SQLServer_Access = 1 Then
-            ExecuteCallStationMonCommand("{call spUpdateSQLSttnOlndtLmSttn70101 (?,?,?,?,?)}", "",
-                New Object() {varStrStationHostNameMonitoring.Trim, vintOnLine, pStatus.Trim, pAgentName.Trim, pStation.Trim})
-        Else
-            ExecuteCallStationMonCommand("", "Update dtLmSttn70101 set oln = ?, sttus = ?, slsmn = ?, cab = ? where hstnm = ?",
-                New Object() {vintOnLine, pStatus.Trim, pAgentName.Trim, pStation.Trim, varStrStationHostNameMonitoring.Trim})
-        End If
-    End Sub
-
-    ''' <summary>
     ''' Returns the seconds of an HH:mm:ss text, 0 when it does not read as a time.
     ''' </summary>
     Private Function CallStationMonSeconds(ByVal pTime As String) As Long
@@ -1073,57 +1056,6 @@ Partial Public Class frmLanneRo
             Return 0
         End Try
     End Function
-
-    ''' <summary>
-    ''' Reads today's statistics row of this station (dtLmSttc70103); Nothing when there is none.
-    ''' </summary>
-    Private Function FindCallStationMonStatisticRow() As DataRow
-        Dim vdtStatistic As New DataTable
-        Try
-            If m_gvintWorkingDatabaseType_SQLServer_Access = 1 Then
-                Dim cmdStatistic As New Odbc.OdbcCommand("{call spGetlogdurcllsttonMondtLmSttc70103 (?, ?)}", sqlConncnConEvviTix5_updtck)
-                cmdStatistic.CommandType = CommandType.StoredProcedure
-                cmdStatistic.Parameters.Add("@hstnm", Odbc.OdbcType.NVarChar, 80).Value = varStrStationHostNameMonitoring.Trim
-                cmdStatistic.Parameters.Add("@dt", Odbc.OdbcType.NVarChar, 8).Value = Now.ToString("yyyyMMdd")
-                Dim daStatistic As New Odbc.OdbcDataAdapter(cmdStatistic)
-                daStatistic.Fill(vdtStatistic)
-            Else
-                OledbConnEvviTix1 = New OleDb.OleDbConnection(gStrConnectionStringDB1)
-                Dim cmdStatisticOle As New OleDb.OleDbCommand("select * from dtLmSttc70103 Where hstnm = ? and dt = ?", OledbConnEvviTix1)
-                cmdStatisticOle.Parameters.AddWithValue("@hstnm", varStrStationHostNameMonitoring.Trim)
-                cmdStatisticOle.Parameters.AddWithValue("@dt", Now.ToString("yyyyMMdd"))
-                Dim daStatisticOle As New OleDb.OleDbDataAdapter(cmdStatisticOle)
-                daStatisticOle.Fill(vdtStatistic)
-            End If
-        Catch ex As Exception
-            UpdateLog("Error 640005 " & ex.Message, CurDir.Trim & "\Logfile.txt")
-        End Try
-        If vdtStatistic.Rows.Count > 0 Then
-            Return vdtStatistic.Rows(0)
-        End If
-        Return Nothing
-    End Function
-
-    ''' <summary>
-    ''' Keeps today's statistics row of this station: with pCreate it is made when missing (login
-    ''' start now, no logins yet); its state, agent and station follow the monitor.
-    ''' </summary>
-    Public Sub SetOffOnLineCallStationMonStatistic(ByVal pCreate As Boolean, ByVal pStatus As String, ByVal pAgentName As String, ByVal pStation As String)
-        If varStrStationHostNameMonitoring.Trim = "" Then Exit Sub
-        If FindCallStationMonStatisticRow() Is Nothing Then
-            If pCreate Then
-                ExecuteCallStationMonCommand("{call spInsertSQLSttcHstnmdtLmSttc70103 (?,?,?,?,?,?)}",
-                    "Insert into dtLmSttc70103 (hstnm, dt, tmLgSt, sttus, slsmn, cab, ttlg) values (?,?,?,?,?,?,0)",
-                    New Object() {varStrStationHostNameMonitoring.Trim, Now.ToString("yyyyMMdd"), Now.ToString("HH:mm:ss"), pStatus.Trim, pAgentName.Trim, pStation.Trim})
-            End If
-        ElseIf m_gvintWorkingDatabaseType_SQLServer_Access = 1 Then
-            ExecuteCallStationMonCommand("{call spUpdateSQLSttcSttusdtLmSttc70103 (?,?,?,?,?)}", "",
-                New Object() {varStrStationHostNameMonitoring.Trim, Now.ToString("yyyyMMdd"), pStatus.Trim, pAgentName.Trim, pStation.Trim})
-        Else
-            ExecuteCallStationMonCommand("", "Update dtLmSttc70103 set sttus = ?, slsmn = ?, cab = ? where hstnm = ? and dt = ?",
-                New Object() {pStatus.Trim, pAgentName.Trim, pStation.Trim, varStrStationHostNameMonitoring.Trim, Now.ToString("yyyyMMdd")})
-        End If
-    End Sub
 
     ''' <summary>
     ''' Continues today's login counters of this station after a restart: the count of logins and
