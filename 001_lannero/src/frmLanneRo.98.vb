@@ -963,57 +963,15 @@ Partial Public Class frmLanneRo
 #Region "Station monitoring (dtLmSttn70101, dtLmSttc70103)"
 
     ''' <summary>
-    ''' Runs one update command on the station tables: the stored procedure on ODBC, or the same
-    ''' change as OLE DB text on the file database. pValues go in the order of the ? markers.
-    ''' </summary>
-    Private Sub ExecuteCallStationMonCommand(ByVal pStoredProc As String, ByVal pOledbText As String, ByVal pValues() As Object)
-        Dim vintIdx As Integer
-        Try
-            If m_gvintWorkingDatabaseType_SQLServer_Access = 1 Then
-                Dim cmdStation As New Odbc.OdbcCommand(pStoredProc, sqlConncnConEvviTix5_updtck)
-                cmdStation.CommandType = CommandType.StoredProcedure
-                For vintIdx = 0 To pValues.Length - 1
-                    cmdStation.Parameters.AddWithValue("@p" & CStr(vintIdx), pValues(vintIdx))
-                Next
-                Try
-                    sqlConncnConEvviTix5_updtck.Open()
-                    cmdStation.ExecuteNonQuery()
-                    sqlConncnConEvviTix5_updtck.Close()
-                Catch ex As Exception
-                    sqlConncnConEvviTix5_updtck.Close()
-                    UpdateLog("Error 640002 " & ex.Message, CurDir.Trim & "\Logfile.txt")
-                End Try
-            Else
-                OledbConnEvviTix3 = New OleDb.OleDbConnection(gStrConnectionStringDB1)
-                Dim cmdStationOle As New OleDb.OleDbCommand(pOledbText, OledbConnEvviTix3)
-                cmdStationOle.CommandType = CommandType.Text
-                For vintIdx = 0 To pValues.Length - 1
-                    cmdStationOle.Parameters.AddWithValue("@p" & CStr(vintIdx), pValues(vintIdx))
-                Next
-                Try
-                    OledbConnEvviTix3.Open()
-                    cmdStationOle.ExecuteNonQuery()
-                    OledbConnEvviTix3.Close()
-                Catch ex As Exception
-                    OledbConnEvviTix3.Close()
-                    UpdateLog("Error 640003 " & ex.Message, CurDir.Trim & "\Logfile.txt")
-                End Try
-            End If
-        Catch ex As Exception
-            UpdateLog("Error 640001 " & ex.Message, CurDir.Trim & "\Logfile.txt")
-        End Try
-    End Sub
-
-    ''' <summary>
     ''' Shows a new state of this station (sttus) to the supervisors, with the time it changed.
     ''' </summary>
     Public Sub UpdateStatusCallStationMon2(ByVal pStatus As String)
         If varStrStationHostNameMonitoring.Trim = "" Then Exit Sub
         If m_gvintWorkingDatabaseType_SQLServer_Access = 1 Then
-            ExecuteCallStationMonCommand("{call spUpdateSQLSttnSttusdtLmSttn70101 (?,?,?)}", "",
+            ExecuteSpOledb("{call spUpdateSQLSttnSttusdtLmSttn70101 (?,?,?)}", "",
                 New Object() {varStrStationHostNameMonitoring.Trim, pStatus.Trim, Now.ToString("HH:mm:ss")})
         Else
-            ExecuteCallStationMonCommand("", "Update dtLmSttn70101 set sttus = ?, tM = ? where hstnm = ?",
+            ExecuteSpOledb("", "Update dtLmSttn70101 set sttus = ?, tM = ? where hstnm = ?",
                 New Object() {pStatus.Trim, Now.ToString("HH:mm:ss"), varStrStationHostNameMonitoring.Trim})
         End If
     End Sub
@@ -1032,10 +990,10 @@ Partial Public Class frmLanneRo
             End If
             If varStrStationHostNameMonitoring.Trim <> "" Then
                 If m_gvintWorkingDatabaseType_SQLServer_Access = 1 Then
-                    ExecuteCallStationMonCommand("{call spUpdateSQLSttnSttusCllrdtLmSttn70101 (?,?,?,?,?)}", "",
+                    ExecuteSpOledb("{call spUpdateSQLSttnSttusCllrdtLmSttn70101 (?,?,?,?,?)}", "",
                         New Object() {varStrStationHostNameMonitoring.Trim, pStatus.Trim, vstrPhone, vstrName, Now.ToString("HH:mm:ss")})
                 Else
-                    ExecuteCallStationMonCommand("", "Update dtLmSttn70101 set sttus = ?, ph = ?, nm = ?, tM = ? where hstnm = ?",
+                    ExecuteSpOledb("", "Update dtLmSttn70101 set sttus = ?, ph = ?, nm = ?, tM = ? where hstnm = ?",
                         New Object() {pStatus.Trim, vstrPhone, vstrName, Now.ToString("HH:mm:ss"), varStrStationHostNameMonitoring.Trim})
                 End If
             End If
@@ -1094,10 +1052,10 @@ Partial Public Class frmLanneRo
             vstrAverage = Format(Int(vlngAverage / 3600) Mod 24, "00") & ":" & Format(Int(vlngAverage / 60) Mod 60, "00") & ":" & Format(vlngAverage Mod 60, "00")
             If Not FindCallStationMonStatisticRow() Is Nothing Then
                 If m_gvintWorkingDatabaseType_SQLServer_Access = 1 Then
-                    ExecuteCallStationMonCommand("{call SpUpdatedLgnDurCStLm (?, ?, ?, ?, ?, ?, ?, ?)}", "",
+                    ExecuteSpOledb("{call SpUpdatedLgnDurCStLm (?, ?, ?, ?, ?, ?, ?, ?)}", "",
                         New Object() {varStrStationHostNameMonitoring.Trim, Now.ToString("yyyyMMdd"), Format(udcTimeStart, "HH:mm:ss"), Format(udcTimeEnd, "HH:mm:ss"), udcDuration.Trim, m_vcntMonDialerTotalLogin, vstrTotal, vstrAverage})
                 Else
-                    ExecuteCallStationMonCommand("", "Update dtLmSttc70103 set tmLgSt = ?, tmLgEn = ?, tmLgDur = ?, ttlg = ?, ttlgDur = ?, prmlgDur = ? where hstnm = ? and dt = ?",
+                    ExecuteSpOledb("", "Update dtLmSttc70103 set tmLgSt = ?, tmLgEn = ?, tmLgDur = ?, ttlg = ?, ttlgDur = ?, prmlgDur = ? where hstnm = ? and dt = ?",
                         New Object() {Format(udcTimeStart, "HH:mm:ss"), Format(udcTimeEnd, "HH:mm:ss"), udcDuration.Trim, m_vcntMonDialerTotalLogin, vstrTotal, vstrAverage, varStrStationHostNameMonitoring.Trim, Now.ToString("yyyyMMdd")})
                 End If
             End If
@@ -1209,10 +1167,10 @@ Partial Public Class frmLanneRo
     Public Sub UpdateMonitoringSipExtInfo()
         If varStrStationHostNameMonitoring.Trim = "" Then Exit Sub
         If m_gvintWorkingDatabaseType_SQLServer_Access = 1 Then
-            ExecuteCallStationMonCommand("{call spUpdateSQLLgnVopHstNmAgnt (?,?,?,?)}", "",
+            ExecuteSpOledb("{call spUpdateSQLLgnVopHstNmAgnt (?,?,?,?)}", "",
                 New Object() {varStrStationHostNameMonitoring.Trim, varSalesmanId.Trim, varSalesmanName.Trim, varStationOnSales.Trim})
         Else
-            ExecuteCallStationMonCommand("", "Update dtLgnVopHstNm set slsmid = ?, slsmn = ?, cab = ? where hstnm = ?",
+            ExecuteSpOledb("", "Update dtLgnVopHstNm set slsmid = ?, slsmn = ?, cab = ? where hstnm = ?",
                 New Object() {varSalesmanId.Trim, varSalesmanName.Trim, varStationOnSales.Trim, varStrStationHostNameMonitoring.Trim})
         End If
     End Sub
@@ -1222,7 +1180,7 @@ Partial Public Class frmLanneRo
     ''' </summary>
     Public Sub fnDeleteReportDataOrderDtlByHostNameGrl(ByVal pHostName As String)
         If m_gvintWorkingDatabaseType_SQLServer_Access = 1 Then
-            ExecuteCallStationMonCommand("{call spDeleteSQLRprtOrdrDtlByHstnm (?)}", "", New Object() {pHostName.Trim})
+            ExecuteSpOledb("{call spDeleteSQLRprtOrdrDtlByHstnm (?)}", "", New Object() {pHostName.Trim})
         End If
     End Sub
 
@@ -1231,7 +1189,7 @@ Partial Public Class frmLanneRo
     ''' </summary>
     Public Sub fnDeleteReportDataCallRcrdByHstnmGrl(ByVal pHostName As String)
         If m_gvintWorkingDatabaseType_SQLServer_Access = 1 Then
-            ExecuteCallStationMonCommand("{call spDeleteSQLRprtCllRcrdByHstnm (?)}", "", New Object() {pHostName.Trim})
+            ExecuteSpOledb("{call spDeleteSQLRprtCllRcrdByHstnm (?)}", "", New Object() {pHostName.Trim})
         End If
     End Sub
 
@@ -1802,19 +1760,11 @@ Partial Public Class frmLanneRo
 #Region "Customer on screen"
 
     ''' <summary>
-    ''' Rows of one ODBC stored procedure with parameters, or of one file-database query with the
-    ''' same parameters in the same order.
-    ''' </summary>
-    Private Function FindRowsSpOrOledb(ByVal pStoredProc As String, ByVal pOledbText As String, ByVal pOdbcConnection As Odbc.OdbcConnection, ByVal pValues() As Object) As DataTable
-        Return FindDataRowsSpOledb(pOdbcConnection, pStoredProc, pOledbText, pValues)
-    End Function
-
-    ''' <summary>
     ''' Address ids of the customer with this phone, in cmbIdAddress.
     ''' </summary>
     Public Sub FillCustomerIdAdress(ByVal pPhone As String)
         Dim vdtAddresses As DataTable
-        vdtAddresses = FindRowsSpOrOledb("{call spGetSQLSContactpdtCtAddr10105SrcPh (?)}", "select * from dtCtAddr10105 where ph = ? order by IdAddr", sqlConncnConEvviTixSrcClt, New Object() {pPhone.Trim})
+        vdtAddresses = FindDataRowsSpOledb(sqlConncnConEvviTixSrcClt, "{call spGetSQLSContactpdtCtAddr10105SrcPh (?)}", "select * from dtCtAddr10105 where ph = ? order by IdAddr", New Object() {pPhone.Trim})
         cmbIdAddress.Items.Clear()
         For Each vdrAddress As DataRow In vdtAddresses.Rows
             If RowText(vdrAddress, "IdAddr") <> "" Then
@@ -1860,9 +1810,9 @@ Partial Public Class frmLanneRo
         Dim vdtAddresses As DataTable
         Try
             If pField.Trim.ToUpper = "IDADDR" Then
-                vdtAddresses = FindRowsSpOrOledb("{call spGetSQLSContactpdtCtAddr10105Src3 (?)}", "select * from dtCtAddr10105 where IdAddr = ?", sqlConncnConEvviTixSrcClt, New Object() {pValue.Trim})
+                vdtAddresses = FindDataRowsSpOledb(sqlConncnConEvviTixSrcClt, "{call spGetSQLSContactpdtCtAddr10105Src3 (?)}", "select * from dtCtAddr10105 where IdAddr = ?", New Object() {pValue.Trim})
             Else
-                vdtAddresses = FindRowsSpOrOledb("{call spGetSQLSContactpdtCtAddr10105SrcPh (?)}", "select * from dtCtAddr10105 where ph = ? order by IdAddr", sqlConncnConEvviTixSrcClt, New Object() {pValue.Trim})
+                vdtAddresses = FindDataRowsSpOledb(sqlConncnConEvviTixSrcClt, "{call spGetSQLSContactpdtCtAddr10105SrcPh (?)}", "select * from dtCtAddr10105 where ph = ? order by IdAddr", New Object() {pValue.Trim})
             End If
             For Each vdrAddress As DataRow In vdtAddresses.Rows
                 If pField2.Trim <> "" AndAlso RowText(vdrAddress, pField2.Trim) <> pValue2.Trim Then Continue For
@@ -1893,7 +1843,7 @@ Partial Public Class frmLanneRo
         Dim vdtPhones As DataTable
         ctListPhones.Items.Clear()
         If pPhone.Trim = "" Then Exit Sub
-        vdtPhones = FindRowsSpOrOledb("{call spGetSQLCstmerCodintCntacInfv2 (?)}", "select ph,cdintct,Rsdtlph,OffcePh,BperPh,Celph from " & vgstrClientTableNameCampaign.Trim & " where ph = ?", sqlConncnConEvviTix2, New Object() {pPhone.Trim})
+        vdtPhones = FindDataRowsSpOledb(sqlConncnConEvviTix2, "{call spGetSQLCstmerCodintCntacInfv2 (?)}", "select ph,cdintct,Rsdtlph,OffcePh,BperPh,Celph from " & vgstrClientTableNameCampaign.Trim & " where ph = ?", New Object() {pPhone.Trim})
         For Each vdrPhones As DataRow In vdtPhones.Rows
             For Each vstrColumn As String In New String() {"Rsdtlph", "OffcePh", "BperPh", "Celph"}
                 If RowText(vdrPhones, vstrColumn) <> "" AndAlso Not ctListPhones.Items.Contains(RowText(vdrPhones, vstrColumn)) Then
@@ -1908,7 +1858,7 @@ Partial Public Class frmLanneRo
     ''' </summary>
     Public Function FindIDCallOrderName(ByVal pOdbcConnection As Odbc.OdbcConnection) As Integer
         Dim vdtNames As DataTable
-        vdtNames = FindRowsSpOrOledb("{call spGetSQLTablesQuerydtCtMstr10119Src2(?,?)}", "select * from dtCtMstr10119 where ph = ? and nm = ?", pOdbcConnection, New Object() {txtPhoneClient.Text.Trim, txtClientName.Text.Trim})
+        vdtNames = FindDataRowsSpOledb(pOdbcConnection, "{call spGetSQLTablesQuerydtCtMstr10119Src2(?,?)}", "select * from dtCtMstr10119 where ph = ? and nm = ?", New Object() {txtPhoneClient.Text.Trim, txtClientName.Text.Trim})
         For Each vdrName As DataRow In vdtNames.Rows
             If IsNumeric(RowText(vdrName, "codeID")) Then
                 Return CInt(RowText(vdrName, "codeID"))
@@ -1922,8 +1872,7 @@ Partial Public Class frmLanneRo
     ''' </summary>
     Public Sub FindCustomerHappyBird(ByVal pPhone As String)
         Dim vdtBirthdays As DataTable
-        vdtBirthdays = FindRowsSpOrOledb("{call spGetSQLTablesQueryHappyBirddtCtDobG10111R2 (?,?,?,?)}", "select * from dtCtDobG10111 where ph = ? and nm = ? and mm = ? and dd = ?",
-                                         sqlConncnConEvviTix, New Object() {pPhone.Trim, txtClientName.Text.Trim, Now.Month, Now.Day})
+        vdtBirthdays = FindDataRowsSpOledb(sqlConncnConEvviTix, "{call spGetSQLTablesQueryHappyBirddtCtDobG10111R2 (?,?,?,?)}", "select * from dtCtDobG10111 where ph = ? and nm = ? and mm = ? and dd = ?", New Object() {pPhone.Trim, txtClientName.Text.Trim, Now.Month, Now.Day})
         If vdtBirthdays.Rows.Count > 0 Then
             m_gvintTimesLabelAddNewCustomer = 10
             m_gvintCounterLabelAddNewCustomer = 0
@@ -1938,8 +1887,7 @@ Partial Public Class frmLanneRo
     Function FindCustomerOrderToday(ByVal hbPhoneClient As String) As Boolean
         If hbPhoneClient.Trim = "" Then Return False
         Dim vdtOrders As DataTable
-        vdtOrders = FindRowsSpOrOledb("{call spGetSQLTablesDetailFields2ParamDte (?,?,?,?,?,?,?)}", "select IdOrd,ph,nm,dt from dtSoRtOd20108 where dt = ? and ph = ?",
-                                      sqlConncnConEvviTix, If(m_gvintWorkingDatabaseType_SQLServer_Access = 1,
+        vdtOrders = FindDataRowsSpOledb(sqlConncnConEvviTix, "{call spGetSQLTablesDetailFields2ParamDte (?,?,?,?,?,?,?)}", "select IdOrd,ph,nm,dt from dtSoRtOd20108 where dt = ? and ph = ?", If(m_gvintWorkingDatabaseType_SQLServer_Access = 1,
                                           New Object() {"dtSoRtOd20108", "IdOrd,ph,nm,dt", "dt", Now.ToString("yyyyMMdd"), "ph", hbPhoneClient.Trim, "IdOrd desc"},
                                           New Object() {Now.ToString("yyyyMMdd"), hbPhoneClient.Trim}))
         Return vdtOrders.Rows.Count > 0
@@ -1950,11 +1898,9 @@ Partial Public Class frmLanneRo
     ''' </summary>
     Function FindHollyDaysDate(ByVal fhdYear As String, ByVal fhdMonth As String, ByVal fhdDay As String, ByVal fhdDate As String) As Boolean
         Dim vdtHolidays As DataTable
-        vdtHolidays = FindRowsSpOrOledb("{call spGetSQLHllydaysdtCrHlDt60234 (?, ?, ?)}", "select yy,mm,dd,Prptl,dt from dtCrHlDt60234 where dd = ? and mm = ? and Prptl = ?",
-                                        sqlConncnConEvviTix, New Object() {fhdDay.Trim, fhdMonth.Trim, 1})
+        vdtHolidays = FindDataRowsSpOledb(sqlConncnConEvviTix, "{call spGetSQLHllydaysdtCrHlDt60234 (?, ?, ?)}", "select yy,mm,dd,Prptl,dt from dtCrHlDt60234 where dd = ? and mm = ? and Prptl = ?", New Object() {fhdDay.Trim, fhdMonth.Trim, 1})
         If vdtHolidays.Rows.Count > 0 Then Return True
-        vdtHolidays = FindRowsSpOrOledb("{call spGetSQLHllydays2yydtCrHlDt60234 (?, ?, ?)}", "select yy,mm,dd,Prptl,dt from dtCrHlDt60234 where dd = ? and mm = ? and yy = ?",
-                                        sqlConncnConEvviTix, New Object() {fhdDay.Trim, fhdMonth.Trim, fhdYear.Trim})
+        vdtHolidays = FindDataRowsSpOledb(sqlConncnConEvviTix, "{call spGetSQLHllydays2yydtCrHlDt60234 (?, ?, ?)}", "select yy,mm,dd,Prptl,dt from dtCrHlDt60234 where dd = ? and mm = ? and yy = ?", New Object() {fhdDay.Trim, fhdMonth.Trim, fhdYear.Trim})
         Return vdtHolidays.Rows.Count > 0
     End Function
 
@@ -1990,7 +1936,7 @@ Partial Public Class frmLanneRo
     ''' </summary>
     Public Function FindItemCommentInfo() As String
         Dim vdtItems As DataTable
-        vdtItems = FindRowsSpOrOledb("{call spGetSQLdtRtlitm75101srcItmDs (?)}", "select itmcd,itmds from dtRtLitm75101 where itmds = ?", sqlConncnConEvviTix3, New Object() {"RNC"})
+        vdtItems = FindDataRowsSpOledb(sqlConncnConEvviTix3, "{call spGetSQLdtRtlitm75101srcItmDs (?)}", "select itmcd,itmds from dtRtLitm75101 where itmds = ?", New Object() {"RNC"})
         For Each vdrItem As DataRow In vdtItems.Rows
             Return RowText(vdrItem, "itmcd")
         Next
@@ -2043,7 +1989,7 @@ Partial Public Class frmLanneRo
     ''' </summary>
     Public Function FindStoreInOrderDBAzureOline(ByVal pLocationID As String, ByVal pTypeMultiCpny As Integer, ByVal pCpnyID As Integer) As Boolean
         Dim vdtStores As DataTable
-        vdtStores = FindRowsSpOrOledb("{call spGetSQLSpdtIvWhse15111src4(?)}", "select * from dtIvWhse15111 where rxcd = ? order by rxcd", sqlConncnConEvviTixOnlineMSA13, New Object() {pLocationID.Trim})
+        vdtStores = FindDataRowsSpOledb(sqlConncnConEvviTixOnlineMSA13, "{call spGetSQLSpdtIvWhse15111src4(?)}", "select * from dtIvWhse15111 where rxcd = ? order by rxcd", New Object() {pLocationID.Trim})
         For Each vdrStore As DataRow In vdtStores.Rows
             If pTypeMultiCpny <> 1 OrElse RowText(vdrStore, "CpnyID") = CStr(pCpnyID) Then Return True
         Next
@@ -2081,8 +2027,7 @@ Partial Public Class frmLanneRo
         lstServicesChargeDs.Items.Clear()
         lstServicesChargeTp.Items.Clear()
         lstServicesChargeAmount.Items.Clear()
-        vdtCharges = FindRowsSpOrOledb("{call spGetSQLTablesDetails (?,?)}", "select * from dtCfSrvChg35120 order by id", sqlConncnConEvviTix6a,
-                                       If(m_gvintWorkingDatabaseType_SQLServer_Access = 1, New Object() {"dtCfSrvChg35120", "id"}, New Object() {}))
+        vdtCharges = FindDataRowsSpOledb(sqlConncnConEvviTix6a, "{call spGetSQLTablesDetails (?,?)}", "select * from dtCfSrvChg35120 order by id", If(m_gvintWorkingDatabaseType_SQLServer_Access = 1, New Object() {"dtCfSrvChg35120", "id"}, New Object() {}))
         For Each vdrCharge As DataRow In vdtCharges.Rows
             If RowText(vdrCharge, "SrvDs") = "" Then Continue For
             lstServicesChargeNo.Items.Add(RowText(vdrCharge, "SrvNo"))
