@@ -6,54 +6,6 @@
 Public Class OrderSaveTests
 
     ''' <summary>
-    ''' Answers the message boxes the code opens with the button named by Answer (Yes unless told
-    ''' otherwise; the only button of an OK box) and keeps their text.
-    ''' </summary>
-    Private Class Boxes
-        Implements IDisposable
-        Public ReadOnly Texts As New List(Of String)
-        Public Answer As DialogResult = DialogResult.Yes
-        Private WithEvents tmrBoxes As New Timer With {.Interval = 100}
-
-        Public Sub New()
-            tmrBoxes.Start()
-        End Sub
-
-        ''' <summary>
-        ''' The watch of MessageBoxes, which closes every box (Cancel) after a moment: it waits
-        ''' while these answers are given.
-        ''' </summary>
-        Private Shared Sub PauseWatch(ByVal pPause As Boolean)
-            Dim tmrWatch As Threading.Timer = CType(GetType(MessageBoxes).GetField("m_tmrWatch", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).GetValue(Nothing), Threading.Timer)
-            If tmrWatch Is Nothing Then Exit Sub
-            If pPause Then
-                tmrWatch.Change(Threading.Timeout.Infinite, Threading.Timeout.Infinite)
-            Else
-                tmrWatch.Change(200, 200)
-            End If
-        End Sub
-
-        Private Sub tmrBoxes_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles tmrBoxes.Tick
-            PauseWatch(True)
-            For Each frmBox As Form In Application.OpenForms.Cast(Of Form).ToList
-                Dim fldText = frmBox.GetType.GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
-                If fldText IsNot Nothing Then
-                    Texts.Add(CStr(fldText.GetValue(frmBox)))
-                    Dim btnAnswer As Button = frmBox.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.Text = Answer.ToString)
-                    If btnAnswer Is Nothing Then btnAnswer = frmBox.Controls.OfType(Of Button).First
-                    btnAnswer.PerformClick()
-                End If
-            Next
-        End Sub
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-            tmrBoxes.Stop()
-            tmrBoxes.Dispose()
-            PauseWatch(False)
-        End Sub
-    End Class
-
-    ''' <summary>
     ''' The order screen as Load leaves it past the licence checks, with the log file it names.
     ''' </summary>
     Private Shared Function OrderScreen() As frmLanneRo
@@ -157,7 +109,7 @@ Public Class OrderSaveTests
     Public Sub TheCardTerminalGetsTheRequestFileAndItsApprovalGoesWithTheOrder()
         Dim vstrFolder As String = IO.Path.Combine(IO.Directory.GetCurrentDirectory, "ECRI")
         If IO.Directory.Exists(vstrFolder) Then IO.Directory.Delete(vstrFolder, True)
-        Using bx As New Boxes, frm As frmLanneRo = OrderScreen()
+        Using bx As New AnsweredBoxes, frm As frmLanneRo = OrderScreen()
             OpenPayment(frm, "8095550110")
             Assert.Equal("11.00", frm.txtPaymentAmount.Text)
             frm.cmbPymCreditCardType.SelectedIndex = frm.cmbPymCreditCardType.Items.IndexOf("MasterCard")
@@ -183,7 +135,7 @@ Public Class OrderSaveTests
     <Fact>
     Public Sub WithoutAnAnswerTheTerminalTimesOutAndTheRequestIsWithdrawn()
         Dim vstrFolder As String = IO.Path.Combine(IO.Directory.GetCurrentDirectory, "ECRI")
-        Using bx As New Boxes, frm As frmLanneRo = OrderScreen()
+        Using bx As New AnsweredBoxes, frm As frmLanneRo = OrderScreen()
             OpenPayment(frm, "8095550111")
             Click(frm.btnProccessPayment)
             For vintTick As Integer = 1 To 120
@@ -214,7 +166,7 @@ Public Class OrderSaveTests
         Dim vstrIni As String = IO.Path.Combine(IO.Directory.GetCurrentDirectory, "cardnet.ini")
         IO.File.WriteAllLines(vstrIni, {"EnabledTCPIPPayment=True", "TCPIPPaymentServer=127.0.0.1", "TCPIPPaymentPort=" & CType(lsnGateway.LocalEndpoint, Net.IPEndPoint).Port, "ECRIDefaultPath=ECRI", "ECRITimeout=60"})
         Try
-            Using bx As New Boxes, frm As frmLanneRo = OrderScreen()
+            Using bx As New AnsweredBoxes, frm As frmLanneRo = OrderScreen()
                 ' What Load reads from cardnet.ini.
                 Dim objIni As New ClassDataControles
                 For Each vstrKey As String() In {New String() {"mvboolInterfaceTCPIPCreditCardEnabled", "EnabledTCPIPPayment"}, New String() {"mvstrInterfaceTCPIPServerCreditCard", "TCPIPPaymentServer"}, New String() {"mvintInterfaceTCPIPPortCreditCard", "TCPIPPaymentPort"}}
@@ -237,7 +189,7 @@ Public Class OrderSaveTests
 
     <Fact>
     Public Sub AWebPaymentLinkIsSentItsBluePayAnswerFoundByThePollGivesTheTokenAndTheOrderIsTiedToIt()
-        Using web As New WebService, bx As New Boxes, frm As frmLanneRo = OrderScreen()
+        Using web As New WebService, bx As New AnsweredBoxes, frm As frmLanneRo = OrderScreen()
             ' What Load sets up for BluePay payments: their policies and the MySQL connection of
             ' the settings, on this machine.
             UseWebOrdering(frm, web.Url)
@@ -280,7 +232,7 @@ Public Class OrderSaveTests
 
     <Fact>
     Public Sub ThePaymentTypeChosenIsTheOneSavedWithTheOrder()
-        Using bx As New Boxes, frm As frmLanneRo = OrderScreen()
+        Using bx As New AnsweredBoxes, frm As frmLanneRo = OrderScreen()
             TakeOrder(frm, "8095550113")
             frm.tsbCreditCard.PerformClick()
             frm.tsbCash.PerformClick()
@@ -302,7 +254,7 @@ Public Class OrderSaveTests
 
     <Fact>
     Public Sub SendSavesTheOrderAsASaleWithItsLinesAndClearsTheScreen()
-        Using bx As New Boxes, frm As frmLanneRo = OrderScreen()
+        Using bx As New AnsweredBoxes, frm As frmLanneRo = OrderScreen()
             TakeOrder(frm, "8095550101")
             frm.tstbtnSend.PerformClick()
             Dim dtOrder As DataTable = OrderOf("8095550101")
@@ -319,7 +271,7 @@ Public Class OrderSaveTests
 
     <Fact>
     Public Sub DraftAndFutureOrdersKeepTheirStatusTypeAndDate()
-        Using bx As New Boxes, frm As frmLanneRo = OrderScreen()
+        Using bx As New AnsweredBoxes, frm As frmLanneRo = OrderScreen()
             TakeOrder(frm, "8095550102")
             frm.rdbOrderModeDraft.Checked = True
             frm.tstbtnSend.PerformClick()
@@ -342,7 +294,7 @@ Public Class OrderSaveTests
 
     <Fact>
     Public Sub AnOrderWithoutLinesOrWithoutCallerIsNotSaved()
-        Using bx As New Boxes, frm As frmLanneRo = OrderScreen()
+        Using bx As New AnsweredBoxes, frm As frmLanneRo = OrderScreen()
             frm.txtPhoneClient.Text = "8095550103"
             frm.tstbtnSend.PerformClick()
             TakeOrder(frm, "8095550103")
@@ -360,7 +312,7 @@ Public Class OrderSaveTests
     Public Sub ASaleOnTheStoreInterfaceIsForwardedToItsStore()
         EvviTixVariables.m_gvintPOSOnlineInterfaceInUse = 2
         Try
-            Using bx As New Boxes, frm As frmLanneRo = OrderScreen()
+            Using bx As New AnsweredBoxes, frm As frmLanneRo = OrderScreen()
                 TakeOrder(frm, "8095550119")
                 frm.tstbtnSend.PerformClick()
             End Using
@@ -419,7 +371,7 @@ Public Class OrderSaveTests
     <Fact>
     Public Sub ASaleGoesToTheWebPrinterAsJson()
         Dim fldPrinterUrl As Reflection.FieldInfo = GetType(frmLanneRo).GetField("m_vstrWebPrinterURL", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
-        Using web As New WebService, bx As New Boxes, frm As frmLanneRo = OrderScreen()
+        Using web As New WebService, bx As New AnsweredBoxes, frm As frmLanneRo = OrderScreen()
             ' What Load reads from [WEBPRINTER] of EvviTix.ini.
             EvviTixVariables.m_vboolEnabledWebOrderPrinter = True
             fldPrinterUrl.SetValue(frm, web.Url & "print")
@@ -449,7 +401,7 @@ Public Class OrderSaveTests
         TestDb.Connect()
         Rows("INSERT INTO dtRtLitm75101 (itmcd, ItmDs, ItmDsSH, KeyOpt, grp, sze, prc, tx1, txPymnt, CpnyID, shincld) VALUES ('1001', 'Web Pizza', 'Web Pizza', 'PIZZAS', 'MAIN', '', 12, 0, 0, 1, 1)")
         Try
-            Using web As New WebService, bx As New Boxes, frm As frmLanneRo = OrderScreen()
+            Using web As New WebService, bx As New AnsweredBoxes, frm As frmLanneRo = OrderScreen()
                 UseWebOrdering(frm, web.Url & "api/c2k/members/purchases/orders")
                 Try
                     WebMemberCalls(frm)
@@ -474,7 +426,7 @@ Public Class OrderSaveTests
 
     <Fact>
     Public Sub TodaysOrdersShowTheOrderItsLastOrderPanelAndTakeAComplaint()
-        Using bx As New Boxes, frm As frmLanneRo = OrderScreen()
+        Using bx As New AnsweredBoxes, frm As frmLanneRo = OrderScreen()
             TakeOrder(frm, "8095550104")
             frm.tstbtnSend.PerformClick()
             Dim vstrOrderNo As String = OrderOf("8095550104").Rows(0)("IdOrd").ToString
@@ -493,7 +445,7 @@ Public Class OrderSaveTests
 
     <Fact>
     Public Sub AnEditedDraftSentAsASaleKeepsItsNumberAndItsLinesAreReplaced()
-        Using bx As New Boxes, frm As frmLanneRo = OrderScreen()
+        Using bx As New AnsweredBoxes, frm As frmLanneRo = OrderScreen()
             TakeOrder(frm, "8095550105")
             frm.rdbOrderModeDraft.Checked = True
             frm.tstbtnSend.PerformClick()
@@ -516,7 +468,7 @@ Public Class OrderSaveTests
 
     <Fact>
     Public Sub ASentSaleSentAgainIsANewOrderUnlessSalesOrdersMayBeUpdated()
-        Using bx As New Boxes, frm As frmLanneRo = OrderScreen()
+        Using bx As New AnsweredBoxes, frm As frmLanneRo = OrderScreen()
             TakeOrder(frm, "8095550109")
             frm.tstbtnSend.PerformClick()
             Dim vstrOrderNo As String = OrderOf("8095550109").Rows(0)("IdOrd").ToString
@@ -545,7 +497,7 @@ Public Class OrderSaveTests
 
     <Fact>
     Public Sub NewOrderClearsTheOrderAndTheCaller()
-        Using bx As New Boxes, frm As frmLanneRo = OrderScreen()
+        Using bx As New AnsweredBoxes, frm As frmLanneRo = OrderScreen()
             TakeOrder(frm, "8095550106")
             frm.tstbtnNew.PerformClick()
             Assert.Equal(0, frm.grdShoppingCar.Rows.Count)
@@ -557,7 +509,7 @@ Public Class OrderSaveTests
 
     <Fact>
     Public Sub CancelAskedNoKeepsTheOrderAndYesDropsItButKeepsTheCaller()
-        Using bx As New Boxes, frm As frmLanneRo = OrderScreen()
+        Using bx As New AnsweredBoxes, frm As frmLanneRo = OrderScreen()
             TakeOrder(frm, "8095550107")
             bx.Answer = DialogResult.No
             frm.tstbtnCancel.PerformClick()
@@ -576,7 +528,7 @@ Public Class OrderSaveTests
 
     <Fact>
     Public Sub AnOrderKeptAsReferenceIsRestoredAfterANewOrder()
-        Using bx As New Boxes, frm As frmLanneRo = OrderScreen()
+        Using bx As New AnsweredBoxes, frm As frmLanneRo = OrderScreen()
             TakeOrder(frm, "8095550108")
             frm.tstbtnSendReference.PerformClick()
             Assert.True(Shown(frm.tlpFN14LastOrderRef))
@@ -598,7 +550,7 @@ Public Class OrderSaveTests
         TestDb.Connect()
         Rows("INSERT INTO dtAgUrls25108 (Url, vwslsm) VALUES ('http://127.0.0.1/private/', 0)")
         Try
-            Using bx As New Boxes, frm As frmLanneRo = OrderScreen()
+            Using bx As New AnsweredBoxes, frm As frmLanneRo = OrderScreen()
                 Assert.Equal({"http://127.0.0.1/"}, frm.cboAddress.Items.Cast(Of Object).Select(Function(o) o.ToString).ToArray)
             End Using
         Finally
@@ -608,7 +560,7 @@ Public Class OrderSaveTests
 
     <Fact>
     Public Sub ThePhoneBookListsThePhonesOfTheCaller()
-        Using bx As New Boxes, frm As frmLanneRo = OrderScreen()
+        Using bx As New AnsweredBoxes, frm As frmLanneRo = OrderScreen()
             frm.txtPhoneClient.Text = "8095550116"
             frm.txtMobilePhone.Text = "8295550116"
             Click(frm.btnMenu24PhoneBook)
@@ -636,7 +588,7 @@ Public Class OrderSaveTests
 
     <Fact>
     Public Sub ExitAskedNoStaysAndYesTakesTheStationOffLineAndRecordsTheLoginTime()
-        Using bx As New Boxes, frm As frmLanneRo = OrderScreen()
+        Using bx As New AnsweredBoxes, frm As frmLanneRo = OrderScreen()
             Rows("INSERT INTO dtLmSttn70101 (hstnm, oln, sttus) VALUES ('ORDERS-PC', 1, 'Idle')")
             EvviTixVariables.varStrStationHostNameMonitoring = "ORDERS-PC"
             Try
@@ -658,7 +610,7 @@ Public Class OrderSaveTests
 
     <Fact>
     Public Sub ExitWithAWebPaymentStartedSavesTheOrderAsADraft()
-        Using web As New WebService, bx As New Boxes, frm As frmLanneRo = OrderScreen()
+        Using web As New WebService, bx As New AnsweredBoxes, frm As frmLanneRo = OrderScreen()
             UseWebOrdering(frm, web.Url)
             Try
                 WebMemberCalls(frm)

@@ -164,44 +164,6 @@ Public Class SupervisorTests
         End Sub
     End Class
 
-    ''' <summary>
-    ''' Answers the message boxes the code opens with Yes (the watch of MessageBoxes, which closes
-    ''' every box, waits meanwhile) and keeps their text.
-    ''' </summary>
-    Private Class YesToBoxes
-        Implements IDisposable
-        Public ReadOnly Texts As New List(Of String)
-        Private WithEvents tmrBoxes As New Timer With {.Interval = 100}
-
-        Public Sub New()
-            Watch(False)
-            tmrBoxes.Start()
-        End Sub
-
-        Private Shared Sub Watch(ByVal pOn As Boolean)
-            Dim tmrWatch As Threading.Timer = CType(GetType(MessageBoxes).GetField("m_tmrWatch", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).GetValue(Nothing), Threading.Timer)
-            If tmrWatch IsNot Nothing Then tmrWatch.Change(If(pOn, 200, Threading.Timeout.Infinite), If(pOn, 200, Threading.Timeout.Infinite))
-        End Sub
-
-        Private Sub tmrBoxes_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles tmrBoxes.Tick
-            For Each frmBox As Form In Application.OpenForms.Cast(Of Form).ToList
-                Dim fldText = frmBox.GetType.GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
-                If fldText IsNot Nothing Then
-                    Texts.Add(CStr(fldText.GetValue(frmBox)))
-                    Dim btnYes As Button = frmBox.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.Text = "Yes")
-                    If btnYes Is Nothing Then btnYes = frmBox.Controls.OfType(Of Button).First
-                    btnYes.PerformClick()
-                End If
-            Next
-        End Sub
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-            tmrBoxes.Stop()
-            tmrBoxes.Dispose()
-            Watch(True)
-        End Sub
-    End Class
-
     Private Shared Function NewFolder() As String
         Dim strFolder As String = IO.Path.Combine(IO.Path.GetTempPath(), "sup" & Guid.NewGuid.ToString("N").Substring(0, 8))
         IO.Directory.CreateDirectory(strFolder)
@@ -584,7 +546,7 @@ Public Class SupervisorTests
         Using frm As frmCMS = CreateConsole()
             RefreshQueue(frm)
             frm.dgrdListQueueTime.CurrentCell = frm.dgrdListQueueTime.Rows(0).Cells(0)
-            Using New YesToBoxes()
+            Using New AnsweredBoxes()
                 Click(frm.tstQRemove)
             End Using
             Assert.Equal({"8095550808"}, frm.dgrdListQueueTime.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(0).Value)).ToArray)
@@ -641,7 +603,7 @@ Public Class SupervisorTests
             Next
             Assert.Equal({"Lunch", "Training"}, frm.lstBreakOptions.Items.Cast(Of Object).Select(Function(o) o.ToString).ToArray)
             frm.lstBreakOptions.SelectedIndex = 0
-            Using New YesToBoxes()
+            Using New AnsweredBoxes()
                 Click(frm.btnDelBkOpt)
             End Using
             Assert.Equal({"Training"}, Rows("SELECT acde FROM dtCfAcde35144").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString).ToArray)
