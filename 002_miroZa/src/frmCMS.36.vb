@@ -937,6 +937,8 @@ Partial Public Class frmCMS
         txtTransferNotePhone.Text = pCallerPhone.Trim
         txtCallUrgentNote.Text = pNote.Trim
         tlpUrgentCallNote.BringToFront()
+        tlpUrgentCallNote.Top = 186
+        tlpUrgentCallNote.Left = 396
         tlpUrgentCallNote.Visible = True
     End Sub
 

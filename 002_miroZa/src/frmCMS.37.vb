@@ -770,6 +770,8 @@ Partial Public Class frmCMS
     ''' </summary>
     Private Sub lblMicSel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblMicSel.Click
         tbpMicSound.BringToFront()
+        tbpMicSound.Top = 120
+        tbpMicSound.Left = 598
         tbpMicSound.Visible = True
     End Sub
 
@@ -892,6 +894,8 @@ Partial Public Class frmCMS
     ''' </summary>
     Private Sub FeaturesAndFunctionsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FeaturesAndFunctionsToolStripMenuItem.Click
         tlpSettings.BringToFront()
+        tlpSettings.Top = 100
+        tlpSettings.Left = 396
         tlpSettings.Visible = True
     End Sub
 
@@ -1067,6 +1071,8 @@ Partial Public Class frmCMS
             UpdateLog("Error 3704001 " & ex.Message, CurDir.Trim & "\Logfile.txt")
         End Try
         tlpCallDispositions.BringToFront()
+        tlpCallDispositions.Top = 186
+        tlpCallDispositions.Left = 396
         tlpCallDispositions.Visible = True
     End Sub
 
@@ -1117,6 +1123,8 @@ Partial Public Class frmCMS
         txtCustomLabel.Text = vlblCustomLabelSelected.Text
         txtCustomNewLabel.Text = ""
         tlpSetNewLabel.BringToFront()
+        tlpSetNewLabel.Top = 186
+        tlpSetNewLabel.Left = 396
         tlpSetNewLabel.Visible = True
         txtCustomNewLabel.Focus()
     End Sub
@@ -1152,6 +1160,8 @@ Partial Public Class frmCMS
         txtTransferNotePhone.Text = txtPhoneClient.Text.Trim
         txtCallUrgentNote.Text = ""
         tlpUrgentCallNote.BringToFront()
+        tlpUrgentCallNote.Top = 186
+        tlpUrgentCallNote.Left = 396
         tlpUrgentCallNote.Visible = True
         txtCallUrgentNote.Focus()
     End Sub
@@ -1177,6 +1187,8 @@ Partial Public Class frmCMS
     ''' </summary>
     Private Sub btnAppllyFilterUsers_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAppllyFilterUsers.Click
         tlbFilterUser.BringToFront()
+        tlbFilterUser.Top = 186
+        tlbFilterUser.Left = 396
         tlbFilterUser.Visible = True
     End Sub
 
@@ -1225,6 +1237,8 @@ Partial Public Class frmCMS
         btnSelCompanyOrd.Click, btnSelCompanyOut.Click, btnSelCompanyPrd.Click, btnSelCompanyQueue.Click
         m_vstrCompanySelectionFor = CType(sender, Control).Name
         tlpSelectCompany.BringToFront()
+        tlpSelectCompany.Top = 186
+        tlpSelectCompany.Left = 396
         tlpSelectCompany.Visible = True
     End Sub
 
@@ -1254,6 +1268,8 @@ Partial Public Class frmCMS
     Private Sub ToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem1.Click
         txtBreakOption.Text = ""
         tlpBreakOptionList.BringToFront()
+        tlpBreakOptionList.Top = 100
+        tlpBreakOptionList.Left = 396
         tlpBreakOptionList.Visible = True
     End Sub
 
@@ -1301,6 +1317,8 @@ Partial Public Class frmCMS
     ''' </summary>
     Private Sub UserBreakTimeToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles UserBreakTimeToolStripMenuItem.Click
         tlpPanelBreakTime.BringToFront()
+        tlpPanelBreakTime.Top = 186
+        tlpPanelBreakTime.Left = 396
         tlpPanelBreakTime.Visible = True
     End Sub
 
@@ -1437,6 +1455,8 @@ Partial Public Class frmCMS
         If pOrderId.Trim = "" Then Exit Sub
         ShowLastOrderPizza(pOrderId.Trim, m_vboolEnabledCompanyID, vintSelectedDefaultCpnyID)
         tlpFN6LastOrderInfo.BringToFront()
+        tlpFN6LastOrderInfo.Top = 40
+        tlpFN6LastOrderInfo.Left = 396
         tlpFN6LastOrderInfo.Visible = True
     End Sub
 
@@ -1529,6 +1549,8 @@ Partial Public Class frmCMS
     Private Sub ComplainManagementToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComplainManagementToolStripMenuItem.Click
         txtNewComplain.Text = ""
         tlpComplainList.BringToFront()
+        tlpComplainList.Top = 100
+        tlpComplainList.Left = 396
         tlpComplainList.Visible = True
     End Sub
 
@@ -1654,6 +1676,8 @@ Partial Public Class frmCMS
             txtDescription.Text = dgrdBuscarArticulos.Item(dgrdBuscarArticulos.CurrentRowIndex, 1).ToString.Trim
             txtItemNote.Text = ""
             tlpGrpAddItems.BringToFront()
+            tlpGrpAddItems.Top = 5
+            tlpGrpAddItems.Left = 5
             tlpGrpAddItems.Visible = True
         Catch ex As Exception
             UpdateLog("Error 3706001 " & ex.Message, CurDir.Trim & "\Logfile.txt")
@@ -1694,6 +1718,8 @@ Partial Public Class frmCMS
         End If
         txtItemNoteAll.Text = ""
         tlpGrpAddAll.BringToFront()
+        tlpGrpAddAll.Top = 5
+        tlpGrpAddAll.Left = 126
         tlpGrpAddAll.Visible = True
     End Sub
 
@@ -1794,6 +1820,8 @@ Partial Public Class frmCMS
     ''' </summary>
     Private Sub BranchReadyTimeToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BranchReadyTimeToolStripMenuItem.Click
         tlpPanelReadyTime.BringToFront()
+        tlpPanelReadyTime.Top = 186
+        tlpPanelReadyTime.Left = 396
         tlpPanelReadyTime.Visible = True
     End Sub
 
@@ -1835,6 +1863,8 @@ Partial Public Class frmCMS
         lstCloseProgress.Items.Clear()
         lblCount.Text = ""
         tlpCloseBySteps.BringToFront()
+        tlpCloseBySteps.Top = 100
+        tlpCloseBySteps.Left = 396
         tlpCloseBySteps.Visible = True
     End Sub
 
@@ -1989,6 +2019,8 @@ Partial Public Class frmCMS
 
     Private Sub QueueForwardToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles QueueForwardToolStripMenuItem.Click
         tlpSecondQueueEnabled.BringToFront()
+        tlpSecondQueueEnabled.Top = 186
+        tlpSecondQueueEnabled.Left = 396
         tlpSecondQueueEnabled.Visible = True
     End Sub
 
