@@ -739,6 +739,69 @@ Public Class ManagementTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' The console shown as the user sees it past the activation check: its Load handlers (the check
+    ''' among them) are taken off first, so the check is neither run nor passed.
+    ''' </summary>
+    Private Shared Sub ShowPastLoad(ByVal frm As frmCMS)
+        Dim lstEvents As ComponentModel.EventHandlerList = CType(GetType(ComponentModel.Component).GetProperty("Events", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(frm), ComponentModel.EventHandlerList)
+        Dim objLoad As Object = GetType(Form).GetField("LoadEvent", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).GetValue(Nothing)
+        lstEvents.RemoveHandler(objLoad, lstEvents(objLoad))
+        frm.Show()
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>The control's place in the console's client area, through the containers it lies in.</summary>
+    Private Shared Function PlaceInForm(ByVal ctl As Control) As Drawing.Rectangle
+        Dim rctPlace As Drawing.Rectangle = ctl.Bounds
+        Dim ctlParent As Control = ctl.Parent
+        Do Until ctlParent Is Nothing OrElse TypeOf ctlParent Is Form
+            rctPlace.Offset(ctlParent.Location)
+            ctlParent = ctlParent.Parent
+        Loop
+        Return rctPlace
+    End Function
+
+    ' M24-M32: each panel that a menu item, button or label shows lies wholly inside the console's window, where the
+    ' user can see and click it.
+    <Fact>
+    Public Sub PanelsShownLieInsideTheConsole()
+        AddTodaysOrder()
+        Sql("DELETE FROM dtRtLitm75101 WHERE itmcd LIKE 'MG-%'")
+        Sql("INSERT INTO dtRtLitm75101 (itmcd, ItmDs) VALUES ('MG-PIZ', 'Mgmt Pizza')")
+        Using frm As frmCMS = CreateForm()
+            ShowPastLoad(frm)
+            frm.cmbOrderBranch.SelectedIndex = frm.cmbOrderBranch.FindStringExact("Main Store")
+            Raise(frm.cmdFilterCallsQO)
+            FindTodaysOrder(frm)
+            frm.TabControl2.SelectedTab = frm.TabPage9
+            frm.TabControl3.SelectedTab = frm.TabPage10
+            frm.CheckBox1.Checked = True
+            frm.cmbParametroBusqueda.Text = "MG-"
+            Raise(frm.btnFindProd)
+            SelectGridRow(frm.dgrdBuscarArticulos, 0)
+            For Each objShown As Object() In {New Object() {frm.BranchReadyTimeToolStripMenuItem, frm.tlpPanelReadyTime}, _
+                                                 New Object() {frm.ComplainManagementToolStripMenuItem, frm.tlpComplainList}, _
+                                                 New Object() {frm.lblExpandDetails, frm.tlpFN6LastOrderInfo}, _
+                                                 New Object() {frm.EndOfDayToolStripMenuItem, frm.tlpCloseBySteps}, _
+                                                 New Object() {frm.QueueForwardToolStripMenuItem, frm.tlpSecondQueueEnabled}, _
+                                                 New Object() {frm.lblMicSel, frm.tbpMicSound}, _
+                                                 New Object() {frm.FeaturesAndFunctionsToolStripMenuItem, frm.tlpSettings}, _
+                                                 New Object() {frm.btnCallNote, frm.tlpUrgentCallNote}, _
+                                                 New Object() {frm.btnSelCompanyCall, frm.tlpSelectCompany}, _
+                                                 New Object() {frm.DispositionManagerToolStripMenuItem, frm.tlpCallDispositions}, _
+                                                 New Object() {frm.lblCustomLabel1, frm.tlpSetNewLabel}, _
+                                                 New Object() {frm.btnAppllyFilterUsers, frm.tlbFilterUser}, _
+                                                 New Object() {frm.ToolStripMenuItem1, frm.tlpBreakOptionList}, _
+                                                 New Object() {frm.UserBreakTimeToolStripMenuItem, frm.tlpPanelBreakTime}, _
+                                                 New Object() {frm.btnItemOut, frm.tlpGrpAddItems}, _
+                                                 New Object() {frm.btnGroupOutALL, frm.tlpGrpAddAll}}
+                Raise(objShown(0))
+                Assert.True(frm.ClientRectangle.Contains(PlaceInForm(objShown(1))), objShown(1).Name & " lies at " & PlaceInForm(objShown(1)).ToString)
+            Next
+        End Using
+    End Sub
+
     Private Const ExitHost As String = "mg-exit-host"
     Private Const ExitChildVariable As String = "MIROZA_EXIT_CHILD"
 
