@@ -5,6 +5,11 @@
 
 SET sql_mode = 'NO_ENGINE_SUBSTITUTION';
 
+-- The agent who logs in at the start (frmLoginModule, VerificaUsuarioDialer: user agent, password agent, level 1)
+-- and the dialer campaign that the shipped EvviTix.ini names ([PIXELPOINT] DialerCampaign).
+INSERT INTO dtAgScty25100 (SlsmId, SlsmN, Nm, usr, pass, tp, Levl) VALUES ('AG1', 'Main Agent', 'Main Agent', 'agent', 'agent', 'AGENT', 1);
+INSERT INTO dtcfCmpg35100 (Cmpng) VALUES ('Main Campaign');
+
 DELIMITER //
 
 -- lannero: FindAutoMacAddressValidationKey (Modgrl.vb), FrmActivationKey_Load (FrmActivationKey.vb), SetActivationKey (Modgrl.vb), VerifyAuthorizationKey (Modgrl.vb), VerifyMacAddress (Modgrl.vb)

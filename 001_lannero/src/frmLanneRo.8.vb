@@ -350,6 +350,7 @@ Partial Public Class frmLanneRo
                 ' The zero assignment above only matters if this read throws. In that case control
                 ' leaves the whole block, and the field stays at zero.
                 m_gvintDisableOutBoundStatusonDialer = CInt(IniFile.GetString("PIXELPOINT", "DisableOutBound", "0"))
+                gvarDialerCampaignSelected = IniFile.GetString("PIXELPOINT", "DialerCampaign", "")
 
                 m_gvintAutoUnholdLineWhenlineclosed = 0
                 ' Any spelling that CBool reads as true, including "1", turns auto-unhold on. The

@@ -2051,14 +2051,20 @@ Partial Public Class frmLanneRo
 #Region "Login"
 
     ''' <summary>
-    ''' First tick after Load: once Load got through its checks, the login period starts and the
-    ''' screen's tables, account and status are loaded, once.
+    ''' First tick after Load: once Load got through its checks the user logs in (frmLoginModule),
+    ''' the login period starts and the screen's tables, account and status are loaded, once.
     ''' </summary>
     Private Sub TimerLogin_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TimerLogin.Tick
         TimerLogin.Enabled = False
         vstrActiveFormOnDialer = Me.Name
         Try
             If m_vintCallCenterDExProgramInitialized = True Then
+                If boolLoginUser = False Then
+                    boolVarLoginNivel = 1
+                    boolVarLoginGarantizado = False
+                    Dim frmlogin As New frmLoginModule
+                    frmlogin.ShowDialog()
+                End If
                 If vboolStartLoadSectionDone = False Then
                     varLoginDialerStartTime = Now
                     StartLoadSection()

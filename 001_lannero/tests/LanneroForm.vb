@@ -19,6 +19,7 @@ Public Module LanneroForm
         frm.vTextBoxASMemberID = New TextBox
         frm.vTextBoxMemberLastTokenNo = New TextBox
         frm.InitVariables()
+        EvviTixVariables.m_vintCallCenterDExProgramInitialized = True
         frm.FillMultiplesCombosSqlSpLocal(ModuloConexion.sqlConncnConEvviTix, 0)
         frm.fnSetoffAllPictLines()
         frm.StartLoadSection()

@@ -4,6 +4,52 @@
 ''' EvviTix.ini, against the project's MariaDB (test.sh).
 ''' </summary>
 Public Class StartTests
+    Implements IDisposable
+
+    ''' <summary>Puts back what the login and the campaign of the start set, for the other tests.</summary>
+    Public Sub Dispose() Implements IDisposable.Dispose
+        EvviTixVariables.boolLoginUser = False
+        EvviTixVariables.gvarDialerCampaignSelected = ""
+        EvviTixVariables.varSalesmanId = ""
+        EvviTixVariables.varSalesmanName = ""
+        EvviTixVariables.gvstrGralUserLoggedInEnployeeID = ""
+        EvviTixVariables.gvstrGralUserLoggedInEnployeeName = ""
+    End Sub
+
+    ''' <summary>
+    ''' While it lives, answers the login dialog the way a user does: the user and password typed in,
+    ''' then OK. A dialog still open after that (the login refused) is cancelled.
+    ''' </summary>
+    Private Class AnsweredLogin
+        Implements IDisposable
+        Private WithEvents tmrLogin As New Timer With {.Interval = 100}
+        Private ReadOnly m_strUser, m_strPassword As String
+        Private m_bAnswered As Boolean
+
+        Public Sub New(ByVal strUser As String, ByVal strPassword As String)
+            m_strUser = strUser
+            m_strPassword = strPassword
+            tmrLogin.Start()
+        End Sub
+
+        Private Sub tmrLogin_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles tmrLogin.Tick
+            Dim dlg As frmLoginModule = Application.OpenForms.OfType(Of frmLoginModule).FirstOrDefault
+            If dlg Is Nothing Then Return
+            If m_bAnswered Then
+                RaiseClick(dlg.btnCancel)
+                Return
+            End If
+            m_bAnswered = True
+            dlg.txtUser.Text = m_strUser
+            dlg.txtPassword.Text = m_strPassword
+            RaiseClick(dlg.btnOk)
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            tmrLogin.Stop()
+            tmrLogin.Dispose()
+        End Sub
+    End Class
 
     Private Shared Function IniPath() As String
         Return System.IO.Directory.GetCurrentDirectory & "\" & "EvviTix.ini"
@@ -36,6 +82,28 @@ Public Class StartTests
         ' No security file is named or shipped, so the start stops at its check.
         Assert.Equal("", FindIdFieldValue("srvlse"))
         Assert.Equal("", FindIdFieldValue("NoSuchField"))
+    End Sub
+
+    ' L1, L8: the login timer's tick logs the user in; the agent (id and name) that the agent-state,
+    ' break and login-time rows are written for is the user db/ ships.
+    <Fact>
+    Public Sub LoginTimerLogsTheAgentIn()
+        Using frm As frmLanneRo = LanneroForm.Create(), login As New AnsweredLogin("agent", "agent")
+            GetType(Timer).GetMethod("OnTick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm.TimerLogin, {EventArgs.Empty})
+        End Using
+        Assert.Equal("AG1", EvviTixVariables.varSalesmanId)
+        Assert.Equal("Main Agent", EvviTixVariables.varSalesmanName)
+    End Sub
+
+    ' L10: the campaign that Load reads from the shipped settings, before its checks, is shown, and
+    ' db/ holds its row.
+    <Fact>
+    Public Sub TheCampaignOfTheSettingsIsShownAndHasItsRow()
+        EvviTixVariables.gvarDialerCampaignSelected = New IniFile(IniPath).GetString("PIXELPOINT", "DialerCampaign", "")
+        Using frm As frmLanneRo = LanneroForm.Create()
+            Assert.Equal("Campaign: main campaign ", frm.lblCampaign.Text)
+            Assert.True(ModuloVariables.m_gvlngCampaignUniqueID > 0)
+        End Using
     End Sub
 
 End Class
