@@ -1,7 +1,8 @@
 ''' <summary>
-''' L1, the start: the settings file, the connection choice in ODBC mode, and the configuration reads
-''' that come before the licence checks. The tests run in a working folder that holds the shipped
-''' EvviTix.ini, against the project's MariaDB (test.sh).
+''' L1, the start: the settings file, the connection choice in ODBC mode, the configuration reads
+''' that come before the licence checks, and past them the login and the campaign of the settings.
+''' The tests run in a working folder that holds the shipped EvviTix.ini, against the project's
+''' MariaDB (test.sh).
 ''' </summary>
 Public Class StartTests
     Implements IDisposable
