@@ -1317,7 +1317,7 @@ Partial Public Class frmLanneRo
                                             row0.Cells(21).Value = ""
 
                                             row0.Cells(23).Value = ""
-                                            row0.Cells(24).Value = ""
+                                            row0.Cells(24).Value = "0"
                                             ' Column 25 carries keyopt. A missing or unreadable
                                             ' value leaves it empty.
                                             row0.Cells(25).Value = strKeyOption.Trim()

@@ -454,6 +454,8 @@ Public Class OrderSaveTests
             Assert.True(frm.rdbOrderModeDraft.Checked)
             Assert.Equal(1, frm.grdShoppingCar.Rows.Count)
             Assert.Equal("8095550105", frm.txtPhoneClient.Text.Trim)
+            ' The line of the edited order is the cart's current row, as on screen.
+            frm.grdShoppingCar.CurrentCell = frm.grdShoppingCar.Rows(0).Cells(2)
             AddPizza(frm)
             frm.rdbOrderModeSales.Checked = True
             frm.tstbtnSend.PerformClick()
