@@ -14,6 +14,13 @@ Partial Public Class frmLanneRo
 
 
 #Region "Web Printers Parameters"
+    ''' <summary>
+    ''' The text of a box, or "" while the box shows its hint (a box whose text is its hint is empty).
+    ''' </summary>
+    Private Function TextWithoutHint(ByVal pBox As Control, ByVal pHint As String) As String
+        Return If(pBox.Text.Trim = pHint, "", pBox.Text.Trim)
+    End Function
+
     Private Function InitializeWebPrinterParams(ByVal pOrderSelId As String, _
             ByVal pTypeMultiCpny As Integer, _
             ByVal pCpnyID As Integer) _
@@ -52,11 +59,11 @@ Partial Public Class frmLanneRo
             LobjWebLogin.userid = "kitchen"
             LobjWebLogin.pass = "<PASSWORD>"
             Dim vsbTemp As New StringBuilder
-            vsbTemp.Append(cmbAddressClient.Text.Trim & Space(1))
-            vsbTemp.Append(txtAddressClient2.Text.Trim & Space(1))
+            vsbTemp.Append(TextWithoutHint(cmbAddressClient, TextBoxHintStreetL1) & Space(1))
+            vsbTemp.Append(TextWithoutHint(txtAddressClient2, TextBoxHintStreetL2) & Space(1))
             vsbTemp.Append(ctCmbDeliveryZone.Text.Trim & Space(1))
-            vsbTemp.Append(cmbCityClient0.Text.Trim & Space(1))
-            vsbTemp.Append(txtCustomerProfileInf59State.Text.Trim & Space(1))
+            vsbTemp.Append(TextWithoutHint(cmbCityClient0, TextBoxHintCity) & Space(1))
+            vsbTemp.Append(TextWithoutHint(txtCustomerProfileInf59State, TextBoxHintState) & Space(1))
             lstr_AddressString = vsbTemp.ToString.Trim
             LobjWebPrnString.Customer_Address = lstr_AddressString.Trim
 
@@ -238,8 +245,8 @@ Partial Public Class frmLanneRo
                 If lstr_Payment_Option.Trim <> "" Then
 
                 End If
-                If txtDepartmentClient.Text.Trim <> "" Then vsbTempCusComm.Append("Dep: " & txtDepartmentClient.Text.Trim & "%%")
-                If txtClientExtension.Text.Trim <> "" Then vsbTempCusComm.Append("Ext: " & txtClientExtension.Text.Trim & "%%")
+                If TextWithoutHint(txtDepartmentClient, TextBoxHintDepartment) <> "" Then vsbTempCusComm.Append("Dep: " & txtDepartmentClient.Text.Trim & "%%")
+                If TextWithoutHint(txtClientExtension, TextBoxHintExtension) <> "" Then vsbTempCusComm.Append("Ext: " & txtClientExtension.Text.Trim & "%%")
             Else
                 vsbTempCusComm.Append("") 'N/D
             End If

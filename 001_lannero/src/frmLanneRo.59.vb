@@ -84,16 +84,16 @@ Partial Public Class frmLanneRo
             Dim residencialAddress As New StringBuilder
             ' Each part is followed by one space and only the ends are trimmed, so an empty middle
             ' part leaves a double space. "12 Oak St", "" and "North" give "12 Oak St  North".
-            residencialAddress.Append(cmbAddressClient.Text.Trim + Space(1))
-            residencialAddress.Append(txtAddressClient2.Text.Trim + Space(1))
+            residencialAddress.Append(TextWithoutHint(cmbAddressClient, TextBoxHintStreetL1) + Space(1))
+            residencialAddress.Append(TextWithoutHint(txtAddressClient2, TextBoxHintStreetL2) + Space(1))
             residencialAddress.Append(ctCmbDeliveryZone.Text.Trim + Space(1))
             vstrAddress = residencialAddress.ToString().Trim()
 
             lobjuseraddress.address_id = cmbIdAddress.Text.Trim()
             lobjuseraddress.address = vstrAddress.Trim
-            lobjuseraddress.city = cmbCityClient0.Text.Trim
-            lobjuseraddress.state = txtCustomerProfileInf59State.Text.Trim
-            lobjuseraddress.zip = txtCustomerProfileInf58ZpCd.Text.Trim
+            lobjuseraddress.city = TextWithoutHint(cmbCityClient0, TextBoxHintCity)
+            lobjuseraddress.state = TextWithoutHint(txtCustomerProfileInf59State, TextBoxHintState)
+            lobjuseraddress.zip = TextWithoutHint(txtCustomerProfileInf58ZpCd, TextBoxHintZip)
 
             ' Any other value leaves the method empty, which also drops the "Payment:" note below.
             If vPeymentType = 0 Then
@@ -192,6 +192,7 @@ Partial Public Class frmLanneRo
                         vItem = New Item_as
 
                         vItemAddon = New Addon
+                        lstSOPItem.Clear()
 
                         ' A zero quantity is written back to the grid as 1 before it is read.
                         If dgvrowtoPrint.Cells(0).Value.ToString.Trim = "" Or dgvrowtoPrint.Cells(0).Value = 0 Then
@@ -244,9 +245,6 @@ Partial Public Class frmLanneRo
                             lstSOPItem.Add(vItemAddon)
                         End If
 
-                        ' lstSOPItem is never cleared between rows, so each item carries every
-                        ' addon gathered so far. With items A, B and C, item C gets the addons of
-                        ' A, B and C.
                         vItem.addons = lstSOPItem.ToArray()
 
                         lstItems.Add(vItem)
@@ -385,16 +383,16 @@ Partial Public Class frmLanneRo
             lobjuserinfo.phone_code = 1
             'create client address 
             Dim residencialAddress As New StringBuilder
-            residencialAddress.Append(cmbAddressClient.Text.Trim + Space(1))
-            residencialAddress.Append(txtAddressClient2.Text.Trim + Space(1))
+            residencialAddress.Append(TextWithoutHint(cmbAddressClient, TextBoxHintStreetL1) + Space(1))
+            residencialAddress.Append(TextWithoutHint(txtAddressClient2, TextBoxHintStreetL2) + Space(1))
             residencialAddress.Append(ctCmbDeliveryZone.Text.Trim + Space(1))
             vstrAddress = residencialAddress.ToString().Trim()
 
             lobjuseraddress.address_id = cmbIdAddress.Text.Trim()
             lobjuseraddress.address = vstrAddress.Trim
-            lobjuseraddress.city = cmbCityClient0.Text.Trim
-            lobjuseraddress.state = txtCustomerProfileInf59State.Text.Trim
-            lobjuseraddress.zip = txtCustomerProfileInf58ZpCd.Text.Trim
+            lobjuseraddress.city = TextWithoutHint(cmbCityClient0, TextBoxHintCity)
+            lobjuseraddress.state = TextWithoutHint(txtCustomerProfileInf59State, TextBoxHintState)
+            lobjuseraddress.zip = TextWithoutHint(txtCustomerProfileInf58ZpCd, TextBoxHintZip)
 
             If vPeymentType = 0 Then
                 vstrordermetodpayment = "credit_card"
@@ -478,6 +476,7 @@ Partial Public Class frmLanneRo
                         vItem = New Item_as
 
                         vItemAddon = New Addon
+                        lstSOPItem.Clear()
 
                         If dgvrowtoPrint.Cells(0).Value.ToString.Trim = "" Or dgvrowtoPrint.Cells(0).Value = 0 Then
                             dgvrowtoPrint.Cells(0).Value = 1

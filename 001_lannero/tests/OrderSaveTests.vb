@@ -376,6 +376,8 @@ Public Class OrderSaveTests
             EvviTixVariables.m_vboolEnabledWebOrderPrinter = True
             fldPrinterUrl.SetValue(frm, web.Url & "print")
             Try
+                ' A new order: the boxes left empty show their hints.
+                frm.tstbtnNew.PerformClick()
                 TakeOrder(frm, "8095550114")
                 frm.tsbCash.PerformClick()
                 frm.tstbtnSend.PerformClick()
@@ -392,6 +394,8 @@ Public Class OrderSaveTests
             Assert.Equal("8095550114", dicData("Customer_Phone"))
             Assert.Equal("CASH", dicData("Payment_Option"))
             Assert.Equal("Cheese Pizza", CType(CType(dicData("Order"), Object())(0), Dictionary(Of String, Object))("Food_Name"))
+            Assert.Equal("Main City", dicData("Customer_Address"))
+            Assert.Equal("", dicData("customer_Comments"))
         End Using
     End Sub
 
@@ -404,8 +408,10 @@ Public Class OrderSaveTests
             Using web As New WebService, bx As New AnsweredBoxes, frm As frmLanneRo = OrderScreen()
                 UseWebOrdering(frm, web.Url & "api/c2k/members/purchases/orders")
                 Try
+                    frm.tstbtnNew.PerformClick()
                     WebMemberCalls(frm)
                     TakeOrder(frm, "8095550115", "1001")
+                    AddPizza(frm, "1001")
                     frm.tstbtnSend.PerformClick()
                 Finally
                     UseWebOrdering(frm, "")
@@ -414,6 +420,10 @@ Public Class OrderSaveTests
                 Dim dicOrder = CType(New Web.Script.Serialization.JavaScriptSerializer().DeserializeObject(vstrOrder.Substring(vstrOrder.IndexOf("{"c))), Dictionary(Of String, Object))
                 Assert.Equal(15, dicOrder("member_id"))
                 Assert.Equal(1001, CType(CType(dicOrder("items"), Object())(0), Dictionary(Of String, Object))("item_id"))
+                Dim dicAddress = CType(dicOrder("user_address"), Dictionary(Of String, Object))
+                Assert.Equal({"12 Main Street", "Main City", "", ""}, {dicAddress("address"), dicAddress("city"), dicAddress("state"), dicAddress("zip")})
+                ' Each item carries its own addon alone.
+                Assert.Single(CType(CType(dicOrder("items"), Object())(1), Dictionary(Of String, Object))("addons"))
             End Using
         Finally
             Rows("DELETE FROM dtRtLitm75101 WHERE itmcd = '1001'")
