@@ -139,7 +139,7 @@ Partial Public Class frmContacts
         ' The stored picture name is looked up in the data path, where lblAddPicture copies it.
         Try
             If txtCustomerPhoto.Text.Trim <> "" AndAlso System.IO.File.Exists(varRutaDatos & txtCustomerPhoto.Text.Trim) Then
-                pictContactImg.Image = Image.FromFile(varRutaDatos & txtCustomerPhoto.Text.Trim)
+                pictContactImg.Image = Image.FromStream(New System.IO.MemoryStream(System.IO.File.ReadAllBytes(varRutaDatos & txtCustomerPhoto.Text.Trim)))
             Else
                 pictContactImg.Image = My.Resources.ResourceManager.GetObject("Person")
             End If
@@ -474,7 +474,7 @@ Partial Public Class frmContacts
             If Not System.IO.File.Exists(varRutaDatos & vstrPictureName) Then
                 System.IO.File.Copy(OpenFileDialog1.FileName, varRutaDatos & vstrPictureName)
             End If
-            pictContactImg.Image = Image.FromFile(varRutaDatos & vstrPictureName)
+            pictContactImg.Image = Image.FromStream(New System.IO.MemoryStream(System.IO.File.ReadAllBytes(varRutaDatos & vstrPictureName)))
             pictContactImg.Refresh()
             txtCustomerPhoto.Text = vstrPictureName
         Catch ex As Exception

@@ -502,4 +502,50 @@ Public Class CustomerTests
         Rows("UPDATE dtDcMstr45101 SET dsc = 'User Defined:' WHERE fldnm = 'UsrdfndFld4' AND IdLngge = '01'")
     End Sub
 
+    ''' <summary>
+    ''' Answers the next file dialog with pFile: its name typed in the dialog and Open clicked.
+    ''' </summary>
+    Private Shared Sub AnswerFileDialog(ByVal pFile As String)
+        Dim tmrDialog As New Timer With {.Interval = 100}
+        AddHandler tmrDialog.Tick, Sub()
+                                       Dim frmDialog As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Text = "Open")
+                                       If frmDialog Is Nothing Then Return
+                                       tmrDialog.Dispose()
+                                       frmDialog.Controls.OfType(Of ComboBox).First(Function(c) c.Text = "").Text = pFile
+                                       frmDialog.Controls.OfType(Of Button).First(Function(b) b.Text = "Open").PerformClick()
+                                   End Sub
+        tmrDialog.Start()
+    End Sub
+
+    ' L33: the picture added to a contact is copied into the data folder and shown, and it is shown
+    ' again when the contact is found.
+    <Fact>
+    Public Sub ContactPictureIsShownWhenAddedAndWhenFound()
+        TestDb.Connect()
+        AddCustomer("5550101306", "Pia Picture", "7 Oak Lane", "Main City")
+        Dim strPicture As String = IO.Path.Combine(IO.Path.GetTempPath, "pia306.png")
+        Using bmpPicture As New Drawing.Bitmap(3, 2)
+            bmpPicture.Save(strPicture, Drawing.Imaging.ImageFormat.Png)
+        End Using
+        Try
+            Using frm As frmContacts = ShowContact("5550101306")
+                frm.tstbEdit.PerformClick()
+                AnswerFileDialog(strPicture)
+                RaiseClick(frm.lblAddPicture)
+                Assert.Equal(New Drawing.Size(3, 2), frm.pictContactImg.Image.Size)
+                frm.tstbSave.PerformClick()
+                frm.pictContactImg.Image = Nothing
+                frm.txtCustomerName.Text = "Pia Picture"
+                RaiseClick(frm.btnFind)
+                OpenForm(Of dlgFindContact)().btnOK.PerformClick()
+                GetType(Timer).GetMethod("OnTick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm.TimerQuery, {EventArgs.Empty})
+                Assert.Equal("pia306.png", frm.txtCustomerPhoto.Text)
+                Assert.Equal(New Drawing.Size(3, 2), frm.pictContactImg.Image.Size)
+            End Using
+        Finally
+            IO.File.Delete(strPicture)
+            IO.File.Delete(IO.Path.Combine(IO.Directory.GetCurrentDirectory, "pia306.png"))
+        End Try
+    End Sub
+
 End Class
