@@ -534,7 +534,8 @@ Public Class CustomerTests
                 RaiseClick(frm.lblAddPicture)
                 Assert.Equal(New Drawing.Size(3, 2), frm.pictContactImg.Image.Size)
                 frm.tstbSave.PerformClick()
-                frm.pictContactImg.Image = Nothing
+            End Using
+            Using frm As frmContacts = ShowContact("")
                 frm.txtCustomerName.Text = "Pia Picture"
                 RaiseClick(frm.btnFind)
                 OpenForm(Of dlgFindContact)().btnOK.PerformClick()
