@@ -40,8 +40,7 @@ Public Class OrderingTests
     ''' Clicks the product button that shows item pItemCode.
     ''' </summary>
     Private Shared Sub Product(ByVal frm As frmLanneRo, ByVal pItemCode As String)
-        Dim btnProduct As Button = Enumerable.Range(1, 61).Select(Function(i) CType(frm.Controls.Find("btnPrd" & i.ToString("00"), True)(0), Button)).First(Function(btn) CStr(btn.Tag) = pItemCode)
-        CallPrivate(frm, "btnPrd_Click", btnProduct, EventArgs.Empty)
+        RaiseClick(Enumerable.Range(1, 61).Select(Function(i) CType(frm.Controls.Find("btnPrd" & i.ToString("00"), True)(0), Button)).First(Function(btn) CStr(btn.Tag) = pItemCode))
     End Sub
 
     Private Shared Function Cell(ByVal frm As frmLanneRo, ByVal pRow As Integer, ByVal pCell As Integer) As String
