@@ -303,7 +303,7 @@ EndCmdCheckifAgenthasCoaching:
     End Sub
     Private Sub grdShoppingCar_CellDoubleClick(sender As System.Object, e As System.Windows.Forms.DataGridViewCellEventArgs) Handles grdShoppingCar.CellDoubleClick
     End Sub
-    Private Sub btnChanceProduct_Click(sender As System.Object, e As System.EventArgs) Handles btnChanceProduct.Click
+    Private Sub btnChanceProduct_Click(sender As System.Object, e As System.EventArgs) Handles btnChanceProduct.Click, btnChangeFor.Click
         Try
             ' With no current row, CurrentRow is Nothing; the exception is swallowed here, and the
             ' block below fails the same way and exits without a message.

@@ -430,11 +430,12 @@ Public Class OrderingTests
             Category(frm, "PIZZAS")
             Product(frm, "P300")
             SelectLine(frm, 0)
-            CallPrivate(frm, "btnChanceProduct_Click", frm.btnChanceProduct, EventArgs.Empty)
+            RaiseClick(frm.btnChangeFor)
+            Assert.True(VisibleSet(frm.tlpFN12ChangeProductPrice))
             Assert.Equal("Pasta", frm.txtCPInf62SelProdNewPrice.Text)
             frm.txtCPInf87QtyProdNewQty.Text = "2"
             frm.txtCPInf88PriceProdNewPrice.Text = "8"
-            CallPrivate(frm, "btnMenu55OkChangePrd_Click", frm.btnMenu55OkChangePrd, EventArgs.Empty)
+            RaiseClick(frm.btnMenu55OkChangePrd)
             Assert.Equal("2", Cell(frm, 0, 0))
             Assert.Equal("16", Cell(frm, 0, 4))
             Assert.Equal("16.00", frm.txtOrderGranTotal.Text)
