@@ -301,6 +301,8 @@ Partial Public Class frmLanneRo
             ' The offer's items are shown in the grid panel, whose Ok adds the offer to the order.
             If grdItemsMod0.Rows.Count > 0 Then
                 tlpFN6ModifiersGrid.BringToFront()
+                tlpFN6ModifiersGrid.Top = 100
+                tlpFN6ModifiersGrid.Left = 168
                 tlpFN6ModifiersGrid.Visible = True
             End If
         Catch ex As Exception

@@ -56,6 +56,17 @@ Public Class OrderingTests
     End Sub
 
     ''' <summary>
+    ''' Shows the form as the user sees it past its licence check: its Load handlers are taken off first.
+    ''' </summary>
+    Private Shared Sub ShowPastLoad(ByVal frm As frmLanneRo)
+        Dim lstEvents = CType(GetType(ComponentModel.Component).GetProperty("Events", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(frm), ComponentModel.EventHandlerList)
+        Dim objLoad As Object = GetType(Form).GetField("LoadEvent", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).GetValue(Nothing)
+        lstEvents.RemoveHandler(objLoad, lstEvents(objLoad))
+        frm.Show()
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>
     ''' A pizza with a meat: the minimum of its meat group is met.
     ''' </summary>
     Private Shared Sub PizzaWithPepperoni(ByVal frm As frmLanneRo)
@@ -366,12 +377,15 @@ Public Class OrderingTests
     <Fact>
     Public Sub AnOfferShownWithItsItemsGoesInAtOfferPrices()
         Using frm As frmLanneRo = NewOrder()
+            ShowPastLoad(frm)
             Category(frm, "OFFERS")
             Assert.Equal({"FAMILY"}, frm.ctToolBarOfertas.Items.Cast(Of ToolStripItem).Select(Function(btn) btn.Text).ToArray)
             frm.ctToolBarOfertas.Items(0).PerformClick()
             Assert.Equal(2, frm.grdItemsMod0.Rows.Count)
+            Assert.True(frm.tlpFN6ModifiersGrid.Visible)
+            Assert.True(frm.ClientRectangle.Contains(frm.tlpFN6ModifiersGrid.Bounds))
             Assert.Empty(Lines(frm))
-            CallPrivate(frm, "btnMenu19OkModifierGrids_Click", frm.btnMenu19OkModifierGrids, EventArgs.Empty)
+            RaiseClick(frm.btnMenu19OkModifierGrids)
             Assert.Equal({"Cheese Pizza (family)", "Soda (family)"}, Lines(frm))
             Assert.Equal("2", Cell(frm, 0, 0))
             Assert.Equal("20.00", frm.txtOrderGranSubTotal.Text)
