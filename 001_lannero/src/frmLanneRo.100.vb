@@ -756,6 +756,11 @@ Partial Public Class frmLanneRo
         vstrItemCommentid = pCommentId.Trim
         vstrItemCommentText = pCommentText.Trim
         vboolItemisComment = True
+        Dim vboolToppingOption As Boolean = vboolRestaurantToppingOption
+        Dim rowCurrent As DataGridViewRow = grdShoppingCar.CurrentRow
+        ' A comment goes in as a line of its own, not as a topping of the item whose modifiers are
+        ' shown; the toppings that follow still go to that item.
+        vboolRestaurantToppingOption = False
         Select Case m_gvintPOSOnlineInterfaceInUse
             Case 1
                 AddNewItemOrderMicros(pCommentId.Trim)
@@ -771,6 +776,8 @@ Partial Public Class frmLanneRo
             grdShoppingCar.Rows(grdShoppingCar.Rows.Count - 1).Cells(2).Value = pCommentText.Trim
             grdShoppingCar.Rows(grdShoppingCar.Rows.Count - 1).Cells(15).Value = pCommentText.Trim
         End If
+        vboolRestaurantToppingOption = vboolToppingOption
+        If vboolToppingOption Then grdShoppingCar.CurrentCell = rowCurrent.Cells(2)
     End Sub
 
     ''' <summary>

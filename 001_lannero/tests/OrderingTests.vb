@@ -493,20 +493,22 @@ Public Class OrderingTests
     End Sub
 
     <Fact>
-    Public Sub AKitchenCommentGoesInAsALineOfTheOrder()
+    Public Sub AKitchenCommentGoesInAsALineOfTheOrderNotAsAMeatOfThePizza()
         Dim vstrKitchenCode As String = m_gvstrPixelCustomKitchenCommentCode
         m_gvstrPixelCustomKitchenCommentCode = "K1"
         Try
             Using frm As frmLanneRo = NewOrder()
-                Category(frm, "PIZZAS")
-                Product(frm, "P300")
+                PizzaWithPepperoni(frm)
                 frm.tsbtnCustomNote.PerformClick()
-                CallPrivate(frm, "btnKitchenComment_Click", frm.btnKitchenComment, EventArgs.Empty)
+                RaiseClick(frm.btnKitchenComment)
                 frm.txtPixelCustomNote.Text = "well done"
-                CallPrivate(frm, "btnClosePixelCustomNote_Click", frm.btnClosePixelCustomNote, EventArgs.Empty)
-                Assert.Equal({"Pasta", "well done"}, Lines(frm))
-                Assert.Equal("K1", Cell(frm, 1, 6))
-                Assert.Equal("well done", Cell(frm, 1, 15))
+                RaiseClick(frm.btnClosePixelCustomNote)
+                Assert.Equal({"Cheese Pizza", "Pepperoni", "well done"}, Lines(frm))
+                Assert.Equal({"K1", "1"}, {Cell(frm, 2, 6), Cell(frm, 2, 16)})
+                Assert.Equal("well done", Cell(frm, 2, 15))
+                ' The meat that follows still goes under the pizza, within its maximum.
+                Product(frm, "T20")
+                Assert.Equal({"P100", "2"}, {Cell(frm, 3, 6), Cell(frm, 3, 16)})
                 Assert.Empty(Told())
             End Using
         Finally
