@@ -138,6 +138,9 @@ Partial Public Class frmLanneRo
             End If
 
             vboolModifiersItemDisplayed = False
+            ' The answer is one choice of the question shown. A question of the answer's own, shown
+            ' by the lookup below, starts the count again at 0.
+            vintNumberChoiceForceQuestionCounter += 1
 
             ' The question lookup runs only for interface 2. Otherwise vboolItemHasForceQuestion
             ' is not reset here and keeps its previous value for the check below.
@@ -156,10 +159,31 @@ Partial Public Class frmLanneRo
                 mvstrLastRandomItemModDocID = vstrModDocID
                 m_vlngLastItemIdSelectedPixelForcedChoice = m_vlngItemIdCounterPixel
             End If
+            If vintNumberChoiceForceQuestionCounter > 0 Then NextForceQuestionChoice(vintEnableCompanyId, vintCompanyId)
 
         Catch ex As Exception
             MsgBox("Error #220122 " + Err.Description + ". Please contact your system manager.", MsgBoxStyle.OkOnly)
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' After an answer is counted: the question shown takes answers until its number of choices is
+    ''' reached, then the next question of the queue is shown; after the last one the halves of a
+    ''' half and half come back, or the panel closes.
+    ''' </summary>
+    Private Sub NextForceQuestionChoice(ByVal pTypeMultiCpny As Integer, ByVal pCpnyID As Integer)
+        If vintNumberChoiceForceQuestionCounter < m_vintNumberChoiceForceQuestion Then
+            CycleItemHasForceQuestion(vSTRItemIDForceQuestion, vDBLItemPriceModeForceQuestion, vstrCurrentQuestionItemProccessing, pTypeMultiCpny, pCpnyID)
+        ElseIf vintForceQuestionQty < UBound(vSTRArrayItemIDForceQuestion) AndAlso Not String.IsNullOrEmpty(vSTRArrayItemIDForceQuestion(vintForceQuestionQty + 1)) Then
+            vintForceQuestionQty += 1
+            vintNumberChoiceForceQuestionCounter = 0
+            CycleItemHasForceQuestion(vSTRArrayItemIDForceQuestion(vintForceQuestionQty), vdblArrayPriceModeForceQuestion(vintForceQuestionQty), vSTRArrayParentIDForceQuestion(vintForceQuestionQty), pTypeMultiCpny, pCpnyID)
+        ElseIf _vboolFindItemHasQuestionCombinedWithPixelFeatureCode_Running Then
+            Dim vPage As pxFeatureCode = myPixelFeatureCodeList.Item(GetFeatureCodeCountByType(1) - 1)
+            CycleItemHasPixelFeatureCode(vPage.productCode, vPage.shiftPageMod, 1, 0, pTypeMultiCpny, pCpnyID)
+        Else
+            grpCtFrame24FC.Visible = False
+        End If
     End Sub
 
     ''' <summary>

@@ -111,6 +111,8 @@ Partial Public Class frmLanneRo
             'call function to add item
             AddPizzaItemsModifierPixelFeatureCodeMod(vstrItemCode.Trim, vdbolQtySelectedForcedChoice, vstrQuestionSubTabID, vstrQuestionItemId, _
                                                                       vstrActiveMenuOpt, vstrSelModifierCodeID.Trim, vintValueItemModifier, vstrQuestiontcMenu.Trim, vintQuestionTabcMenuPos, vstrItmModifierNameReset, vintQuestionItcMenuPos, vstrModifierUniqIDGen, CLng(vdblPriceModePixelSelected), vboolRemoving, vboolAddingExtra)
+            vintNumberChoiceForceQuestionCounter += 1
+            NextForceQuestionChoice(vintEnabledCallingCpnyId, vintCpnyIdSelected)
 
         Catch ex As Exception
             ' Fields set earlier in this call keep their new values after an error.

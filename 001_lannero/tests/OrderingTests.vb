@@ -275,14 +275,26 @@ Public Class OrderingTests
                 Category(frm, "PIZZAS")
                 Product(frm, "P300")
                 Assert.Equal({"Tomato sauce", "Cream sauce"}, {frm.btnPrdFC01.Text, frm.btnPrdFC02.Text})
-                CallPrivate(frm, "btnPrdFC_Click", frm.btnPrdFC02, EventArgs.Empty)
+                RaiseClick(frm.btnPrdFC02)
                 Assert.Equal({"Pasta", "Cream sauce"}, Lines(frm))
+                Assert.False(VisibleSet(frm.grpCtFrame24FC))
                 Assert.Equal("S2", Cell(frm, 1, 20))
                 Assert.Equal("1", Cell(frm, 1, 33))
                 Assert.Equal("9.50", frm.txtOrderGranTotal.Text)
+
+                ' A question of two choices takes two answers, then closes.
+                Sql("UPDATE dtRtQstn75209 SET NmbrChc = 2 WHERE QstnId = 'Q1'")
+                Product(frm, "P300")
+                RaiseClick(frm.btnPrdFC01)
+                Assert.EndsWith("Choice ( 1 From 2 )", frm.lblLabe268FCQuestionHdr.Text)
+                Assert.True(VisibleSet(frm.grpCtFrame24FC))
+                RaiseClick(frm.btnPrdFC02)
+                Assert.Equal({"Pasta", "Tomato sauce", "Cream sauce"}, Lines(frm).Skip(2).ToArray)
+                Assert.False(VisibleSet(frm.grpCtFrame24FC))
                 Assert.Empty(Told())
             End Using
         Finally
+            Sql("UPDATE dtRtQstn75209 SET NmbrChc = 1 WHERE QstnId = 'Q1'")
             EvviTixVariables.m_gvintPOSOnlineInterfaceInUse = 0
         End Try
     End Sub
@@ -355,14 +367,21 @@ Public Class OrderingTests
             Using frm As frmLanneRo = NewOrder()
                 Category(frm, "PIZZAS")
                 Product(frm, "H100")
-                CallPrivate(frm, "btnPrdFC_Click", frm.btnPrdFC02, EventArgs.Empty)
+                RaiseClick(frm.btnPrdFC02)
                 Assert.StartsWith("Question:", frm.lblLabe268FCQuestionHdr.Text)
                 Assert.Equal("XC", CStr(frm.btnPrdFC01.Tag))
-                CallPrivate(frm, "btnPrdFC_Click", frm.btnPrdFC01, EventArgs.Empty)
+                RaiseClick(frm.btnPrdFC01)
                 Assert.Equal({"Pizza half and half", "Ham half", "Extra cheese"}, Lines(frm))
                 Assert.Equal(Cell(frm, 1, 29), Cell(frm, 2, 30))
                 Assert.Equal("1", Cell(frm, 2, 33))
                 Assert.Equal("11.75", frm.txtOrderGranTotal.Text)
+
+                ' The question answered, the halves are back and the right half is chosen next.
+                Assert.Equal("Half & Half:  Split ( 1 of 2 )", frm.lblLabe268FCQuestionHdr.Text)
+                RaiseClick(frm.btnMenu22ForwardFC)
+                RaiseClick(frm.btnPrdFC01)
+                Assert.Equal("Pepperoni half", Lines(frm)(3))
+                Assert.Equal("HR", Cell(frm, 3, 19))
                 Assert.Empty(Told())
             End Using
         Finally
