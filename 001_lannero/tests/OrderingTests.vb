@@ -40,8 +40,7 @@ Public Class OrderingTests
     ''' Clicks the product button that shows item pItemCode.
     ''' </summary>
     Private Shared Sub Product(ByVal frm As frmLanneRo, ByVal pItemCode As String)
-        Dim btnProduct As Button = Enumerable.Range(1, 61).Select(Function(i) CType(frm.Controls.Find("btnPrd" & i.ToString("00"), True)(0), Button)).First(Function(btn) CStr(btn.Tag) = pItemCode)
-        CallPrivate(frm, "btnPrd_Click", btnProduct, EventArgs.Empty)
+        RaiseClick(Enumerable.Range(1, 61).Select(Function(i) CType(frm.Controls.Find("btnPrd" & i.ToString("00"), True)(0), Button)).First(Function(btn) CStr(btn.Tag) = pItemCode))
     End Sub
 
     Private Shared Function Cell(ByVal frm As frmLanneRo, ByVal pRow As Integer, ByVal pCell As Integer) As String
@@ -54,6 +53,17 @@ Public Class OrderingTests
 
     Private Shared Sub SelectLine(ByVal frm As frmLanneRo, ByVal pRow As Integer)
         frm.grdShoppingCar.CurrentCell = frm.grdShoppingCar.Rows(pRow).Cells(2)
+    End Sub
+
+    ''' <summary>
+    ''' Shows the form as the user sees it past its licence check: its Load handlers are taken off first.
+    ''' </summary>
+    Private Shared Sub ShowPastLoad(ByVal frm As frmLanneRo)
+        Dim lstEvents = CType(GetType(ComponentModel.Component).GetProperty("Events", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(frm), ComponentModel.EventHandlerList)
+        Dim objLoad As Object = GetType(Form).GetField("LoadEvent", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).GetValue(Nothing)
+        lstEvents.RemoveHandler(objLoad, lstEvents(objLoad))
+        frm.Show()
+        Application.DoEvents()
     End Sub
 
     ''' <summary>
@@ -265,14 +275,26 @@ Public Class OrderingTests
                 Category(frm, "PIZZAS")
                 Product(frm, "P300")
                 Assert.Equal({"Tomato sauce", "Cream sauce"}, {frm.btnPrdFC01.Text, frm.btnPrdFC02.Text})
-                CallPrivate(frm, "btnPrdFC_Click", frm.btnPrdFC02, EventArgs.Empty)
+                RaiseClick(frm.btnPrdFC02)
                 Assert.Equal({"Pasta", "Cream sauce"}, Lines(frm))
+                Assert.False(VisibleSet(frm.grpCtFrame24FC))
                 Assert.Equal("S2", Cell(frm, 1, 20))
                 Assert.Equal("1", Cell(frm, 1, 33))
                 Assert.Equal("9.50", frm.txtOrderGranTotal.Text)
+
+                ' A question of two choices takes two answers, then closes.
+                Sql("UPDATE dtRtQstn75209 SET NmbrChc = 2 WHERE QstnId = 'Q1'")
+                Product(frm, "P300")
+                RaiseClick(frm.btnPrdFC01)
+                Assert.EndsWith("Choice ( 1 From 2 )", frm.lblLabe268FCQuestionHdr.Text)
+                Assert.True(VisibleSet(frm.grpCtFrame24FC))
+                RaiseClick(frm.btnPrdFC02)
+                Assert.Equal({"Pasta", "Tomato sauce", "Cream sauce"}, Lines(frm).Skip(2).ToArray)
+                Assert.False(VisibleSet(frm.grpCtFrame24FC))
                 Assert.Empty(Told())
             End Using
         Finally
+            Sql("UPDATE dtRtQstn75209 SET NmbrChc = 1 WHERE QstnId = 'Q1'")
             EvviTixVariables.m_gvintPOSOnlineInterfaceInUse = 0
         End Try
     End Sub
@@ -345,14 +367,21 @@ Public Class OrderingTests
             Using frm As frmLanneRo = NewOrder()
                 Category(frm, "PIZZAS")
                 Product(frm, "H100")
-                CallPrivate(frm, "btnPrdFC_Click", frm.btnPrdFC02, EventArgs.Empty)
+                RaiseClick(frm.btnPrdFC02)
                 Assert.StartsWith("Question:", frm.lblLabe268FCQuestionHdr.Text)
                 Assert.Equal("XC", CStr(frm.btnPrdFC01.Tag))
-                CallPrivate(frm, "btnPrdFC_Click", frm.btnPrdFC01, EventArgs.Empty)
+                RaiseClick(frm.btnPrdFC01)
                 Assert.Equal({"Pizza half and half", "Ham half", "Extra cheese"}, Lines(frm))
                 Assert.Equal(Cell(frm, 1, 29), Cell(frm, 2, 30))
                 Assert.Equal("1", Cell(frm, 2, 33))
                 Assert.Equal("11.75", frm.txtOrderGranTotal.Text)
+
+                ' The question answered, the halves are back and the right half is chosen next.
+                Assert.Equal("Half & Half:  Split ( 1 of 2 )", frm.lblLabe268FCQuestionHdr.Text)
+                RaiseClick(frm.btnMenu22ForwardFC)
+                RaiseClick(frm.btnPrdFC01)
+                Assert.Equal("Pepperoni half", Lines(frm)(3))
+                Assert.Equal("HR", Cell(frm, 3, 19))
                 Assert.Empty(Told())
             End Using
         Finally
@@ -367,12 +396,15 @@ Public Class OrderingTests
     <Fact>
     Public Sub AnOfferShownWithItsItemsGoesInAtOfferPrices()
         Using frm As frmLanneRo = NewOrder()
+            ShowPastLoad(frm)
             Category(frm, "OFFERS")
             Assert.Equal({"FAMILY"}, frm.ctToolBarOfertas.Items.Cast(Of ToolStripItem).Select(Function(btn) btn.Text).ToArray)
             frm.ctToolBarOfertas.Items(0).PerformClick()
             Assert.Equal(2, frm.grdItemsMod0.Rows.Count)
+            Assert.True(frm.tlpFN6ModifiersGrid.Visible)
+            Assert.True(frm.ClientRectangle.Contains(frm.tlpFN6ModifiersGrid.Bounds))
             Assert.Empty(Lines(frm))
-            CallPrivate(frm, "btnMenu19OkModifierGrids_Click", frm.btnMenu19OkModifierGrids, EventArgs.Empty)
+            RaiseClick(frm.btnMenu19OkModifierGrids)
             Assert.Equal({"Cheese Pizza (family)", "Soda (family)"}, Lines(frm))
             Assert.Equal("2", Cell(frm, 0, 0))
             Assert.Equal("20.00", frm.txtOrderGranSubTotal.Text)
@@ -431,11 +463,12 @@ Public Class OrderingTests
             Category(frm, "PIZZAS")
             Product(frm, "P300")
             SelectLine(frm, 0)
-            CallPrivate(frm, "btnChanceProduct_Click", frm.btnChanceProduct, EventArgs.Empty)
+            RaiseClick(frm.btnChangeFor)
+            Assert.True(VisibleSet(frm.tlpFN12ChangeProductPrice))
             Assert.Equal("Pasta", frm.txtCPInf62SelProdNewPrice.Text)
             frm.txtCPInf87QtyProdNewQty.Text = "2"
             frm.txtCPInf88PriceProdNewPrice.Text = "8"
-            CallPrivate(frm, "btnMenu55OkChangePrd_Click", frm.btnMenu55OkChangePrd, EventArgs.Empty)
+            RaiseClick(frm.btnMenu55OkChangePrd)
             Assert.Equal("2", Cell(frm, 0, 0))
             Assert.Equal("16", Cell(frm, 0, 4))
             Assert.Equal("16.00", frm.txtOrderGranTotal.Text)
@@ -479,20 +512,22 @@ Public Class OrderingTests
     End Sub
 
     <Fact>
-    Public Sub AKitchenCommentGoesInAsALineOfTheOrder()
+    Public Sub AKitchenCommentGoesInAsALineOfTheOrderNotAsAMeatOfThePizza()
         Dim vstrKitchenCode As String = m_gvstrPixelCustomKitchenCommentCode
         m_gvstrPixelCustomKitchenCommentCode = "K1"
         Try
             Using frm As frmLanneRo = NewOrder()
-                Category(frm, "PIZZAS")
-                Product(frm, "P300")
+                PizzaWithPepperoni(frm)
                 frm.tsbtnCustomNote.PerformClick()
-                CallPrivate(frm, "btnKitchenComment_Click", frm.btnKitchenComment, EventArgs.Empty)
+                RaiseClick(frm.btnKitchenComment)
                 frm.txtPixelCustomNote.Text = "well done"
-                CallPrivate(frm, "btnClosePixelCustomNote_Click", frm.btnClosePixelCustomNote, EventArgs.Empty)
-                Assert.Equal({"Pasta", "well done"}, Lines(frm))
-                Assert.Equal("K1", Cell(frm, 1, 6))
-                Assert.Equal("well done", Cell(frm, 1, 15))
+                RaiseClick(frm.btnClosePixelCustomNote)
+                Assert.Equal({"Cheese Pizza", "Pepperoni", "well done"}, Lines(frm))
+                Assert.Equal({"K1", "1"}, {Cell(frm, 2, 6), Cell(frm, 2, 16)})
+                Assert.Equal("well done", Cell(frm, 2, 15))
+                ' The meat that follows still goes under the pizza, within its maximum.
+                Product(frm, "T20")
+                Assert.Equal({"P100", "2"}, {Cell(frm, 3, 6), Cell(frm, 3, 16)})
                 Assert.Empty(Told())
             End Using
         Finally
