@@ -395,7 +395,7 @@ Partial Public Class frmCMS
     End Sub
 
     ''' <summary>
-    ''' Selects the grid row at the given index. A negative or out-of-range index selects row 0
+    ''' Makes the grid row at the given index current; a negative or out-of-range index takes row 0
     ''' instead. The method returns False only when the grid is empty or an exception was logged.
     ''' </summary>
     Public Function AssignSelectedIncomingCallRemote(ByVal ascSelectedIndex As Integer) As Boolean
@@ -410,13 +410,13 @@ Partial Public Class frmCMS
                 For i = 0 To dgrdGrdIncomingCall.Rows.Count - 1
                     If i = ascSelectedIndex Then
                         'Buscar la extension y seleccionar
-                        dgrdGrdIncomingCall.Rows(ascSelectedIndex).Selected = True
+                        dgrdGrdIncomingCall.CurrentCell = dgrdGrdIncomingCall.Rows(ascSelectedIndex).Cells(0)
                         xvmboolIncomingCallStationSelected = True
                         Exit For
                     End If
                 Next
                 If Not xvmboolIncomingCallStationSelected Then
-                    dgrdGrdIncomingCall.Rows(0).Selected = True
+                    dgrdGrdIncomingCall.CurrentCell = dgrdGrdIncomingCall.Rows(0).Cells(0)
                     xvmboolIncomingCallStationSelected = True
                 End If
             End If

@@ -318,7 +318,7 @@ Partial Public Class frmCMS
 
             vinttesting = 57
             If dgrdGrdIncomingCall.RowCount > 0 Then
-                dgrdGrdIncomingCall.Rows(0).Selected = True
+                dgrdGrdIncomingCall.CurrentCell = dgrdGrdIncomingCall.Rows(0).Cells(0)
             End If
 
             vinttesting = 58

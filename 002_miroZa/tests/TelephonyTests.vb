@@ -72,8 +72,9 @@ Public Class TelephonyTests
 
     ''' <summary>
     ''' The default SIP account (two lines, registering to the proxy on this machine, general login),
-    ''' the station's monitoring row, then the console as Load leaves it, with the windows of the
-    ''' softphone and of the incoming-call list made as a shown form makes them.
+    ''' the station's monitoring row, then the console as Load leaves it, with the window of the
+    ''' softphone made as a shown form makes it (the incoming-call list lies in a panel the console
+    ''' keeps hidden, so it has none).
     ''' </summary>
     Private Shared Function CreateForm(Optional ByVal strLoginId As String = "201", Optional ByVal bAnswerMachine As Boolean = False) As frmCMS
         Sql("DELETE FROM dtSpSrvr92101 WHERE AccNm = 'CmsAccount'")
@@ -98,10 +99,8 @@ Public Class TelephonyTests
         EvviTixVariables.varSalesmanName = "Cms Agent"
         EvviTixVariables.gvstrGralUserLoggedInEnployeeGroup = "Main Queue"
         Dim frm As frmCMS = CmsForm.Create()
-        For Each ctl As Control In {frm.vsuao, frm.dgrdGrdIncomingCall}
-            ctl.CreateControl()
-            Dim h As IntPtr = ctl.Handle
-        Next
+        frm.vsuao.CreateControl()
+        Dim h As IntPtr = frm.vsuao.Handle
         Return frm
     End Function
 
@@ -144,6 +143,12 @@ Public Class TelephonyTests
         Application.DoEvents()
     End Sub
 
+    ''' <summary>One tick of a timer of the console, through its Tick event, then the posted events.</summary>
+    Private Shared Sub Tick(ByVal tmr As Timer)
+        GetType(Timer).GetMethod("OnTick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(tmr, {EventArgs.Empty})
+        Application.DoEvents()
+    End Sub
+
     ''' <summary>Types a number in the number to dial and dials it with Dial.</summary>
     Private Shared Sub Dial(ByVal frm As frmCMS, ByVal strNumber As String)
         frm.cmbNumberToDial.Text = strNumber
@@ -170,9 +175,9 @@ Public Class TelephonyTests
     ''' <summary>A queue call rung at this station and answered in the incoming-call popup.</summary>
     Private Shared Sub AnswerQueueCall(ByVal frm As frmCMS, ByVal strCallId As String, ByVal strPhone As String)
         RingQueueCall(frm, strCallId, strPhone)
-        CallPrivate(frm, "TimerIncomingCall_Tick", frm, EventArgs.Empty)
+        Tick(frm.TimerIncomingCall)
         Application.OpenForms.OfType(Of dlgIncomingCall)().Single().btnAnswer.PerformClick()
-        CallPrivate(frm, "TimerIncomingCall_Tick", frm, EventArgs.Empty)
+        Tick(frm.TimerIncomingCall)
         Application.DoEvents()
     End Sub
 
@@ -311,12 +316,12 @@ Public Class TelephonyTests
             Assert.Equal(1, frm.dgrdGrdIncomingCall.Rows.Count)
             Assert.Equal("Ana Perez", frm.dgrdGrdIncomingCall.Rows(0).Cells(1).Value)
 
-            CallPrivate(frm, "TimerIncomingCall_Tick", frm, EventArgs.Empty)
+            Tick(frm.TimerIncomingCall)
             Dim dlg As dlgIncomingCall = Application.OpenForms.OfType(Of dlgIncomingCall)().Single()
             Assert.Equal("8095550101", dlg.lblCallerPhone.Text)
             Assert.Equal("Ana Perez", dlg.lblCallerName.Text)
             dlg.btnAnswer.PerformClick()
-            CallPrivate(frm, "TimerIncomingCall_Tick", frm, EventArgs.Empty)
+            Tick(frm.TimerIncomingCall)
             Application.DoEvents()
 
             Assert.True(frm.vsuao.IsLineBusy(0))
@@ -327,25 +332,37 @@ Public Class TelephonyTests
 
     ' M5: Reject in the incoming-call dialog turns the call down: it leaves the list, its queue
     ' row is REJECTED and the agent's calls keep it; a dialog closed without a choice books the
-    ' next call as abandoned (REJECTED by the agent) the same way.
+    ' next call as abandoned (REJECTED by the agent) the same way. With another call waiting,
+    ' Reject turns down the call the dialog shows and the other stays listed.
     <Fact>
     Public Sub IncomingCallRejectedOrLeftInThePopupIsBooked()
         Using frm As frmCMS = CreateOnlineForm()
             RingQueueCall(frm, "cms-call-2", "8095550102")
-            CallPrivate(frm, "TimerIncomingCall_Tick", frm, EventArgs.Empty)
+            Tick(frm.TimerIncomingCall)
             Application.OpenForms.OfType(Of dlgIncomingCall)().Single().btnReject.PerformClick()
-            CallPrivate(frm, "TimerIncomingCall_Tick", frm, EventArgs.Empty)
+            Tick(frm.TimerIncomingCall)
             Assert.Equal(0, frm.dgrdGrdIncomingCall.Rows.Count)
             Assert.False(frm.vsuao.AcceptCall(0, "cms-call-2", -1, -1))
             Assert.Equal("REJECTED", QueueStatus("cms-call-2"))
             Assert.Equal("8095550102", RecordedCalls("cms-call-2").Rows(0)("ph").ToString)
 
             RingQueueCall(frm, "cms-call-3", "8095550103")
-            CallPrivate(frm, "TimerIncomingCall_Tick", frm, EventArgs.Empty)
+            Tick(frm.TimerIncomingCall)
             Application.OpenForms.OfType(Of dlgIncomingCall)().Single().Close()
-            CallPrivate(frm, "TimerIncomingCall_Tick", frm, EventArgs.Empty)
+            Tick(frm.TimerIncomingCall)
             Assert.Equal("REJECTED", QueueStatus("cms-call-3"))
             Assert.Equal("8095550103", RecordedCalls("cms-call-3").Rows(0)("ph").ToString)
+
+            RingQueueCall(frm, "cms-call-16", "8095550116")
+            RingQueueCall(frm, "cms-call-17", "8095550117")
+            Tick(frm.TimerIncomingCall)
+            Application.OpenForms.OfType(Of dlgIncomingCall)().Single().btnReject.PerformClick()
+            Tick(frm.TimerIncomingCall)
+            Assert.Equal("REJECTED", QueueStatus("cms-call-17"))
+            Assert.Equal("QUEUED", QueueStatus("cms-call-16"))
+            Dim lstListed As List(Of String) = frm.dgrdGrdIncomingCall.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(2).Value.ToString).ToList()
+            Assert.Contains("cms-call-16", lstListed)
+            Assert.DoesNotContain("cms-call-17", lstListed)
         End Using
     End Sub
 
