@@ -464,7 +464,7 @@ Partial Public Class frmCMS
                     mintCurrentStep = 6
                     ' Only one popup at a time: the flag is set here and is not cleared in this
                     ' method.
-                    If vboolPDIncomingcallDetectedDialogBoxLoaded = False Then
+                    If vboolPDIncomingcallDetectedDialogBoxLoaded = False And vboolExitIncomingcallPopupRingingStop = False Then
                         mintCurrentStep = 7
                         vboolPDIncomingcallDetectedDialogBoxLoaded = True
                         mintCurrentStep = 8

@@ -24,6 +24,7 @@ Partial Public Class frmCMS
         ' below, so a repeated offer leaves the missed-call log at "NOPHONE".
         PhoneNumberOnCllerIdMissed = ""
         varClientNameIncomingCall = ""
+        vboolExitIncomingcallPopupRingingStop = False
         Dim idx As Integer = 0
 
         vinttesting = 1

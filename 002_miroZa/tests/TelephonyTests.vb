@@ -385,6 +385,20 @@ Public Class TelephonyTests
         End Using
     End Sub
 
+    ' M6: a caller who gives up before the popup opens gets none; the next call pops up again.
+    <Fact>
+    Public Sub NoPopupOpensForACallerWhoHasGivenUp()
+        Using frm As frmCMS = CreateOnlineForm()
+            RingQueueCall(frm, "cms-call-12", "8095550112")
+            frm.vsuao.RaiseIncomingCallCancelled("cms-call-12")
+            Tick(frm.TimerIncomingCall)
+            Assert.Empty(Application.OpenForms.OfType(Of dlgIncomingCall)())
+            RingQueueCall(frm, "cms-call-13", "8095550113")
+            Tick(frm.TimerIncomingCall)
+            Assert.Single(Application.OpenForms.OfType(Of dlgIncomingCall)())
+        End Using
+    End Sub
+
     ' M7: a call that comes in while the agent is on a call overflows: with a forward-on-busy
     ' extension (the host's fwdbsy) it is taken on the free line and handed to that extension;
     ' without one it is turned down, booked REJECTED BUSY and kept as a call the agent missed.
