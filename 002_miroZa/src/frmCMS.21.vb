@@ -101,7 +101,7 @@ Partial Public Class frmCMS
                 strIncDurat = "00:00:00"
             End Try
 
-            If String.IsNullOrEmpty(m_vStrIncomingCallAgentCallId(cboLineSel.SelectedIndex).ToString()) Then
+            If String.IsNullOrEmpty(m_vStrIncomingCallAgentCallId(cboLineSel.SelectedIndex)) Then
                 m_vStrIncomingCallAgentCallId(cboLineSel.SelectedIndex) = ""
             End If
 

@@ -399,6 +399,23 @@ Public Class TelephonyTests
         End Using
     End Sub
 
+    ' M6: after a popup closed for a caller who gave up while it was open, the next caller who
+    ' gives up is still kept as a missed call of the agent.
+    <Fact>
+    Public Sub NextCallerWhoGivesUpIsKeptAfterAPopupForAGoneCall()
+        Using frm As frmCMS = CreateOnlineForm()
+            RingQueueCall(frm, "cms-call-14", "8095550114")
+            Tick(frm.TimerIncomingCall)
+            frm.vsuao.RaiseIncomingCallCancelled("cms-call-14")
+            Application.OpenForms.OfType(Of dlgIncomingCall)().Single().Close()
+            Tick(frm.TimerIncomingCall)
+            RingQueueCall(frm, "cms-call-15", "8095550115")
+            frm.vsuao.RaiseIncomingCallCancelled("cms-call-15")
+            Application.DoEvents()
+            Assert.Equal("8095550115", RecordedCalls("cms-call-15").Rows(0)("ph").ToString)
+        End Using
+    End Sub
+
     ' M7: a call that comes in while the agent is on a call overflows: with a forward-on-busy
     ' extension (the host's fwdbsy) it is taken on the free line and handed to that extension;
     ' without one it is turned down, booked REJECTED BUSY and kept as a call the agent missed.
