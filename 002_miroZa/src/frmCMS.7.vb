@@ -39,10 +39,11 @@ Partial Public Class frmCMS
             ElseIf e.displayName.Trim() <> "" Then
                 vstrUserName = e.displayName.Trim()
             End If
-            ' Marks the call as not to be recorded. The handler does not return here and still
-            ' lists the call below.
+            ' Marks the call as not to be recorded. The call is forwarded or turned down, so it is
+            ' not listed below.
             mvboolRejectingCallDonotRecord = True
             fmTAPIExAnswerAndTransferOnBusyQueue(e.callId, vstrUserName, Now)
+            Exit Sub
         Else
             StartTone()
             ClearVariableCallingNow()

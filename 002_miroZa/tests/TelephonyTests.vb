@@ -419,6 +419,7 @@ Public Class TelephonyTests
     ' M7: a call that comes in while the agent is on a call overflows: with a forward-on-busy
     ' extension (the host's fwdbsy) it is taken on the free line and handed to that extension;
     ' without one it is turned down, booked REJECTED BUSY and kept as a call the agent missed.
+    ' Either way it is not listed and no popup opens for it.
     <Fact>
     Public Sub CallOnBusyIsForwardedOrTurnedDown()
         Sql("DELETE FROM dtLgnVopHstNm WHERE hstnm = ?", HostName)
@@ -430,6 +431,9 @@ Public Class TelephonyTests
             Assert.False(frm.vsuao.IsLineBusy(1))
             Assert.False(frm.vsuao.RejectCall("cms-call-5"))
             Assert.Equal("QUEUED", QueueStatus("cms-call-5"))
+            Tick(frm.TimerIncomingCall)
+            Assert.Equal(0, frm.dgrdGrdIncomingCall.Rows.Count)
+            Assert.Empty(Application.OpenForms.OfType(Of dlgIncomingCall)())
         End Using
         Sql("DELETE FROM dtLgnVopHstNm WHERE hstnm = ?", HostName)
         Using frm As frmCMS = CreateOnlineForm()
@@ -438,6 +442,7 @@ Public Class TelephonyTests
             Assert.False(frm.vsuao.IsLineBusy(1))
             Assert.Equal("REJECTED BUSY", QueueStatus("cms-call-6"))
             Assert.Equal("8095550106", RecordedCalls("cms-call-6").Rows(0)("ph").ToString)
+            Assert.Equal(0, frm.dgrdGrdIncomingCall.Rows.Count)
         End Using
     End Sub
 
