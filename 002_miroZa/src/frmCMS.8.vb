@@ -224,6 +224,7 @@ Partial Public Class frmCMS
                 ' file is not restarted.
                 If Me.vBoolOnRecordingCall(e.lineNo) = False Then
                     varCallTypeRecordingCallNow(e.lineNo) = "OutBound"
+                    If vStrEdFileNameRecordwaveOnOutBoundCall(e.lineNo) Is Nothing Then SetRecordingParamsOnOutBound(e.lineNo)
                     fmTAPIExRecord(vStrEdFileNameRecordwaveOnOutBoundCall(e.lineNo), e.lineNo)
                 End If
                 ' Appends the dialed number to ocaller.dat.
@@ -252,6 +253,7 @@ Partial Public Class frmCMS
                     varCallTypeRecordingCallNow(e.lineNo) = "InBound"
                     ' The reject flag suppresses recording for one call and is then cleared.
                     If Me.mvboolRejectingCallDonotRecord = False Then
+                        If vStrEdFileNameRecordwaveOnInBoundCall(e.lineNo) Is Nothing Then SetRecordingParamsOnInBound(e.lineNo)
                         fmTAPIExRecord(vStrEdFileNameRecordwaveOnInBoundCall(e.lineNo), e.lineNo)
                     Else
                         Me.mvboolRejectingCallDonotRecord = False

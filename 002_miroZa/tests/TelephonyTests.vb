@@ -554,7 +554,8 @@ Public Class TelephonyTests
         End Using
     End Sub
 
-    ' M11: Three-way dials the number typed on a free line and joins it to the call up, both live.
+    ' M11: Three-way dials the number typed on a free line and joins it to the call up, both live;
+    ' the added call is recorded as every call is.
     <Fact>
     Public Sub ThreeWayAddsACallerWithBothCallsLive()
         Using frm As frmCMS = CreateOnlineForm()
@@ -568,6 +569,7 @@ Public Class TelephonyTests
             Assert.True(frm.vsuao.IsLineBusy(1))
             Assert.False(frm.vsuao.IsLineHold(0))
             Assert.False(frm.vsuao.IsLineHold(1))
+            Assert.True(frm.vsuao.IsRecording(1))
             Assert.Equal("Dial to", frm.lblScrDisplay.Text)
         End Using
     End Sub
