@@ -24,6 +24,7 @@ Partial Public Class frmCMS
         ' below, so a repeated offer leaves the missed-call log at "NOPHONE".
         PhoneNumberOnCllerIdMissed = ""
         varClientNameIncomingCall = ""
+        vboolExitIncomingcallPopupRingingStop = False
         Dim idx As Integer = 0
 
         vinttesting = 1
@@ -38,10 +39,11 @@ Partial Public Class frmCMS
             ElseIf e.displayName.Trim() <> "" Then
                 vstrUserName = e.displayName.Trim()
             End If
-            ' Marks the call as not to be recorded. The handler does not return here and still
-            ' lists the call below.
+            ' Marks the call as not to be recorded. The call is forwarded or turned down, so it is
+            ' not listed below.
             mvboolRejectingCallDonotRecord = True
             fmTAPIExAnswerAndTransferOnBusyQueue(e.callId, vstrUserName, Now)
+            Exit Sub
         Else
             StartTone()
             ClearVariableCallingNow()
@@ -318,7 +320,7 @@ Partial Public Class frmCMS
 
             vinttesting = 57
             If dgrdGrdIncomingCall.RowCount > 0 Then
-                dgrdGrdIncomingCall.Rows(0).Selected = True
+                dgrdGrdIncomingCall.CurrentCell = dgrdGrdIncomingCall.Rows(0).Cells(0)
             End If
 
             vinttesting = 58

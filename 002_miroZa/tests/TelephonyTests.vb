@@ -72,8 +72,9 @@ Public Class TelephonyTests
 
     ''' <summary>
     ''' The default SIP account (two lines, registering to the proxy on this machine, general login),
-    ''' the station's monitoring row, then the console as Load leaves it, with the windows of the
-    ''' softphone and of the incoming-call list made as a shown form makes them.
+    ''' the station's monitoring row, then the console as Load leaves it, with the window of the
+    ''' softphone made as a shown form makes it (the incoming-call list lies in a panel the console
+    ''' keeps hidden, so it has none).
     ''' </summary>
     Private Shared Function CreateForm(Optional ByVal strLoginId As String = "201", Optional ByVal bAnswerMachine As Boolean = False) As frmCMS
         Sql("DELETE FROM dtSpSrvr92101 WHERE AccNm = 'CmsAccount'")
@@ -98,10 +99,8 @@ Public Class TelephonyTests
         EvviTixVariables.varSalesmanName = "Cms Agent"
         EvviTixVariables.gvstrGralUserLoggedInEnployeeGroup = "Main Queue"
         Dim frm As frmCMS = CmsForm.Create()
-        For Each ctl As Control In {frm.vsuao, frm.dgrdGrdIncomingCall}
-            ctl.CreateControl()
-            Dim h As IntPtr = ctl.Handle
-        Next
+        frm.vsuao.CreateControl()
+        Dim h As IntPtr = frm.vsuao.Handle
         Return frm
     End Function
 
@@ -144,6 +143,12 @@ Public Class TelephonyTests
         Application.DoEvents()
     End Sub
 
+    ''' <summary>One tick of a timer of the console, through its Tick event, then the posted events.</summary>
+    Private Shared Sub Tick(ByVal tmr As Timer)
+        GetType(Timer).GetMethod("OnTick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(tmr, {EventArgs.Empty})
+        Application.DoEvents()
+    End Sub
+
     ''' <summary>Types a number in the number to dial and dials it with Dial.</summary>
     Private Shared Sub Dial(ByVal frm As frmCMS, ByVal strNumber As String)
         frm.cmbNumberToDial.Text = strNumber
@@ -170,9 +175,9 @@ Public Class TelephonyTests
     ''' <summary>A queue call rung at this station and answered in the incoming-call popup.</summary>
     Private Shared Sub AnswerQueueCall(ByVal frm As frmCMS, ByVal strCallId As String, ByVal strPhone As String)
         RingQueueCall(frm, strCallId, strPhone)
-        CallPrivate(frm, "TimerIncomingCall_Tick", frm, EventArgs.Empty)
+        Tick(frm.TimerIncomingCall)
         Application.OpenForms.OfType(Of dlgIncomingCall)().Single().btnAnswer.PerformClick()
-        CallPrivate(frm, "TimerIncomingCall_Tick", frm, EventArgs.Empty)
+        Tick(frm.TimerIncomingCall)
         Application.DoEvents()
     End Sub
 
@@ -311,12 +316,12 @@ Public Class TelephonyTests
             Assert.Equal(1, frm.dgrdGrdIncomingCall.Rows.Count)
             Assert.Equal("Ana Perez", frm.dgrdGrdIncomingCall.Rows(0).Cells(1).Value)
 
-            CallPrivate(frm, "TimerIncomingCall_Tick", frm, EventArgs.Empty)
+            Tick(frm.TimerIncomingCall)
             Dim dlg As dlgIncomingCall = Application.OpenForms.OfType(Of dlgIncomingCall)().Single()
             Assert.Equal("8095550101", dlg.lblCallerPhone.Text)
             Assert.Equal("Ana Perez", dlg.lblCallerName.Text)
             dlg.btnAnswer.PerformClick()
-            CallPrivate(frm, "TimerIncomingCall_Tick", frm, EventArgs.Empty)
+            Tick(frm.TimerIncomingCall)
             Application.DoEvents()
 
             Assert.True(frm.vsuao.IsLineBusy(0))
@@ -327,25 +332,37 @@ Public Class TelephonyTests
 
     ' M5: Reject in the incoming-call dialog turns the call down: it leaves the list, its queue
     ' row is REJECTED and the agent's calls keep it; a dialog closed without a choice books the
-    ' next call as abandoned (REJECTED by the agent) the same way.
+    ' next call as abandoned (REJECTED by the agent) the same way. With another call waiting,
+    ' Reject turns down the call the dialog shows and the other stays listed.
     <Fact>
     Public Sub IncomingCallRejectedOrLeftInThePopupIsBooked()
         Using frm As frmCMS = CreateOnlineForm()
             RingQueueCall(frm, "cms-call-2", "8095550102")
-            CallPrivate(frm, "TimerIncomingCall_Tick", frm, EventArgs.Empty)
+            Tick(frm.TimerIncomingCall)
             Application.OpenForms.OfType(Of dlgIncomingCall)().Single().btnReject.PerformClick()
-            CallPrivate(frm, "TimerIncomingCall_Tick", frm, EventArgs.Empty)
+            Tick(frm.TimerIncomingCall)
             Assert.Equal(0, frm.dgrdGrdIncomingCall.Rows.Count)
             Assert.False(frm.vsuao.AcceptCall(0, "cms-call-2", -1, -1))
             Assert.Equal("REJECTED", QueueStatus("cms-call-2"))
             Assert.Equal("8095550102", RecordedCalls("cms-call-2").Rows(0)("ph").ToString)
 
             RingQueueCall(frm, "cms-call-3", "8095550103")
-            CallPrivate(frm, "TimerIncomingCall_Tick", frm, EventArgs.Empty)
+            Tick(frm.TimerIncomingCall)
             Application.OpenForms.OfType(Of dlgIncomingCall)().Single().Close()
-            CallPrivate(frm, "TimerIncomingCall_Tick", frm, EventArgs.Empty)
+            Tick(frm.TimerIncomingCall)
             Assert.Equal("REJECTED", QueueStatus("cms-call-3"))
             Assert.Equal("8095550103", RecordedCalls("cms-call-3").Rows(0)("ph").ToString)
+
+            RingQueueCall(frm, "cms-call-16", "8095550116")
+            RingQueueCall(frm, "cms-call-17", "8095550117")
+            Tick(frm.TimerIncomingCall)
+            Application.OpenForms.OfType(Of dlgIncomingCall)().Single().btnReject.PerformClick()
+            Tick(frm.TimerIncomingCall)
+            Assert.Equal("REJECTED", QueueStatus("cms-call-17"))
+            Assert.Equal("QUEUED", QueueStatus("cms-call-16"))
+            Dim lstListed As List(Of String) = frm.dgrdGrdIncomingCall.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(2).Value.ToString).ToList()
+            Assert.Contains("cms-call-16", lstListed)
+            Assert.DoesNotContain("cms-call-17", lstListed)
         End Using
     End Sub
 
@@ -368,9 +385,41 @@ Public Class TelephonyTests
         End Using
     End Sub
 
+    ' M6: a caller who gives up before the popup opens gets none; the next call pops up again.
+    <Fact>
+    Public Sub NoPopupOpensForACallerWhoHasGivenUp()
+        Using frm As frmCMS = CreateOnlineForm()
+            RingQueueCall(frm, "cms-call-12", "8095550112")
+            frm.vsuao.RaiseIncomingCallCancelled("cms-call-12")
+            Tick(frm.TimerIncomingCall)
+            Assert.Empty(Application.OpenForms.OfType(Of dlgIncomingCall)())
+            RingQueueCall(frm, "cms-call-13", "8095550113")
+            Tick(frm.TimerIncomingCall)
+            Assert.Single(Application.OpenForms.OfType(Of dlgIncomingCall)())
+        End Using
+    End Sub
+
+    ' M6: after a popup closed for a caller who gave up while it was open, the next caller who
+    ' gives up is still kept as a missed call of the agent.
+    <Fact>
+    Public Sub NextCallerWhoGivesUpIsKeptAfterAPopupForAGoneCall()
+        Using frm As frmCMS = CreateOnlineForm()
+            RingQueueCall(frm, "cms-call-14", "8095550114")
+            Tick(frm.TimerIncomingCall)
+            frm.vsuao.RaiseIncomingCallCancelled("cms-call-14")
+            Application.OpenForms.OfType(Of dlgIncomingCall)().Single().Close()
+            Tick(frm.TimerIncomingCall)
+            RingQueueCall(frm, "cms-call-15", "8095550115")
+            frm.vsuao.RaiseIncomingCallCancelled("cms-call-15")
+            Application.DoEvents()
+            Assert.Equal("8095550115", RecordedCalls("cms-call-15").Rows(0)("ph").ToString)
+        End Using
+    End Sub
+
     ' M7: a call that comes in while the agent is on a call overflows: with a forward-on-busy
     ' extension (the host's fwdbsy) it is taken on the free line and handed to that extension;
     ' without one it is turned down, booked REJECTED BUSY and kept as a call the agent missed.
+    ' Either way it is not listed and no popup opens for it.
     <Fact>
     Public Sub CallOnBusyIsForwardedOrTurnedDown()
         Sql("DELETE FROM dtLgnVopHstNm WHERE hstnm = ?", HostName)
@@ -382,6 +431,9 @@ Public Class TelephonyTests
             Assert.False(frm.vsuao.IsLineBusy(1))
             Assert.False(frm.vsuao.RejectCall("cms-call-5"))
             Assert.Equal("QUEUED", QueueStatus("cms-call-5"))
+            Tick(frm.TimerIncomingCall)
+            Assert.Equal(0, frm.dgrdGrdIncomingCall.Rows.Count)
+            Assert.Empty(Application.OpenForms.OfType(Of dlgIncomingCall)())
         End Using
         Sql("DELETE FROM dtLgnVopHstNm WHERE hstnm = ?", HostName)
         Using frm As frmCMS = CreateOnlineForm()
@@ -390,6 +442,7 @@ Public Class TelephonyTests
             Assert.False(frm.vsuao.IsLineBusy(1))
             Assert.Equal("REJECTED BUSY", QueueStatus("cms-call-6"))
             Assert.Equal("8095550106", RecordedCalls("cms-call-6").Rows(0)("ph").ToString)
+            Assert.Equal(0, frm.dgrdGrdIncomingCall.Rows.Count)
         End Using
     End Sub
 
@@ -501,7 +554,8 @@ Public Class TelephonyTests
         End Using
     End Sub
 
-    ' M11: Three-way dials the number typed on a free line and joins it to the call up, both live.
+    ' M11: Three-way dials the number typed on a free line and joins it to the call up, both live;
+    ' the added call is recorded as every call is.
     <Fact>
     Public Sub ThreeWayAddsACallerWithBothCallsLive()
         Using frm As frmCMS = CreateOnlineForm()
@@ -515,6 +569,7 @@ Public Class TelephonyTests
             Assert.True(frm.vsuao.IsLineBusy(1))
             Assert.False(frm.vsuao.IsLineHold(0))
             Assert.False(frm.vsuao.IsLineHold(1))
+            Assert.True(frm.vsuao.IsRecording(1))
             Assert.Equal("Dial to", frm.lblScrDisplay.Text)
         End Using
     End Sub
