@@ -375,6 +375,7 @@ Partial Public Class frmLanneRo
                             ' FindLine returns -1 when no line is free; the dial is abandoned and
                             ' the mode stays armed.
                             If LineNo = -1 Then MsgBox("No line is free") : Exit Sub
+                            varPDPhoneClientCallingNow(LineNo) = cmbNumberToDial.Text.Trim
                             ' The device lists are offset by one, so the first entry passes -1 to
                             ' Connect.
                             If vsuao.Connect(LineNo, fullDialString, ListAudioIn.SelectedIndex - 1, ListAudioOut.SelectedIndex - 1) = False Then
@@ -561,6 +562,7 @@ Partial Public Class frmLanneRo
                     LineNo = FindLine()
 
                     If LineNo = -1 Then MsgBox("No line is free. Please try again.") : Exit Sub
+                    varPDPhoneClientCallingNow(LineNo) = cmbNumberToDial.Text.Trim
                     ' Set before UpdateListLine so that it unholds held lines instead of holding
                     ' the others. It is left True here, so later UpdateListLine calls take the
                     ' same branch until something resets it.

@@ -82,7 +82,13 @@ Public Class TelephonyTests
     End Sub
 
     Private Shared Sub PressEnterInNumberToDial(ByVal frm As frmLanneRo)
-        CallPrivate(frm, "cmbNumberToDial_KeyDown", frm.cmbNumberToDial, New KeyEventArgs(Keys.Enter))
+        GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm.cmbNumberToDial, {New KeyEventArgs(Keys.Enter)})
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>One tick of a timer of the form, through its Tick event.</summary>
+    Private Shared Sub RaiseTick(ByVal tmr As Timer)
+        GetType(Timer).GetMethod("OnTick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(tmr, {EventArgs.Empty})
         Application.DoEvents()
     End Sub
 
@@ -296,6 +302,34 @@ Public Class TelephonyTests
             Assert.False(frm.vsuao.IsLineHold(0))
             Assert.False(frm.vsuao.IsLineHold(1))
         End Using
+    End Sub
+
+    ' L6: the second leg of a transfer (dialed with the first call on hold) and of a three-way call
+    ' shows its line icon and is recorded with its number.
+    <Fact>
+    Public Sub SecondLegOfTransferAndThreeWayIsRecordedWithItsIcon()
+        Sql("DELETE FROM dtLmCRcd70110 WHERE slsmid = ?", AgentId)
+        Using frm As frmLanneRo = CreateOnlineForm()
+            Dial(frm, "55501")
+            RaiseClick(frm.cmdHold)
+            RaiseClick(frm.BnTransferDial)
+            frm.cmbNumberToDial.Text = "200"
+            PressEnterInNumberToDial(frm)
+            Assert.True(VisibleSet(frm.pictImgLine2))
+            frm.cboLineSel.SelectedIndex = 1
+            RaiseClick(frm.cmdHangupCall)
+        End Using
+        Using frm As frmLanneRo = CreateOnlineForm()
+            Dial(frm, "55502")
+            RaiseClick(frm.BnThreeWay)
+            frm.cmbNumberToDial.Text = "55503"
+            PressEnterInNumberToDial(frm)
+            RaiseClick(frm.BnThreeWay)
+            Assert.True(VisibleSet(frm.pictImgLine2))
+            frm.cboLineSel.SelectedIndex = 1
+            RaiseClick(frm.cmdHangupCall)
+        End Using
+        Assert.Equal({"200", "55503"}, Rows("SELECT ph FROM dtLmCRcd70110 WHERE slsmid = ? ORDER BY id", AgentId).Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString))
     End Sub
 
     ' L7: a call is recorded to a wave file and saved in the recorded calls; the Recorded Calls tab
