@@ -336,13 +336,13 @@ Public Module ConnModule
         End Select
     End Function
     ''' <summary>
-    ''' The result is negative if pdate2 is earlier than pdate1. For example, 90 seconds gives
-    ''' "00:01:30".
+    ''' The time between the two dates, whichever is earlier, in whole seconds. For example, 90
+    ''' seconds gives "00:01:30".
     ''' </summary>
     Public Function ElapsedTimeMS(pdate1 As DateTime, pdate2 As DateTime) As String
         Dim retTime As TimeSpan
-        retTime = pdate2.Subtract(pdate1)
-        ElapsedTimeMS = retTime.ToString
+        retTime = pdate2.Subtract(pdate1).Duration
+        ElapsedTimeMS = retTime.ToString("hh\:mm\:ss")
     End Function
     ''' <summary>
     ''' True on a 64-bit operating system. SetConnectionString then reads CnStrFo64.ini instead of
@@ -358,7 +358,7 @@ Public Module ConnModule
     End Function
     Public Function getElapsedTimeInSeconds(pdate1 As DateTime, pdate2 As DateTime) As Long
         Dim retTime As TimeSpan
-        retTime = pdate2.Subtract(pdate1)
+        retTime = pdate2.Subtract(pdate1).Duration
         ' CLng rounds to the nearest whole second, with ties going to even: 2.5 s gives 2.
         getElapsedTimeInSeconds = CLng(retTime.TotalSeconds())
     End Function

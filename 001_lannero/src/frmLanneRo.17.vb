@@ -136,7 +136,7 @@ Partial Public Class frmLanneRo
         Try
             If m_gvintWorkingDatabaseType_SQLServer_Access = 1 Then
                 sqlStr = "{call SpUpdatedAgntBrkTmedtAgTmBk25120 (?,?,?,?)}"
-                Dim sqlcmdUpdtTme = New Odbc.OdbcCommand(sqlStr, sqlConncnConEvviTixStatusTick3)
+                Dim sqlcmdUpdtTme = New Odbc.OdbcCommand(sqlStr, sqlConncnConEvviTixStatusTick2)
                 sqlcmdUpdtTme.CommandType = CommandType.StoredProcedure
                 ' ODBC binds parameters by position, not by name, so the four Add calls must stay
                 ' in the same order as the stored procedure's four ? markers.

@@ -392,6 +392,22 @@ Public Class TelephonyTests
         End Using
     End Sub
 
+    ' L8: while the break runs, its timer shows the time left as HH:mm:ss and stores the seconds
+    ' left of the agent's break time today.
+    <Fact>
+    Public Sub BreakTimerCountsDownAndStoresTheTimeLeft()
+        Sql("DELETE FROM dtAgTmBk25120 WHERE slsmid = ?", AgentId)
+        Sql("INSERT INTO dtAgTmBk25120 (slsmid, slsmn, dt, tmlft) VALUES (?, 'Tel Agent', ?, 900)", AgentId, Now.ToString("yyyyMMdd"))
+        Using frm As frmLanneRo = CreateOnlineForm()
+            frm.GoBreakToolStripMenuItem.PerformClick()
+            RaiseClick(frm.btnStartBreak)
+            Sql("UPDATE dtAgTmBk25120 SET tmlft = 0 WHERE slsmid = ?", AgentId)
+            RaiseTick(frm.TimerBreakTime)
+            Assert.Matches("^Agent on break time\. Time left : 00:1[45]:\d\d$", frm.lblBreakTimeTimer.Text)
+            Assert.InRange(CLng(Rows("SELECT tmlft FROM dtAgTmBk25120 WHERE slsmid = ?", AgentId).Rows(0)(0)), 890L, 900L)
+        End Using
+    End Sub
+
     ' L8: no break is taken with a call up, nor when the agent has no break time left today.
     <Fact>
     Public Sub BreakIsRefusedWithACallUpOrNoBreakTimeLeft()
