@@ -194,7 +194,7 @@ BEGIN
 END //
 
 -- lannero: FindHollyDaysDate (frmLanneRo.98.vb); miroZa: FindHollyDaysDate (frmCMS.19.vb)
-CREATE PROCEDURE spGetSQLHllydays2yydtCrHlDt60234(IN pdd VARCHAR(2), IN pmm VARCHAR(2), IN pyy VARCHAR(2))
+CREATE PROCEDURE spGetSQLHllydays2yydtCrHlDt60234(IN pdd VARCHAR(2), IN pmm VARCHAR(2), IN pyy VARCHAR(4))
 BEGIN
     SELECT yy, mm, dd, Prptl, dt FROM dtCrHlDt60234 WHERE dd = pdd AND mm = pmm AND yy = pyy;
 END //

@@ -23,6 +23,7 @@ Public Class TelephonyTests
         EvviTixVariables.gvarDialerCampaignSelected = ""
         Sql("UPDATE dtCfCfgn35001 SET SpAccntDef = NULL")
         Sql("DELETE FROM dtcfCmpg35100 WHERE Cmpng = ?", Campaign)
+        Sql("DELETE FROM dtCrHlDt60234")
         EvviTixVariables.vboolActivateCampaignScriptOutBound = False
         EvviTixVariables.vboolActivateCampaignScriptInBound = False
         EvviTixVariables.vboolcampngEnabledBindingDisposition = False
@@ -405,6 +406,20 @@ Public Class TelephonyTests
             RaiseTick(frm.TimerBreakTime)
             Assert.Matches("^Agent on break time\. Time left : 00:1[45]:\d\d$", frm.lblBreakTimeTimer.Text)
             Assert.InRange(CLng(Rows("SELECT tmlft FROM dtAgTmBk25120 WHERE slsmid = ?", AgentId).Rows(0)(0)), 890L, 900L)
+        End Using
+    End Sub
+
+    ' L8: the login time booked when a break starts on a holiday of this year is all extra time.
+    <Fact>
+    Public Sub LoginTimeOnAHolidayOfThisYearIsExtraTime()
+        Sql("DELETE FROM dtAgTmBk25120 WHERE slsmid = ?", AgentId)
+        Sql("INSERT INTO dtAgTmBk25120 (slsmid, slsmn, dt, tmlft) VALUES (?, 'Tel Agent', ?, 900)", AgentId, Now.ToString("yyyyMMdd"))
+        Sql("DELETE FROM dtLmLgTm70125 WHERE hstnm = ?", HostName)
+        Sql("INSERT INTO dtCrHlDt60234 (yy, mm, dd, Prptl) VALUES (?, ?, ?, 0)", Now.ToString("yyyy"), Now.ToString("MM"), Now.ToString("dd"))
+        Using frm As frmLanneRo = CreateOnlineForm()
+            frm.GoBreakToolStripMenuItem.PerformClick()
+            RaiseClick(frm.btnStartBreak)
+            Assert.Equal("00:00:00", Rows("SELECT tmeDur FROM dtLmLgTm70125 WHERE hstnm = ?", HostName).Rows(0)(0).ToString)
         End Using
     End Sub
 
