@@ -231,10 +231,10 @@ Partial Public Class frmSipSettingslte
                 Dim strSQLRead As String = "{call SpGetSQLDilplnSrcdtSpDSrc92002}"
                 Dim cmdtSpDSrc92002Read As OdbcCommand = New OdbcCommand(strSQLRead, ModuloConexion.sqlConncnConEvviTix5)
                 cmdtSpDSrc92002Read.CommandType = CommandType.StoredProcedure
-                ' Ten slots, 0 to 9. Each ready row takes three consecutive slots when FldSrc,
-                ' FldRes and FldLng are all filled: the first row takes 0-2, the second 3-5 and
-                ' the third 6-8. A fourth ready row would index past slot 9 and end the read
-                ' through the Catch below.
+                ' Ten slots, 0 to 9. Each row takes three consecutive slots when FldSrc, FldRes
+                ' and FldLng are all filled: the first row takes 0-2, the second 3-5 and the
+                ' third 6-8. A fourth row would index past slot 9 and end the read through the
+                ' Catch below.
                 Dim ArrField(9) As String ' 3x3
                 Dim ArrValue(9) As Object
                 Dim ivalue As Integer = 0
@@ -306,6 +306,13 @@ Partial Public Class frmSipSettingslte
                                 ivalue += 1
 
 
+                            Else
+                                ' A sign the entry does not hold fills its three slots too, with no
+                                ' text and no length, so that every field of the entry is written.
+                                ArrField(ivalue) = m_RegOdbcRead2("FldSrc") : ArrValue(ivalue) = ""
+                                ArrField(ivalue + 1) = m_RegOdbcRead2("FldRes") : ArrValue(ivalue + 1) = ""
+                                ArrField(ivalue + 2) = m_RegOdbcRead2("FldLng") : ArrValue(ivalue + 2) = 0
+                                ivalue += 3
                             End If
                         Loop
                     End If ' end of "If m_RegOdbcRead2.HasRows Then"
@@ -400,8 +407,8 @@ Partial Public Class frmSipSettingslte
                                 'strpre
                                 vFieldSearch = "strpre"
                                 ' The search runs over slots 0 to 8 and calls Trim on each one, so
-                                ' all nine must hold a field name. That means exactly three ready
-                                ' rows, each with all three Fld columns filled.
+                                ' all nine must hold a field name: three rows, each with all three
+                                ' Fld columns filled.
                                 For vintFields As Integer = 0 To UBound(ArrField) - 1
                                     If ArrField(vintFields).Trim.ToLower = vFieldSearch.Trim.ToLower Then
                                         Dim vFieldVal = ArrValue(vintFields)

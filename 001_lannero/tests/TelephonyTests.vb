@@ -620,6 +620,22 @@ Public Class TelephonyTests
         End Using
     End Sub
 
+    ' L11: saving the account keeps its dial plan, also an entry with no prefix.
+    <Fact>
+    Public Sub SavingTheSipAccountKeepsItsDialPlan()
+        Using frm As frmLanneRo = CreateOnlineForm()
+            frm.tstbtnServerPROXY.PerformClick()
+            Using frmSip As frmSipSettingslte = Application.OpenForms.OfType(Of frmSipSettingslte)().Single()
+                Application.DoEvents()
+                Assert.Equal("(xxxxxxxxxxxx){0}", frmSip.txtDialPlan.Text)
+                frmSip.tstbSave.PerformClick()
+            End Using
+            Dim dtPlan As DataTable = Rows("SELECT dpln, sb, sblng, trk FROM dtSpDpln92001 WHERE AccNm = 'TelAccount'")
+            Assert.Equal(1, dtPlan.Rows.Count)
+            Assert.Equal({"(xxxxxxxxxxxx){0}", "xxxxxxxxxxxx", "12", "0"}, dtPlan.Rows(0).ItemArray.Select(Function(v) v.ToString))
+        End Using
+    End Sub
+
     Private Shared Function TaggedControl(ByVal ctlParent As Control, ByVal strTagEnd As String) As Control
         For Each ctl As Control In ctlParent.Controls
             If ctl.Tag IsNot Nothing AndAlso ctl.Tag.ToString.EndsWith(strTagEnd, StringComparison.OrdinalIgnoreCase) Then Return ctl
