@@ -402,6 +402,7 @@ Public Class TelephonyTests
         Using frm As frmLanneRo = CreateOnlineForm()
             frm.GoBreakToolStripMenuItem.PerformClick()
             RaiseClick(frm.btnStartBreak)
+            frm.TimerBreakTime.Stop()
             Sql("UPDATE dtAgTmBk25120 SET tmlft = 0 WHERE slsmid = ?", AgentId)
             RaiseTick(frm.TimerBreakTime)
             Assert.Matches("^Agent on break time\. Time left : 00:1[45]:\d\d$", frm.lblBreakTimeTimer.Text)
