@@ -23,6 +23,7 @@ Public Class TelephonyTests
         EvviTixVariables.gvarDialerCampaignSelected = ""
         Sql("UPDATE dtCfCfgn35001 SET SpAccntDef = NULL")
         Sql("DELETE FROM dtcfCmpg35100 WHERE Cmpng = ?", Campaign)
+        Sql("DELETE FROM dtCrHlDt60234")
         EvviTixVariables.vboolActivateCampaignScriptOutBound = False
         EvviTixVariables.vboolActivateCampaignScriptInBound = False
         EvviTixVariables.vboolcampngEnabledBindingDisposition = False
@@ -82,7 +83,13 @@ Public Class TelephonyTests
     End Sub
 
     Private Shared Sub PressEnterInNumberToDial(ByVal frm As frmLanneRo)
-        CallPrivate(frm, "cmbNumberToDial_KeyDown", frm.cmbNumberToDial, New KeyEventArgs(Keys.Enter))
+        GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm.cmbNumberToDial, {New KeyEventArgs(Keys.Enter)})
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>One tick of a timer of the form, through its Tick event.</summary>
+    Private Shared Sub RaiseTick(ByVal tmr As Timer)
+        GetType(Timer).GetMethod("OnTick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(tmr, {EventArgs.Empty})
         Application.DoEvents()
     End Sub
 
@@ -298,6 +305,34 @@ Public Class TelephonyTests
         End Using
     End Sub
 
+    ' L6: the second leg of a transfer (dialed with the first call on hold) and of a three-way call
+    ' shows its line icon and is recorded with its number.
+    <Fact>
+    Public Sub SecondLegOfTransferAndThreeWayIsRecordedWithItsIcon()
+        Sql("DELETE FROM dtLmCRcd70110 WHERE slsmid = ?", AgentId)
+        Using frm As frmLanneRo = CreateOnlineForm()
+            Dial(frm, "55501")
+            RaiseClick(frm.cmdHold)
+            RaiseClick(frm.BnTransferDial)
+            frm.cmbNumberToDial.Text = "200"
+            PressEnterInNumberToDial(frm)
+            Assert.True(VisibleSet(frm.pictImgLine2))
+            frm.cboLineSel.SelectedIndex = 1
+            RaiseClick(frm.cmdHangupCall)
+        End Using
+        Using frm As frmLanneRo = CreateOnlineForm()
+            Dial(frm, "55502")
+            RaiseClick(frm.BnThreeWay)
+            frm.cmbNumberToDial.Text = "55503"
+            PressEnterInNumberToDial(frm)
+            RaiseClick(frm.BnThreeWay)
+            Assert.True(VisibleSet(frm.pictImgLine2))
+            frm.cboLineSel.SelectedIndex = 1
+            RaiseClick(frm.cmdHangupCall)
+        End Using
+        Assert.Equal({"200", "55503"}, Rows("SELECT ph FROM dtLmCRcd70110 WHERE slsmid = ? ORDER BY id", AgentId).Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString))
+    End Sub
+
     ' L7: a call is recorded to a wave file and saved in the recorded calls; the Recorded Calls tab
     ' lists it and plays it.
     <Fact>
@@ -355,6 +390,37 @@ Public Class TelephonyTests
             Click(frm, "btnRestarBreakTime")
             Assert.True(frm.vsuao.IsLineOpen(0))
             Assert.Equal("Registered", StationStatus())
+        End Using
+    End Sub
+
+    ' L8: while the break runs, its timer shows the time left as HH:mm:ss and stores the seconds
+    ' left of the agent's break time today.
+    <Fact>
+    Public Sub BreakTimerCountsDownAndStoresTheTimeLeft()
+        Sql("DELETE FROM dtAgTmBk25120 WHERE slsmid = ?", AgentId)
+        Sql("INSERT INTO dtAgTmBk25120 (slsmid, slsmn, dt, tmlft) VALUES (?, 'Tel Agent', ?, 900)", AgentId, Now.ToString("yyyyMMdd"))
+        Using frm As frmLanneRo = CreateOnlineForm()
+            frm.GoBreakToolStripMenuItem.PerformClick()
+            RaiseClick(frm.btnStartBreak)
+            frm.TimerBreakTime.Stop()
+            Sql("UPDATE dtAgTmBk25120 SET tmlft = 0 WHERE slsmid = ?", AgentId)
+            RaiseTick(frm.TimerBreakTime)
+            Assert.Matches("^Agent on break time\. Time left : 00:1[45]:\d\d$", frm.lblBreakTimeTimer.Text)
+            Assert.InRange(CLng(Rows("SELECT tmlft FROM dtAgTmBk25120 WHERE slsmid = ?", AgentId).Rows(0)(0)), 890L, 900L)
+        End Using
+    End Sub
+
+    ' L8: the login time booked when a break starts on a holiday of this year is all extra time.
+    <Fact>
+    Public Sub LoginTimeOnAHolidayOfThisYearIsExtraTime()
+        Sql("DELETE FROM dtAgTmBk25120 WHERE slsmid = ?", AgentId)
+        Sql("INSERT INTO dtAgTmBk25120 (slsmid, slsmn, dt, tmlft) VALUES (?, 'Tel Agent', ?, 900)", AgentId, Now.ToString("yyyyMMdd"))
+        Sql("DELETE FROM dtLmLgTm70125 WHERE hstnm = ?", HostName)
+        Sql("INSERT INTO dtCrHlDt60234 (yy, mm, dd, Prptl) VALUES (?, ?, ?, 0)", Now.ToString("yyyy"), Now.ToString("MM"), Now.ToString("dd"))
+        Using frm As frmLanneRo = CreateOnlineForm()
+            frm.GoBreakToolStripMenuItem.PerformClick()
+            RaiseClick(frm.btnStartBreak)
+            Assert.Equal("00:00:00", Rows("SELECT tmeDur FROM dtLmLgTm70125 WHERE hstnm = ?", HostName).Rows(0)(0).ToString)
         End Using
     End Sub
 
@@ -552,6 +618,22 @@ Public Class TelephonyTests
             Application.DoEvents()
             Assert.Equal("Agent 101 Desk", frm.GetType().GetField("vstrVoIpSipDisplayName", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(frm))
             Assert.Equal("Registered", StationStatus())
+        End Using
+    End Sub
+
+    ' L11: saving the account keeps its dial plan, also an entry with no prefix.
+    <Fact>
+    Public Sub SavingTheSipAccountKeepsItsDialPlan()
+        Using frm As frmLanneRo = CreateOnlineForm()
+            frm.tstbtnServerPROXY.PerformClick()
+            Using frmSip As frmSipSettingslte = Application.OpenForms.OfType(Of frmSipSettingslte)().Single()
+                Application.DoEvents()
+                Assert.Equal("(xxxxxxxxxxxx){0}", frmSip.txtDialPlan.Text)
+                frmSip.tstbSave.PerformClick()
+            End Using
+            Dim dtPlan As DataTable = Rows("SELECT dpln, sb, sblng, trk FROM dtSpDpln92001 WHERE AccNm = 'TelAccount'")
+            Assert.Equal(1, dtPlan.Rows.Count)
+            Assert.Equal({"(xxxxxxxxxxxx){0}", "xxxxxxxxxxxx", "12", "0"}, dtPlan.Rows(0).ItemArray.Select(Function(v) v.ToString))
         End Using
     End Sub
 
