@@ -47,6 +47,8 @@ Public Class AnsweredBoxes
     Private WithEvents tmrBoxes As New Timer With {.Interval = 100}
 
     Public Sub New()
+        ' The watch is started first, so that a form created later does not start it unpaused.
+        MessageBoxes.Watch()
         MessageBoxes.PauseWatch(True)
         tmrBoxes.Start()
     End Sub
