@@ -506,6 +506,8 @@ Public Class CustomerTests
     ''' Answers the next file dialog with pFile: its name typed in the dialog and Open clicked.
     ''' </summary>
     Private Shared Sub AnswerFileDialog(ByVal pFile As String)
+        ' The dialog opens on the user's desktop folder, which a machine with no desktop lacks.
+        IO.Directory.CreateDirectory(Environment.GetFolderPath(Environment.SpecialFolder.Desktop))
         Dim tmrDialog As New Timer With {.Interval = 100}
         AddHandler tmrDialog.Tick, Sub()
                                        Dim frmDialog As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Text = "Open")
