@@ -541,7 +541,7 @@ Public Class CustomerTests
                 frm.txtCustomerName.Text = "Pia Picture"
                 RaiseClick(frm.btnFind)
                 OpenForm(Of dlgFindContact)().btnOK.PerformClick()
-                GetType(Timer).GetMethod("OnTick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm.TimerQuery, {EventArgs.Empty})
+                RaiseTick(frm.TimerQuery)
                 Assert.Equal("pia306.png", frm.txtCustomerPhoto.Text)
                 Assert.Equal(New Drawing.Size(3, 2), frm.pictContactImg.Image.Size)
             End Using

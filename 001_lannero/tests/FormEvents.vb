@@ -36,4 +36,22 @@ Public Module FormEvents
         Return CBool(GetType(Control).GetField("is_visible", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(ctl))
     End Function
 
+    ''' <summary>One tick of a timer through its Tick event, so that what the event is joined to runs, then the posted events.</summary>
+    Public Sub RaiseTick(ByVal tmr As Timer)
+        GetType(Timer).GetMethod("OnTick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(tmr, {EventArgs.Empty})
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>
+    ''' Shows a main form as the user sees it past its licence or activation check: its Load handlers
+    ''' (the check among them) are taken off first, so the check is neither run nor passed.
+    ''' </summary>
+    Public Sub ShowPastLoad(ByVal frm As Form)
+        Dim lstEvents = CType(GetType(ComponentModel.Component).GetProperty("Events", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(frm), ComponentModel.EventHandlerList)
+        Dim objLoad As Object = GetType(Form).GetField("LoadEvent", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).GetValue(Nothing)
+        lstEvents.RemoveHandler(objLoad, lstEvents(objLoad))
+        frm.Show()
+        Application.DoEvents()
+    End Sub
+
 End Module

@@ -42,12 +42,6 @@ Public Class OrderSaveTests
         GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(ctl, {EventArgs.Empty})
     End Sub
 
-    ''' <summary>
-    ''' One tick of a timer of the form: its Tick handlers run.
-    ''' </summary>
-    Private Shared Sub Tick(ByVal tmr As Timer)
-        GetType(Timer).GetMethod("OnTick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(tmr, {EventArgs.Empty})
-    End Sub
 
     ''' <summary>
     ''' What Load sets up for the web ordering interface (4, with web integration 9): its policies
@@ -120,7 +114,7 @@ Public Class OrderSaveTests
             Assert.Equal("2", xmlRequest.SelectSingleNode("/CRDREQUEST/PAYMENT/TYPE").InnerText)
             IO.File.WriteAllText(IO.Path.Combine(vstrFolder, "response", "response.xml"),
                                  "<CRDRESPONSE><Result>APPROVED</Result><ApprovalNo>123456</ApprovalNo><Cardno>XXXXXXXXXXXX1111</Cardno><Messages>OK</Messages></CRDRESPONSE>")
-            Tick(frm.TimerEcri)
+            RaiseTick(frm.TimerEcri)
             Assert.Equal("123456", frm.txtApprovalNo.Text)
             Assert.False(frm.TimerEcri.Enabled)
             Assert.False(frm.btnProccessPayment.Enabled)
@@ -139,7 +133,7 @@ Public Class OrderSaveTests
             OpenPayment(frm, "8095550111")
             Click(frm.btnProccessPayment)
             For vintTick As Integer = 1 To 120
-                Tick(frm.TimerEcri)
+                RaiseTick(frm.TimerEcri)
             Next
             Assert.False(frm.TimerEcri.Enabled)
             Assert.Contains("Timeout...", frm.lstPaymentProgress.Items.Cast(Of Object).Select(Function(o) o.ToString))
@@ -211,7 +205,7 @@ Public Class OrderSaveTests
                 ' the timer's lookup of the pending links (every 90 ticks) reads it.
                 Rows("INSERT INTO myasdb.c2kbluepay (CUSTOM_ID, CUSTOM_ID2, INVOICE_ID, PAYMENT_ACCOUNT, Result) VALUES (?, '', 'TKN77', 'xxxxxxxxxxxx1111', 'APPROVED')", dtLink.Rows(0)("Custom_ID").ToString)
                 For vintTick As Integer = 1 To 90
-                    Tick(frm.TimerEcri)
+                    RaiseTick(frm.TimerEcri)
                 Next
             Finally
                 UseWebOrdering(frm, "")

@@ -56,17 +56,6 @@ Public Class OrderingTests
     End Sub
 
     ''' <summary>
-    ''' Shows the form as the user sees it past its licence check: its Load handlers are taken off first.
-    ''' </summary>
-    Private Shared Sub ShowPastLoad(ByVal frm As frmLanneRo)
-        Dim lstEvents = CType(GetType(ComponentModel.Component).GetProperty("Events", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(frm), ComponentModel.EventHandlerList)
-        Dim objLoad As Object = GetType(Form).GetField("LoadEvent", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).GetValue(Nothing)
-        lstEvents.RemoveHandler(objLoad, lstEvents(objLoad))
-        frm.Show()
-        Application.DoEvents()
-    End Sub
-
-    ''' <summary>
     ''' A pizza with a meat: the minimum of its meat group is met.
     ''' </summary>
     Private Shared Sub PizzaWithPepperoni(ByVal frm As frmLanneRo)

@@ -90,7 +90,7 @@ Public Class StartTests
     <Fact>
     Public Sub LoginTimerLogsTheAgentIn()
         Using frm As frmLanneRo = LanneroForm.Create(), login As New AnsweredLogin("agent", "agent")
-            GetType(Timer).GetMethod("OnTick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm.TimerLogin, {EventArgs.Empty})
+            RaiseTick(frm.TimerLogin)
         End Using
         Assert.Equal("AG1", EvviTixVariables.varSalesmanId)
         Assert.Equal("Main Agent", EvviTixVariables.varSalesmanName)

@@ -87,11 +87,6 @@ Public Class TelephonyTests
         Application.DoEvents()
     End Sub
 
-    ''' <summary>One tick of a timer of the form, through its Tick event.</summary>
-    Private Shared Sub RaiseTick(ByVal tmr As Timer)
-        GetType(Timer).GetMethod("OnTick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(tmr, {EventArgs.Empty})
-        Application.DoEvents()
-    End Sub
 
     ''' <summary>Types a number in the number to dial and dials it with Dial.</summary>
     Private Shared Sub Dial(ByVal frm As frmLanneRo, ByVal strNumber As String)

@@ -739,18 +739,6 @@ Public Class ManagementTests
         End Using
     End Sub
 
-    ''' <summary>
-    ''' The console shown as the user sees it past the activation check: its Load handlers (the check
-    ''' among them) are taken off first, so the check is neither run nor passed.
-    ''' </summary>
-    Private Shared Sub ShowPastLoad(ByVal frm As frmCMS)
-        Dim lstEvents As ComponentModel.EventHandlerList = CType(GetType(ComponentModel.Component).GetProperty("Events", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(frm), ComponentModel.EventHandlerList)
-        Dim objLoad As Object = GetType(Form).GetField("LoadEvent", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).GetValue(Nothing)
-        lstEvents.RemoveHandler(objLoad, lstEvents(objLoad))
-        frm.Show()
-        Application.DoEvents()
-    End Sub
-
     ''' <summary>The control's place in the console's client area, through the containers it lies in.</summary>
     Private Shared Function PlaceInForm(ByVal ctl As Control) As Drawing.Rectangle
         Dim rctPlace As Drawing.Rectangle = ctl.Bounds

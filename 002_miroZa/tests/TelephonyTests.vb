@@ -143,11 +143,6 @@ Public Class TelephonyTests
         Application.DoEvents()
     End Sub
 
-    ''' <summary>One tick of a timer of the console, through its Tick event, then the posted events.</summary>
-    Private Shared Sub Tick(ByVal tmr As Timer)
-        GetType(Timer).GetMethod("OnTick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(tmr, {EventArgs.Empty})
-        Application.DoEvents()
-    End Sub
 
     ''' <summary>Types a number in the number to dial and dials it with Dial.</summary>
     Private Shared Sub Dial(ByVal frm As frmCMS, ByVal strNumber As String)
@@ -175,9 +170,9 @@ Public Class TelephonyTests
     ''' <summary>A queue call rung at this station and answered in the incoming-call popup.</summary>
     Private Shared Sub AnswerQueueCall(ByVal frm As frmCMS, ByVal strCallId As String, ByVal strPhone As String)
         RingQueueCall(frm, strCallId, strPhone)
-        Tick(frm.TimerIncomingCall)
+        RaiseTick(frm.TimerIncomingCall)
         Application.OpenForms.OfType(Of dlgIncomingCall)().Single().btnAnswer.PerformClick()
-        Tick(frm.TimerIncomingCall)
+        RaiseTick(frm.TimerIncomingCall)
         Application.DoEvents()
     End Sub
 
@@ -316,12 +311,12 @@ Public Class TelephonyTests
             Assert.Equal(1, frm.dgrdGrdIncomingCall.Rows.Count)
             Assert.Equal("Ana Perez", frm.dgrdGrdIncomingCall.Rows(0).Cells(1).Value)
 
-            Tick(frm.TimerIncomingCall)
+            RaiseTick(frm.TimerIncomingCall)
             Dim dlg As dlgIncomingCall = Application.OpenForms.OfType(Of dlgIncomingCall)().Single()
             Assert.Equal("8095550101", dlg.lblCallerPhone.Text)
             Assert.Equal("Ana Perez", dlg.lblCallerName.Text)
             dlg.btnAnswer.PerformClick()
-            Tick(frm.TimerIncomingCall)
+            RaiseTick(frm.TimerIncomingCall)
             Application.DoEvents()
 
             Assert.True(frm.vsuao.IsLineBusy(0))
@@ -338,26 +333,26 @@ Public Class TelephonyTests
     Public Sub IncomingCallRejectedOrLeftInThePopupIsBooked()
         Using frm As frmCMS = CreateOnlineForm()
             RingQueueCall(frm, "cms-call-2", "8095550102")
-            Tick(frm.TimerIncomingCall)
+            RaiseTick(frm.TimerIncomingCall)
             Application.OpenForms.OfType(Of dlgIncomingCall)().Single().btnReject.PerformClick()
-            Tick(frm.TimerIncomingCall)
+            RaiseTick(frm.TimerIncomingCall)
             Assert.Equal(0, frm.dgrdGrdIncomingCall.Rows.Count)
             Assert.False(frm.vsuao.AcceptCall(0, "cms-call-2", -1, -1))
             Assert.Equal("REJECTED", QueueStatus("cms-call-2"))
             Assert.Equal("8095550102", RecordedCalls("cms-call-2").Rows(0)("ph").ToString)
 
             RingQueueCall(frm, "cms-call-3", "8095550103")
-            Tick(frm.TimerIncomingCall)
+            RaiseTick(frm.TimerIncomingCall)
             Application.OpenForms.OfType(Of dlgIncomingCall)().Single().Close()
-            Tick(frm.TimerIncomingCall)
+            RaiseTick(frm.TimerIncomingCall)
             Assert.Equal("REJECTED", QueueStatus("cms-call-3"))
             Assert.Equal("8095550103", RecordedCalls("cms-call-3").Rows(0)("ph").ToString)
 
             RingQueueCall(frm, "cms-call-16", "8095550116")
             RingQueueCall(frm, "cms-call-17", "8095550117")
-            Tick(frm.TimerIncomingCall)
+            RaiseTick(frm.TimerIncomingCall)
             Application.OpenForms.OfType(Of dlgIncomingCall)().Single().btnReject.PerformClick()
-            Tick(frm.TimerIncomingCall)
+            RaiseTick(frm.TimerIncomingCall)
             Assert.Equal("REJECTED", QueueStatus("cms-call-17"))
             Assert.Equal("QUEUED", QueueStatus("cms-call-16"))
             Dim lstListed As List(Of String) = frm.dgrdGrdIncomingCall.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(2).Value.ToString).ToList()
@@ -391,10 +386,10 @@ Public Class TelephonyTests
         Using frm As frmCMS = CreateOnlineForm()
             RingQueueCall(frm, "cms-call-12", "8095550112")
             frm.vsuao.RaiseIncomingCallCancelled("cms-call-12")
-            Tick(frm.TimerIncomingCall)
+            RaiseTick(frm.TimerIncomingCall)
             Assert.Empty(Application.OpenForms.OfType(Of dlgIncomingCall)())
             RingQueueCall(frm, "cms-call-13", "8095550113")
-            Tick(frm.TimerIncomingCall)
+            RaiseTick(frm.TimerIncomingCall)
             Assert.Single(Application.OpenForms.OfType(Of dlgIncomingCall)())
         End Using
     End Sub
@@ -405,10 +400,10 @@ Public Class TelephonyTests
     Public Sub NextCallerWhoGivesUpIsKeptAfterAPopupForAGoneCall()
         Using frm As frmCMS = CreateOnlineForm()
             RingQueueCall(frm, "cms-call-14", "8095550114")
-            Tick(frm.TimerIncomingCall)
+            RaiseTick(frm.TimerIncomingCall)
             frm.vsuao.RaiseIncomingCallCancelled("cms-call-14")
             Application.OpenForms.OfType(Of dlgIncomingCall)().Single().Close()
-            Tick(frm.TimerIncomingCall)
+            RaiseTick(frm.TimerIncomingCall)
             RingQueueCall(frm, "cms-call-15", "8095550115")
             frm.vsuao.RaiseIncomingCallCancelled("cms-call-15")
             Application.DoEvents()
@@ -431,7 +426,7 @@ Public Class TelephonyTests
             Assert.False(frm.vsuao.IsLineBusy(1))
             Assert.False(frm.vsuao.RejectCall("cms-call-5"))
             Assert.Equal("QUEUED", QueueStatus("cms-call-5"))
-            Tick(frm.TimerIncomingCall)
+            RaiseTick(frm.TimerIncomingCall)
             Assert.Equal(0, frm.dgrdGrdIncomingCall.Rows.Count)
             Assert.Empty(Application.OpenForms.OfType(Of dlgIncomingCall)())
         End Using
