@@ -21,7 +21,7 @@ if [ -z "$DISPLAY" ]; then
     XPID=$!
     trap 'kill $XPID 2>/dev/null' EXIT
     export DISPLAY=:97
-    sleep 2
+    for i in $(seq 60); do [ -S /tmp/.X11-unix/X97 ] && break; sleep 1; done
 fi
 export MONO_IOMAP=all
 RUNNER="$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)"
