@@ -332,8 +332,7 @@ Partial Public Class frmCMS
 
                 Dim vstrstoreProc As String = "{call spGetSQLHllydaysdtCrHlDt60234 (?, ?, ?)}"
                 ' First look for a recurring holiday on this day and month (Prptl = 1). Only when
-                ' none is found, try a holiday tied to the year. @yy holds 2 characters, so
-                ' fhdYear must be a two-digit year.
+                ' none is found, try a holiday tied to the year, fhdYear with four digits.
                 Dim vstrstoreProc2 As String = "{call spGetSQLHllydays2yydtCrHlDt60234 (?, ?, ?)}"
                 vstrCounter = 443
                 mcmd = New OdbcCommand(vstrstoreProc, sqlConncnConEvviTix)
@@ -371,7 +370,7 @@ Partial Public Class frmCMS
                         mparam.Value = fhdDay.Trim
                         mparam = mcmd.Parameters.Add("@mm", OdbcType.NVarChar, 2)
                         mparam.Value = fhdMonth.Trim
-                        mparam = mcmd.Parameters.Add("@yy", OdbcType.NVarChar, 2)
+                        mparam = mcmd.Parameters.Add("@yy", OdbcType.NVarChar, 4)
                         mparam.Value = fhdYear.Trim
                     Catch ex As Exception
                         mcmd.Dispose()

@@ -717,12 +717,14 @@ Public Class SupervisorTests
 
     ''' <summary>
     ''' The login time of today from pStart to pEnd (hours) of the agent, priced by the staff
-    ''' schedule: 08:00 to 18:00 at 10.00 an hour, extra time at 15.00; returns the row stored.
+    ''' schedule: 08:00 to 18:00 at 10.00 an hour, extra time at 15.00, and today a holiday of
+    ''' this year when pHoliday; returns the row stored.
     ''' </summary>
-    Private Shared Function LoginTime(ByVal pStart As Double, ByVal pEnd As Double) As DataRow
+    Private Shared Function LoginTime(ByVal pStart As Double, ByVal pEnd As Double, Optional ByVal pHoliday As Boolean = False) As DataRow
         Sql("DELETE FROM dtCmStff85125")
         Sql("INSERT INTO dtCmStff85125 (hPrc, hePrc, ntmIni, ntmFin) VALUES (10, 15, '08:00:00', '18:00:00')")
         Sql("DELETE FROM dtCrHlDt60234")
+        If pHoliday Then Sql("INSERT INTO dtCrHlDt60234 (yy, mm, dd, Prptl) VALUES (?, ?, ?, 0)", Now.ToString("yyyy"), Now.ToString("MM"), Now.ToString("dd"))
         Sql("DELETE FROM dtLmLgTm70125")
         Using frm As frmCMS = CreateConsole()
             frm.varLoginDialerStartTime = Today.AddHours(pStart)
@@ -747,6 +749,12 @@ Public Class SupervisorTests
         rowTime = LoginTime(19, 21)
         Assert.Equal({"", "02:00:00", "02:00:00"}, {rowTime("tmDur").ToString, rowTime("tmeDur").ToString, rowTime("tmtDur").ToString})
         Assert.Equal({0.0, 15.0, 0.0, 30.0, 30.0}, {"hPrc", "hePrc", "hmto", "hemto", "ttMto"}.Select(Function(c) CDbl(rowTime(c))).ToArray)
+    End Sub
+
+    <Fact>
+    Public Sub LoginTimeOnAHolidayOfThisYearIsAllExtraTime()
+        Dim rowTime As DataRow = LoginTime(13, 15.5, True)
+        Assert.Equal({"", "02:30:00", "02:30:00"}, {rowTime("tmDur").ToString, rowTime("tmeDur").ToString, rowTime("tmtDur").ToString})
     End Sub
 
 #End Region
