@@ -31,16 +31,9 @@ Public Class OrderSaveTests
     ''' </summary>
     Private Shared Sub AddPizza(ByVal frm As frmLanneRo, Optional ByVal pItemCode As String = "P100")
         frm.ctToolBarTelephony.Items.OfType(Of ToolStripButton).First(Function(b) CStr(b.Tag) = "PIZZAS").PerformClick()
-        Click(Enumerable.Range(1, 61).Select(Function(i) frm.Controls.Find("btnPrd" & i.ToString("00"), True)(0)).First(Function(c) CStr(c.Tag) = pItemCode))
+        RaiseClick(Enumerable.Range(1, 61).Select(Function(i) frm.Controls.Find("btnPrd" & i.ToString("00"), True)(0)).First(Function(c) CStr(c.Tag) = pItemCode))
     End Sub
 
-    ''' <summary>
-    ''' Clicks a button of the form: its Click event is raised, so the handlers joined to it run (the
-    ''' form is not shown, so PerformClick would not reach them).
-    ''' </summary>
-    Private Shared Sub Click(ByVal ctl As Control)
-        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(ctl, {EventArgs.Empty})
-    End Sub
 
 
     ''' <summary>
@@ -64,21 +57,14 @@ Public Class OrderSaveTests
         frm.cmbAddressClient.Text = "12 Main Street"
     End Sub
 
-    ''' <summary>
-    ''' Whether the control itself is set to show (the form is not shown, so Visible is False for
-    ''' every control on it).
-    ''' </summary>
-    Private Shared Function Shown(ByVal ctl As Control) As Boolean
-        Return CBool(GetType(Control).GetField("is_visible", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(ctl))
-    End Function
 
     ''' <summary>
     ''' Lists today's orders and edits order pOrderNo from the list.
     ''' </summary>
     Private Shared Sub EditFromTodaysOrders(ByVal frm As frmLanneRo, ByVal pOrderNo As String)
-        Click(frm.cmdFilterCallsQV)
+        RaiseClick(frm.cmdFilterCallsQV)
         frm.dgrdMyOrders.CurrentCell = frm.dgrdMyOrders.Rows.Cast(Of DataGridViewRow).First(Function(r) Convert.ToString(r.Cells("IdOrd").Value) = pOrderNo).Cells("IdOrd")
-        Click(frm.btnEditOrder)
+        RaiseClick(frm.btnEditOrder)
     End Sub
 
     Private Shared Function OrderOf(ByVal pPhone As String) As DataTable
@@ -96,7 +82,7 @@ Public Class OrderSaveTests
         frm.tsbCreditCard.PerformClick()
         frm.txtSelectedEmail.Text = "ana@example.com"
         frm.vTextBoxASMemberID.Text = "15"
-        Click(frm.btnMenu1Payment)
+        RaiseClick(frm.btnMenu1Payment)
     End Sub
 
     <Fact>
@@ -107,7 +93,7 @@ Public Class OrderSaveTests
             OpenPayment(frm, "8095550110")
             Assert.Equal("11.00", frm.txtPaymentAmount.Text)
             frm.cmbPymCreditCardType.SelectedIndex = frm.cmbPymCreditCardType.Items.IndexOf("MasterCard")
-            Click(frm.btnProccessPayment)
+            RaiseClick(frm.btnProccessPayment)
             Dim xmlRequest As New Xml.XmlDocument
             xmlRequest.Load(IO.Path.Combine(vstrFolder, "request", "request.xml"))
             Assert.Equal("11.00", xmlRequest.SelectSingleNode("/CRDREQUEST/PAYMENT/AMOUNT").InnerText)
@@ -131,7 +117,7 @@ Public Class OrderSaveTests
         Dim vstrFolder As String = IO.Path.Combine(IO.Directory.GetCurrentDirectory, "ECRI")
         Using bx As New AnsweredBoxes, frm As frmLanneRo = OrderScreen()
             OpenPayment(frm, "8095550111")
-            Click(frm.btnProccessPayment)
+            RaiseClick(frm.btnProccessPayment)
             For vintTick As Integer = 1 To 120
                 RaiseTick(frm.TimerEcri)
             Next
@@ -168,7 +154,7 @@ Public Class OrderSaveTests
                     fldSetting.SetValue(frm, Convert.ChangeType(objIni.GetSeccionINICCDX(vstrKey(1), vstrIni), fldSetting.FieldType))
                 Next
                 OpenPayment(frm, "8095550112")
-                Click(frm.btnProccessPayment)
+                RaiseClick(frm.btnProccessPayment)
                 thrGateway.Join(5000)
                 Assert.Contains("<AMOUNT>11.00</AMOUNT>", vstrRequest)
                 Assert.Equal("654321", frm.txtApprovalNo.Text)
@@ -194,7 +180,7 @@ Public Class OrderSaveTests
             Try
                 WebMemberCalls(frm)
                 OpenPayment(frm, "8095550118")
-                Click(frm.btnProccessPayment)
+                RaiseClick(frm.btnProccessPayment)
                 Assert.Contains(web.Requests, Function(s) s.StartsWith("/members/notification {"))
                 Dim dtLink As DataTable = Rows("SELECT * FROM dtSoBlup20130 WHERE ph = '8095550118'")
                 Assert.Equal(1, dtLink.Rows.Count)
@@ -434,15 +420,15 @@ Public Class OrderSaveTests
             TakeOrder(frm, "8095550104")
             frm.tstbtnSend.PerformClick()
             Dim vstrOrderNo As String = OrderOf("8095550104").Rows(0)("IdOrd").ToString
-            Click(frm.cmdFilterCallsQV)
+            RaiseClick(frm.cmdFilterCallsQV)
             Dim rowOrder As DataGridViewRow = frm.dgrdMyOrders.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells("IdOrd").Value.ToString = vstrOrderNo)
             frm.dgrdMyOrders.CurrentCell = rowOrder.Cells("IdOrd")
             CallPrivate(frm, "dgrdMyOrders_CellDoubleClick", frm.dgrdMyOrders, New DataGridViewCellEventArgs(0, rowOrder.Index))
-            Assert.True(Shown(frm.tlpFN6LastOrderInfo))
+            Assert.True(VisibleSet(frm.tlpFN6LastOrderInfo))
             Assert.Equal(vstrOrderNo, frm.txtCPInfo46LOFOrderID.Text.Trim)
             Assert.Equal("NEW", frm.txtCPInfo51LOFStatus.Text.Trim)
             frm.cmbCPInf11CustomerComplian.SelectedIndex = frm.cmbCPInf11CustomerComplian.Items.IndexOf("Late delivery")
-            Click(frm.btnMenu29SendToBranchOLF)
+            RaiseClick(frm.btnMenu29SendToBranchOLF)
             Assert.Equal("Late delivery", Rows("SELECT dsc FROM dtSoCmplOrd20511 WHERE IdOrd = ?", vstrOrderNo).Rows(0)(0).ToString)
         End Using
     End Sub
@@ -537,10 +523,10 @@ Public Class OrderSaveTests
         Using bx As New AnsweredBoxes, frm As frmLanneRo = OrderScreen()
             TakeOrder(frm, "8095550108")
             frm.tstbtnSendReference.PerformClick()
-            Assert.True(Shown(frm.tlpFN14LastOrderRef))
+            Assert.True(VisibleSet(frm.tlpFN14LastOrderRef))
             Assert.Equal(1, frm.grdItemsMod4.Rows.Count)
             frm.tstbtnNew.PerformClick()
-            Click(frm.btnMenu57RestoreOrderRef)
+            RaiseClick(frm.btnMenu57RestoreOrderRef)
             Assert.Equal("8095550108", frm.txtPhoneClient.Text.Trim)
             Assert.Equal(1, frm.grdShoppingCar.Rows.Count)
             Assert.Equal("P100", frm.grdShoppingCar.Rows(0).Cells(6).Value.ToString.Trim)
@@ -569,8 +555,8 @@ Public Class OrderSaveTests
         Using bx As New AnsweredBoxes, frm As frmLanneRo = OrderScreen()
             frm.txtPhoneClient.Text = "8095550116"
             frm.txtMobilePhone.Text = "8295550116"
-            Click(frm.btnMenu24PhoneBook)
-            Assert.True(Shown(frm.tlpFN15PhoneBook))
+            RaiseClick(frm.btnMenu24PhoneBook)
+            Assert.True(VisibleSet(frm.tlpFN15PhoneBook))
             Assert.Equal({"8095550116 Phone", "8295550116 Mobile"}, frm.dgvctListActivities1.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) r.Cells(0).Value.ToString & " " & r.Cells(1).Value.ToString).ToArray)
         End Using
     End Sub

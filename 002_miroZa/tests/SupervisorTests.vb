@@ -10,15 +10,6 @@ Public Class SupervisorTests
 
     Private Const HostName As String = "SUPHOST01"
 
-    Private Shared Function Cn() As Odbc.OdbcConnection
-        If m_gvSTRWorkingDatabase_SQLServer_DSNname Is Nothing OrElse m_gvSTRWorkingDatabase_SQLServer_DSNname.Trim = "" Then
-            m_gvintWorkingDatabaseType_SQLServer_Access = 1
-            m_gvintWorkingStoreProc_SQLServer_Enabled = 1
-            SetConnectionString()
-        End If
-        Return New Odbc.OdbcConnection("DSN=" & m_gvSTRWorkingDatabase_SQLServer_DSNname & ";uid=" & m_gvSTRWorkingDatabase_SQLServer_DSNuid & ";pwd=" & m_gvSTRWorkingDatabase_SQLServer_DSNpwd & ";")
-    End Function
-
     ''' <summary>
     ''' The console as Load leaves it past the activation check, with the agent lists and the "ALL"
     ''' choices of the search panels that Load fills, and the windows of the query grids as a shown
@@ -120,19 +111,12 @@ Public Class SupervisorTests
     Private Shared Sub Click(ByVal obj As Object)
         If TypeOf obj Is ToolStripItem Then
             CType(obj, ToolStripItem).PerformClick()
+            Application.DoEvents()
         Else
-            GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(obj, {EventArgs.Empty})
+            RaiseClick(CType(obj, Control))
         End If
-        Application.DoEvents()
     End Sub
 
-    ''' <summary>
-    ''' Whether the control itself was made visible (the form is not shown, so Visible is False for
-    ''' every control on it).
-    ''' </summary>
-    Private Shared Function Shown(ByVal ctl As Control) As Boolean
-        Return CBool(GetType(Control).GetField("is_visible", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(ctl))
-    End Function
 
     ''' <summary>
     ''' Answers the folder dialogs the code opens with folder pFolder and OK, as the user who picks
@@ -570,11 +554,11 @@ Public Class SupervisorTests
             Click(frm.BnForwardTo)
             Assert.Equal("Offline Queue", StationStatus())
             CallPrivate(frm, "TimerNotify_Tick", frm.TimerNotify, EventArgs.Empty)
-            Assert.True(Shown(frm.tlpQueueOffLine))
+            Assert.True(VisibleSet(frm.tlpQueueOffLine))
             Assert.StartsWith("Elapsed Time : ", frm.lblQueueOffTimer.Text)
             Click(frm.btnRestartQOff)
             Assert.Equal("Restarting", StationStatus())
-            Assert.False(Shown(frm.tlpQueueOffLine))
+            Assert.False(VisibleSet(frm.tlpQueueOffLine))
             Click(frm.BnForwardTo)
             Assert.Equal("Offline Queue", StationStatus())
             Click(frm.BnForwardTo)
@@ -596,7 +580,7 @@ Public Class SupervisorTests
         Sql("INSERT INTO dtAgTmBk25120 (slsmid, slsmn, dt, tmlft) VALUES ('A2', 'Beto Agent', ?, 900)", Today.ToString("yyyyMMdd"))
         Using frm As frmCMS = CreateConsole()
             Click(frm.ToolStripMenuItem1)
-            Assert.True(Shown(frm.tlpBreakOptionList))
+            Assert.True(VisibleSet(frm.tlpBreakOptionList))
             For Each strOption As String In {"Lunch", "Training", "Lunch"}
                 frm.txtBreakOption.Text = strOption
                 Click(frm.btnAddBkOpt)
@@ -624,7 +608,7 @@ Public Class SupervisorTests
             Assert.False(frm.vsuao.IsLineOpen(0))
             Click(frm.btnRestarBreakTime)
             Assert.True(frm.vsuao.IsLineOpen(0))
-            Assert.False(Shown(frm.tlpBreakTime))
+            Assert.False(VisibleSet(frm.tlpBreakTime))
             Assert.Equal(1, CInt(Rows("SELECT oln FROM dtLmSttn70101 WHERE hstnm = ? ORDER BY id", HostName).Rows(0)(0)))
         End Using
     End Sub
@@ -669,11 +653,11 @@ Public Class SupervisorTests
             CallAndHangUp(frm)
             Assert.Equal("Wrap-up", StationStatus())
             WrapUpTick(frm)
-            Assert.True(Shown(frm.tlpWrapTime))
+            Assert.True(VisibleSet(frm.tlpWrapTime))
             Assert.StartsWith("Wrap-up Elapsed Time : ", frm.lblWrapTime.Text)
             Click(frm.btnRestartWrap)
             Assert.Equal("Restarting", StationStatus())
-            Assert.False(Shown(frm.tlpWrapTime))
+            Assert.False(VisibleSet(frm.tlpWrapTime))
         End Using
     End Sub
 
@@ -688,7 +672,7 @@ Public Class SupervisorTests
             Threading.Thread.Sleep(1100)
             WrapUpTick(frm)
             Assert.Equal("Restarting", StationStatus())
-            Assert.False(Shown(frm.tlpWrapTime))
+            Assert.False(VisibleSet(frm.tlpWrapTime))
         End Using
     End Sub
 
@@ -700,12 +684,12 @@ Public Class SupervisorTests
         Sql("DELETE FROM dtLmCRcd70110")
         Using frm As frmCMS = CreateOnlineConsole()
             Click(frm.DispositionManagerToolStripMenuItem)
-            Assert.True(Shown(frm.tlpCallDispositions))
+            Assert.True(VisibleSet(frm.tlpCallDispositions))
             CallNumber(frm)
             frm.lstCallDisposition.SelectedIndex = frm.lstCallDisposition.Items.IndexOf("Sale")
             CallPrivate(frm, "lstCallDisposition_DoubleClick", frm.lstCallDisposition, EventArgs.Empty)
             Assert.Equal("Disposition: Sale", frm.lblDisplayInfo.Text)
-            Assert.False(Shown(frm.tlpCallDispositions))
+            Assert.False(VisibleSet(frm.tlpCallDispositions))
             HangUp(frm)
         End Using
         Assert.Equal(71L, CLng(Rows("SELECT idDsptn FROM dtLmCRcd70110").Rows(0)(0)))

@@ -10,35 +10,6 @@ Public Class TelephonyTests
     Private Const HostName As String = "cms-telephony-host"
     Private Const AgentId As String = "CT1"
 
-    ''' <summary>Runs one statement on the test database; values go in the order of the ? markers.</summary>
-    Private Shared Sub Sql(ByVal strSql As String, ByVal ParamArray values() As Object)
-        Using cn As New Odbc.OdbcConnection("DSN=EvviTix;UID=evvitix;PWD=evvitix")
-            cn.Open()
-            Using cmd As New Odbc.OdbcCommand(strSql, cn)
-                For Each v In values
-                    cmd.Parameters.AddWithValue("@p" & cmd.Parameters.Count, v)
-                Next
-                cmd.ExecuteNonQuery()
-            End Using
-        End Using
-    End Sub
-
-    ''' <summary>The rows of a query on the test database.</summary>
-    Private Shared Function Rows(ByVal strSql As String, ByVal ParamArray values() As Object) As DataTable
-        Dim dt As New DataTable
-        Using cn As New Odbc.OdbcConnection("DSN=EvviTix;UID=evvitix;PWD=evvitix")
-            Using cmd As New Odbc.OdbcCommand(strSql, cn)
-                For Each v In values
-                    cmd.Parameters.AddWithValue("@p" & cmd.Parameters.Count, v)
-                Next
-                Using da As New Odbc.OdbcDataAdapter(cmd)
-                    da.Fill(dt)
-                End Using
-            End Using
-        End Using
-        Return dt
-    End Function
-
     Private Shared Function RecordFolder() As String
         Dim strFolder As String = Path.Combine(Path.GetTempPath(), "miroza-recordings")
         Directory.CreateDirectory(strFolder)
