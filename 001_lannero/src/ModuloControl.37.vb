@@ -18,29 +18,6 @@ Partial Module ModuloControl
             varComboBox.Refresh()
         End If
     End Sub
-
-    ''' <summary>
-    ''' Returns the index of the first item whose text matches, ignoring case and surrounding
-    ''' spaces, or -1 when none matches. Each item is selected to read its text, so
-    ''' vBoolNoExecuteWhileSearchInCombo is True during the search for the selection handlers.
-    ''' </summary>
-    Public Function BuscarIndiceCombo(ByVal bicCombo As ComboBox, ByVal bicTextoBuscar As String) As Integer
-        Dim vbicResultado As Integer = -1
-        Try
-            vBoolNoExecuteWhileSearchInCombo = True
-            For lngCont As Integer = 0 To bicCombo.Items.Count - 1
-                bicCombo.SelectedIndex = lngCont
-                If bicCombo.Text.Trim.ToLower = bicTextoBuscar.Trim.ToLower Then
-                    vbicResultado = lngCont
-                    Exit For
-                End If
-            Next
-        Catch ex As Exception
-            UpdateLog("Error 92116 " & ex.Message, CurDir.Trim() & "\Logfile.txt")
-        End Try
-        vBoolNoExecuteWhileSearchInCombo = False
-        Return vbicResultado
-    End Function
     Public Sub xxSetearToolBarPrincipal(ByVal stbpToolbar As ToolBar, ByVal stbpBotones As String, _
                                                          ByVal stbpComparacion As Int32) 'Toma de que botones está autorizado
         Dim stbpCantidadBotones As Int32

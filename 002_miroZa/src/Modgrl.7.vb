@@ -539,48 +539,6 @@ NxStep:
     End Function
 
     ''' <summary>
-    ''' Returns the index of the first item whose text matches, ignoring case and surrounding
-    ''' spaces, or -1 when none matches.
-    ''' </summary>
-    Public Function BuscarIndiceCombo(ByVal bicCombo As ComboBox, ByVal bicTextoBuscar As String) As Integer
-
-        Dim vbicResultado As Long
-        vbicResultado = -1
-
-        Try
-
-            ' Each item is selected so its Text can be read, which changes SelectedIndex and
-            ' raises the combo's selection events. This flag lets those handlers skip their work
-            ' during the search.
-            vBoolNoExecuteWhileSearchInCombo = True
-
-            If bicCombo.Items.Count = 0 Then
-                vbicResultado = -1
-                Exit Function
-            End If
-
-            With bicCombo
-                For lngCont = 0 To .Items.Count - 1
-                    ' When nothing matches, the combo is left showing its last item, not the
-                    ' previous selection.
-                    .SelectedIndex = lngCont
-                    If .Text.Trim.ToLower = bicTextoBuscar.Trim.ToLower Then
-                        vbicResultado = lngCont
-                        Exit For
-                    End If
-                Next
-            End With
-
-            vBoolNoExecuteWhileSearchInCombo = False
-
-        Catch ex As Exception
-            UpdateLog("Error 92116 " & ex.Message, CurDir.Trim() & "\Logfile.txt")
-        End Try
-
-        Return CInt(vbicResultado)
-    End Function
-
-    ''' <summary>
     ''' Same search as BuscarIndiceCombo, but for a ListBox and without setting
     ''' vBoolNoExecuteWhileSearchInCombo. Selection-change handlers therefore run for each item
     ''' tried.
