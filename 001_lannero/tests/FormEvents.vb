@@ -54,4 +54,14 @@ Public Module FormEvents
         Application.DoEvents()
     End Sub
 
+    ''' <summary>The first control under ctlParent, at any depth, whose Tag ends with strTagEnd (any case).</summary>
+    Public Function TaggedControl(ByVal ctlParent As Control, ByVal strTagEnd As String) As Control
+        For Each ctl As Control In ctlParent.Controls
+            If ctl.Tag IsNot Nothing AndAlso ctl.Tag.ToString.EndsWith(strTagEnd, StringComparison.OrdinalIgnoreCase) Then Return ctl
+            Dim ctlFound As Control = TaggedControl(ctl, strTagEnd)
+            If ctlFound IsNot Nothing Then Return ctlFound
+        Next
+        Return Nothing
+    End Function
+
 End Module

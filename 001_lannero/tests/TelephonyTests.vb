@@ -632,13 +632,4 @@ Public Class TelephonyTests
         End Using
     End Sub
 
-    Private Shared Function TaggedControl(ByVal ctlParent As Control, ByVal strTagEnd As String) As Control
-        For Each ctl As Control In ctlParent.Controls
-            If ctl.Tag IsNot Nothing AndAlso ctl.Tag.ToString.EndsWith(strTagEnd, StringComparison.OrdinalIgnoreCase) Then Return ctl
-            Dim ctlFound As Control = TaggedControl(ctl, strTagEnd)
-            If ctlFound IsNot Nothing Then Return ctlFound
-        Next
-        Return Nothing
-    End Function
-
 End Class

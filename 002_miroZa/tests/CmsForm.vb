@@ -73,4 +73,14 @@ Public Module CmsForm
         Return frm
     End Function
 
+    ''' <summary>A .wav file of pSeconds of silence (8 kHz, 16 bit, mono).</summary>
+    Public Sub WriteWave(ByVal pFile As String, ByVal pSeconds As Double)
+        Dim intData As Integer = CInt(16000 * pSeconds)
+        Using bw As New IO.BinaryWriter(IO.File.Create(pFile))
+            bw.Write(Text.Encoding.ASCII.GetBytes("RIFF")) : bw.Write(36 + intData) : bw.Write(Text.Encoding.ASCII.GetBytes("WAVEfmt "))
+            bw.Write(16) : bw.Write(CShort(1)) : bw.Write(CShort(1)) : bw.Write(8000) : bw.Write(16000) : bw.Write(CShort(2)) : bw.Write(CShort(16))
+            bw.Write(Text.Encoding.ASCII.GetBytes("data")) : bw.Write(intData) : bw.Write(New Byte(intData - 1) {})
+        End Using
+    End Sub
+
 End Module

@@ -52,17 +52,7 @@ Public Class ManagementTests
         EvviTixVariables.vintTimeOutInvalidDataVisaIvr = 0
         EvviTixVariables.vgboolStoppedWelcomeVisaIvr = False
         EvviTixVariables.vStrWelcomePlayWaveFile = Path.Combine(Path.GetTempPath(), "cms-card-welcome.wav")
-        Using bw As New BinaryWriter(File.Create(EvviTixVariables.vStrWelcomePlayWaveFile))
-            bw.Write(Text.Encoding.ASCII.GetBytes("RIFF"))
-            bw.Write(36 + 1600)
-            bw.Write(Text.Encoding.ASCII.GetBytes("WAVEfmt "))
-            For Each intValue As Integer In {16, &H10001, 8000, 16000, &H100002}
-                bw.Write(intValue)
-            Next
-            bw.Write(Text.Encoding.ASCII.GetBytes("data"))
-            bw.Write(1600)
-            bw.Write(New Byte(1599) {})
-        End Using
+        WriteWave(EvviTixVariables.vStrWelcomePlayWaveFile, 0.1)
         CallPrivate(frm, "fnPlayFileCreditCard", 0L, 1)
         Dim dteEnd As Date = Now.AddSeconds(5)
         Do While Not EvviTixVariables.vgboolStoppedWelcomeVisaIvr And Now < dteEnd

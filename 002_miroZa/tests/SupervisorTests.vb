@@ -154,16 +154,6 @@ Public Class SupervisorTests
         Return strFolder
     End Function
 
-    ''' <summary>A .wav file of pSeconds of silence (8 kHz, 16 bit, mono).</summary>
-    Private Shared Sub WriteWave(ByVal pFile As String, ByVal pSeconds As Integer)
-        Dim intData As Integer = 16000 * pSeconds
-        Using bw As New IO.BinaryWriter(IO.File.Create(pFile))
-            bw.Write(Text.Encoding.ASCII.GetBytes("RIFF")) : bw.Write(36 + intData) : bw.Write(Text.Encoding.ASCII.GetBytes("WAVEfmt "))
-            bw.Write(16) : bw.Write(CShort(1)) : bw.Write(CShort(1)) : bw.Write(8000) : bw.Write(16000) : bw.Write(CShort(2)) : bw.Write(CShort(16))
-            bw.Write(Text.Encoding.ASCII.GetBytes("data")) : bw.Write(intData) : bw.Write(New Byte(intData - 1) {})
-        End Using
-    End Sub
-
     ''' <summary>The sound the console plays (its DirectX audio).</summary>
     Private Shared Function Player(ByVal frm As frmCMS) As Microsoft.DirectX.AudioVideoPlayback.Audio
         Return CType(GetType(frmCMS).GetField("g_audioFile", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(frm), Microsoft.DirectX.AudioVideoPlayback.Audio)

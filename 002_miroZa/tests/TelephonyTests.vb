@@ -22,25 +22,6 @@ Public Class TelephonyTests
         Return strFolder
     End Function
 
-    ''' <summary>A silent greeting of half a second (8 kHz, 16-bit, mono PCM) for the answering machine.</summary>
-    Private Shared Sub WriteGreeting()
-        Using bw As New BinaryWriter(File.Create(Path.Combine(RecordFolder(), "greeting.wav")))
-            bw.Write(Text.Encoding.ASCII.GetBytes("RIFF"))
-            bw.Write(36 + 8000)
-            bw.Write(Text.Encoding.ASCII.GetBytes("WAVEfmt "))
-            bw.Write(16)
-            bw.Write(CShort(1))
-            bw.Write(CShort(1))
-            bw.Write(8000)
-            bw.Write(16000)
-            bw.Write(CShort(2))
-            bw.Write(CShort(16))
-            bw.Write(Text.Encoding.ASCII.GetBytes("data"))
-            bw.Write(8000)
-            bw.Write(New Byte(7999) {})
-        End Using
-    End Sub
-
     ''' <summary>
     ''' The default SIP account (two lines, registering to the proxy on this machine, general login),
     ''' the station's monitoring row, then the console as Load leaves it, with the window of the
@@ -146,15 +127,6 @@ Public Class TelephonyTests
         RaiseTick(frm.TimerIncomingCall)
         Application.DoEvents()
     End Sub
-
-    Private Shared Function TaggedControl(ByVal ctlParent As Control, ByVal strTagEnd As String) As Control
-        For Each ctl As Control In ctlParent.Controls
-            If ctl.Tag IsNot Nothing AndAlso ctl.Tag.ToString.EndsWith(strTagEnd, StringComparison.OrdinalIgnoreCase) Then Return ctl
-            Dim ctlFound As Control = TaggedControl(ctl, strTagEnd)
-            If ctlFound IsNot Nothing Then Return ctlFound
-        Next
-        Return Nothing
-    End Function
 
     ' M2: Go On opens the lines of the default account and registers; Go Off takes the station off line.
     <Fact>
@@ -432,7 +404,7 @@ Public Class TelephonyTests
     ' after the caller and the number.
     <Fact>
     Public Sub AnsweringMachineGreetsAndRecordsTheMessage()
-        WriteGreeting()
+        WriteWave(Path.Combine(RecordFolder(), "greeting.wav"), 0.5)
         Dim strMessage As String = Path.Combine(MessageFolder(), "Luis Gomez~8095550111.wav")
         If File.Exists(strMessage) Then File.Delete(strMessage)
         Sql("DELETE FROM dtCtMstr10101 WHERE ph = '8095550111'")
