@@ -656,7 +656,7 @@ Partial Public Class frmLanneRo
         Try
             Dim vButton As Button = DirectCast(sender, Button)
             If vButton.Tag Is Nothing OrElse vButton.Tag.ToString.Trim = "" Then Exit Sub
-            lblHInfo17OptDisplay.Text = ">> " & FindItemNameInfo(vButton.Tag.ToString.Trim)
+            lblHInfo17OptDisplay.Text = ">> " & FindItemNameInfo2(vButton.Tag.ToString.Trim)
         Catch ex As Exception
         End Try
     End Sub
@@ -723,7 +723,7 @@ Partial Public Class frmLanneRo
             vintButton = 1
             For Each vdrAnswer As DataRow In FindForceQuestionAnswerRows(pQuestionId, pTypeMultiCpny, pCpnyID)
                 If vintButton > vintTotalProductButtonList Then Exit For
-                Dim vstrAnswerName As String = FindItemNameInfo(RowText(vdrAnswer, "itmcd"))
+                Dim vstrAnswerName As String = FindItemNameInfo2(RowText(vdrAnswer, "itmcd"))
                 ObjDataControl.fnDisplayControlsInfoRecursive(Me, "btnPrdFC" & PADL(vintButton.ToString, "0", 2), vstrAnswerName, RowText(vdrAnswer, "itmcd"), vstrAnswerName, ctrlToolTipPrdFC, vNewMenuOptionsButtonBackColor, vNewMenuOptionsButtonForeColor)
                 vintButton = vintButton + 1
             Next
