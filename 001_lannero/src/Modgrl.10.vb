@@ -1145,6 +1145,18 @@ Partial Public Module Modgrl
 #Region "Station monitoring (dtLmSttn70101, dtLmSttc70103)"
 
     ''' <summary>
+    ''' Shows a new state of this station (sttus) to the supervisors, with the time it changed.
+    ''' </summary>
+    Public Sub UpdateStatusCallStationMon2(ByVal pStatus As String)
+        If varStrStationHostNameMonitoring.Trim = "" Then Exit Sub
+        If m_gvintWorkingDatabaseType_SQLServer_Access = 1 Then
+            ExecuteSpOledb("{call spUpdateSQLSttnSttusdtLmSttn70101 (?,?,?)}", "", varStrStationHostNameMonitoring.Trim, pStatus.Trim, Now.ToString("HH:mm:ss"))
+        Else
+            ExecuteSpOledb("", "Update dtLmSttn70101 set sttus = ?, tM = ? where hstnm = ?", pStatus.Trim, Now.ToString("HH:mm:ss"), varStrStationHostNameMonitoring.Trim)
+        End If
+    End Sub
+
+    ''' <summary>
     ''' Puts this station on line (oln 1) or off line (oln 0) in the monitor, with its state, agent
     ''' name and station; going off line passes empty agent and station.
     ''' </summary>

@@ -210,18 +210,14 @@ Partial Public Class frmLanneRo
 #Region "Telephony: buttons"
 
     Private Sub cmdOnOffLine_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOnOffLine.Click
-        Dim vintLine As Integer
         Try
             vintLineNo2ToTrnasferFrom = -1
             If cmdOnOffLine.Text.Trim = "Go Off" Then
-                For vintLine = 0 To vintVoIpSipTotalLine - 1
-                    If vsuao.IsLineBusy(vintLine) Then
-                        If MsgBox("You have an open line, Are you sure you want to go off line? ", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "Going off line") = vbNo Then
-                            Exit Sub
-                        End If
-                        Exit For
+                If FindAnyLineBusy() Then
+                    If MsgBox("You have an open line, Are you sure you want to go off line? ", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "Going off line") = vbNo Then
+                        Exit Sub
                     End If
-                Next
+                End If
                 UpdateStatusCallStationMon2("Unregistered")
                 fnUnInitilize()
                 SetOffOnLineCallStationMon(False, "Off line", "", "")
@@ -243,13 +239,8 @@ Partial Public Class frmLanneRo
     ''' uninitialized and initialized, and the default line is set when the station uses one.
     ''' </summary>
     Public Sub mnuResetLine()
-        Dim vintLine As Integer
         Try
-            For vintLine = 0 To vintVoIpSipTotalLine - 1
-                If vsuao.IsLineBusy(vintLine) Then
-                    Exit Sub
-                End If
-            Next
+            If FindAnyLineBusy() Then Exit Sub
             lblDisplayInfo.Text = ""
             fnUnInitilize()
             cboLineSel.Items.Clear()
@@ -479,7 +470,6 @@ Partial Public Class frmLanneRo
     ''' line is busy.
     ''' </summary>
     Public Sub fmTAPIExHangup()
-        Dim vintLine As Integer
         varTimeCountForLogoffTimer = 0
         gmboolvarDialerDialingCall = False
         vboolDialerDialingOutboundCallConecting = False
@@ -504,9 +494,7 @@ Partial Public Class frmLanneRo
             End If
             State = 2
             If m_vboolAgentWrapupTimeEnabledCampaign And m_vboolAgentWrapupTimeAllreadyStarted = False Then
-                For vintLine = 0 To vintVoIpSipTotalLine - 1
-                    If vsuao.IsLineBusy(vintLine) Then Exit Sub
-                Next
+                If FindAnyLineBusy() Then Exit Sub
                 m_vboolAgentWrapupTimeAllreadyStarted = True
                 If m_gvboolAsteriskQueueEnabled Then fLogginQueueOff()
                 UpdateStatusCallStationMon2("Wrap-up")
@@ -961,20 +949,6 @@ Partial Public Class frmLanneRo
 #End Region
 
 #Region "Station monitoring (dtLmSttn70101, dtLmSttc70103)"
-
-    ''' <summary>
-    ''' Shows a new state of this station (sttus) to the supervisors, with the time it changed.
-    ''' </summary>
-    Public Sub UpdateStatusCallStationMon2(ByVal pStatus As String)
-        If varStrStationHostNameMonitoring.Trim = "" Then Exit Sub
-        If m_gvintWorkingDatabaseType_SQLServer_Access = 1 Then
-            ExecuteSpOledb("{call spUpdateSQLSttnSttusdtLmSttn70101 (?,?,?)}", "",
-                New Object() {varStrStationHostNameMonitoring.Trim, pStatus.Trim, Now.ToString("HH:mm:ss")})
-        Else
-            ExecuteSpOledb("", "Update dtLmSttn70101 set sttus = ?, tM = ? where hstnm = ?",
-                New Object() {pStatus.Trim, Now.ToString("HH:mm:ss"), varStrStationHostNameMonitoring.Trim})
-        End If
-    End Sub
 
     ''' <summary>
     ''' Periodic state of the station (busy, Idle, Wrap time, Dialing) with the phone and name of

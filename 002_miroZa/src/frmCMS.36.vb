@@ -57,18 +57,6 @@ Partial Public Class frmCMS
 #Region "Station monitoring (dtLmSttn70101, dtLmSttc70103)"
 
     ''' <summary>
-    ''' Shows a new state of this station (sttus) to the supervisors, with the time it changed.
-    ''' </summary>
-    Public Sub UpdateStatusCallStationMon2(ByVal pStatus As String)
-        If varStrStationHostNameMonitoring.Trim = "" Then Exit Sub
-        If m_gvintWorkingDatabaseType_SQLServer_Access = 1 Then
-            ExecuteSpOledb("{call spUpdateSQLSttnSttusdtLmSttn70101 (?,?,?)}", "", varStrStationHostNameMonitoring.Trim, pStatus.Trim, Now.ToString("HH:mm:ss"))
-        Else
-            ExecuteSpOledb("", "Update dtLmSttn70101 set sttus = ?, tM = ? where hstnm = ?", pStatus.Trim, Now.ToString("HH:mm:ss"), varStrStationHostNameMonitoring.Trim)
-        End If
-    End Sub
-
-    ''' <summary>
     ''' Periodic state of the station (busy, Idle, Dialing...) with the phone and name of the
     ''' customer on screen while it is not idle; clears vboolUpdateStatusCallStationRunning, which
     ''' the timer raised before calling.
@@ -1134,9 +1122,7 @@ Partial Public Class frmCMS
     ''' Name (dzne) of the delivery zone whose code is pZoneID.
     ''' </summary>
     Public Function FindDeliveryZoneByID(ByVal pZoneID As Long) As String
-        Dim dtZone As DataTable = FindDataRowsSpOledb(Nothing, "{call spGetSQLSpdtIvDlzn15112srcCodeID (?)}", "SELECT * FROM dtIvDlzn15112 WHERE CodeID = ?", CInt(pZoneID))
-        If dtZone.Rows.Count = 0 Then Return ""
-        Return RowText(dtZone.Rows(dtZone.Rows.Count - 1), "dzne")
+        Return FindFieldSpOledb("dzne", "{call spGetSQLSpdtIvDlzn15112srcCodeID (?)}", "SELECT * FROM dtIvDlzn15112 WHERE CodeID = ?", CInt(pZoneID))
     End Function
 
     ''' <summary>
