@@ -1394,8 +1394,7 @@ Partial Public Class frmLanneRo
             imgPictOffers.Image = New Bitmap(vOriginal)
             vOriginal.Dispose()
             imgPictOffers.Tag = vstrNextOffersProductIDToShow(pIndex)
-            Dim vToolTip As New ToolTip()
-            vToolTip.SetToolTip(imgPictOffers, vstrNextOffersProductDescToShow(pIndex))
+            ctrlToolTipPrd.SetToolTip(imgPictOffers, vstrNextOffersProductDescToShow(pIndex))
         Catch ex As Exception
             UpdateLog("Error 2209437 " & ex.Message, CurDir.Trim & "\Logfile.txt")
         End Try

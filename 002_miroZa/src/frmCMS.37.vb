@@ -1157,12 +1157,7 @@ Partial Public Class frmCMS
     ''' </summary>
     Private Sub btnCallNote_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCallNote.Click
         vboolDeleteCallTrnasferMessage = False
-        txtTransferNotePhone.Text = txtPhoneClient.Text.Trim
-        txtCallUrgentNote.Text = ""
-        tlpUrgentCallNote.BringToFront()
-        tlpUrgentCallNote.Top = 186
-        tlpUrgentCallNote.Left = 396
-        tlpUrgentCallNote.Visible = True
+        ShowCallTransferNote(txtPhoneClient.Text, "")
         txtCallUrgentNote.Focus()
     End Sub
 
