@@ -351,6 +351,7 @@ Partial Public Class frmLanneRo
                 ' leaves the whole block, and the field stays at zero.
                 m_gvintDisableOutBoundStatusonDialer = CInt(IniFile.GetString("PIXELPOINT", "DisableOutBound", "0"))
                 gvarDialerCampaignSelected = IniFile.GetString("PIXELPOINT", "DialerCampaign", "")
+                varTimeTotalForLogoffTimer = CLng(IniFile.GetString("PIXELPOINT", "LogoffTimerTotal", "36000"))
 
                 m_gvintAutoUnholdLineWhenlineclosed = 0
                 ' Any spelling that CBool reads as true, including "1", turns auto-unhold on. The

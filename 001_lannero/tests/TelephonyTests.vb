@@ -21,6 +21,7 @@ Public Class TelephonyTests
         EvviTixVariables.varSalesmanId = ""
         EvviTixVariables.varSalesmanName = ""
         EvviTixVariables.gvarDialerCampaignSelected = ""
+        EvviTixVariables.varTimeTotalForLogoffTimer = 0
         Sql("UPDATE dtCfCfgn35001 SET SpAccntDef = NULL")
         Sql("DELETE FROM dtcfCmpg35100 WHERE Cmpng = ?", Campaign)
         Sql("DELETE FROM dtCrHlDt60234")
@@ -389,17 +390,22 @@ Public Class TelephonyTests
     End Sub
 
     ' L8: while the break runs, its timer shows the time left as HH:mm:ss and stores the seconds
-    ' left of the agent's break time today.
+    ' left of the agent's break time today, with no "Logoff Time" box within the ticks that Load reads
+    ' from the shipped settings.
     <Fact>
     Public Sub BreakTimerCountsDownAndStoresTheTimeLeft()
         Sql("DELETE FROM dtAgTmBk25120 WHERE slsmid = ?", AgentId)
         Sql("INSERT INTO dtAgTmBk25120 (slsmid, slsmn, dt, tmlft) VALUES (?, 'Tel Agent', ?, 900)", AgentId, Now.ToString("yyyyMMdd"))
+        EvviTixVariables.varTimeTotalForLogoffTimer = CLng(New IniFile(Path.Combine(Directory.GetCurrentDirectory, "EvviTix.ini")).GetString("PIXELPOINT", "LogoffTimerTotal", "0"))
         Using frm As frmLanneRo = CreateOnlineForm()
             frm.GoBreakToolStripMenuItem.PerformClick()
             RaiseClick(frm.btnStartBreak)
             frm.TimerBreakTime.Stop()
             Sql("UPDATE dtAgTmBk25120 SET tmlft = 0 WHERE slsmid = ?", AgentId)
+            MessageBoxes.Shown.Clear()
             RaiseTick(frm.TimerBreakTime)
+            RaiseTick(frm.TimerBreakTime)
+            Assert.DoesNotContain(MessageBoxes.Shown, Function(strBox) strBox.Contains("Logoff Time"))
             Assert.Matches("^Agent on break time\. Time left : 00:1[45]:\d\d$", frm.lblBreakTimeTimer.Text)
             Assert.InRange(CLng(Rows("SELECT tmlft FROM dtAgTmBk25120 WHERE slsmid = ?", AgentId).Rows(0)(0)), 890L, 900L)
         End Using
