@@ -52,7 +52,7 @@ Public Class StartTests
         End Sub
     End Class
 
-    Private Shared Function IniPath() As String
+    Friend Shared Function IniPath() As String
         Return System.IO.Directory.GetCurrentDirectory & "\" & "EvviTix.ini"
     End Function
 

@@ -396,7 +396,7 @@ Public Class TelephonyTests
     Public Sub BreakTimerCountsDownAndStoresTheTimeLeft()
         Sql("DELETE FROM dtAgTmBk25120 WHERE slsmid = ?", AgentId)
         Sql("INSERT INTO dtAgTmBk25120 (slsmid, slsmn, dt, tmlft) VALUES (?, 'Tel Agent', ?, 900)", AgentId, Now.ToString("yyyyMMdd"))
-        EvviTixVariables.varTimeTotalForLogoffTimer = CLng(New IniFile(Path.Combine(Directory.GetCurrentDirectory, "EvviTix.ini")).GetString("PIXELPOINT", "LogoffTimerTotal", "0"))
+        EvviTixVariables.varTimeTotalForLogoffTimer = CLng(New IniFile(StartTests.IniPath).GetString("PIXELPOINT", "LogoffTimerTotal", "0"))
         Using frm As frmLanneRo = CreateOnlineForm()
             frm.GoBreakToolStripMenuItem.PerformClick()
             RaiseClick(frm.btnStartBreak)
