@@ -26,6 +26,7 @@ Partial Public Class ClassDataControles
         Dim varObjetoDataControlador As Object = New Object
         Dim varObjetoTypeDatosCampos As Object = New Object
         Dim StrDatosTipoRand As String = ""
+        Dim ConexionAbierta As Boolean = False
         Try
 
             '====PREPARANDO VARIABLES PARAMETROS ======
@@ -86,15 +87,16 @@ Partial Public Class ClassDataControles
         Try
             StrSqlCommand = bdrStoreProcName
             ' Open throws on a connection that is already open, so the caller must pass it closed.
-            ' It is closed again only on the normal path below.
+            ' Once opened here, it is closed again below on both the normal and the failure path.
             bdrSqlConexion.Open()
+            ConexionAbierta = True
 
             '================================================================
             'INICIALIZANDO TRANSACCION Y TODAS LAS VARIABLES DEL COMANDO SQL
-            Dim Trans As SqlTransaction = bdrSqlConexion.BeginTransaction(IsolationLevel.ReadCommitted)
+            Using Trans As SqlTransaction = bdrSqlConexion.BeginTransaction(IsolationLevel.ReadCommitted)
             ' On a connection with a pending transaction, a command must be given that transaction
             ' or it fails when executed.
-            Dim Comand As New SqlCommand(StrSqlCommand, bdrSqlConexion, Trans)
+            Using Comand As New SqlCommand(StrSqlCommand, bdrSqlConexion, Trans)
             ' With a stored procedure, parameters bind by name, so each "@" & field name must
             ' match a parameter of the procedure.
             Comand.CommandType = CommandType.StoredProcedure
@@ -121,7 +123,7 @@ Partial Public Class ClassDataControles
                             End If
                         Next
                     Catch ex As Exception
-                        MsgBox("Seteando Campos Parametros. " & Err.Description & " " & StrNombreCampo & " " & varObjetoTypeDatosCampos)
+                        MsgBox("Seteando Campos Parametros. " & Err.Description & " " & StrNombreCampo & " " & StrDatosTipoRand)
                     End Try
                     'CREANDO EL PARAMETRO PARA EL COMANDO INSERT
                     Try
@@ -138,6 +140,8 @@ Partial Public Class ClassDataControles
                             ' An empty or blank date is not converted; CDate would throw on it.
                             If ArrayValuesDatoCampos(NumVeces).Trim <> "" Then
                                 Comand.Parameters(StrNombreCampo).Value = CDate(ArrayValuesDatoCampos(NumVeces))
+                            Else
+                                Comand.Parameters(StrNombreCampo).Value = DBNull.Value
                             End If
                         ElseIf StrDatosTipoRand.ToUpper = "SYSTEM.STRING" Then
                             ' A comma always ends a value in this input, so a value cannot carry a
@@ -179,7 +183,7 @@ Partial Public Class ClassDataControles
                             End If
                         Next
                     Catch ex As Exception
-                        MsgBox("Seteando Campos Parametros. " & Err.Description & " " & StrNombreCampo & " " & varObjetoTypeDatosCampos)
+                        MsgBox("Seteando Campos Parametros. " & Err.Description & " " & StrNombreCampo & " " & StrDatosTipoRand)
                     End Try
                     'CREANDO EL PARAMETRO PARA EL COMANDO INSERT
                     Try
@@ -239,9 +243,12 @@ Partial Public Class ClassDataControles
                 Console.WriteLine("Neither record was written to database.")
             End Try
             '***********************************************************
+            End Using
+            End Using
             bdrSqlConexion.Close()
         Catch ex As Exception
             Conectado = False
+            If ConexionAbierta Then bdrSqlConexion.Close()
             MsgBox("Creando Comando Insert. " & Err.Description & " " & StrSqlCommand)
         End Try
         ' False means nothing was committed, whether the failure came from building the command or
@@ -267,6 +274,7 @@ Partial Public Class ClassDataControles
         Dim varObjetoTypeDatosCampos As Object = New Object
         Dim StrDatosTipoRand As String = ""
         Dim StrValueDato As String = ""
+        Dim ConexionAbierta As Boolean = False
         ' Example: fields {"Precio","Estado",""} and keys {"Id",""} give "Update T Set Precio =
         ' @Precio,Estado = @Estado Where Id = @Id;".
         StrSqlCommand = " Update " & bdrNombreTabla & " Set "
@@ -308,6 +316,7 @@ Partial Public Class ClassDataControles
             StrSqlCommandInsert = StrSqlCommand
 
             bdrSqlConexion.Open()
+            ConexionAbierta = True
             '================================================================
             'INICIALIZANDO TRANSACCION Y TODAS LAS VARIABLES DEL COMANDO SQL
             Dim Trans As SqlTransaction = bdrSqlConexion.BeginTransaction(IsolationLevel.ReadCommitted)
@@ -331,7 +340,7 @@ Partial Public Class ClassDataControles
                         End If
                     Next
                 Catch ex As Exception
-                    MsgBox("Seteando Campos Parametros. " & Err.Description & " " & StrNombreCampo & " " & varObjetoTypeDatosCampos)
+                    MsgBox("Seteando Campos Parametros. " & Err.Description & " " & StrNombreCampo & " " & StrDatosTipoRand)
                 End Try
                 'CREANDO EL PARAMETRO PARA EL COMANDO INSERT
                 Try
@@ -373,7 +382,7 @@ Partial Public Class ClassDataControles
                         End If
                     Next
                 Catch ex As Exception
-                    MsgBox("Seteando Campos Parametros. " & Err.Description & " " & StrNombreCampo & " " & varObjetoTypeDatosCampos)
+                    MsgBox("Seteando Campos Parametros. " & Err.Description & " " & StrNombreCampo & " " & StrDatosTipoRand)
                 End Try
                 'CREANDO EL PARAMETRO PARA EL COMANDO INSERT
                 Try
@@ -423,6 +432,7 @@ Partial Public Class ClassDataControles
             bdrSqlConexion.Close()
         Catch ex As Exception
             Conectado = False
+            If ConexionAbierta Then bdrSqlConexion.Close()
             MsgBox("Creando Comando Insert. " & Err.Description & " " & StrSqlCommandInsert)
         End Try
         Return Conectado
