@@ -37,6 +37,7 @@ Partial Public Class ClassDataControles
         Dim bdrMyExceptionLocal As Exception
         Dim bdrMyExceptionParam As Exception
         Dim bdrMyExceptionValue As Exception
+        Dim bdrConexionAbierta As Boolean = False
 
         Try
             'Se asigna el storepr a la variable para manejar en forma local
@@ -46,6 +47,7 @@ Partial Public Class ClassDataControles
             ' The connection is opened and closed here, so it must be passed closed. An already
             ' open connection makes Open throw, which ends in the outer catch with False.
             bdrSqlConexion.Open()
+            bdrConexionAbierta = True
             'se crea la transaccion  del comando
 
             bdrSqlTran = bdrSqlConexion.BeginTransaction(IsolationLevel.ReadCommitted)
@@ -89,7 +91,7 @@ Partial Public Class ClassDataControles
 
                     Next
                 Catch bdrMyExceptionLocal
-                    MsgBox("Seteando Campos Parametros. " & Err.Description & " " & BdrCampoLocalStr & " " & bdrTipoDeDato)
+                    MsgBox("Seteando Campos Parametros. " & Err.Description & " " & BdrCampoLocalStr & " " & bdrTipoDeDatoStr)
                 End Try
 
                 Try
@@ -157,7 +159,7 @@ Partial Public Class ClassDataControles
 
                     Next
                 Catch bdrMyExceptionKey As Exception
-                    MsgBox("Seteando Campos Parametros. " & Err.Description & " " & BdrCampoLocalStr & " " & bdrTipoDeDato)
+                    MsgBox("Seteando Campos Parametros. " & Err.Description & " " & BdrCampoLocalStr & " " & bdrTipoDeDatoStr)
                 End Try
 
                 Try
@@ -208,7 +210,7 @@ Partial Public Class ClassDataControles
 
                 Try
                     ' Only a SqlException from Rollback is caught here. Any other exception goes
-                    ' to the outer catch, which skips the Close below and returns False.
+                    ' to the outer catch, which closes the connection and returns False.
                     bdrSqlTran.Rollback()
                 Catch ex As SqlException
                     ' Once the connection is broken, the transaction has no Connection, and the
@@ -233,6 +235,7 @@ Partial Public Class ClassDataControles
 
         Catch bdrMyException As Exception
             bdrEstadoGrabacionBoolean = False
+            If bdrConexionAbierta Then bdrSqlConexion.Close()
             MsgBox("Creando Comando Insert. " & Err.Description & " " & bdrStoreProcName2)
         End Try
 
@@ -246,7 +249,7 @@ Partial Public Class ClassDataControles
     ''' parameter per dataset column whose value from ModuloControl.AssignControlDataStoreProc is
     ''' not Nothing. Omitted columns send no parameter, so the procedure must give them defaults, or
     ''' the call fails and rolls back. Nothing is returned, and errors from Open, BeginTransaction
-    ''' or the table lookup end in the empty outer catch.
+    ''' or the table lookup end in the outer catch, which shows them in a message box.
     ''' </summary>
     Public Sub InsertDataToTablesFromFormSP(ByVal idtFormulario As Windows.Forms.Form, _
                                           ByVal idtTabla As String, _
@@ -259,10 +262,12 @@ Partial Public Class ClassDataControles
 
         Dim idtValor As Object
 
+        Dim idtConexionAbierta As Boolean = False
         idtNombreSTPString = idtStoreProcName
         Try
 
             idtSqlConexion.Open()
+            idtConexionAbierta = True
             'se crea la transaccion  del comando
 
             Dim idtSqlTrans As SqlClient.SqlTransaction = idtSqlConexion.BeginTransaction(IsolationLevel.ReadCommitted)
@@ -332,7 +337,8 @@ Partial Public Class ClassDataControles
 
 
         Catch idtMyException As Exception
-
+            If idtConexionAbierta Then idtSqlConexion.Close()
+            MessageBox.Show(idtMyException.Message)
         End Try
     End Sub
 
@@ -340,8 +346,8 @@ Partial Public Class ClassDataControles
     ''' Inserts one row into idtTabla with a parameterised INSERT built from the dataset table's
     ''' columns. It includes only the columns whose form control gives a value. Table and column
     ''' names go into the SQL text as they stand, so they must be valid identifiers. The insert runs
-    ''' in a ReadCommitted transaction, failures are written to the console or end in the empty
-    ''' outer catch, and nothing is returned.
+    ''' in a ReadCommitted transaction, failures are written to the console or shown in a message
+    ''' box, and nothing is returned.
     ''' </summary>
     Public Sub InsertDataToTablesFromForm(ByVal idtFormulario As Windows.Forms.Form, _
                                           ByVal idtTabla As String, _
@@ -357,6 +363,7 @@ Partial Public Class ClassDataControles
         idtNombreSTPString = "Insert into " & idtTabla.Trim & " ("
 
         Dim idtValor As Object
+        Dim idtConexionAbierta As Boolean = False
 
         Try
             idtContador = 0
@@ -410,6 +417,7 @@ Partial Public Class ClassDataControles
 
 
             idtSqlConexion.Open()
+            idtConexionAbierta = True
             'se crea la transaccion  del comando
 
             Dim idtSqlTrans As SqlClient.SqlTransaction = idtSqlConexion.BeginTransaction(IsolationLevel.ReadCommitted)
@@ -479,7 +487,8 @@ Partial Public Class ClassDataControles
 
 
         Catch idtMyException As Exception
-
+            If idtConexionAbierta Then idtSqlConexion.Close()
+            MessageBox.Show(idtMyException.Message)
         End Try
     End Sub
 
@@ -501,6 +510,7 @@ Partial Public Class ClassDataControles
         Dim idtValor As Object
 
         Dim idtNombreSpTemp As String = ""
+        Dim idtConexionAbierta As Boolean = False
 
         Dim idtNombreCampoSP As String
         Dim idtTipoDeDato As Object
@@ -659,6 +669,7 @@ Partial Public Class ClassDataControles
 
 
             idtSqlConexion.Open()
+            idtConexionAbierta = True
             'se crea la transaccion  del comando
 
             Dim idtSqlTrans As SqlClient.SqlTransaction = idtSqlConexion.BeginTransaction(IsolationLevel.ReadCommitted)
@@ -724,7 +735,8 @@ Partial Public Class ClassDataControles
 
 
         Catch idtMyException As Exception
-
+            If idtConexionAbierta Then idtSqlConexion.Close()
+            MessageBox.Show(idtMyException.Message)
         End Try
     End Sub
 #End Region
