@@ -60,7 +60,7 @@ Partial Public Class ClassDataControles
         bdlStrcommand = bdlStrcommand & bdlCadena_campos & " Values ( " & bdlCadena_parameter_campos
         'FIN Separando y creando string para comando
         'Create Connection and Command
-        Dim bdlSqltransacc As SqlClient.SqlTransaction
+        Dim bdlSqltransacc As SqlClient.SqlTransaction = Nothing
 
         Try
             bdrSqlConexion.Open()
@@ -94,7 +94,7 @@ Partial Public Class ClassDataControles
                             End If
                         Next
                     Catch Bderror1 As Exception
-                        MsgBox("Seteando Campos Parametros. " & Err.Description & " " & bdlNombreCampo & " " & bdlcoltype)
+                        MsgBox("Seteando Campos Parametros. " & Err.Description & " " & bdlNombreCampo & " " & bdlstrcoltype)
                     End Try
 
 
@@ -112,12 +112,14 @@ Partial Public Class ClassDataControles
                     'Setting Values for Parameters
                     Try
                         ' The DataType names compared here are full names such as
-                        ' "System.DateTime". A blank date leaves Value unassigned.
+                        ' "System.DateTime". A blank date is bound as DBNull.
                         If bdlstrcoltype.ToUpper = "SYSTEM.DATETIME" Then
                             If bdlArrayCaracter(bdlContador).Trim <> "" Then
                                 ' CDate parses with the current culture, so date text must follow
                                 ' the machine's regional format.
                                 bdlSqlcmmd.Parameters(bdlNombreCampo).Value = CDate(bdlArrayCaracter(bdlContador))
+                            Else
+                                bdlSqlcmmd.Parameters(bdlNombreCampo).Value = DBNull.Value
                             End If
                         ElseIf bdlstrcoltype.ToUpper = "SYSTEM.STRING" Then
                             ' A value cannot hold a raw comma, since every comma ends a value.
@@ -169,6 +171,7 @@ Partial Public Class ClassDataControles
             'Fin Execute command
         Catch err4 As Exception
             bdlResult = False
+            If bdlSqltransacc IsNot Nothing Then bdrSqlConexion.Close()
             MsgBox("Creando Comando Insert. " & Err.Description & " " & bdlStrcommand)
         End Try
         Return bdlResult
@@ -216,7 +219,7 @@ Partial Public Class ClassDataControles
         'FIN Separando los Campos
         bdlStrcommand = bdrStoreProcName
         'Create Connection and Command
-        Dim bdlSqltransacc As SqlClient.SqlTransaction
+        Dim bdlSqltransacc As SqlClient.SqlTransaction = Nothing
         Try
             bdrSqlConexion.Open()
             bdlSqltransacc = bdrSqlConexion.BeginTransaction(IsolationLevel.ReadCommitted)
@@ -247,7 +250,7 @@ Partial Public Class ClassDataControles
                             End If
                         Next
                     Catch Bderror1 As Exception
-                        MsgBox("Seteando Campos Parametros. " & Err.Description & " " & bdlNombreCampo & " " & bdlcoltype)
+                        MsgBox("Seteando Campos Parametros. " & Err.Description & " " & bdlNombreCampo & " " & bdlstrcoltype)
                     End Try
 
 
@@ -265,6 +268,8 @@ Partial Public Class ClassDataControles
                         If bdlstrcoltype.ToUpper = "SYSTEM.DATETIME" Then
                             If bdlArrayCaracter(bdlContador).Trim <> "" Then
                                 bdlSqlcmmd.Parameters(bdlNombreCampo).Value = CDate(bdlArrayCaracter(bdlContador))
+                            Else
+                                bdlSqlcmmd.Parameters(bdlNombreCampo).Value = DBNull.Value
                             End If
                         ElseIf bdlstrcoltype.ToUpper = "SYSTEM.STRING" Then
                             ' Strings containing « go through RetornarComaDatosCampos, because a
@@ -312,6 +317,7 @@ Partial Public Class ClassDataControles
             'Fin Execute command
         Catch err4 As Exception
             bdlResult = False
+            If bdlSqltransacc IsNot Nothing Then bdrSqlConexion.Close()
             MsgBox("Creando Comando Insert. " & Err.Description & " " & bdlStrcommand)
         End Try
         Return bdlResult
@@ -384,7 +390,7 @@ Partial Public Class ClassDataControles
                         End If
                     Next
                 Catch Bderror1 As Exception
-                    MsgBox("Finding Field Type. " & Err.Description & " " & bdlNombreCampo & " " & bdlcoltype)
+                    MsgBox("Finding Field Type. " & Err.Description & " " & bdlNombreCampo & " " & bdlstrcoltype)
                 End Try
 
 
@@ -441,6 +447,7 @@ Partial Public Class ClassDataControles
             'Fin command
         Catch err4 As Exception
             bdlResult = False
+            If bdlSqltransacc IsNot Nothing Then bdrSqlConexion.Close()
             MsgBox("Creando Comando Insert. " & Err.Description & " " & bdlStrcommand)
         End Try
         Return bdlResult
@@ -490,7 +497,7 @@ Partial Public Class ClassDataControles
                         End If
                     Next
                 Catch Bderror1 As Exception
-                    MsgBox("Finding Field Type. " & Err.Description & " " & bdlNombreCampo & " " & bdlcoltype)
+                    MsgBox("Finding Field Type. " & Err.Description & " " & bdlNombreCampo & " " & bdlstrcoltype)
                 End Try
 
 
@@ -547,6 +554,7 @@ Partial Public Class ClassDataControles
             'Fin command
         Catch err4 As Exception
             bdlResult = False
+            If bdlSqltransacc IsNot Nothing Then bdrSqlConexion.Close()
             MsgBox("Inserting data. " & Err.Description & " " & bdlStrcommand)
         End Try
         Return bdlResult
