@@ -126,8 +126,8 @@ Partial Public Class ClassDataControles
 
       End If
 
-      ' Errors are written to the console and not rethrown, so the caller cannot tell whether the
-      ' row was deleted.
+      ' Errors are written to the console and then rethrown, so the caller can tell that the row
+      ' was not deleted.
       Try
 
         SqlCmdInsert.ExecuteNonQuery()
@@ -153,6 +153,7 @@ Partial Public Class ClassDataControles
 
         Console.WriteLine("An exception of type " & ex.GetType().ToString() & "was encountered while inserting the data.")
         Console.WriteLine("Neither record was written to database.")
+        Throw
 
       End Try
 
@@ -161,6 +162,8 @@ Partial Public Class ClassDataControles
     Catch ex As Exception
 
       Console.WriteLine("An exception of type " & ex.GetType().ToString() & " was encountered while attempting to create parameters for the transaction.")
+      idtSqlConexion.Close()
+      Throw
 
     End Try
 
@@ -287,6 +290,7 @@ Partial Public Class ClassDataControles
 
         Console.WriteLine("An exception of type " & ex.GetType().ToString() & "was encountered while inserting the data.")
         Console.WriteLine("Neither record was written to database.")
+        Throw
 
       End Try
 
@@ -296,6 +300,8 @@ Partial Public Class ClassDataControles
     Catch ex As Exception
 
       Console.WriteLine("An exception of type " & ex.GetType().ToString() & " was encountered while attempting to create parameters for the transaction.")
+      idtSqlConexion.Close()
+      Throw
 
     End Try
 
@@ -369,7 +375,7 @@ Partial Public Class ClassDataControles
 
         For Each strLetter In idtIndiceBusqueda.ToString()
           If strLetter.ToString = "," Then
-            arrCamposNew(intIndiceBusqueda) = strCampos
+            arrCamposNew(intIndiceBusqueda) = Trim(strCampos)
             strInsert = strInsert & arrCamposNew(intIndiceBusqueda) & " = " & "@" & arrCamposNew(intIndiceBusqueda) & " and "
             intIndiceBusqueda = intIndiceBusqueda + 1
             strCampos = ""
@@ -450,6 +456,7 @@ Partial Public Class ClassDataControles
 
         Console.WriteLine("An exception of type " & ex.GetType().ToString() & "was encountered while inserting the data.")
         Console.WriteLine("Neither record was written to database.")
+        Throw
 
       End Try
 
@@ -457,6 +464,9 @@ Partial Public Class ClassDataControles
       idtSqlConexion.Close()
 
     Catch ex As Exception
+
+      idtSqlConexion.Close()
+      Throw
 
     End Try
 
@@ -523,7 +533,7 @@ Partial Public Class ClassDataControles
 
         For Each strLetter In idtIndiceBusqueda.ToString()
           If strLetter.ToString = "," Then
-            arrCamposNew(intIndiceBusqueda) = strCampos
+            arrCamposNew(intIndiceBusqueda) = Trim(strCampos)
             intIndiceBusqueda = intIndiceBusqueda + 1
             strCampos = ""
           Else
@@ -595,6 +605,7 @@ Partial Public Class ClassDataControles
 
         Console.WriteLine("An exception of type " & ex.GetType().ToString() & "was encountered while inserting the data.")
         Console.WriteLine("Neither record was written to database.")
+        Throw
 
       End Try
 
@@ -603,6 +614,8 @@ Partial Public Class ClassDataControles
 
     Catch ex As Exception
 
+      idtSqlConexion.Close()
+      Throw
 
     End Try
 
@@ -707,7 +720,7 @@ Partial Public Class ClassDataControles
             ' it.
             SqlCmdInsert.Parameters.Add(New SqlParameter(ColumnFieldName, dataParameter))
 
-            Select Case SQlTipoDato
+            Select Case SQlTipoDato.ToUpperInvariant()
 
               Case "SYSTEM.DATETIME"
 
@@ -741,6 +754,7 @@ Partial Public Class ClassDataControles
 
     Catch ex As Exception
 
+      idtSqlConexion.Close()
       MessageBox.Show(ex.Message & " Errores ")
 
     End Try
