@@ -73,7 +73,7 @@ Partial Public Class ClassDataControles
                             End If
                         Next
                     Catch oe As Exception
-                        MsgBox("Seteando Campos Parametros. " & Err.Description & " " & bdrStrCampo_1 & " " & bdrTipoDato)
+                        MsgBox("Seteando Campos Parametros. " & Err.Description & " " & bdrStrCampo_1 & " " & bdrDataType)
                     End Try
                     Try
                         bdrStrCampo_1 = "@" & bdrStrCampo_1
@@ -86,10 +86,12 @@ Partial Public Class ClassDataControles
 
 
                         If bdrDataType.ToUpper = "SYSTEM.DATETIME" Then
-                            ' CDate on blank text would throw, so a blank date is not assigned.
+                            ' CDate on blank text would throw, so a blank date is stored as null.
                             If bdrStrDato(bdrn).Trim <> "" Then
 
                                 bdrObjSqlCommand.Parameters(bdrStrCampo_1).Value = CDate(bdrStrDato(bdrn))
+                            Else
+                                bdrObjSqlCommand.Parameters(bdrStrCampo_1).Value = DBNull.Value
                             End If
                         ElseIf bdrDataType.ToUpper = "SYSTEM.STRING" Then
                             ' A value containing « is passed through RetornarComaDatosCampos
@@ -117,14 +119,17 @@ Partial Public Class ClassDataControles
             Next
             Try
                 ' Open throws if the connection is already open, so callers must pass it closed.
-                ' All errors here are shown to the user and not rethrown, so callers cannot tell
-                ' whether the insert ran.
+                ' All errors here are shown to the user and not rethrown; the return value tells
+                ' callers whether the insert ran.
                 bdrSqlConexion.Open()
                 bdrObjSqlCommand.ExecuteNonQuery()
                 bdrSqlConexion.Close()
+                Return True
             Catch oe As Exception
+                If bdrSqlConexion.State = ConnectionState.Open Then bdrSqlConexion.Close()
                 MsgBox("Error: " & Err.Description & ". Insertando Registros Directo.", MsgBoxStyle.Critical)
                 MessageBox.Show(oe.Message)
+                Return False
             End Try
         Catch oe As Exception
             MsgBox("Creando Comando Insert. " & Err.Description & " " & bdrstrSql)
@@ -160,11 +165,13 @@ Partial Public Class ClassDataControles
             ' The row is added only after every column is set, so any failure leaves the table
             ' without a new row.
             idrdsDataSet.Tables(idrNombreTabla).Rows.Add(idrDataRow)
+            Return True
         Catch ex As Exception
             MsgBox(Err.Description)
 
             MsgBox("nombre campo  " & idrStrCampo & "  Valor  " & idrStrDato)
             MessageBox.Show(ex.Message)
+            Return False
         End Try
 
 
@@ -196,10 +203,12 @@ Partial Public Class ClassDataControles
                 End If
             Next
             idrdsDataTable.Rows.Add(idrDataRow)
+            Return True
         Catch ex As Exception
             MsgBox(Err.Description)
             MsgBox("nombre campo  " & idrStrCampo & "  Valor  " & idrStrDato)
             MessageBox.Show(ex.Message)
+            Return False
         End Try
 
 
