@@ -71,7 +71,7 @@ Partial Public Class ClassDataControles
                                             strTypeNomParam1 = ""
                                         End If
                                         ' Parameters of type sysname get no value bound, and a
-                                        ' type not listed below binds nothing either.
+                                        ' type not listed below is sent as text, or as null.
                                         If strTypeNomParam1.Trim.ToLower <> "sysname" Then
                                             Try
                                                 ' Sets the fallback used when no control supplies a
@@ -109,6 +109,8 @@ Partial Public Class ClassDataControles
                                                     Case "datetime"
                                                         Dim otyp As OdbcType = OdbcType.DateTime
                                                         objValParam = Now
+                                                    Case Else
+                                                        objValParam = DBNull.Value
                                                 End Select
                                             Catch ex As Exception
 
@@ -128,7 +130,7 @@ Partial Public Class ClassDataControles
 
                                             End Try
                                             ' A failed CType conversion is caught and that
-                                            ' parameter is left out, with no log entry.
+                                            ' parameter is sent as null, with no log entry.
                                             If objApplyValParam IsNot Nothing Then
                                                 Try
                                                     Select Case strTypeNomParam1.ToLower.Trim
@@ -149,15 +151,21 @@ Partial Public Class ClassDataControles
                                                         Case "smallint"
                                                             odbcCommandSp.Parameters.Add(strControlName, OdbcType.SmallInt).Value = CType(objApplyValParam, Int16)
                                                         Case "char"
-                                                            ' CType of a string to Char keeps only its first
-                                                            ' character, so "ABC" is sent as "A".
-                                                            odbcCommandSp.Parameters.Add(strControlName, OdbcType.Char).Value = CType(objApplyValParam, Char)
+                                                            ' The value is sent as a string so every
+                                                            ' character is kept.
+                                                            odbcCommandSp.Parameters.Add(strControlName, OdbcType.Char).Value = CType(objApplyValParam, String)
                                                         Case "datetime"
                                                             odbcCommandSp.Parameters.Add(strControlName, OdbcType.DateTime).Value = CType(objApplyValParam, DateTime)
+                                                        Case Else
+                                                            odbcCommandSp.Parameters.Add(strControlName, OdbcType.NVarChar).Value = objApplyValParam.ToString
                                                     End Select
                                                     Indice = Indice + 1
                                                 Catch ex As Exception
-
+                                                    If odbcCommandSp.Parameters.Contains(strControlName) Then
+                                                        odbcCommandSp.Parameters(strControlName).Value = DBNull.Value
+                                                    Else
+                                                        odbcCommandSp.Parameters.AddWithValue(strControlName, DBNull.Value)
+                                                    End If
                                                 End Try
                                                 ' isObjNull becomes True once any parameter gets a
                                                 ' value from a form control, even if its conversion
@@ -188,6 +196,8 @@ Partial Public Class ClassDataControles
                                                             odbcCommandSp.Parameters.Add(strControlName, OdbcType.Char).Value = CType(objValParam, Char)
                                                         Case "datetime"
                                                             odbcCommandSp.Parameters.Add(strControlName, OdbcType.DateTime).Value = CType(objValParam, DateTime)
+                                                        Case Else
+                                                            odbcCommandSp.Parameters.Add(strControlName, OdbcType.NVarChar).Value = objValParam
                                                     End Select
                                                 Catch ex As Exception
 
@@ -230,6 +240,7 @@ siguiente:
                     odbcCommandSp.ExecuteNonQuery()
                     sqlConncnConCallCenterDEx.Close()
                 Catch ex As Exception
+                    sqlConncnConCallCenterDEx.Close()
                     UpdateLog("Error 92118 " & ex.Message, CurDir.Trim & "\Logfile.txt")
                 End Try
             End If
