@@ -106,6 +106,8 @@ Partial Public Class ClassDataControles
                                         Case "datetime"
                                             Dim dateKey As OdbcType = OdbcType.DateTime
                                             vtdefaultValue = Now()
+                                        Case Else
+                                            vtdefaultValue = DBNull.Value
                                     End Select
 
                                     ' Drops the first character of the reported name and puts "@"
@@ -147,10 +149,13 @@ Partial Public Class ClassDataControles
                                                 vtSqlExecSp.Parameters.Add(vtstrSqlParamNmSign, OdbcType.SmallInt).Value = CType(vtControlFieldValue, Short)
 
                                             Case "char"
-                                                vtSqlExecSp.Parameters.Add(vtstrSqlParamNmSign, OdbcType.Char).Value = CType(vtControlFieldValue, Char)
+                                                vtSqlExecSp.Parameters.Add(vtstrSqlParamNmSign, OdbcType.Char).Value = CType(vtControlFieldValue, String)
 
                                             Case "datetime"
                                                 vtSqlExecSp.Parameters.Add(vtstrSqlParamNmSign, OdbcType.DateTime).Value = CType(vtControlFieldValue, DateTime)
+
+                                            Case Else
+                                                vtSqlExecSp.Parameters.Add(vtstrSqlParamNmSign, OdbcType.NVarChar).Value = vtControlFieldValue.ToString
 
                                         End Select
 
@@ -194,6 +199,9 @@ Partial Public Class ClassDataControles
                                             Case "datetime"
                                                 vtSqlExecSp.Parameters.Add(vtstrSqlParamNmSign, OdbcType.DateTime).Value = CType(vtdefaultValue, DateTime)
 
+                                            Case Else
+                                                vtSqlExecSp.Parameters.Add(vtstrSqlParamNmSign, OdbcType.NVarChar).Value = vtdefaultValue
+
                                         End Select
                                     End If
                                 End If
@@ -211,6 +219,8 @@ Partial Public Class ClassDataControles
 
                 Catch ex As Exception
                     idtSqlConexion.Close()
+                    vlBuildParameter = False
+                    UpdateLog("Error 92116 " + ex.Message, CurDir().Trim & "\Logfile.txt")
                 End Try
 
             Catch ex As Exception
@@ -423,6 +433,8 @@ Partial Public Class ClassDataControles
 
             Catch ex As Exception
                 idtSqlConexion.Close()
+                vtstrSqlParamNmSign = ""
+                UpdateLog("Error 92116 " + ex.Message, CurDir().Trim & "\Logfile.txt")
             End Try
 
         Catch ex As Exception
