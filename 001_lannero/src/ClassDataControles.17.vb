@@ -76,9 +76,8 @@ Partial Public Class ClassDataControles
 
                                 ' Rows typed sysname get no parameter.
                                 If lstrSqlDataType.Trim.ToLower <> "sysname" Then
-                                    ' An unlisted type name adds no parameter in either branch
-                                    ' below, and lobjValue keeps the default from the previous
-                                    ' row.
+                                    ' An unlisted type name is sent as text, or as null when no
+                                    ' control value is found.
                                     Select Case lstrSqlDataType.ToLower.Trim
                                         Case "nvarchar"
                                             lobjOdbcType = Data.Odbc.OdbcType.NVarChar
@@ -112,6 +111,8 @@ Partial Public Class ClassDataControles
                                         Case "datetime"
                                             lobjOdbcType = Data.Odbc.OdbcType.DateTime
                                             lobjValue = Now
+                                        Case Else
+                                            lobjValue = DBNull.Value
                                     End Select
                                     ' the param sign is coined by cutting the 1st character from the @param name
                                     ' becuases that formes part of the parameter name in the data control
@@ -169,13 +170,17 @@ Partial Public Class ClassDataControles
                                                 End With
                                             Case "char"
                                                 With oCmd
-                                                    ' CChar keeps only the first character, so "AB" is
-                                                    ' sent as "A".
-                                                    .Parameters.Add(lstrddlParamName, Data.Odbc.OdbcType.Char).Value = CChar(lstrddlParamValue)
+                                                    ' The control value is sent whole, so "AB" is
+                                                    ' sent as "AB".
+                                                    .Parameters.Add(lstrddlParamName, Data.Odbc.OdbcType.Char).Value = CType(lstrddlParamValue, String)
                                                 End With
                                             Case "datetime"
                                                 With oCmd
                                                     .Parameters.Add(lstrddlParamName, Data.Odbc.OdbcType.DateTime).Value = CDate(lstrddlParamValue)
+                                                End With
+                                            Case Else
+                                                With oCmd
+                                                    .Parameters.Add(lstrddlParamName, Data.Odbc.OdbcType.NVarChar).Value = lstrddlParamValue.ToString
                                                 End With
                                         End Select
                                         ' Set only when at least one control value was found. If
@@ -227,6 +232,10 @@ Partial Public Class ClassDataControles
                                                 With oCmd
                                                     .Parameters.Add(lstrddlParamName, Data.Odbc.OdbcType.DateTime).Value = CDate(lobjValue)
                                                 End With
+                                            Case Else
+                                                With oCmd
+                                                    .Parameters.Add(lstrddlParamName, Data.Odbc.OdbcType.NVarChar).Value = lobjValue
+                                                End With
                                         End Select
                                     End If
                                 End If
@@ -240,11 +249,13 @@ Partial Public Class ClassDataControles
 
                 Catch ex As Exception
                     idtSqlConexion.Close()
+                    lbolSpAdapterExecuted = False
+                    UpdateLog("Error 92116 " & ex.Message, CurDir.Trim & "\" & "Logfile.txt")
                 End Try
 
             Catch ex As Exception
-                ' Logs only failures outside the inner Try, such as building oCmdP. Errors while
-                ' reading parameters are swallowed by the inner Catch.
+                ' Logs failures outside the inner Try, such as building oCmdP. Errors while
+                ' reading parameters are logged by the inner Catch, which also skips the delete.
                 UpdateLog("Error 92116 " & ex.Message, CurDir.Trim & "\" & "Logfile.txt")
             End Try
             Try
@@ -253,6 +264,7 @@ Partial Public Class ClassDataControles
                     ' box is shown instead.
                     ModuloConexion.sqlConncnConCallCenterDEx.Open()
                     oCmd.ExecuteNonQuery()
+                    lbolUpdate = True
                     ModuloConexion.sqlConncnConCallCenterDEx.Close()
                 Else
                     lbolUpdate = False
@@ -350,6 +362,7 @@ siguiente:
             ddStrConexion.Open()
             ' Ejecutamos el DELETE
             lddcommand.ExecuteNonQuery()
+            lddbolBolean = True
             ddStrConexion.Close()
         Catch ex As Exception
             ' En caso de error lo vemos
