@@ -70,8 +70,8 @@ Partial Public Class ClassDataControles
                                 End If
                                 ' Parameters typed sysname get no value from this loop.
                                 If strTypeSp.Trim().ToLower <> "sysname" Then
-                                    ' A type not listed here sets neither dtType nor the default,
-                                    ' and the Select blocks below add no parameter for it.
+                                    ' A type not listed here is sent as text, or as null when no
+                                    ' control gives a value.
                                     Select Case strTypeSp.ToLower().Trim()
                                         Case "nvarchar"
                                             dtType = OdbcType.NVarChar
@@ -105,6 +105,8 @@ Partial Public Class ClassDataControles
                                             ' The datetime default is the local time at the moment
                                             ' the row is read.
                                             varDefaultValuePrm = Now
+                                        Case Else
+                                            varDefaultValuePrm = DBNull.Value
                                     End Select
 
                                     'Obtner de la udc 
@@ -142,11 +144,13 @@ Partial Public Class ClassDataControles
                                             Case "smallint"
                                                 sqlcmdToUpdate.Parameters.Add(strFieldClean, OdbcType.SmallInt).Value = CShort(varCtrlData)
                                             Case "char"
-                                                ' CChar keeps only the first character, so "ABC" is
-                                                ' sent as "A".
-                                                sqlcmdToUpdate.Parameters.Add(strFieldClean, OdbcType.Char).Value = CChar(varCtrlData)
+                                                ' The whole text is sent, so "ABC" is sent as
+                                                ' "ABC".
+                                                sqlcmdToUpdate.Parameters.Add(strFieldClean, OdbcType.Char).Value = CStr(varCtrlData)
                                             Case "datetime"
                                                 sqlcmdToUpdate.Parameters.Add(strFieldClean, OdbcType.DateTime).Value = CDate(varCtrlData)
+                                            Case Else
+                                                sqlcmdToUpdate.Parameters.Add(strFieldClean, OdbcType.NVarChar).Value = varCtrlData.ToString
                                         End Select
                                         ' Only a value taken from a control marks the command as
                                         ' runnable. If every parameter fell back to a default, the
@@ -174,6 +178,8 @@ Partial Public Class ClassDataControles
                                                 sqlcmdToUpdate.Parameters.Add(strFieldClean, OdbcType.Char).Value = CChar(varDefaultValuePrm)
                                             Case "datetime"
                                                 sqlcmdToUpdate.Parameters.Add(strFieldClean, OdbcType.DateTime).Value = CDate(varDefaultValuePrm)
+                                            Case Else
+                                                sqlcmdToUpdate.Parameters.Add(strFieldClean, OdbcType.NVarChar).Value = varDefaultValuePrm
                                         End Select
                                     End If
                                 End If
@@ -187,6 +193,7 @@ Partial Public Class ClassDataControles
                     ' Closing the connection also ends the open reader.
                     idtSqlConexion.Close()
                 Catch ex As Exception
+                    boolThereIsParams = False
                     idtSqlConexion.Close()
                 End Try
             Catch ex As Exception
@@ -198,6 +205,7 @@ Partial Public Class ClassDataControles
                 If boolThereIsParams = True Then
                     ModuloConexion.sqlConncnConCallCenterDEx.Open()
                     sqlcmdToUpdate.ExecuteNonQuery()
+                    UpdateAnyTableCtrlDataTableSp = True
                     ModuloConexion.sqlConncnConCallCenterDEx.Close()
                 Else
                     UpdateAnyTableCtrlDataTableSp = False
@@ -299,6 +307,7 @@ ByVal ddStrConexion As OleDb.OleDbConnection) As Boolean
         Try
             ddStrConexion.Open()
             sqlOleDbcmdDelField.ExecuteNonQuery()
+            ddboolean = True
             ddStrConexion.Close()
         Catch ex As Exception
             ddStrConexion.Close()
@@ -364,9 +373,8 @@ ByVal ddStrConexion As OleDb.OleDbConnection) As Boolean
                 ddstrCtrlData = ddstrArrayFieldWhere(intIndex).Trim()
                 ddstrCtrlData = "@" + ddstrCtrlData
                 varNewValue = fnAssignDataControlRecursive(ddsForm, ddStrTabla, ddstrCtrlData)
-                ' A condition whose control is not found is dropped, so the update matches more
-                ' rows. If none is found, the text stays " where " and the statement fails when
-                ' executed.
+                ' A condition whose control is not found ends the routine before any update, and
+                ' it returns False.
                 If Not varNewValue Is Nothing Then
                     If varNewValue.GetType.ToString.Trim.ToLower() = "system.string" Or varNewValue.GetType.ToString.Trim.ToLower() = "system.char" Or varNewValue.GetType.ToString.Trim.ToLower() = "system.text" Then
                         ddStrFieldWhere = ddStrFieldWhere + ddstrField + " = ? and "
@@ -375,6 +383,8 @@ ByVal ddStrConexion As OleDb.OleDbConnection) As Boolean
                         ddStrFieldWhere = ddStrFieldWhere + ddstrField + " = ? and "
                         listParamValues.Add(varNewValue)
                     End If
+                Else
+                    Exit Function
                 End If
             Next
             If (Right(ddStrFieldWhere.Trim(), 3) = "and") Then
@@ -401,6 +411,7 @@ ByVal ddStrConexion As OleDb.OleDbConnection) As Boolean
         Try
             ddStrConexion.Open()
             sqlOleDbcmdUpdate.ExecuteNonQuery()
+            ddboolean = True
             ddStrConexion.Close()
         Catch ex As Exception
             ddStrConexion.Close()
