@@ -88,8 +88,8 @@ Partial Public Class ClassDataControles
                                     idtDataTypeProperty = idtstrPropertyDataType.ToLower().Trim()
 
                                     ' These defaults are bound when the caller supplies no value
-                                    ' for the parameter. A type not listed here adds no parameter,
-                                    ' which shifts the positions of the ones that follow.
+                                    ' for the parameter. A type not listed here is sent as text,
+                                    ' or as null by default.
                                     Select Case idtDataTypeProperty
                                         Case "nvarchar"
                                             idtParameterType = OdbcType.NVarChar
@@ -121,6 +121,8 @@ Partial Public Class ClassDataControles
                                         Case "datetime"
                                             idtParameterType = OdbcType.DateTime
                                             idtValueExec = Now()
+                                        Case Else
+                                            idtValueExec = DBNull.Value
                                     End Select
 
                                     ' Drops the first character of the reported name so it can be
@@ -176,10 +178,13 @@ Partial Public Class ClassDataControles
                                                 idtSComandoGuardar.Parameters.Add(idtstrSpFieldName, OdbcType.SmallInt).Value = CType(idtValueExecDate, Short)
 
                                             Case "char"
-                                                idtSComandoGuardar.Parameters.Add(idtstrSpFieldName, OdbcType.Char).Value = CType(idtValueExecDate, Char)
+                                                idtSComandoGuardar.Parameters.Add(idtstrSpFieldName, OdbcType.Char).Value = CType(idtValueExecDate, String)
 
                                             Case "datetime"
                                                 idtSComandoGuardar.Parameters.Add(idtstrSpFieldName, OdbcType.DateTime).Value = CType(idtValueExecDate, Date)
+
+                                            Case Else
+                                                idtSComandoGuardar.Parameters.Add(idtstrSpFieldName, OdbcType.NVarChar).Value = idtValueExecDate.ToString
                                         End Select
 
                                         ' This is set only when a caller value was bound. If the
@@ -221,6 +226,9 @@ Partial Public Class ClassDataControles
 
                                             Case "datetime"
                                                 idtSComandoGuardar.Parameters.Add(idtstrSpFieldName, OdbcType.DateTime).Value = CType(idtValueExec, Date)
+
+                                            Case Else
+                                                idtSComandoGuardar.Parameters.Add(idtstrSpFieldName, OdbcType.NVarChar).Value = idtValueExec
                                         End Select
                                     End If
                                 End If
@@ -236,6 +244,8 @@ Partial Public Class ClassDataControles
                     idtSqlConexion.Close()
 
                 Catch ex As Exception
+                    idtbolParameterConfigure = False
+                    Modgrl.UpdateLog("Error 92116 " & ex.Message, CurDir().Trim & "\Logfile.txt")
                     idtSqlConexion.Close()
                 End Try
 
