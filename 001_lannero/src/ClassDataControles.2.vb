@@ -78,6 +78,7 @@ ByVal stbStatus As Windows.Forms.StatusBar, ByVal mvarTipoActualizacion As Integ
         Dim varQtyOnh As Double, varQtyOnhTotal As Double
         Dim blnVerificaItemChange As Boolean = False
 
+        Try
         While objreader.Peek <> -1
             ' Every double quote in the line is removed, not only those around fields, so a quote
             ' inside a description is lost as well.
@@ -109,8 +110,8 @@ ByVal stbStatus As Windows.Forms.StatusBar, ByVal mvarTipoActualizacion As Integ
             ' An empty field becomes 0. Otherwise the text goes through VB's implicit
             ' String-to-Double conversion, which follows the current culture, so "1,5" and "1.5"
             ' read differently depending on the machine's regional settings. Non-numeric text
-            ' raises an exception that is not caught in this method, so control leaves before the
-            ' reader is closed, the flag is cleared or the file is deleted.
+            ' raises an exception that stops the read; the reader is still closed and the flag
+            ' cleared, but the file is kept.
             If varValor.GetType.ToString.ToUpper() <> "SYSTEM.DBNULL" And varValor <> "" Then
                 varcstPrm = BuscarContenidoCampos(varstrLinea, 7)
             Else
@@ -331,6 +332,7 @@ ByVal stbStatus As Windows.Forms.StatusBar, ByVal mvarTipoActualizacion As Integ
                             End If
                         Next
                     Catch ex As Exception
+                        blnVerificaItemChange = True
                         MsgBox("Error, actualizando los precios y costos en las sucursales " + Err.Description, MsgBoxStyle.Critical)
                     End Try
 
@@ -558,6 +560,7 @@ ByVal stbStatus As Windows.Forms.StatusBar, ByVal mvarTipoActualizacion As Integ
                             InsertarDataSetDirect(strReadLineIvt, objRowIvt, "dtgivtmstr44100", dsdtgivtmstr44100)
                         End If
                     Catch ex As Exception
+                        blnVerificaItemChange = True
 
                         MsgBox("Error, actualizando los precios y costos en las sucursales " + Err.Description, MsgBoxStyle.Critical)
 
@@ -566,6 +569,9 @@ ByVal stbStatus As Windows.Forms.StatusBar, ByVal mvarTipoActualizacion As Integ
             End Select
 
         End While
+        Catch ex As Exception
+            blnVerificaItemChange = True
+        End Try
         ' The reader must be closed before the delete below, which cannot remove a file this
         ' process still holds open.
         objreader.Close()
@@ -611,10 +617,12 @@ ByVal stbStatus As Windows.Forms.StatusBar, ByVal mvarTipoActualizacion As Integ
         End If
 
         Threading.Thread.Sleep(500)
-        ' The file is deleted whether or not the save above succeeded and whether or not any
-        ' branch update failed, so the same changes cannot be replayed from it afterwards. Kill
+        ' The file is deleted whether or not the save above succeeded, but it is kept when any
+        ' line or branch update failed, so those changes can be replayed from it afterwards. Kill
         ' throws if the file is gone or locked, and that exception is not caught here.
-        Kill(varstrFilePath)
+        If Not blnVerificaItemChange Then
+            Kill(varstrFilePath)
+        End If
         m_varProcesandoItems = False
         If blnVerificaItemChange Then
             Return -1
