@@ -99,7 +99,7 @@ Partial Public Class ClassDataControles
                         If Right(rvcStrIndice.Trim(), 1) = "," Then
                             rvcStrIndice = Left(rvcStrIndice.Trim(), Len(rvcStrIndice.Trim()) - 1)
                         End If
-                        sqlstrConsulta = sqlstrConsulta.Trim & " order by  " & rvcStrIndiceTabla
+                        sqlstrConsulta = sqlstrConsulta.Trim & " order by  " & rvcStrIndice
                     Else
                         sqlstrConsulta = sqlstrConsulta.Trim & " order by " & rvcStrTabla & "." & rvcStrIndiceTabla
                     End If
@@ -141,6 +141,8 @@ Partial Public Class ClassDataControles
             End If
         Catch ex As Exception
             rcvStrConexion.Close()
+            MessageBox.Show(" En Rellenar vista Consulta  " & ex.Message)
+            Exit Sub
         End Try
 
         'a este punto tengo la sql ya armada 
@@ -299,6 +301,7 @@ Partial Public Class ClassDataControles
             MsgBox("ERROR FORMANDO EL SQL " & Err.Description)
             rcvStrConexion.Close()
             MessageBox.Show(" En Rellenar vista Consulta  " & ex.Message)
+            Exit Sub
         End Try
 
         'a este punto tengo la sql ya armada 
