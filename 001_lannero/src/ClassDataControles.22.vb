@@ -174,12 +174,12 @@ Partial Public Class ClassDataControles
             End If
 
         Catch ex As Exception
-            ' Errors are shown and not rethrown. Execution goes on to the fill below with whatever
-            ' SQL was built.
+            ' Errors are shown and not rethrown, and the half-built SQL is not run.
             MsgBox("ERROR FORMANDO EL SQL " & Err.Description)
 
             rcvStrConexion.Close()
             MessageBox.Show(" En Rellenar vista Consulta  " & ex.Message)
+            Exit Sub
         End Try
 
         ' Parameters are added in the order they were created, so their names @pBusqueda0,
@@ -232,6 +232,7 @@ Partial Public Class ClassDataControles
             comando.Fill(ldsDataSets, ldsTabla.Trim)
             ldsSqlConexion.Close()
         Catch ex As Exception
+            ldsSqlConexion.Close()
             MessageBox.Show(" En rellenar datasets  " & ex.Message)
         End Try
 
@@ -251,6 +252,7 @@ Partial Public Class ClassDataControles
             comando.Fill(ldsDataSets, ldsTabla.Trim)
             ldsSqlConexion.Close()
         Catch ex As Exception
+            ldsSqlConexion.Close()
             MessageBox.Show(" En rellenar datasets  " & ex.Message)
         End Try
 
@@ -270,6 +272,7 @@ Partial Public Class ClassDataControles
             comando.Fill(ldsDataSets, ldsTabla.Trim)
             ldsSqlConexion.Close()
         Catch ex As Exception
+            ldsSqlConexion.Close()
             MessageBox.Show(" En rellenar datasets  " & ex.Message)
         End Try
 
@@ -308,6 +311,7 @@ Partial Public Class ClassDataControles
 
             ldsSqlConexion.Close()
         Catch ex As Exception
+            ldsSqlConexion.Close()
             MessageBox.Show(" En rellenar datasets  " & ex.Message)
         End Try
 
@@ -326,6 +330,7 @@ Partial Public Class ClassDataControles
             ldsSqlConexion.Close()
         Catch ex As Exception
             MsgBox(Err.Description)
+            ldsSqlConexion.Close()
             MessageBox.Show(" En rellenar datasets  " & ex.Message)
         End Try
 
