@@ -9,7 +9,7 @@ Partial Public Class ClassDataControles
     ''' Reads the import file line by line and, per product code, either writes its columns to each
     ''' branch database (mode 0) or edits the local product DataSet and saves it in one batch at the
     ''' end (mode 1). Any other mode reads the lines but writes nothing. The file is deleted once
-    ''' the lines have been read. Mode 1 expects Tables(0) of the DataSet to be named
+    ''' the lines have been read, unless a line's update or the mode 1 save fails. Mode 1 expects Tables(0) of the DataSet to be named
     ''' dtgprdmstr44101 and the connection to be closed on entry.
     ''' </summary>
     Function ProcesaItemLiq(varListView As ListView, varstrFileName As String, varstrFilePath As String, dsdtgprdmstr44101 As DataSet, dtConsultaLocalidad As DataTable, ByVal stbStatus As StatusBar, mvarTipoActualizacion As Integer, oblavoSqlConexion As SqlConnection) As Integer
@@ -81,6 +81,7 @@ Partial Public Class ClassDataControles
         Dim blnSiguiente As Boolean
         Dim blnProcesaArchrecIt As Boolean
 
+        Try
         While LecturaArchivoImportacion.Peek <> -1
             ' A trailing separator is appended so the last field is terminated like the others.
             ' Every double quote is removed, including any inside a value.
@@ -106,8 +107,8 @@ Partial Public Class ClassDataControles
 
             strDato = BuscarContenidoCampos(strLinea, 1)
             ' An empty field becomes 0. Non-empty text is converted to Double under late-binding
-            ' rules, and text that is not a number throws out of the function before the file is
-            ' closed or deleted.
+            ' rules, and text that is not a number throws out of the function after the file is
+            ' closed but before it is deleted.
             If strDato.GetType.ToString.ToUpper = "SYSTEM.DBNULL" Or strDato = "" Then
                 intCantidad = 0
             Else
@@ -252,6 +253,7 @@ Partial Public Class ClassDataControles
                         Next
 
                     Catch ex As Exception
+                        blnSiguiente = True
                         MsgBox("Error, actualizando los precios y costos en las sucursales " & Err.Description, MsgBoxStyle.Critical)
                     End Try
 
@@ -404,14 +406,16 @@ Partial Public Class ClassDataControles
                         End If
 
                     Catch ex As Exception
+                        blnSiguiente = True
                         MsgBox("Error, actualizando los precios y costos en las sucursales " & Err.Description, MsgBoxStyle.Critical)
                     End Try
 
             End Select
 
         End While
-
-        LecturaArchivoImportacion.Close()
+        Finally
+            LecturaArchivoImportacion.Close()
+        End Try
 
         If mvarTipoActualizacion = 1 Then
 
@@ -446,10 +450,11 @@ Partial Public Class ClassDataControles
                 MsgBox("2. Error. Funcion (ActualizarCampo de la clase ClassDataControles) " & _
                        " Descripcion :" & Err.Description & " SQL ", MsgBoxStyle.OkOnly)
 
-                ' After a failed save the rows keep their pending changes in the DataSet, but the
-                ' file is still deleted below.
+                ' After a failed save the rows keep their pending changes in the DataSet, and the
+                ' file is kept below.
                 MessageBox.Show(exSQL.Message & " Errores ")
                 oblavoSqlConexion.Close()
+                blnSiguiente = True
 
             End Try
 
@@ -457,9 +462,11 @@ Partial Public Class ClassDataControles
 
         System.Threading.Thread.Sleep(500)
 
-        ' Kill runs whether or not the save succeeded, so a failed mode 1 save leaves no file to
+        ' Kill runs only when no line update and no save failed, so a failure leaves the file to
         ' read again.
-        Kill(varstrFilePath)
+        If blnSiguiente = False Then
+            Kill(varstrFilePath)
+        End If
 
         ' On normal completion the function falls off the end and returns 0, the Integer default.
         If blnSiguiente = True Then
@@ -529,9 +536,9 @@ Partial Public Class ClassDataControles
     End Function
 
     ''' <summary>
-    ''' Turns every « back into a comma. The accumulated text is trimmed before each character is
-    ''' added, so every space is lost: "1«5 kg" comes back as "1,5kg". The round trip with
-    ''' RemoverComaDatosCampos is exact only for values without spaces.
+    ''' Turns every « back into a comma. Only the input's outer spaces are trimmed: "1«5 kg" comes
+    ''' back as "1,5 kg". The round trip with RemoverComaDatosCampos is exact for trimmed values
+    ''' without «.
     ''' </summary>
     Public Function RetornarComaDatosCampos(rcdDatosCampo As String) As String
         Dim caracter As Char
@@ -548,7 +555,7 @@ Partial Public Class ClassDataControles
                 caracter = ","
             End If
 
-            RetornarComaDatosCampos = Trim(RetornarComaDatosCampos) & caracter
+            RetornarComaDatosCampos = RetornarComaDatosCampos & caracter
         Next
 
         Return RetornarComaDatosCampos
@@ -631,8 +638,11 @@ Partial Public Class ClassDataControles
             ' This Open is outside any Try, so an already open or unreachable connection throws to
             ' the caller.
             oblavoSqlConexion.Open()
-            dasdtgprdmstr44101.Fill(ccddsOrigen)
-            oblavoSqlConexion.Close()
+            Try
+                dasdtgprdmstr44101.Fill(ccddsOrigen)
+            Finally
+                oblavoSqlConexion.Close()
+            End Try
 
         End If
         Try
