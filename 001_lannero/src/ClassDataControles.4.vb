@@ -684,7 +684,7 @@ Partial Public Class ClassDataControles
             objStreamWriter.WriteLine("<STX><ESC>E5<CAN><ETX>")
             objStreamWriter.WriteLine("<STX><CR><ETX>")
             objStreamWriter.WriteLine("<STX><CR><ETX>")
-            objStreamWriter.WriteLine("<STX><US>',1,'<ETX>")
+            objStreamWriter.WriteLine("<STX><US>1<ETX>")
 
             objStreamWriter.WriteLine("<STX><ETB><ETX>")
         End If
