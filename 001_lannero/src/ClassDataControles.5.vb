@@ -184,9 +184,9 @@ Partial Public Class ClassDataControles
                 Dim cdtmFechaD As Date = DateTime.Parse(dsRow.Item("fechadesde")).ToShortDateString
                 cdtmFechaHasta = DateTime.Parse(dsRow.Item("fechahasta")).ToShortDateString
                 ' The "yyyy/MM/dd" strings compare in date order. The promotion flag is set only
-                ' when both the start and end dates are today or later; otherwise all promotion
-                ' fields are blank.
-                If Format(cdtmFechaD, "yyyy/MM/dd") >= Format(Now.Date, "yyyy/MM/dd") And _
+                ' when the start date is today or earlier and the end date is today or later;
+                ' otherwise all promotion fields are blank.
+                If Format(cdtmFechaD, "yyyy/MM/dd") <= Format(Now.Date, "yyyy/MM/dd") And _
                      Format(cdtmFechaHasta, "yyyy/MM/dd") >= Format(Now.Date, "yyyy/MM/dd") Then
 
                     'tiene producto promocionado en este tiempo
