@@ -223,7 +223,7 @@ Partial Public Class ClassDataControles
                                     strTipoParamtmp = ""
                                 End If
                                 ' Parameters of type sysname get no value and no parameter. A type
-                                ' not listed below also adds no parameter.
+                                ' not listed below is sent as text, or as null by default.
                                 If (strTipoParamtmp.Trim.ToLower <> "sysname") Then
                                     ' Default sent when no screen field supplies a value: empty
                                     ' text for string types, 0 for numbers and bit, and the
@@ -259,6 +259,8 @@ Partial Public Class ClassDataControles
                                         Case "datetime"
                                             Tipoparametrosql = OdbcType.DateTime
                                             CampoStartDateEvent = CDate(Now)
+                                        Case Else
+                                            CampoStartDateEvent = DBNull.Value
                                     End Select
                                     ' Drops the first character of the name and prefixes "@", so
                                     ' "@IdPedido" stays "@IdPedido". The screen field is then
@@ -286,9 +288,11 @@ Partial Public Class ClassDataControles
                                             Case "smallint"
                                                 cmd.Parameters.Add(strParamdfn, OdbcType.SmallInt).Value = CShort(objValorDeCampoOrigen)
                                             Case "char"
-                                                cmd.Parameters.Add(strParamdfn, OdbcType.Char).Value = CChar(objValorDeCampoOrigen)
+                                                cmd.Parameters.Add(strParamdfn, OdbcType.Char).Value = CStr(objValorDeCampoOrigen)
                                             Case "datetime"
                                                 cmd.Parameters.Add(strParamdfn, OdbcType.DateTime).Value = CDate(objValorDeCampoOrigen)
+                                            Case Else
+                                                cmd.Parameters.Add(strParamdfn, OdbcType.NVarChar).Value = CStr(objValorDeCampoOrigen)
                                         End Select
                                         blnParametrosSpValidos = True
                                     Else
@@ -313,6 +317,8 @@ Partial Public Class ClassDataControles
                                                 cmd.Parameters.Add(strParamdfn, OdbcType.Char).Value = CChar(CampoStartDateEvent)
                                             Case "datetime"
                                                 cmd.Parameters.Add(strParamdfn, OdbcType.DateTime).Value = CDate(CampoStartDateEvent)
+                                            Case Else
+                                                cmd.Parameters.Add(strParamdfn, OdbcType.NVarChar).Value = CampoStartDateEvent
                                         End Select
                                     End If
                                 End If
@@ -324,6 +330,7 @@ Partial Public Class ClassDataControles
                     sqlConncnConEvviTixStatus.Close()
                 Catch ex As Exception
                     sqlConncnConEvviTixStatus.Close()
+                    Throw
                 End Try
             Catch excp As Exception
                 ' Errors here are written to Logfile.txt in the current directory and are not
