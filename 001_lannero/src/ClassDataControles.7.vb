@@ -81,7 +81,7 @@ Partial Public Class ClassDataControles
                     objCommand.Parameters.Add(strKeyValue, Odbc.OdbcType.SmallInt).Value = CType(pObjValueSerc, Int16)
 
                 Case "char"
-                    objCommand.Parameters.Add(strKeyValue, Odbc.OdbcType.Char).Value = CType(pObjValueSerc, Char)
+                    objCommand.Parameters.Add(strKeyValue, Odbc.OdbcType.Char).Value = CType(pObjValueSerc, String)
 
                 Case "datetime"
                     objCommand.Parameters.Add(strKeyValue, Odbc.OdbcType.DateTime).Value = CType(pObjValueSerc, DateTime)
@@ -232,6 +232,7 @@ Partial Public Class ClassDataControles
 
         Dim xmlToReaderer = New Xml.XmlTextReader(cfddsDataSet.GetXml)
         Dim xmlToWriterer = New Xml.XmlTextWriter(cfdOutputFileName, Encoding.UTF8)
+        xmlToWriterer.Close()
         Dim objValorResultado As Object = Nothing
 
         Return objValorResultado
@@ -574,11 +575,9 @@ Partial Public Class ClassDataControles
 
         Try
 
-            ' Deleted rows are not skipped here. Reading one throws, which shows a message and
-            ' returns False.
             For Each myRow In idrdsDataSet.Tables(idrTabla).Rows
 
-                If Trim(myRow(idrNombreCampo.Trim)) = idrArgumentoBusqueda.Trim Then
+                If myRow.RowState <> DataRowState.Deleted AndAlso Trim(myRow(idrNombreCampo.Trim)) = idrArgumentoBusqueda.Trim Then
                     exist1 = True
                     Exit For
                 End If
@@ -589,7 +588,7 @@ Partial Public Class ClassDataControles
 
             For Each myRow In idrdsDataSet.Tables(idrTabla).Rows
 
-                If Trim(myRow(idrNombre2doCampo.Trim)) = idrArgumentoBusqueda2.Trim Then
+                If myRow.RowState <> DataRowState.Deleted AndAlso Trim(myRow(idrNombre2doCampo.Trim)) = idrArgumentoBusqueda2.Trim Then
                     exist2 = True
                     Exit For
                 End If
@@ -628,7 +627,7 @@ Partial Public Class ClassDataControles
 
         Try
             For Each idrMyDtRow In idrdsDataSet.Tables(idrTabla).Rows
-                If Trim(idrMyDtRow(idrCampoIndice.Trim)) = idrParametroCampo.Trim Then
+                If idrMyDtRow.RowState <> DataRowState.Deleted AndAlso Trim(idrMyDtRow(idrCampoIndice.Trim)) = idrParametroCampo.Trim Then
                     idrValorRetornoFuncion = idrMyDtRow(idrNombreCampo.Trim)
                     Exit For
                 End If
