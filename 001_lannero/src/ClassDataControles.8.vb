@@ -91,7 +91,9 @@ Partial Public Class ClassDataControles
             For Each mdrDataRowActual In idrdsDataSet.Tables(idrTabla).Rows
                 ' Late-bound addition; an empty table returns 0, and after an error the function
                 ' also returns 0.
-                SumaDocumento = SumaDocumento + mdrDataRowActual.Item(idrNombreCampo.Trim)
+                If Not IsDBNull(mdrDataRowActual.Item(idrNombreCampo.Trim)) Then
+                    SumaDocumento = SumaDocumento + mdrDataRowActual.Item(idrNombreCampo.Trim)
+                End If
             Next
 
             Return SumaDocumento
@@ -233,6 +235,8 @@ Partial Public Class ClassDataControles
                 End If
                 If mdrDataRowActual.Item("itm").GetType().ToString().ToUpper() <> "SYSTEM.DBNULL" Then
                     Ubicacion = BuscarUbicacionRebajar(Trim(mdrDataRowActual.Item("itm")), CantidadRebajar, "UbicaxLoc", idrSqlConexion)
+                Else
+                    Ubicacion = ""
                 End If
                 mdrDataRowActual.Item("ubica") = Ubicacion
             Next
@@ -254,7 +258,7 @@ Partial Public Class ClassDataControles
                 strCatg = dataRowActual.Item("keyopt").ToString.Trim
                 strMenu = dataRowActual.Item("grp").ToString.Trim
                 ' A CpnyID of 0 falls back to the caller's company.
-                strCpnyID = dataRowActual.Item("CpnyID")
+                strCpnyID = If(IsDBNull(dataRowActual.Item("CpnyID")), 0, dataRowActual.Item("CpnyID"))
                 If strCpnyID = 0 Then
                     strCpnyID = pCpnyID
                 End If
@@ -378,7 +382,7 @@ Partial Public Class ClassDataControles
 
         Try
 
-            For lngcont = 0 To idrdsDataSet.Tables(idrTabla).Rows.Count - 1
+            For lngcont = idrdsDataSet.Tables(idrTabla).Rows.Count - 1 To 0 Step -1
                 ' Delete only marks rows as Deleted, so a later adapter update removes them from
                 ' the database.
                 idrdsDataSet.Tables(idrTabla).Rows(lngcont).Delete()
