@@ -156,8 +156,8 @@ Partial Public Class ClassDataControles
                     MessageBox.Show(ex.Message & " Creating Parameters. ")
                 End Try
             Next
-            ' Failures of the update or the commit go only to the console. This Sub returns no
-            ' result, so neither the caller nor the user learns of them.
+            ' Failures of the update or the commit are shown to the user. This Sub returns no
+            ' result, so the caller does not learn of them.
             Try
                 '-- Ejecutar Comando (Insert, Update) ..
                 mcCommand.ExecuteNonQuery()
@@ -175,6 +175,7 @@ Partial Public Class ClassDataControles
                 End Try
                 Console.WriteLine("An exception of type " & ex.GetType().ToString() & "was encountered while inserting the data.")
                 Console.WriteLine("Neither record was written to database.")
+                MessageBox.Show(ex.Message & " Errores ")
             End Try
 
         Catch e As Exception
@@ -252,6 +253,7 @@ Partial Public Class ClassDataControles
                 End Try
                 Console.WriteLine("An exception of type " & ex.GetType().ToString() & "was encountered while inserting the data.")
                 Console.WriteLine("Neither record was written to database.")
+                MessageBox.Show(ex.Message & " Errores ")
             End Try
 
         Catch e As Exception
@@ -340,6 +342,7 @@ Partial Public Class ClassDataControles
                 strStmtUpdate = strStmtUpdate.Trim & ";"
             Else
                 strkeyTBParam = bdrKeyTabla
+                arrFieldsParam(intPosiFields) = strkeyTBParam
                 strStmtUpdate = strStmtUpdate & strStmtUpdateSeg & " Where " & strkeyTBParam & " = @" & strkeyTBParam & ";"
             End If
             intPosiFields = 0
@@ -406,13 +409,15 @@ Partial Public Class ClassDataControles
                     '-- Seteando  Valores a los Parametros ..
                     Try
                         ' The string-to-Date conversion follows the current culture, and text that
-                        ' does not convert is reported by the catch below. A blank date skips the
-                        ' assignment.
+                        ' does not convert is reported by the catch below. A blank date is sent as
+                        ' a null.
                         If strDataType.ToUpper = "SYSTEM.DATETIME" Then
                             If arrValues(intPosiFields).Trim <> "" Then
                                 Dim dDate As Date
                                 dDate = arrValues(intPosiFields)
                                 mcCommand.Parameters(strParamField).Value = dDate
+                            Else
+                                mcCommand.Parameters(strParamField).Value = DBNull.Value
                             End If
                         ElseIf strDataType.ToUpper = "SYSTEM.STRING" Then
                             If InStr(arrValues(intPosiFields), "«", CompareMethod.Text) > 0 Then
@@ -434,11 +439,11 @@ Partial Public Class ClassDataControles
                 End If
             Next
             intPosiFields = 0
-            ' Only comma-terminated key values are bound here. They are matched by position to the
-            ' names in arrFieldsParam, which is filled only when the key names end with a comma.
+            ' Key values are bound here; a single key value is read as ending in a comma. They are matched by position to the
+            ' names in arrFieldsParam, which holds the single key name when the key names do not end with a comma.
             ' strDatoCampo still holds any text after the last comma of the value list, so that
             ' list must end with a comma or the leftover is prepended to the first key value.
-            For Each strChar In bdrValueKeyTabla.ToString.Trim
+            For Each strChar In bdrValueKeyTabla.ToString.Trim & If(Microsoft.VisualBasic.Right(bdrKeyTabla.ToString.Trim, 1) <> "," AndAlso Microsoft.VisualBasic.Right(bdrValueKeyTabla.ToString.Trim, 1) <> ",", ",", "")
                 If strChar.ToString = "," Then
                     arrValuesSegment(intPosiFields) = strDatoCampo
                     strParamField = arrFieldsParam(intPosiFields)
@@ -512,6 +517,7 @@ Partial Public Class ClassDataControles
         Catch e As Exception
             dataUpdated = False
             MsgBox("Creando Comando Insert. " & Err.Description & " " & strCommand)
+            bdrSqlConexion.Close()
         End Try
         ' Also False when anything in the outer Try fails, including opening the connection.
         Return dataUpdated
