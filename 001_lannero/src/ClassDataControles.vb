@@ -8,15 +8,17 @@ Imports System.IO
 Partial Public Class ClassDataControles
 
     ''' <summary>
-    ''' Any exception while opening is swallowed, so on failure fs keeps whatever it held before the
-    ''' call.
+    ''' Any exception while opening is reported in a message box, and on failure fs is set to
+    ''' Nothing.
     ''' </summary>
     Public Sub SetFileStream(ByVal vfilename As String, ByVal vFileMode As FileMode, ByRef fs As FileStream)
         Try
 
-            fs = New FileStream(vfilename, FileMode.Create)
+            fs = New FileStream(vfilename, vFileMode)
 
         Catch ex As Exception
+            fs = Nothing
+            MessageBox.Show("error abriendo archivo " & vfilename & " " & ex.Message)
         End Try
     End Sub
 
@@ -353,8 +355,11 @@ Partial Public Class ClassDataControles
                 oblavoSqlConexion.Open()
                 ' Fill adds to whatever rows the origin already holds. The connection must be
                 ' closed on entry.
-                oblavoSqlAdapterRellena.Fill(ccddsOrigen)
-                oblavoSqlConexion.Close()
+                Try
+                    oblavoSqlAdapterRellena.Fill(ccddsOrigen)
+                Finally
+                    oblavoSqlConexion.Close()
+                End Try
             Else
                 Return ""
             End If
