@@ -42,7 +42,7 @@ Public Module ConnModule
 
         If File.Exists(Trim(strServerNTFile)) = True Then
             Try
-                Dim objReader As New StreamReader(strServerNTFile)
+                Using objReader As New StreamReader(strServerNTFile)
                 Dim Item As String
                 Dim ItemVal As String
                 Dim CountLS As Long
@@ -69,7 +69,7 @@ Public Module ConnModule
 
                 Loop
 
-                objReader.Close()
+                End Using
             Catch ex As Exception
                 MsgBox(ex.Message)
             End Try
@@ -92,9 +92,9 @@ Public Module ConnModule
         End Try
 
 
-        ' If the rebuilt path is not an existing file, the working folder is used instead. It ends
+        ' If the rebuilt path is not an existing folder, the working folder is used instead. It ends
         ' in a backslash because names such as "dataCenter.mdb" are appended with no separator.
-        If File.Exists(varLetVar) = False Then
+        If Directory.Exists(varLetVar) = False Then
             varLetVar = Directory.GetCurrentDirectory & "\"
         End If
 
@@ -187,6 +187,7 @@ Public Module ConnModule
 
         If File.Exists(strServerNTFile) = True Then
             myreader = New StreamReader(strServerNTFile)
+            Using myreader
             varNumbCount = 1
             ' Every line overwrites the fields, so only the last line counts. Quotes are stripped.
             ' A line with fewer fields than expected throws, and nothing here catches it.
@@ -206,7 +207,7 @@ Public Module ConnModule
                 End If
                 varNumbCount = varNumbCount + 1
             Loop
-            myreader.Close()
+            End Using
 
 
             ' Only DB1 was cleared at the top. DB2, DB3 and DBTmp are appended to whatever they
