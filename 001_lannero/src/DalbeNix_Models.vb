@@ -604,7 +604,7 @@ Public Class Category
     ''' picture, picture_thumbnail and resource_uri start with fixed non-empty paths. A Category
     ''' whose values are never assigned still reports these paths rather than "".
     ''' </summary>
-    Public _picture As String = "/media/images/category/the-kebab-shop-1_BkYo7WY.jpg"
+    Private _picture As String = "/media/images/category/the-kebab-shop-1_BkYo7WY.jpg"
     Private _picture_thumbnail As String = "/media/images/category/the-kebab-shop-1_BkYo7WY_aCGS13l.jpg"
     ''' <summary>
     ''' position starts at 0, so several categories that never had a position assigned all share
