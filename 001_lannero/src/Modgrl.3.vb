@@ -53,6 +53,7 @@ Partial Module Modgrl
                     sqlConncnConEvviTixStatus.Close()
                 Catch objException As Exception
                     sqlConncnConEvviTixStatus.Close()
+                    UpdateLog("Error 92116 " & objException.Message, CurDir().Trim & "\Logfile.txt")
                 End Try
                 ' Leaves the outer Try so the OLE DB branch below does not run as well.
                 Exit Try
@@ -132,6 +133,7 @@ Partial Module Modgrl
                     sqlConncnConEvviTixStatus.Close()
                 Catch objException As Exception
                     sqlConncnConEvviTixStatus.Close()
+                    UpdateLog("Error 92116 " & objException.Message, CurDir().Trim & "\Logfile.txt")
                 End Try
                 ' Leaves the outer Try so the OLE DB branch below does not run as well.
                 Exit Try
@@ -208,6 +210,7 @@ Partial Module Modgrl
                     sqlConncnConEvviTixStatus.Close()
                 Catch objException As Exception
                     sqlConncnConEvviTixStatus.Close()
+                    UpdateLog("Error 92116 " & objException.Message, CurDir().Trim & "\Logfile.txt")
                 End Try
                 ' Leaves the outer Try so the OLE DB branch below does not run as well.
                 Exit Try
@@ -400,6 +403,7 @@ Partial Module Modgrl
                     sqlConncnConEvviTixStatus.Close()
                 Catch objException As Exception
                     sqlConncnConEvviTixStatus.Close()
+                    UpdateLog("Error 92116 " & objException.Message, CurDir().Trim & "\Logfile.txt")
                 End Try
                 Exit Try
             End If
@@ -521,10 +525,11 @@ Partial Module Modgrl
                         Exit While
                     End If
                 End While
-                lc_filereader.Close()
             Catch ex As Exception
                 ' A read error is only logged, and the result keeps whatever was found before it.
                 UpdateLog("Error 89216 " & ex.Message, CurDir().Trim & "\Logfile.txt")
+            Finally
+                lc_filereader.Close()
             End Try
             Return lc_fileError
         End If
