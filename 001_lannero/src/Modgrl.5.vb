@@ -71,6 +71,7 @@ Partial Module Modgrl
         Dim idord As Integer = 0
         Dim Grp As String = ""
         Dim sqlquery As String = ""
+        Dim localOpened As Boolean = False
 
         Try
             If apiEnabledCompany = True Then
@@ -99,6 +100,7 @@ Partial Module Modgrl
             ' throws if the connection is already open, which lands in the outer handler and stops
             ' the whole upload.
             bdrsqlConnLocalOdbc.Open()
+            localOpened = True
 
             bdr = sqlcmd.ExecuteReader
             ' If there are no rows, nothing is sent to the cloud and no message is shown. When
@@ -433,13 +435,14 @@ Partial Module Modgrl
 
                         Try
                             ' The first cloud connection is opened here for each row, so it must
-                            ' be closed on entry. A failed execute is swallowed after closing, so
-                            ' that row is skipped with no message and the loop moves on.
+                            ' be closed on entry. A failed execute is reported after closing, so
+                            ' that row is skipped with a message and the loop moves on.
                             bdrSqlConexionCloud1.Open()
                             sqlcmd2.ExecuteNonQuery()
                             bdrSqlConexionCloud1.Close()
                         Catch ex As Exception
                             bdrSqlConexionCloud1.Close()
+                            MsgBox("Error updating product " & itmcd.Trim & " in cloud. Please Contact your system manager. " & ex.Message.ToString)
                         End Try
                         sqlcmd2.Dispose()
                     Else
@@ -537,6 +540,7 @@ Partial Module Modgrl
                             bdrSqlConexionCloud1.Close()
                         Catch ex As Exception
                             bdrSqlConexionCloud1.Close()
+                            MsgBox("Error inserting product " & itmcd.Trim & " in cloud. Please Contact your system manager. " & contrl & " " & ex.Message.ToString)
                         End Try
                         sqlcmd2.Dispose()
                     End If
@@ -550,6 +554,9 @@ Partial Module Modgrl
             ' This also catches failed conversions in the column reads, such as price text that is
             ' not numeric. Rows already written stay written, and the remaining rows are
             ' abandoned.
+            If localOpened Then
+                bdrsqlConnLocalOdbc.Close()
+            End If
             MsgBox("Error #210199," & Err.Description & ". Please Contact your System manager. ")
         End Try
 
