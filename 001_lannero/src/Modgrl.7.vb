@@ -55,13 +55,14 @@ Partial Module Modgrl
 
                 End Try
                 Try
-                    ' Open throws if the connection is already open. The catch then closes it and
-                    ' the update path is taken.
-                    pOdbcConnection1.Open()
+                    ' Open is only called when the connection is not already open.
+                    If pOdbcConnection1.State <> ConnectionState.Open Then
+                        pOdbcConnection1.Open()
+                    End If
                     Dim anotherOdbcDatareader As System.Data.Odbc.OdbcDataReader = mySqlCmd.ExecuteReader
 
-                    ' A failed open or query leaves vboolNewRecord at False, so an error here
-                    ' sends the zone down the update path, not the insert path.
+                    ' A failed open or query writes nothing, so an error here never sends the
+                    ' zone down the update path.
                     If anotherOdbcDatareader.HasRows Then
                         vboolNewRecord = False
                     Else
@@ -71,6 +72,7 @@ Partial Module Modgrl
                     pOdbcConnection1.Close()
                 Catch ex As Exception
                     pOdbcConnection1.Close()
+                    Exit Sub
                 End Try
 
                 If m_gvintWorkingDatabaseType_SQLServer_Access = 1 Then
@@ -238,8 +240,9 @@ Partial Module Modgrl
             Dim ReqString As String = "https://maps.googleapis.com/maps/api/geocode/xml?address="
             Dim sensor As String = "&sensor=false&key=" & pGApiKey
             Dim address As String = paddress.Trim
-            ' Spaces become "+" and no other character is escaped.
-            address = address.Replace(" ", "+")
+            ' The address is percent-encoded so reserved and non-ASCII characters are escaped. A "+"
+            ' stays a space, as callers join the parts with ",+".
+            address = Uri.EscapeDataString(address).Replace("%2B", "+")
 
             ReqString = ReqString + address + sensor
 
