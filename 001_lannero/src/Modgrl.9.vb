@@ -39,9 +39,9 @@ Partial Module Modgrl
                         liStep = 9
                         'start here
                         While oRs.Read()
-                            ' Null and empty values are skipped, so no empty entries appear
+                            ' Null, empty and blank values are skipped, so no empty entries appear
                             ' between commas.
-                            If Not String.IsNullOrEmpty(oRs("KeyOptChld").ToString()) Then
+                            If Not String.IsNullOrWhiteSpace(oRs("KeyOptChld").ToString()) Then
                                 If strRtn.Trim = "" Then
                                     strRtn = oRs("KeyOptChld").ToString().Trim
                                 Else
