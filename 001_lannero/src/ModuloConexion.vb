@@ -192,7 +192,7 @@ Public Module ModuloConexion
     Public sqlConnOdbcArray(1) As OdbcConnection
     ''' <summary>
     ''' As declared, it holds indices 0 and 1. IniciarConexionesDinamicas writes into it by each
-    ''' row's indice without resizing it.
+    ''' row's indice and grows it when that indice is past its upper bound.
     ''' </summary>
     Public sqlConexion(1) As SqlConnection
     Public varNumeroControlConexiones As Integer = 0
@@ -505,7 +505,7 @@ Public Module ModuloConexion
                 varNumerror = 5
                 ' A blank value becomes "". With any of the three values blank, the row is skipped
                 ' and no connection is created.
-                If Not (String.IsNullOrEmpty(dr("dsnNm"))) Then
+                If Not (String.IsNullOrEmpty(dr("dsnNm").ToString)) Then
                     dsnName = dr("dsnNm")
 
                 Else
@@ -513,14 +513,14 @@ Public Module ModuloConexion
                 End If
 
                 varNumerror = 6
-                If Not (String.IsNullOrEmpty(dr("dsnUsr"))) Then
+                If Not (String.IsNullOrEmpty(dr("dsnUsr").ToString)) Then
                     userId = dr("dsnUsr")
                 Else
                     userId = ""
                 End If
 
                 varNumerror = 7
-                If Not (String.IsNullOrEmpty(dr("dsnPwd"))) Then
+                If Not (String.IsNullOrEmpty(dr("dsnPwd").ToString)) Then
                     userPwd = dr("dsnPwd")
                 Else
                     userPwd = ""
@@ -663,9 +663,9 @@ Public Module ModuloConexion
                 indice = drCntrlr("indice")
                 Try
 
-                    ' The row's indice chooses the slot in sqlConexion. As declared, the array
-                    ' holds only indices 0 and 1. A larger indice throws inside the inner Try, and
-                    ' that row is flagged 0.
+                    ' The row's indice chooses the slot in sqlConexion. The array is grown when
+                    ' the indice is past its upper bound, keeping the slots it already holds.
+                    If indice > UBound(sqlConexion) Then ReDim Preserve sqlConexion(indice)
                     sqlConexion(indice) = New SqlConnection("workstation id=" & idcWorkStation.Trim & ";packet size=4096;integrated security=SSPI;data source=" & varSource.Trim & ";persist security info=False;initial catalog=dbFPopular")
                     ' Conected is set before the test, and the Catch below resets it to 0 when New
                     ' or Open fails.
@@ -692,9 +692,11 @@ Public Module ModuloConexion
         If icdTipo = 1 Then
             Dim sqlConndefault As SqlConnection
             sqlConndefault = New SqlConnection("workstation id=" & icdWorkStation.Trim & ";packet size=4096;integrated security=SSPI;data source=" & icdServidor.Trim & ";persist security info=False;initial catalog=dbFPopular")
+            Return sqlConndefault
         ElseIf icdTipo = 2 Then
             Dim sqlConndefault As SqlConnection
             sqlConndefault = New SqlConnection("workstation id=" & icdWorkStation.Trim & ";packet size=4096;integrated security=SSPI;data source=" & icdServidorII.Trim & ";persist security info=False;initial catalog=dbFPopular")
+            Return sqlConndefault
         End If
 
         Return Nothing
