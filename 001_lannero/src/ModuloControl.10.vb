@@ -49,7 +49,7 @@ Partial Module ModuloControl
         Dim iUltimoGropuControl As Integer
         iUltimoGridxpander_1 = 0
         Dim misdatos As New ClassDataControles
-        ' Any exception from a fill or a lookup ends the whole walk with no error to the caller.
+        ' Any exception from a fill or a lookup ends the whole walk and is passed on to the caller.
         ' Controls after the failing one keep whatever they held before.
         Try
 
@@ -61,7 +61,7 @@ Partial Module ModuloControl
                     ' Matching uses the runtime class name without its namespace, upper-cased. A
                     ' control whose class is a subclass with another name, for example MyTextBox,
                     ' matches none of these cases and is skipped even though it is a TextBox.
-                    Select Case lcwFormulario.Controls(iUltimo).GetType.Name.ToUpper
+                    Select Case lcwFormulario.Controls(iUltimo).GetType.Name.ToUpperInvariant
                         ' The same list of fillable type names is repeated at every nesting level.
                         ' A new control type must be added to every copy, or it will be filled
                         ' only where it was added.
@@ -75,7 +75,7 @@ Partial Module ModuloControl
                             ' children gives 2, and the loop visits 0, 1 and 2.
                             iCuentaControlesGridxpander_2 = lcwFormulario.Controls(iUltimo).Controls.Count - 1
                             For iUltimoGridxpander_2 = 0 To iCuentaControlesGridxpander_2
-                                Select Case lcwFormulario.Controls(iUltimo).Controls(iUltimoGridxpander_2).GetType.Name.ToUpper
+                                Select Case lcwFormulario.Controls(iUltimo).Controls(iUltimoGridxpander_2).GetType.Name.ToUpperInvariant
                                     Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "DATETIMEPICKER", "DATAGRID", "CHECKBOX", "RADIOBUTTON", "BUTTON", "AXMASKEDBOX"
                                         FillControlsCtrlDetails(lcwFormulario.Controls(iUltimo).Controls(iUltimoGridxpander_2), bcStrNombreTabla, bcStrNombreCampo, bcStrValorCampo)
                                     ' A second-level XPANDER yields only direct inputs. Containers
@@ -84,7 +84,7 @@ Partial Module ModuloControl
                                         iCuentaControlesGridxpander_1 = lcwFormulario.Controls(iUltimo).Controls(iUltimoGridxpander_2).Controls.Count - 1
                                         iUltimoGridxpander_1 = 0
                                         For iUltimoGridxpander_1 = 0 To iCuentaControlesGridxpander_1
-                                            Select Case lcwFormulario.Controls(iUltimo).Controls(iUltimoGridxpander_2).Controls(iUltimoGridxpander_1).GetType.Name.ToUpper
+                                            Select Case lcwFormulario.Controls(iUltimo).Controls(iUltimoGridxpander_2).Controls(iUltimoGridxpander_1).GetType.Name.ToUpperInvariant
                                                 Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "DATETIMEPICKER", "DATAGRID", "CHECKBOX", "RADIOBUTTON", "BUTTON", "AXMASKEDBOX"
                                                     FillControlsCtrlDetails(lcwFormulario.Controls(iUltimo).Controls(iUltimoGridxpander_2).Controls(iUltimoGridxpander_1), bcStrNombreTabla, bcStrNombreCampo, bcStrValorCampo)
                                             End Select
@@ -95,7 +95,7 @@ Partial Module ModuloControl
                                     Case "XPANDERLIST"
                                         iCuentaControlesGropuControl = lcwFormulario.Controls(iUltimo).Controls(iUltimoGridxpander_2).Controls.Count - 1
                                         For iUltimoGropuControl = 0 To iCuentaControlesGropuControl
-                                            Select Case lcwFormulario.Controls(iUltimo).Controls(iUltimoGridxpander_2).Controls(iUltimoGropuControl).GetType.Name.ToUpper
+                                            Select Case lcwFormulario.Controls(iUltimo).Controls(iUltimoGridxpander_2).Controls(iUltimoGropuControl).GetType.Name.ToUpperInvariant
                                                 Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "DATETIMEPICKER", "DATAGRID", "CHECKBOX", "RADIOBUTTON", "BUTTON", "AXMASKEDBOX"
                                                     FillControlsCtrlDetails(lcwFormulario.Controls(iUltimo).Controls(iUltimoGridxpander_2).Controls(iUltimoGropuControl), bcStrNombreTabla, bcStrNombreCampo, bcStrValorCampo)
                                                 ' A third-level XPANDER also yields only its direct
@@ -103,7 +103,7 @@ Partial Module ModuloControl
                                                 Case "XPANDER"
                                                     iCuentaControlesGridxpander_3 = lcwFormulario.Controls(iUltimo).Controls(iUltimoGridxpander_2).Controls(iUltimoGropuControl).Controls.Count - 1
                                                     For iUltimoGridxpander_3 = 0 To iCuentaControlesGridxpander_3
-                                                        Select Case lcwFormulario.Controls(iUltimo).Controls(iUltimoGridxpander_2).Controls(iUltimoGropuControl).Controls(iUltimoGridxpander_3).GetType.Name.ToUpper
+                                                        Select Case lcwFormulario.Controls(iUltimo).Controls(iUltimoGridxpander_2).Controls(iUltimoGropuControl).Controls(iUltimoGridxpander_3).GetType.Name.ToUpperInvariant
                                                             Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "DATETIMEPICKER", "DATAGRID", "CHECKBOX", "RADIOBUTTON", "BUTTON", "AXMASKEDBOX"
                                                                 FillControlsCtrlDetails(lcwFormulario.Controls(iUltimo).Controls(iUltimoGridxpander_2).Controls(iUltimoGropuControl).Controls(iUltimoGridxpander_3), bcStrNombreTabla, bcStrNombreCampo, bcStrValorCampo)
                                                         End Select
@@ -117,13 +117,13 @@ Partial Module ModuloControl
                         Case "TABCONTROL"
                             iCuentaControlesTabcontrol = lcwFormulario.Controls(iUltimo).Controls.Count - 1
                             For iUltimoTabcontrol = 0 To iCuentaControlesTabcontrol
-                                Select Case lcwFormulario.Controls(iUltimo).Controls(iUltimoTabcontrol).GetType.Name.ToUpper
+                                Select Case lcwFormulario.Controls(iUltimo).Controls(iUltimoTabcontrol).GetType.Name.ToUpperInvariant
                                     ' Every page is visited, not just the selected one, so
                                     ' controls on hidden tabs are filled too.
                                     Case "TABPAGE"
                                         iCuentaControlesTabpage = lcwFormulario.Controls(iUltimo).Controls(iUltimoTabcontrol).Controls.Count - 1
                                         For iUltimoTabpage = 0 To iCuentaControlesTabpage
-                                            Select Case lcwFormulario.Controls(iUltimo).Controls(iUltimoTabcontrol).Controls(iUltimoTabpage).GetType.Name.ToUpper
+                                            Select Case lcwFormulario.Controls(iUltimo).Controls(iUltimoTabcontrol).Controls(iUltimoTabpage).GetType.Name.ToUpperInvariant
                                                 Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "DATETIMEPICKER", "DATAGRID", "CHECKBOX", "RADIOBUTTON", "BUTTON", "AXMASKEDBOX"
                                                     FillControlsCtrlDetails(lcwFormulario.Controls(iUltimo).Controls(iUltimoTabcontrol).Controls(iUltimoTabpage), bcStrNombreTabla, bcStrNombreCampo, bcStrValorCampo)
                                                 ' A GROUPBOX on a tab page is opened one level only.
@@ -132,7 +132,7 @@ Partial Module ModuloControl
                                                 Case "GROUPBOX"
                                                     iCuentaControlesGroup_dhu = lcwFormulario.Controls(iUltimo).Controls(iUltimoTabcontrol).Controls(iUltimoTabpage).Controls.Count - 1
                                                     For iUltimoGroup_dhu = 0 To iCuentaControlesGroup_dhu
-                                                        Select Case lcwFormulario.Controls(iUltimo).Controls(iUltimoTabcontrol).Controls(iUltimoTabpage).Controls(iUltimoGroup_dhu).GetType.Name.ToUpper
+                                                        Select Case lcwFormulario.Controls(iUltimo).Controls(iUltimoTabcontrol).Controls(iUltimoTabpage).Controls(iUltimoGroup_dhu).GetType.Name.ToUpperInvariant
                                                             Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "DATETIMEPICKER", "DATAGRID", "CHECKBOX", "RADIOBUTTON", "BUTTON", "AXMASKEDBOX"
                                                                 FillControlsCtrlDetails(lcwFormulario.Controls(iUltimo).Controls(iUltimoTabcontrol).Controls(iUltimoTabpage).Controls(iUltimoGroup_dhu), bcStrNombreTabla, bcStrNombreCampo, bcStrValorCampo)
                                                         End Select
@@ -148,7 +148,7 @@ Partial Module ModuloControl
                         Case "GROUPBOX"
                             iCuentaControlesGroup = lcwFormulario.Controls(iUltimo).Controls.Count - 1
                             For iUltimoGroup = 0 To iCuentaControlesGroup
-                                Select Case lcwFormulario.Controls(iUltimo).Controls(iUltimoGroup).GetType.Name.ToUpper
+                                Select Case lcwFormulario.Controls(iUltimo).Controls(iUltimoGroup).GetType.Name.ToUpperInvariant
                                     Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "DATETIMEPICKER", "DATAGRID", "CHECKBOX", "RADIOBUTTON", "BUTTON", "AXMASKEDBOX"
                                         FillControlsCtrlDetails(lcwFormulario.Controls(iUltimo).Controls(iUltimoGroup), bcStrNombreTabla, bcStrNombreCampo, bcStrValorCampo)
                                     ' Inside a GROUPBOX, a TABCONTROL is searched through its
@@ -156,11 +156,11 @@ Partial Module ModuloControl
                                     Case "TABCONTROL"
                                         iCuentaControlesTabcontrol_gfg = lcwFormulario.Controls(iUltimo).Controls(iUltimoGroup).Controls.Count - 1
                                         For iUltimoTabcontrol_gfg = 0 To iCuentaControlesTabcontrol_gfg
-                                            Select Case lcwFormulario.Controls(iUltimo).Controls(iUltimoGroup).Controls(iUltimoTabcontrol_gfg).GetType.Name.ToUpper
+                                            Select Case lcwFormulario.Controls(iUltimo).Controls(iUltimoGroup).Controls(iUltimoTabcontrol_gfg).GetType.Name.ToUpperInvariant
                                                 Case "TABPAGE"
                                                     iCuentaControlesTabpage_hjk = lcwFormulario.Controls(iUltimo).Controls(iUltimoGroup).Controls(iUltimoTabcontrol_gfg).Controls.Count - 1
                                                     For iUltimoTabpage_hjk = 0 To iCuentaControlesTabpage_hjk
-                                                        Select Case lcwFormulario.Controls(iUltimo).Controls(iUltimoGroup).Controls(iUltimoTabcontrol_gfg).Controls(iUltimoTabpage_hjk).GetType.Name.ToUpper
+                                                        Select Case lcwFormulario.Controls(iUltimo).Controls(iUltimoGroup).Controls(iUltimoTabcontrol_gfg).Controls(iUltimoTabpage_hjk).GetType.Name.ToUpperInvariant
                                                             Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "DATETIMEPICKER", "DATAGRID", "CHECKBOX", "RADIOBUTTON", "BUTTON", "AXMASKEDBOX"
                                                                 FillControlsCtrlDetails(lcwFormulario.Controls(iUltimo).Controls(iUltimoGroup).Controls(iUltimoTabcontrol_gfg).Controls(iUltimoTabpage_hjk), bcStrNombreTabla, bcStrNombreCampo, bcStrValorCampo)
                                                         End Select
@@ -171,7 +171,7 @@ Partial Module ModuloControl
                                     Case "PANEL"
                                         iCuentaControlesPanel_ldf = lcwFormulario.Controls(iUltimo).Controls(iUltimoGroup).Controls.Count - 1
                                         For iUltimoPanel_ldf = 0 To iCuentaControlesPanel_ldf
-                                            Select Case lcwFormulario.Controls(iUltimo).Controls(iUltimoGroup).Controls(iUltimoPanel_ldf).GetType.Name.ToUpper
+                                            Select Case lcwFormulario.Controls(iUltimo).Controls(iUltimoGroup).Controls(iUltimoPanel_ldf).GetType.Name.ToUpperInvariant
                                                 Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "DATETIMEPICKER", "DATAGRID", "CHECKBOX", "RADIOBUTTON", "BUTTON", "AXMASKEDBOX"
                                                     FillControlsCtrlDetails(lcwFormulario.Controls(iUltimo).Controls(iUltimoGroup).Controls(iUltimoPanel_ldf), bcStrNombreTabla, bcStrNombreCampo, bcStrValorCampo)
                                             End Select
@@ -182,7 +182,7 @@ Partial Module ModuloControl
                                     Case "GROUPBOX"
                                         iCuentaControlesGroup_dhu = lcwFormulario.Controls(iUltimo).Controls(iUltimoGroup).Controls.Count - 1
                                         For iUltimoGroup_dhu = 0 To iCuentaControlesGroup_dhu
-                                            Select Case lcwFormulario.Controls(iUltimo).Controls(iUltimoGroup).Controls(iUltimoGroup_dhu).GetType.Name.ToUpper
+                                            Select Case lcwFormulario.Controls(iUltimo).Controls(iUltimoGroup).Controls(iUltimoGroup_dhu).GetType.Name.ToUpperInvariant
                                                 Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "DATETIMEPICKER", "DATAGRID", "CHECKBOX", "RADIOBUTTON", "BUTTON", "AXMASKEDBOX"
                                                     FillControlsCtrlDetails(lcwFormulario.Controls(iUltimo).Controls(iUltimoGroup).Controls(iUltimoGroup_dhu), bcStrNombreTabla, bcStrNombreCampo, bcStrValorCampo)
                                             End Select
@@ -194,7 +194,7 @@ Partial Module ModuloControl
                         Case "PANEL"
                             iCuentaControlesGroup = lcwFormulario.Controls(iUltimo).Controls.Count - 1
                             For iUltimoGroup = 0 To iCuentaControlesGroup
-                                Select Case lcwFormulario.Controls(iUltimo).Controls(iUltimoGroup).GetType.Name.ToUpper
+                                Select Case lcwFormulario.Controls(iUltimo).Controls(iUltimoGroup).GetType.Name.ToUpperInvariant
                                     Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "DATETIMEPICKER", "DATAGRID", "CHECKBOX", "RADIOBUTTON", "BUTTON", "AXMASKEDBOX"
                                         FillControlsCtrlDetails(lcwFormulario.Controls(iUltimo).Controls(iUltimoGroup), bcStrNombreTabla, bcStrNombreCampo, bcStrValorCampo)
                                     ' Same handling as the TABCONTROL inside a GROUPBOX: pages are
@@ -202,11 +202,11 @@ Partial Module ModuloControl
                                     Case "TABCONTROL"
                                         iCuentaControlesTabcontrol_gfg = lcwFormulario.Controls(iUltimo).Controls(iUltimoGroup).Controls.Count - 1
                                         For iUltimoTabcontrol_gfg = 0 To iCuentaControlesTabcontrol_gfg
-                                            Select Case lcwFormulario.Controls(iUltimo).Controls(iUltimoGroup).Controls(iUltimoTabcontrol_gfg).GetType.Name.ToUpper
+                                            Select Case lcwFormulario.Controls(iUltimo).Controls(iUltimoGroup).Controls(iUltimoTabcontrol_gfg).GetType.Name.ToUpperInvariant
                                                 Case "TABPAGE"
                                                     iCuentaControlesTabpage_hjk = lcwFormulario.Controls(iUltimo).Controls(iUltimoGroup).Controls(iUltimoTabcontrol_gfg).Controls.Count - 1
                                                     For iUltimoTabpage_hjk = 0 To iCuentaControlesTabpage_hjk
-                                                        Select Case lcwFormulario.Controls(iUltimo).Controls(iUltimoGroup).Controls(iUltimoTabcontrol_gfg).Controls(iUltimoTabpage_hjk).GetType.Name.ToUpper
+                                                        Select Case lcwFormulario.Controls(iUltimo).Controls(iUltimoGroup).Controls(iUltimoTabcontrol_gfg).Controls(iUltimoTabpage_hjk).GetType.Name.ToUpperInvariant
                                                             Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "DATETIMEPICKER", "DATAGRID", "CHECKBOX", "RADIOBUTTON", "BUTTON", "AXMASKEDBOX"
                                                                 FillControlsCtrlDetails(lcwFormulario.Controls(iUltimo).Controls(iUltimoGroup).Controls(iUltimoTabcontrol_gfg).Controls(iUltimoTabpage_hjk), bcStrNombreTabla, bcStrNombreCampo, bcStrValorCampo)
                                                         End Select
@@ -217,7 +217,7 @@ Partial Module ModuloControl
                                     Case "PANEL"
                                         iCuentaControlesPanel_ldf = lcwFormulario.Controls(iUltimo).Controls(iUltimoGroup).Controls.Count - 1
                                         For iUltimoPanel_ldf = 0 To iCuentaControlesPanel_ldf
-                                            Select Case lcwFormulario.Controls(iUltimo).Controls(iUltimoGroup).Controls(iUltimoPanel_ldf).GetType.Name.ToUpper
+                                            Select Case lcwFormulario.Controls(iUltimo).Controls(iUltimoGroup).Controls(iUltimoPanel_ldf).GetType.Name.ToUpperInvariant
                                                 Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "DATETIMEPICKER", "DATAGRID", "CHECKBOX", "RADIOBUTTON", "BUTTON", "AXMASKEDBOX"
                                                     FillControlsCtrlDetails(lcwFormulario.Controls(iUltimo).Controls(iUltimoGroup).Controls(iUltimoPanel_ldf), bcStrNombreTabla, bcStrNombreCampo, bcStrValorCampo)
                                             End Select
@@ -227,7 +227,7 @@ Partial Module ModuloControl
                                     Case "GROUPBOX"
                                         iCuentaControlesGroup_dhu = lcwFormulario.Controls(iUltimo).Controls(iUltimoGroup).Controls.Count - 1
                                         For iUltimoGroup_dhu = 0 To iCuentaControlesGroup_dhu
-                                            Select Case lcwFormulario.Controls(iUltimo).Controls(iUltimoGroup).Controls(iUltimoGroup_dhu).GetType.Name.ToUpper
+                                            Select Case lcwFormulario.Controls(iUltimo).Controls(iUltimoGroup).Controls(iUltimoGroup_dhu).GetType.Name.ToUpperInvariant
                                                 Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "DATETIMEPICKER", "DATAGRID", "CHECKBOX", "RADIOBUTTON", "BUTTON", "AXMASKEDBOX"
                                                     FillControlsCtrlDetails(lcwFormulario.Controls(iUltimo).Controls(iUltimoGroup).Controls(iUltimoGroup_dhu), bcStrNombreTabla, bcStrNombreCampo, bcStrValorCampo)
                                             End Select
@@ -238,6 +238,7 @@ Partial Module ModuloControl
                 Next
             End If
         Catch ex As Exception
+            Throw
 
         End Try
     End Sub
