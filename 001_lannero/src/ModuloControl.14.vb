@@ -27,7 +27,7 @@ Partial Module ModuloControl
             ' The match uses only the runtime class name, without namespace. A subclass with its
             ' own name falls to Case Else and is left untouched. Any class whose name matches a
             ' listed one is handled here, whatever its namespace.
-            Select Case (ctdControlSelected.GetType.Name.ToUpper)
+            Select Case (ctdControlSelected.GetType.Name.ToUpperInvariant)
 
                 Case "TEXTBOX"
                     Try
@@ -40,9 +40,9 @@ Partial Module ModuloControl
 
 
                             ' Worked example: Tag "IabcdeSfghORDERS@QTY" has length 20 and an "S"
-                            ' at position 7. Right keeps the last 10 characters, "ORDERS@QTY", and
+                            ' at position 7. Mid from position 11 keeps "ORDERS@QTY", and
                             ' the loop below yields the table name "ORDERS".
-                            ctdCampoTabla = Microsoft.VisualBasic.Right(Trim(ctdControlSelected.Tag), Len(ctdControlSelected.Tag) - 10)
+                            ctdCampoTabla = Mid(Trim(ctdControlSelected.Tag), 11)
                             ' Characters are copied into ctdNombreCampo up to the first "@", and
                             ' everything after it is ignored. When there is no "@", the whole
                             ' remainder becomes the table name.
@@ -280,7 +280,7 @@ Partial Module ModuloControl
 
 
                             ' TEXTBOXEXT follows the same "D", "I" or blank rule as TEXTBOX.
-                            ctdCampoTabla = Microsoft.VisualBasic.Right(Trim(ctdControlSelected.Tag), Len(ctdControlSelected.Tag) - 10)
+                            ctdCampoTabla = Microsoft.VisualBasic.Mid(Trim(ctdControlSelected.Tag), 11)
                             For Each letraCampo In ctdCampoTabla
                                 If (letraCampo = "@") Then
                                     Microsoft.VisualBasic.Right(ctdCampoTabla, Microsoft.VisualBasic.Len(ctdCampoTabla) - (Microsoft.VisualBasic.Len(ctdNombreCampo) + 1))
@@ -323,7 +323,7 @@ Partial Module ModuloControl
                         If (Len(ctdControlSelected.Tag) > 10 And Mid(ctdControlSelected.Tag, 7, 1) = "S") Then
 
 
-                            ctdCampoTabla = Microsoft.VisualBasic.Right(Trim(ctdControlSelected.Tag), Len(ctdControlSelected.Tag) - 10)
+                            ctdCampoTabla = Microsoft.VisualBasic.Mid(Trim(ctdControlSelected.Tag), 11)
                             For Each letraCampo In ctdCampoTabla
                                 If (letraCampo = "@") Then
                                     Microsoft.VisualBasic.Right(ctdCampoTabla, Microsoft.VisualBasic.Len(ctdCampoTabla) - (Microsoft.VisualBasic.Len(ctdNombreCampo) + 1))
@@ -361,7 +361,7 @@ Partial Module ModuloControl
                         If (Len(ctdControlSelected.Tag) > 10 And Mid(ctdControlSelected.Tag, 7, 1) = "S") Then
 
 
-                            ctdCampoTabla = Microsoft.VisualBasic.Right(Trim(ctdControlSelected.Tag), Len(ctdControlSelected.Tag) - 10)
+                            ctdCampoTabla = Microsoft.VisualBasic.Mid(Trim(ctdControlSelected.Tag), 11)
                             For Each letraCampo In ctdCampoTabla
                                 If (letraCampo = "@") Then
                                     Microsoft.VisualBasic.Right(ctdCampoTabla, Microsoft.VisualBasic.Len(ctdCampoTabla) - (Microsoft.VisualBasic.Len(ctdNombreCampo) + 1))
@@ -401,7 +401,7 @@ Partial Module ModuloControl
                         If (Len(ctdControlSelected.Tag) > 10 And Mid(ctdControlSelected.Tag, 7, 1) = "S") Then
 
 
-                            ctdCampoTabla = Microsoft.VisualBasic.Right(Trim(ctdControlSelected.Tag), Len(ctdControlSelected.Tag) - 10)
+                            ctdCampoTabla = Microsoft.VisualBasic.Mid(Trim(ctdControlSelected.Tag), 11)
                             For Each letraCampo In ctdCampoTabla
                                 If (letraCampo = "@") Then
                                     Microsoft.VisualBasic.Right(ctdCampoTabla, Microsoft.VisualBasic.Len(ctdCampoTabla) - (Microsoft.VisualBasic.Len(ctdNombreCampo) + 1))
@@ -441,7 +441,7 @@ Partial Module ModuloControl
                         If (Len(ctdControlSelected.Tag) > 10 And Mid(ctdControlSelected.Tag, 7, 1) = "S") Then
 
 
-                            ctdCampoTabla = Microsoft.VisualBasic.Right(Trim(ctdControlSelected.Tag), Len(ctdControlSelected.Tag) - 10)
+                            ctdCampoTabla = Microsoft.VisualBasic.Mid(Trim(ctdControlSelected.Tag), 11)
                             For Each letraCampo In ctdCampoTabla
                                 If (letraCampo = "@") Then
                                     Microsoft.VisualBasic.Right(ctdCampoTabla, Microsoft.VisualBasic.Len(ctdCampoTabla) - (Microsoft.VisualBasic.Len(ctdNombreCampo) + 1))
