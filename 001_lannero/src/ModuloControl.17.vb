@@ -25,7 +25,7 @@ Partial Module ModuloControl
             ' subclass with a name of its own matches none of these cases and is left unchanged.
             ' An unrelated class that shares one of these names is handled as if it were that
             ' type.
-            Select Case cfdControlSelected.GetType.Name.ToUpper
+            Select Case cfdControlSelected.GetType.Name.ToUpperInvariant
                 Case "TEXTBOX"
                     Try
                         ' A tag qualifies only when it is longer than ten characters and its
@@ -34,8 +34,8 @@ Partial Module ModuloControl
                         ' empty string when the tag has fewer than seven characters.
                         If Len(cfdControlSelected.Tag) > 10 And Mid(cfdControlSelected.Tag, 7, 1) = "S" Then
                             ' Worked example: a tag of "ABCDEFSHIJORDERS@QTY" is 20 characters
-                            ' long, so Right keeps its last 10, "ORDERS@QTY".
-                            cfdNombreTablaTag = Microsoft.VisualBasic.Right(Trim(cfdControlSelected.Tag), Len(cfdControlSelected.Tag) - 10)
+                            ' long, so Mid keeps everything after its tenth, "ORDERS@QTY".
+                            cfdNombreTablaTag = Mid(Trim(cfdControlSelected.Tag), 11)
                             ' Walks the remainder only up to the first @. Any later @ characters
                             ' stay part of the field name.
                             For Each cfdSCaracter In cfdNombreTablaTag
@@ -70,7 +70,7 @@ Partial Module ModuloControl
                 Case "MASKEDTEXTBOX"
                     Try
                         If Len(cfdControlSelected.Tag) > 10 And Mid(cfdControlSelected.Tag, 7, 1) = "S" Then
-                            cfdNombreTablaTag = Microsoft.VisualBasic.Right(Trim(cfdControlSelected.Tag), Len(cfdControlSelected.Tag) - 10)
+                            cfdNombreTablaTag = Microsoft.VisualBasic.Mid(Trim(cfdControlSelected.Tag), 11)
                             For Each cfdSCaracter In cfdNombreTablaTag
                                 If cfdSCaracter = "@" Then
                                     cfdValorCampo = Microsoft.VisualBasic.Right(cfdNombreTablaTag, Len(cfdNombreTablaTag) - (Len(cfdNombreCampoCompleto) + 1))
@@ -199,7 +199,7 @@ Partial Module ModuloControl
                 Case "TEXTBOXEXT"
                     Try
                         If Len(cfdControlSelected.Tag) > 10 And Mid(cfdControlSelected.Tag, 7, 1) = "S" Then
-                            cfdNombreTablaTag = Microsoft.VisualBasic.Right(Trim(cfdControlSelected.Tag), Len(cfdControlSelected.Tag) - 10)
+                            cfdNombreTablaTag = Microsoft.VisualBasic.Mid(Trim(cfdControlSelected.Tag), 11)
                             For Each cfdSCaracter In cfdNombreTablaTag
                                 If cfdSCaracter = "@" Then
                                     cfdValorCampo = Microsoft.VisualBasic.Right(cfdNombreTablaTag, Len(cfdNombreTablaTag) - (Len(cfdNombreCampoCompleto) + 1))
@@ -220,7 +220,7 @@ Partial Module ModuloControl
                 Case "CURRENCYTEXTBOX"
                     Try
                         If Len(cfdControlSelected.Tag) > 10 And Mid(cfdControlSelected.Tag, 7, 1) = "S" Then
-                            cfdNombreTablaTag = Microsoft.VisualBasic.Right(Trim(cfdControlSelected.Tag), Len(cfdControlSelected.Tag) - 10)
+                            cfdNombreTablaTag = Microsoft.VisualBasic.Mid(Trim(cfdControlSelected.Tag), 11)
                             For Each cfdSCaracter In cfdNombreTablaTag
                                 If cfdSCaracter = "@" Then
                                     cfdValorCampo = Microsoft.VisualBasic.Right(cfdNombreTablaTag, Len(cfdNombreTablaTag) - (Len(cfdNombreCampoCompleto) + 1))
@@ -241,7 +241,7 @@ Partial Module ModuloControl
                 Case "PERCENTTEXTBOX"
                     Try
                         If Len(cfdControlSelected.Tag) > 10 And Mid(cfdControlSelected.Tag, 7, 1) = "S" Then
-                            cfdNombreTablaTag = Microsoft.VisualBasic.Right(Trim(cfdControlSelected.Tag), Len(cfdControlSelected.Tag) - 10)
+                            cfdNombreTablaTag = Microsoft.VisualBasic.Mid(Trim(cfdControlSelected.Tag), 11)
                             For Each cfdSCaracter In cfdNombreTablaTag
                                 If cfdSCaracter = "@" Then
                                     cfdValorCampo = Microsoft.VisualBasic.Right(cfdNombreTablaTag, Len(cfdNombreTablaTag) - (Len(cfdNombreCampoCompleto) + 1))
@@ -262,7 +262,7 @@ Partial Module ModuloControl
                 Case "MASKEDEDITBOX"
                     Try
                         If Len(cfdControlSelected.Tag) > 10 And Mid(cfdControlSelected.Tag, 7, 1) = "S" Then
-                            cfdNombreTablaTag = Microsoft.VisualBasic.Right(Trim(cfdControlSelected.Tag), Len(cfdControlSelected.Tag) - 10)
+                            cfdNombreTablaTag = Microsoft.VisualBasic.Mid(Trim(cfdControlSelected.Tag), 11)
                             For Each cfdSCaracter In cfdNombreTablaTag
                                 If cfdSCaracter = "@" Then
                                     cfdValorCampo = Microsoft.VisualBasic.Right(cfdNombreTablaTag, Len(cfdNombreTablaTag) - (Len(cfdNombreCampoCompleto) + 1))
@@ -283,7 +283,7 @@ Partial Module ModuloControl
                 Case "CURRENCYEDIT"
                     Try
                         If Len(cfdControlSelected.Tag) > 10 And Mid(cfdControlSelected.Tag, 7, 1) = "S" Then
-                            cfdNombreTablaTag = Microsoft.VisualBasic.Right(Trim(cfdControlSelected.Tag), Len(cfdControlSelected.Tag) - 10)
+                            cfdNombreTablaTag = Microsoft.VisualBasic.Mid(Trim(cfdControlSelected.Tag), 11)
                             For Each cfdSCaracter In cfdNombreTablaTag
                                 If cfdSCaracter = "@" Then
                                     cfdValorCampo = Microsoft.VisualBasic.Right(cfdNombreTablaTag, Len(cfdNombreTablaTag) - (Len(cfdNombreCampoCompleto) + 1))
@@ -306,7 +306,7 @@ Partial Module ModuloControl
                 Case "COMBOBOXBASE"
                     Try
                         If Len(cfdControlSelected.Tag) > 10 And Mid(cfdControlSelected.Tag, 7, 1) = "S" Then
-                            cfdNombreTablaTag = Microsoft.VisualBasic.Right(Trim(cfdControlSelected.Tag), Len(cfdControlSelected.Tag) - 10)
+                            cfdNombreTablaTag = Microsoft.VisualBasic.Mid(Trim(cfdControlSelected.Tag), 11)
                             For Each cfdSCaracter In cfdNombreTablaTag
                                 If cfdSCaracter = "@" Then
                                     cfdValorCampo = Microsoft.VisualBasic.Right(cfdNombreTablaTag, Len(cfdNombreTablaTag) - (Len(cfdNombreCampoCompleto) + 1))
@@ -327,7 +327,7 @@ Partial Module ModuloControl
                 Case "COMBODROPDOWN"
                     Try
                         If Len(cfdControlSelected.Tag) > 10 And Mid(cfdControlSelected.Tag, 7, 1) = "S" Then
-                            cfdNombreTablaTag = Microsoft.VisualBasic.Right(Trim(cfdControlSelected.Tag), Len(cfdControlSelected.Tag) - 10)
+                            cfdNombreTablaTag = Microsoft.VisualBasic.Mid(Trim(cfdControlSelected.Tag), 11)
                             For Each cfdSCaracter In cfdNombreTablaTag
                                 If cfdSCaracter = "@" Then
                                     cfdValorCampo = Microsoft.VisualBasic.Right(cfdNombreTablaTag, Len(cfdNombreTablaTag) - (Len(cfdNombreCampoCompleto) + 1))
@@ -348,7 +348,7 @@ Partial Module ModuloControl
                 Case "COMBOBOXADV"
                     Try
                         If Len(cfdControlSelected.Tag) > 10 And Mid(cfdControlSelected.Tag, 7, 1) = "S" Then
-                            cfdNombreTablaTag = Microsoft.VisualBasic.Right(Trim(cfdControlSelected.Tag), Len(cfdControlSelected.Tag) - 10)
+                            cfdNombreTablaTag = Microsoft.VisualBasic.Mid(Trim(cfdControlSelected.Tag), 11)
                             For Each cfdSCaracter In cfdNombreTablaTag
                                 If cfdSCaracter = "@" Then
                                     cfdValorCampo = Microsoft.VisualBasic.Right(cfdNombreTablaTag, Len(cfdNombreTablaTag) - (Len(cfdNombreCampoCompleto) + 1))
@@ -369,7 +369,7 @@ Partial Module ModuloControl
                 Case "COMBOBOXAUTOCOMPLETE"
                     Try
                         If Len(cfdControlSelected.Tag) > 10 And Mid(cfdControlSelected.Tag, 7, 1) = "S" Then
-                            cfdNombreTablaTag = Microsoft.VisualBasic.Right(Trim(cfdControlSelected.Tag), Len(cfdControlSelected.Tag) - 10)
+                            cfdNombreTablaTag = Microsoft.VisualBasic.Mid(Trim(cfdControlSelected.Tag), 11)
                             For Each cfdSCaracter In cfdNombreTablaTag
                                 If cfdSCaracter = "@" Then
                                     cfdValorCampo = Microsoft.VisualBasic.Right(cfdNombreTablaTag, Len(cfdNombreTablaTag) - (Len(cfdNombreCampoCompleto) + 1))
@@ -390,7 +390,7 @@ Partial Module ModuloControl
                 Case "MULTICOLUMNCOMBOBOX"
                     Try
                         If Len(cfdControlSelected.Tag) > 10 And Mid(cfdControlSelected.Tag, 7, 1) = "S" Then
-                            cfdNombreTablaTag = Microsoft.VisualBasic.Right(Trim(cfdControlSelected.Tag), Len(cfdControlSelected.Tag) - 10)
+                            cfdNombreTablaTag = Microsoft.VisualBasic.Mid(Trim(cfdControlSelected.Tag), 11)
                             For Each cfdSCaracter In cfdNombreTablaTag
                                 If cfdSCaracter = "@" Then
                                     cfdValorCampo = Microsoft.VisualBasic.Right(cfdNombreTablaTag, Len(cfdNombreTablaTag) - (Len(cfdNombreCampoCompleto) + 1))
@@ -413,7 +413,7 @@ Partial Module ModuloControl
                 Case "DATETIMEPICKERADV"
                     Try
                         If Len(cfdControlSelected.Tag) > 10 And Mid(cfdControlSelected.Tag, 7, 1) = "S" Then
-                            cfdNombreTablaTag = Microsoft.VisualBasic.Right(Trim(cfdControlSelected.Tag), Len(cfdControlSelected.Tag) - 10)
+                            cfdNombreTablaTag = Microsoft.VisualBasic.Mid(Trim(cfdControlSelected.Tag), 11)
                             For Each cfdSCaracter In cfdNombreTablaTag
                                 If cfdSCaracter = "@" Then
                                     cfdValorCampo = Microsoft.VisualBasic.Right(cfdNombreTablaTag, Len(cfdNombreTablaTag) - (Len(cfdNombreCampoCompleto) + 1))
@@ -436,7 +436,7 @@ Partial Module ModuloControl
                 Case "CHECKBOXADV"
                     Try
                         If Len(cfdControlSelected.Tag) > 10 And Mid(cfdControlSelected.Tag, 7, 1) = "S" Then
-                            cfdNombreTablaTag = Microsoft.VisualBasic.Right(Trim(cfdControlSelected.Tag), Len(cfdControlSelected.Tag) - 10)
+                            cfdNombreTablaTag = Microsoft.VisualBasic.Mid(Trim(cfdControlSelected.Tag), 11)
                             For Each cfdSCaracter In cfdNombreTablaTag
                                 If cfdSCaracter = "@" Then
                                     cfdValorCampo = Microsoft.VisualBasic.Right(cfdNombreTablaTag, Len(cfdNombreTablaTag) - (Len(cfdNombreCampoCompleto) + 1))
@@ -459,7 +459,7 @@ Partial Module ModuloControl
                 Case "RADIOBUTTONADV"
                     Try
                         If Len(cfdControlSelected.Tag) > 10 And Mid(cfdControlSelected.Tag, 7, 1) = "S" Then
-                            cfdNombreTablaTag = Microsoft.VisualBasic.Right(Trim(cfdControlSelected.Tag), Len(cfdControlSelected.Tag) - 10)
+                            cfdNombreTablaTag = Microsoft.VisualBasic.Mid(Trim(cfdControlSelected.Tag), 11)
                             For Each cfdSCaracter In cfdNombreTablaTag
                                 If cfdSCaracter = "@" Then
                                     cfdValorCampo = Microsoft.VisualBasic.Right(cfdNombreTablaTag, Len(cfdNombreTablaTag) - (Len(cfdNombreCampoCompleto) + 1))
@@ -480,7 +480,7 @@ Partial Module ModuloControl
                 Case "NAVIGATIONVIEW"
                     Try
                         If Len(cfdControlSelected.Tag) > 10 And Mid(cfdControlSelected.Tag, 7, 1) = "S" Then
-                            cfdNombreTablaTag = Microsoft.VisualBasic.Right(Trim(cfdControlSelected.Tag), Len(cfdControlSelected.Tag) - 10)
+                            cfdNombreTablaTag = Microsoft.VisualBasic.Mid(Trim(cfdControlSelected.Tag), 11)
                             For Each cfdSCaracter In cfdNombreTablaTag
                                 If cfdSCaracter = "@" Then
                                     cfdValorCampo = Microsoft.VisualBasic.Right(cfdNombreTablaTag, Len(cfdNombreTablaTag) - (Len(cfdNombreCampoCompleto) + 1))
@@ -501,7 +501,7 @@ Partial Module ModuloControl
                 Case "MONTHCALENDARADV"
                     Try
                         If Len(cfdControlSelected.Tag) > 10 And Mid(cfdControlSelected.Tag, 7, 1) = "S" Then
-                            cfdNombreTablaTag = Microsoft.VisualBasic.Right(Trim(cfdControlSelected.Tag), Len(cfdControlSelected.Tag) - 10)
+                            cfdNombreTablaTag = Microsoft.VisualBasic.Mid(Trim(cfdControlSelected.Tag), 11)
                             For Each cfdSCaracter In cfdNombreTablaTag
                                 If cfdSCaracter = "@" Then
                                     cfdValorCampo = Microsoft.VisualBasic.Right(cfdNombreTablaTag, Len(cfdNombreTablaTag) - (Len(cfdNombreCampoCompleto) + 1))
@@ -522,7 +522,7 @@ Partial Module ModuloControl
                 Case "FONTCOMBOBOX"
                     Try
                         If Len(cfdControlSelected.Tag) > 10 And Mid(cfdControlSelected.Tag, 7, 1) = "S" Then
-                            cfdNombreTablaTag = Microsoft.VisualBasic.Right(Trim(cfdControlSelected.Tag), Len(cfdControlSelected.Tag) - 10)
+                            cfdNombreTablaTag = Microsoft.VisualBasic.Mid(Trim(cfdControlSelected.Tag), 11)
                             For Each cfdSCaracter In cfdNombreTablaTag
                                 If cfdSCaracter = "@" Then
                                     cfdValorCampo = Microsoft.VisualBasic.Right(cfdNombreTablaTag, Len(cfdNombreTablaTag) - (Len(cfdNombreCampoCompleto) + 1))
@@ -543,7 +543,7 @@ Partial Module ModuloControl
                 Case "FONTLISTBOX"
                     Try
                         If Len(cfdControlSelected.Tag) > 10 And Mid(cfdControlSelected.Tag, 7, 1) = "S" Then
-                            cfdNombreTablaTag = Microsoft.VisualBasic.Right(Trim(cfdControlSelected.Tag), Len(cfdControlSelected.Tag) - 10)
+                            cfdNombreTablaTag = Microsoft.VisualBasic.Mid(Trim(cfdControlSelected.Tag), 11)
                             For Each cfdSCaracter In cfdNombreTablaTag
                                 If cfdSCaracter = "@" Then
                                     cfdValorCampo = Microsoft.VisualBasic.Right(cfdNombreTablaTag, Len(cfdNombreTablaTag) - (Len(cfdNombreCampoCompleto) + 1))
@@ -564,7 +564,7 @@ Partial Module ModuloControl
                 Case "TRACKBAREX"
                     Try
                         If Len(cfdControlSelected.Tag) > 10 And Mid(cfdControlSelected.Tag, 7, 1) = "S" Then
-                            cfdNombreTablaTag = Microsoft.VisualBasic.Right(Trim(cfdControlSelected.Tag), Len(cfdControlSelected.Tag) - 10)
+                            cfdNombreTablaTag = Microsoft.VisualBasic.Mid(Trim(cfdControlSelected.Tag), 11)
                             For Each cfdSCaracter In cfdNombreTablaTag
                                 If cfdSCaracter = "@" Then
                                     cfdValorCampo = Microsoft.VisualBasic.Right(cfdNombreTablaTag, Len(cfdNombreTablaTag) - (Len(cfdNombreCampoCompleto) + 1))
@@ -585,7 +585,7 @@ Partial Module ModuloControl
                 Case "DOMAINUPDOWNEXT"
                     Try
                         If Len(cfdControlSelected.Tag) > 10 And Mid(cfdControlSelected.Tag, 7, 1) = "S" Then
-                            cfdNombreTablaTag = Microsoft.VisualBasic.Right(Trim(cfdControlSelected.Tag), Len(cfdControlSelected.Tag) - 10)
+                            cfdNombreTablaTag = Microsoft.VisualBasic.Mid(Trim(cfdControlSelected.Tag), 11)
                             For Each cfdSCaracter In cfdNombreTablaTag
                                 If cfdSCaracter = "@" Then
                                     cfdValorCampo = Microsoft.VisualBasic.Right(cfdNombreTablaTag, Len(cfdNombreTablaTag) - (Len(cfdNombreCampoCompleto) + 1))
@@ -606,7 +606,7 @@ Partial Module ModuloControl
                 Case "COLORUICONTROL"
                     Try
                         If Len(cfdControlSelected.Tag) > 10 And Mid(cfdControlSelected.Tag, 7, 1) = "S" Then
-                            cfdNombreTablaTag = Microsoft.VisualBasic.Right(Trim(cfdControlSelected.Tag), Len(cfdControlSelected.Tag) - 10)
+                            cfdNombreTablaTag = Microsoft.VisualBasic.Mid(Trim(cfdControlSelected.Tag), 11)
                             For Each cfdSCaracter In cfdNombreTablaTag
                                 If cfdSCaracter = "@" Then
                                     cfdValorCampo = Microsoft.VisualBasic.Right(cfdNombreTablaTag, Len(cfdNombreTablaTag) - (Len(cfdNombreCampoCompleto) + 1))
@@ -627,7 +627,7 @@ Partial Module ModuloControl
                 Case "GRIDAWARETEXTBOX"
                     Try
                         If Len(cfdControlSelected.Tag) > 10 And Mid(cfdControlSelected.Tag, 7, 1) = "S" Then
-                            cfdNombreTablaTag = Microsoft.VisualBasic.Right(Trim(cfdControlSelected.Tag), Len(cfdControlSelected.Tag) - 10)
+                            cfdNombreTablaTag = Microsoft.VisualBasic.Mid(Trim(cfdControlSelected.Tag), 11)
                             For Each cfdSCaracter In cfdNombreTablaTag
                                 If cfdSCaracter = "@" Then
                                     cfdValorCampo = Microsoft.VisualBasic.Right(cfdNombreTablaTag, Len(cfdNombreTablaTag) - (Len(cfdNombreCampoCompleto) + 1))
