@@ -22,7 +22,7 @@ Partial Module ModuloControl
             ' Matching uses the short runtime type name only, in upper case. A class derived from
             ' TextBox under another name matches no Case, and two types with the same name in
             ' different namespaces share one branch.
-            Select Case stdControlSelected.GetType.Name.ToUpper
+            Select Case stdControlSelected.GetType.Name.ToUpperInvariant
                 Case "TEXTBOX"
                     Dim stdCaracterControl As Char
                     Try
@@ -31,10 +31,10 @@ Partial Module ModuloControl
                         ' one must remain.
                         If Len(stdControlSelected.Tag) > 10 Then
                             ' The first 10 characters are dropped and the rest is kept. For
-                            ' example, Tag "ABCDEFGHIJORDERS@QTY" has 20 characters, so Right
-                            ' takes the last 10, giving "ORDERS@QTY". Trim is applied to the tag,
-                            ' but the count comes from the untrimmed length.
-                            stdCanal = Right(Trim(stdControlSelected.Tag), Len(stdControlSelected.Tag) - 10)
+                            ' example, Tag "ABCDEFGHIJORDERS@QTY" has 20 characters, so Mid
+                            ' keeps the last 10, giving "ORDERS@QTY". Trim is applied to the tag
+                            ' before the first 10 characters are dropped.
+                            stdCanal = Mid(Trim(stdControlSelected.Tag), 11)
                             ' Only the text before the first '@' becomes the table name:
                             ' "ORDERS@QTY" gives "ORDERS". With no '@', the whole remainder is the
                             ' name.
@@ -71,7 +71,7 @@ Partial Module ModuloControl
                     Dim stdCaracterControl As Char
                     Try
                         If Len(stdControlSelected.Tag) > 10 Then
-                            stdCanal = Right(Trim(stdControlSelected.Tag), Len(stdControlSelected.Tag) - 10)
+                            stdCanal = Mid(Trim(stdControlSelected.Tag), 11)
                             For Each stdCaracterControl In stdCanal
                                 If stdCaracterControl = "@" Then
                                     Right(stdCanal, Len(stdCanal) - (Len(stdDato) + 1))
@@ -227,7 +227,7 @@ Partial Module ModuloControl
                         If Len(stdControlSelected.Tag) > 10 Then
                             ' The same 10-character offset applies as in the TextBox branch, so
                             ' tags for these types must follow the same layout.
-                            stdCanal = Right(Trim(stdControlSelected.Tag), Len(stdControlSelected.Tag) - 10)
+                            stdCanal = Mid(Trim(stdControlSelected.Tag), 11)
                             For Each stdCaracterControl In stdCanal
                                 If stdCaracterControl = "@" Then
                                     Right(stdCanal, Len(stdCanal) - (Len(stdDato) + 1))
@@ -254,7 +254,7 @@ Partial Module ModuloControl
                     Dim stdCaracterControl As Char
                     Try
                         If Len(stdControlSelected.Tag) > 10 Then
-                            stdCanal = Right(Trim(stdControlSelected.Tag), Len(stdControlSelected.Tag) - 10)
+                            stdCanal = Mid(Trim(stdControlSelected.Tag), 11)
                             For Each stdCaracterControl In stdCanal
                                 If stdCaracterControl = "@" Then
                                     Right(stdCanal, Len(stdCanal) - (Len(stdDato) + 1))
@@ -277,7 +277,7 @@ Partial Module ModuloControl
                     Dim stdCaracterControl As Char
                     Try
                         If Len(stdControlSelected.Tag) > 10 Then
-                            stdCanal = Right(Trim(stdControlSelected.Tag), Len(stdControlSelected.Tag) - 10)
+                            stdCanal = Mid(Trim(stdControlSelected.Tag), 11)
                             For Each stdCaracterControl In stdCanal
                                 If stdCaracterControl = "@" Then
                                     Right(stdCanal, Len(stdCanal) - (Len(stdDato) + 1))
@@ -300,7 +300,7 @@ Partial Module ModuloControl
                     Dim stdCaracterControl As Char
                     Try
                         If Len(stdControlSelected.Tag) > 10 Then
-                            stdCanal = Right(Trim(stdControlSelected.Tag), Len(stdControlSelected.Tag) - 10)
+                            stdCanal = Mid(Trim(stdControlSelected.Tag), 11)
                             For Each stdCaracterControl In stdCanal
                                 If stdCaracterControl = "@" Then
                                     Right(stdCanal, Len(stdCanal) - (Len(stdDato) + 1))
@@ -323,7 +323,7 @@ Partial Module ModuloControl
                     Dim stdCaracterControl As Char
                     Try
                         If Len(stdControlSelected.Tag) > 10 Then
-                            stdCanal = Right(Trim(stdControlSelected.Tag), Len(stdControlSelected.Tag) - 10)
+                            stdCanal = Mid(Trim(stdControlSelected.Tag), 11)
                             For Each stdCaracterControl In stdCanal
                                 If stdCaracterControl = "@" Then
                                     Right(stdCanal, Len(stdCanal) - (Len(stdDato) + 1))
@@ -348,7 +348,7 @@ Partial Module ModuloControl
                     Dim stdCaracterControl As Char
                     Try
                         If Len(stdControlSelected.Tag) > 10 Then
-                            stdCanal = Right(Trim(stdControlSelected.Tag), Len(stdControlSelected.Tag) - 10)
+                            stdCanal = Mid(Trim(stdControlSelected.Tag), 11)
                             For Each stdCaracterControl In stdCanal
                                 If stdCaracterControl = "@" Then
                                     Right(stdCanal, Len(stdCanal) - (Len(stdDato) + 1))
@@ -371,7 +371,7 @@ Partial Module ModuloControl
                     Dim stdCaracterControl As Char
                     Try
                         If Len(stdControlSelected.Tag) > 10 Then
-                            stdCanal = Right(Trim(stdControlSelected.Tag), Len(stdControlSelected.Tag) - 10)
+                            stdCanal = Mid(Trim(stdControlSelected.Tag), 11)
                             For Each stdCaracterControl In stdCanal
                                 If stdCaracterControl = "@" Then
                                     Right(stdCanal, Len(stdCanal) - (Len(stdDato) + 1))
@@ -394,7 +394,7 @@ Partial Module ModuloControl
                     Dim stdCaracterControl As Char
                     Try
                         If Len(stdControlSelected.Tag) > 10 Then
-                            stdCanal = Right(Trim(stdControlSelected.Tag), Len(stdControlSelected.Tag) - 10)
+                            stdCanal = Mid(Trim(stdControlSelected.Tag), 11)
                             For Each stdCaracterControl In stdCanal
                                 If stdCaracterControl = "@" Then
                                     Right(stdCanal, Len(stdCanal) - (Len(stdDato) + 1))
@@ -417,7 +417,7 @@ Partial Module ModuloControl
                     Dim stdCaracterControl As Char
                     Try
                         If Len(stdControlSelected.Tag) > 10 Then
-                            stdCanal = Right(Trim(stdControlSelected.Tag), Len(stdControlSelected.Tag) - 10)
+                            stdCanal = Mid(Trim(stdControlSelected.Tag), 11)
                             For Each stdCaracterControl In stdCanal
                                 If stdCaracterControl = "@" Then
                                     Right(stdCanal, Len(stdCanal) - (Len(stdDato) + 1))
@@ -440,7 +440,7 @@ Partial Module ModuloControl
                     Dim stdCaracterControl As Char
                     Try
                         If Len(stdControlSelected.Tag) > 10 Then
-                            stdCanal = Right(Trim(stdControlSelected.Tag), Len(stdControlSelected.Tag) - 10)
+                            stdCanal = Mid(Trim(stdControlSelected.Tag), 11)
                             For Each stdCaracterControl In stdCanal
                                 If stdCaracterControl = "@" Then
                                     Right(stdCanal, Len(stdCanal) - (Len(stdDato) + 1))
@@ -463,7 +463,7 @@ Partial Module ModuloControl
                     Dim stdCaracterControl As Char
                     Try
                         If Len(stdControlSelected.Tag) > 10 Then
-                            stdCanal = Right(Trim(stdControlSelected.Tag), Len(stdControlSelected.Tag) - 10)
+                            stdCanal = Mid(Trim(stdControlSelected.Tag), 11)
                             For Each stdCaracterControl In stdCanal
                                 If stdCaracterControl = "@" Then
                                     Right(stdCanal, Len(stdCanal) - (Len(stdDato) + 1))
@@ -486,7 +486,7 @@ Partial Module ModuloControl
                     Dim stdCaracterControl As Char
                     Try
                         If Len(stdControlSelected.Tag) > 10 Then
-                            stdCanal = Right(Trim(stdControlSelected.Tag), Len(stdControlSelected.Tag) - 10)
+                            stdCanal = Mid(Trim(stdControlSelected.Tag), 11)
                             For Each stdCaracterControl In stdCanal
                                 If stdCaracterControl = "@" Then
                                     Right(stdCanal, Len(stdCanal) - (Len(stdDato) + 1))
@@ -509,7 +509,7 @@ Partial Module ModuloControl
                     Dim stdCaracterControl As Char
                     Try
                         If Len(stdControlSelected.Tag) > 10 Then
-                            stdCanal = Right(Trim(stdControlSelected.Tag), Len(stdControlSelected.Tag) - 10)
+                            stdCanal = Mid(Trim(stdControlSelected.Tag), 11)
                             For Each stdCaracterControl In stdCanal
                                 If stdCaracterControl = "@" Then
                                     Right(stdCanal, Len(stdCanal) - (Len(stdDato) + 1))
@@ -533,7 +533,7 @@ Partial Module ModuloControl
                     Dim stdCaracterControl As Char
                     Try
                         If Len(stdControlSelected.Tag) > 10 Then
-                            stdCanal = Right(Trim(stdControlSelected.Tag), Len(stdControlSelected.Tag) - 10)
+                            stdCanal = Mid(Trim(stdControlSelected.Tag), 11)
                             For Each stdCaracterControl In stdCanal
                                 If stdCaracterControl = "@" Then
                                     Right(stdCanal, Len(stdCanal) - (Len(stdDato) + 1))
@@ -556,7 +556,7 @@ Partial Module ModuloControl
                     Dim stdCaracterControl As Char
                     Try
                         If Len(stdControlSelected.Tag) > 10 Then
-                            stdCanal = Right(Trim(stdControlSelected.Tag), Len(stdControlSelected.Tag) - 10)
+                            stdCanal = Mid(Trim(stdControlSelected.Tag), 11)
                             For Each stdCaracterControl In stdCanal
                                 If stdCaracterControl = "@" Then
                                     Right(stdCanal, Len(stdCanal) - (Len(stdDato) + 1))
@@ -579,7 +579,7 @@ Partial Module ModuloControl
                     Dim stdCaracterControl As Char
                     Try
                         If Len(stdControlSelected.Tag) > 10 Then
-                            stdCanal = Right(Trim(stdControlSelected.Tag), Len(stdControlSelected.Tag) - 10)
+                            stdCanal = Mid(Trim(stdControlSelected.Tag), 11)
                             For Each stdCaracterControl In stdCanal
                                 If stdCaracterControl = "@" Then
                                     Right(stdCanal, Len(stdCanal) - (Len(stdDato) + 1))
@@ -602,7 +602,7 @@ Partial Module ModuloControl
                     Dim stdCaracterControl As Char
                     Try
                         If Len(stdControlSelected.Tag) > 10 Then
-                            stdCanal = Right(Trim(stdControlSelected.Tag), Len(stdControlSelected.Tag) - 10)
+                            stdCanal = Mid(Trim(stdControlSelected.Tag), 11)
                             For Each stdCaracterControl In stdCanal
                                 If stdCaracterControl = "@" Then
                                     Right(stdCanal, Len(stdCanal) - (Len(stdDato) + 1))
@@ -625,7 +625,7 @@ Partial Module ModuloControl
                     Dim stdCaracterControl As Char
                     Try
                         If Len(stdControlSelected.Tag) > 10 Then
-                            stdCanal = Right(Trim(stdControlSelected.Tag), Len(stdControlSelected.Tag) - 10)
+                            stdCanal = Mid(Trim(stdControlSelected.Tag), 11)
                             For Each stdCaracterControl In stdCanal
                                 If stdCaracterControl = "@" Then
                                     Right(stdCanal, Len(stdCanal) - (Len(stdDato) + 1))
@@ -648,7 +648,7 @@ Partial Module ModuloControl
                     Dim stdCaracterControl As Char
                     Try
                         If Len(stdControlSelected.Tag) > 10 Then
-                            stdCanal = Right(Trim(stdControlSelected.Tag), Len(stdControlSelected.Tag) - 10)
+                            stdCanal = Mid(Trim(stdControlSelected.Tag), 11)
                             For Each stdCaracterControl In stdCanal
                                 If stdCaracterControl = "@" Then
                                     Right(stdCanal, Len(stdCanal) - (Len(stdDato) + 1))
@@ -671,7 +671,7 @@ Partial Module ModuloControl
                     Dim stdCaracterControl As Char
                     Try
                         If Len(stdControlSelected.Tag) > 10 Then
-                            stdCanal = Right(Trim(stdControlSelected.Tag), Len(stdControlSelected.Tag) - 10)
+                            stdCanal = Mid(Trim(stdControlSelected.Tag), 11)
                             For Each stdCaracterControl In stdCanal
                                 If stdCaracterControl = "@" Then
                                     Right(stdCanal, Len(stdCanal) - (Len(stdDato) + 1))
@@ -694,7 +694,7 @@ Partial Module ModuloControl
                     Dim stdCaracterControl As Char
                     Try
                         If Len(stdControlSelected.Tag) > 10 Then
-                            stdCanal = Right(Trim(stdControlSelected.Tag), Len(stdControlSelected.Tag) - 10)
+                            stdCanal = Mid(Trim(stdControlSelected.Tag), 11)
                             For Each stdCaracterControl In stdCanal
                                 If stdCaracterControl = "@" Then
                                     Right(stdCanal, Len(stdCanal) - (Len(stdDato) + 1))
@@ -721,7 +721,7 @@ Partial Module ModuloControl
                         ' A button with a short or missing Tag is never touched and the call
                         ' returns Nothing.
                         If Len(stdControlSelected.Tag) > 10 Then
-                            stdCanal = Right(Trim(stdControlSelected.Tag), Len(stdControlSelected.Tag) - 10)
+                            stdCanal = Mid(Trim(stdControlSelected.Tag), 11)
                             For Each stdCaracterControl In stdCanal
                                 If stdCaracterControl = "@" Then
                                     Right(stdCanal, Len(stdCanal) - (Len(stdDato) + 1))
