@@ -30,7 +30,7 @@ Partial Module ModuloControl
             ' The match is on the simple runtime type name, upper-cased. The namespace is ignored,
             ' and a subclass with a different name does not match its base type. Any type not
             ' listed here reaches Case Else and returns "".
-            Select Case abcControlSelected.GetType.Name.ToUpper
+            Select Case abcControlSelected.GetType.Name.ToUpperInvariant
 
                 ' All the handled cases read the tag the same way: a 10-character prefix, then the
                 ' table name, then "@", then the field name. The only difference between cases is
@@ -42,12 +42,11 @@ Partial Module ModuloControl
                         ' (Mid is 1-based). And does not short-circuit, so Mid is still evaluated
                         ' when the tag is 10 characters or shorter.
                         If Len(abcControlSelected.Tag) > 10 And Mid(abcControlSelected.Tag, 3, 1) = "S" Then
-                            ' Trim is applied to the tag, but the count to keep comes from the
-                            ' untrimmed length. For an exact cut, the tag must have no surrounding
-                            ' spaces. Example: a tag of 23 characters plus two trailing spaces has
-                            ' length 25. It trims to 23, and the last 15 of those are kept, so two
-                            ' prefix characters end up at the front of the table name.
-                            lvStrTagAuxiliar = Microsoft.VisualBasic.Strings.Right(Microsoft.VisualBasic.Strings.Trim(abcControlSelected.Tag), Len(abcControlSelected.Tag) - 10)
+                            ' Trim is applied to the tag, and the prefix is cut from the trimmed
+                            ' text, so surrounding spaces do not reach the names. Example: a tag
+                            ' of 23 characters plus two trailing spaces has length 25. It trims
+                            ' to 23, and the 13 characters after the prefix are kept.
+                            lvStrTagAuxiliar = Microsoft.VisualBasic.Strings.Mid(Microsoft.VisualBasic.Strings.Trim(abcControlSelected.Tag), 11)
                             ' Characters before the first "@" form the table name. Any later "@"
                             ' stays in the field part. With no "@" at all, the whole tail becomes
                             ' the table name and the field stays empty.
@@ -108,13 +107,12 @@ Partial Module ModuloControl
                         MsgBox("Error, Ctrl: " & abcControlSelected.Name, MsgBoxStyle.Critical)
                     End Try
 
-                ' This case trims the tag the same way as TEXTBOX, so the same
-                ' no-surrounding-spaces rule applies.
+                ' This case trims the tag the same way as TEXTBOX.
                 Case "MASKEDTEXTBOX"
 
                     Try
                         If Len(abcControlSelected.Tag) > 10 And Mid(abcControlSelected.Tag, 3, 1) = "S" Then
-                            lvStrTagAuxiliar = Microsoft.VisualBasic.Strings.Right(Microsoft.VisualBasic.Strings.Trim(abcControlSelected.Tag), Len(abcControlSelected.Tag) - 10)
+                            lvStrTagAuxiliar = Microsoft.VisualBasic.Strings.Mid(Microsoft.VisualBasic.Strings.Trim(abcControlSelected.Tag), 11)
                             For Each chrAux As Char In lvStrTagAuxiliar
                                 If chrAux = "@" Then
                                     lvStrCampoAuxiliar = Strings.Right(lvStrTagAuxiliar, Len(lvStrTagAuxiliar) - Len(lvStrTablaAuxiliar))
@@ -206,13 +204,12 @@ Partial Module ModuloControl
                         MsgBox("Error, Ctrl: " & abcControlSelected.Name, MsgBoxStyle.Critical)
                     End Try
 
-                ' The tag is trimmed before cutting, with the count taken from the untrimmed
-                ' length, as in TEXTBOX.
+                ' The tag is trimmed before cutting, as in TEXTBOX.
                 Case "TEXTBOXEXT"
 
                     Try
                         If Len(abcControlSelected.Tag) > 10 And Mid(abcControlSelected.Tag, 3, 1) = "S" Then
-                            lvStrTagAuxiliar = Microsoft.VisualBasic.Strings.Right(Microsoft.VisualBasic.Strings.Trim(abcControlSelected.Tag), Len(abcControlSelected.Tag) - 10)
+                            lvStrTagAuxiliar = Microsoft.VisualBasic.Strings.Mid(Microsoft.VisualBasic.Strings.Trim(abcControlSelected.Tag), 11)
                             For Each chrAux As Char In lvStrTagAuxiliar
                                 If chrAux = "@" Then
                                     lvStrCampoAuxiliar = Strings.Right(lvStrTagAuxiliar, Len(lvStrTagAuxiliar) - Len(lvStrTablaAuxiliar))
@@ -230,13 +227,12 @@ Partial Module ModuloControl
                         MsgBox("Error, Ctrl : " & abcControlSelected.Name, MsgBoxStyle.Critical)
                     End Try
 
-                ' The tag is trimmed before cutting, with the count taken from the untrimmed
-                ' length, as in TEXTBOX.
+                ' The tag is trimmed before cutting, as in TEXTBOX.
                 Case "CURRENCYTEXTBOX"
 
                     Try
                         If Len(abcControlSelected.Tag) > 10 And Mid(abcControlSelected.Tag, 3, 1) = "S" Then
-                            lvStrTagAuxiliar = Microsoft.VisualBasic.Strings.Right(Microsoft.VisualBasic.Strings.Trim(abcControlSelected.Tag), Len(abcControlSelected.Tag) - 10)
+                            lvStrTagAuxiliar = Microsoft.VisualBasic.Strings.Mid(Microsoft.VisualBasic.Strings.Trim(abcControlSelected.Tag), 11)
                             For Each chrAux As Char In lvStrTagAuxiliar
                                 If chrAux = "@" Then
                                     lvStrCampoAuxiliar = Strings.Right(lvStrTagAuxiliar, Len(lvStrTagAuxiliar) - Len(lvStrTablaAuxiliar))
@@ -254,13 +250,12 @@ Partial Module ModuloControl
                         MsgBox("Error, Ctrl : " & abcControlSelected.Name, MsgBoxStyle.Critical)
                     End Try
 
-                ' The tag is trimmed before cutting, with the count taken from the untrimmed
-                ' length, as in TEXTBOX.
+                ' The tag is trimmed before cutting, as in TEXTBOX.
                 Case "CURRENCYEDIT"
 
                     Try
                         If Len(abcControlSelected.Tag) > 10 And Mid(abcControlSelected.Tag, 3, 1) = "S" Then
-                            lvStrTagAuxiliar = Microsoft.VisualBasic.Strings.Right(Microsoft.VisualBasic.Strings.Trim(abcControlSelected.Tag), Len(abcControlSelected.Tag) - 10)
+                            lvStrTagAuxiliar = Microsoft.VisualBasic.Strings.Mid(Microsoft.VisualBasic.Strings.Trim(abcControlSelected.Tag), 11)
                             For Each chrAux As Char In lvStrTagAuxiliar
                                 If chrAux = "@" Then
                                     lvStrCampoAuxiliar = Strings.Right(lvStrTagAuxiliar, Len(lvStrTagAuxiliar) - Len(lvStrTablaAuxiliar))
@@ -278,13 +273,12 @@ Partial Module ModuloControl
                         MsgBox("Error, Ctrl : " & abcControlSelected.Name, MsgBoxStyle.Critical)
                     End Try
 
-                ' The tag is trimmed before cutting, with the count taken from the untrimmed
-                ' length, as in TEXTBOX.
+                ' The tag is trimmed before cutting, as in TEXTBOX.
                 Case "PERCENTTEXTBOX"
 
                     Try
                         If Len(abcControlSelected.Tag) > 10 And Mid(abcControlSelected.Tag, 3, 1) = "S" Then
-                            lvStrTagAuxiliar = Microsoft.VisualBasic.Strings.Right(Microsoft.VisualBasic.Strings.Trim(abcControlSelected.Tag), Len(abcControlSelected.Tag) - 10)
+                            lvStrTagAuxiliar = Microsoft.VisualBasic.Strings.Mid(Microsoft.VisualBasic.Strings.Trim(abcControlSelected.Tag), 11)
                             For Each chrAux As Char In lvStrTagAuxiliar
                                 If chrAux = "@" Then
                                     lvStrCampoAuxiliar = Strings.Right(lvStrTagAuxiliar, Len(lvStrTagAuxiliar) - Len(lvStrTablaAuxiliar))
@@ -302,13 +296,12 @@ Partial Module ModuloControl
                         MsgBox("Error, Ctrl : " & abcControlSelected.Name, MsgBoxStyle.Critical)
                     End Try
 
-                ' The tag is trimmed before cutting, with the count taken from the untrimmed
-                ' length, as in TEXTBOX.
+                ' The tag is trimmed before cutting, as in TEXTBOX.
                 Case "MASKEDEDITBOX"
 
                     Try
                         If Len(abcControlSelected.Tag) > 10 And Mid(abcControlSelected.Tag, 3, 1) = "S" Then
-                            lvStrTagAuxiliar = Microsoft.VisualBasic.Strings.Right(Microsoft.VisualBasic.Strings.Trim(abcControlSelected.Tag), Len(abcControlSelected.Tag) - 10)
+                            lvStrTagAuxiliar = Microsoft.VisualBasic.Strings.Mid(Microsoft.VisualBasic.Strings.Trim(abcControlSelected.Tag), 11)
                             For Each chrAux As Char In lvStrTagAuxiliar
                                 If chrAux = "@" Then
                                     lvStrCampoAuxiliar = Strings.Right(lvStrTagAuxiliar, Len(lvStrTagAuxiliar) - Len(lvStrTablaAuxiliar))
