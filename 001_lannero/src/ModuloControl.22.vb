@@ -28,7 +28,7 @@ Partial Module ModuloControl
         Try
             ' Matching uses the exact runtime class name in upper case. A class derived from
             ' TextBox under another name falls into no Case and returns Nothing.
-            Select Case (sddControlSelected.GetType.Name.ToUpper)
+            Select Case (sddControlSelected.GetType.Name.ToUpperInvariant)
                     'GUI
                 Case "AXMASKEDBOX", "DATAGRID"
                 Case "BUTTON"
@@ -54,7 +54,7 @@ Partial Module ModuloControl
                             FindStoreProcFieldLink(tmpValorNumeroParametro, sddStoreProc) = True Then
                             Dim j As Char
                             ' This drops the 10-character prefix and leaves "table@field".
-                            tmpNombreCampoFromTAG2 = Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Trim(sddControlSelected.Tag), Len(sddControlSelected.Tag) - 10)
+                            tmpNombreCampoFromTAG2 = Microsoft.VisualBasic.Mid(Microsoft.VisualBasic.Trim(sddControlSelected.Tag), 11)
                             ' Characters before the first "@" build the table name. With no "@",
                             ' the whole tail becomes the table and the field stays empty. A second
                             ' "@" stays inside the field part.
@@ -136,7 +136,7 @@ Partial Module ModuloControl
                             Mid(sddControlSelected.Tag, 8, 1) <> "N" And Mid(sddControlSelected.Tag, 8, 1) <> "X" And _
                             FindStoreProcFieldLink(tmpValorNumeroParametro, sddStoreProc) = True Then
                             Dim j As Char
-                            tmpNombreCampoFromTAG2 = Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Trim(sddControlSelected.Tag), Len(sddControlSelected.Tag) - 10)
+                            tmpNombreCampoFromTAG2 = Microsoft.VisualBasic.Mid(Microsoft.VisualBasic.Trim(sddControlSelected.Tag), 11)
                             For Each j In tmpNombreCampoFromTAG2
                                 If CStr(j) = "@" Then
                                     tmpNombreCampoFromTAG = Microsoft.VisualBasic.Right(tmpNombreCampoFromTAG2, Len(tmpNombreCampoFromTAG2) - Len(tmpNombreTablaFromTAG))
@@ -350,7 +350,7 @@ Partial Module ModuloControl
                             Mid(sddControlSelected.Tag, 8, 1) <> "N" And Mid(sddControlSelected.Tag, 8, 1) <> "X" And _
                             FindStoreProcFieldLink(tmpValorNumeroParametro, sddStoreProc) = True Then
                             Dim j As Char
-                            tmpNombreCampoFromTAG2 = Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Trim(sddControlSelected.Tag), Len(sddControlSelected.Tag) - 10)
+                            tmpNombreCampoFromTAG2 = Microsoft.VisualBasic.Mid(Microsoft.VisualBasic.Trim(sddControlSelected.Tag), 11)
                             For Each j In tmpNombreCampoFromTAG2
                                 If CStr(j) = "@" Then
                                     tmpNombreCampoFromTAG = Microsoft.VisualBasic.Right(tmpNombreCampoFromTAG2, Len(tmpNombreCampoFromTAG2) - Len(tmpNombreTablaFromTAG))
@@ -399,7 +399,7 @@ Partial Module ModuloControl
                             Mid(sddControlSelected.Tag, 8, 1) <> "N" And Mid(sddControlSelected.Tag, 8, 1) <> "X" And _
                             FindStoreProcFieldLink(tmpValorNumeroParametro, sddStoreProc) = True Then
                             Dim j As Char
-                            tmpNombreCampoFromTAG2 = Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Trim(sddControlSelected.Tag), Len(sddControlSelected.Tag) - 10)
+                            tmpNombreCampoFromTAG2 = Microsoft.VisualBasic.Mid(Microsoft.VisualBasic.Trim(sddControlSelected.Tag), 11)
                             For Each j In tmpNombreCampoFromTAG2
                                 If CStr(j) = "@" Then
                                     tmpNombreCampoFromTAG = Microsoft.VisualBasic.Right(tmpNombreCampoFromTAG2, Len(tmpNombreCampoFromTAG2) - Len(tmpNombreTablaFromTAG))
@@ -452,7 +452,7 @@ Partial Module ModuloControl
                             Mid(sddControlSelected.Tag, 8, 1) <> "N" And Mid(sddControlSelected.Tag, 8, 1) <> "X" And _
                             FindStoreProcFieldLink(tmpValorNumeroParametro, sddStoreProc) = True Then
                             Dim j As Char
-                            tmpNombreCampoFromTAG2 = Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Trim(sddControlSelected.Tag), Len(sddControlSelected.Tag) - 10)
+                            tmpNombreCampoFromTAG2 = Microsoft.VisualBasic.Mid(Microsoft.VisualBasic.Trim(sddControlSelected.Tag), 11)
                             For Each j In tmpNombreCampoFromTAG2
                                 If CStr(j) = "@" Then
                                     tmpNombreCampoFromTAG = Microsoft.VisualBasic.Right(tmpNombreCampoFromTAG2, Len(tmpNombreCampoFromTAG2) - Len(tmpNombreTablaFromTAG))
@@ -497,7 +497,7 @@ Partial Module ModuloControl
                             Mid(sddControlSelected.Tag, 8, 1) <> "N" And Mid(sddControlSelected.Tag, 8, 1) <> "X" And _
                             FindStoreProcFieldLink(tmpValorNumeroParametro, sddStoreProc) = True Then
                             Dim j As Char
-                            tmpNombreCampoFromTAG2 = Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Trim(sddControlSelected.Tag), Len(sddControlSelected.Tag) - 10)
+                            tmpNombreCampoFromTAG2 = Microsoft.VisualBasic.Mid(Microsoft.VisualBasic.Trim(sddControlSelected.Tag), 11)
                             For Each j In tmpNombreCampoFromTAG2
                                 If CStr(j) = "@" Then
                                     tmpNombreCampoFromTAG = Microsoft.VisualBasic.Right(tmpNombreCampoFromTAG2, Len(tmpNombreCampoFromTAG2) - Len(tmpNombreTablaFromTAG))
@@ -548,7 +548,7 @@ Partial Module ModuloControl
                             Mid(sddControlSelected.Tag, 8, 1) <> "N" And Mid(sddControlSelected.Tag, 8, 1) <> "X" And _
                             FindStoreProcFieldLink(tmpValorNumeroParametro, sddStoreProc) = True Then
                             Dim j As Char
-                            tmpNombreCampoFromTAG2 = Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Trim(sddControlSelected.Tag), Len(sddControlSelected.Tag) - 10)
+                            tmpNombreCampoFromTAG2 = Microsoft.VisualBasic.Mid(Microsoft.VisualBasic.Trim(sddControlSelected.Tag), 11)
                             For Each j In tmpNombreCampoFromTAG2
                                 If CStr(j) = "@" Then
                                     tmpNombreCampoFromTAG = Microsoft.VisualBasic.Right(tmpNombreCampoFromTAG2, Len(tmpNombreCampoFromTAG2) - Len(tmpNombreTablaFromTAG))
@@ -593,7 +593,7 @@ Partial Module ModuloControl
                             Mid(sddControlSelected.Tag, 8, 1) <> "N" And Mid(sddControlSelected.Tag, 8, 1) <> "X" And _
                             FindStoreProcFieldLink(tmpValorNumeroParametro, sddStoreProc) = True Then
                             Dim j As Char
-                            tmpNombreCampoFromTAG2 = Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Trim(sddControlSelected.Tag), Len(sddControlSelected.Tag) - 10)
+                            tmpNombreCampoFromTAG2 = Microsoft.VisualBasic.Mid(Microsoft.VisualBasic.Trim(sddControlSelected.Tag), 11)
                             For Each j In tmpNombreCampoFromTAG2
                                 If CStr(j) = "@" Then
                                     tmpNombreCampoFromTAG = Microsoft.VisualBasic.Right(tmpNombreCampoFromTAG2, Len(tmpNombreCampoFromTAG2) - Len(tmpNombreTablaFromTAG))
@@ -648,7 +648,7 @@ Partial Module ModuloControl
                             Mid(sddControlSelected.Tag, 8, 1) <> "N" And Mid(sddControlSelected.Tag, 8, 1) <> "X" And _
                             FindStoreProcFieldLink(tmpValorNumeroParametro, sddStoreProc) = True Then
                             Dim j As Char
-                            tmpNombreCampoFromTAG2 = Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Trim(sddControlSelected.Tag), Len(sddControlSelected.Tag) - 10)
+                            tmpNombreCampoFromTAG2 = Microsoft.VisualBasic.Mid(Microsoft.VisualBasic.Trim(sddControlSelected.Tag), 11)
                             For Each j In tmpNombreCampoFromTAG2
                                 If CStr(j) = "@" Then
                                     tmpNombreCampoFromTAG = Microsoft.VisualBasic.Right(tmpNombreCampoFromTAG2, Len(tmpNombreCampoFromTAG2) - Len(tmpNombreTablaFromTAG))
@@ -747,7 +747,7 @@ Partial Module ModuloControl
                             Mid(sddControlSelected.Tag, 8, 1) <> "N" And Mid(sddControlSelected.Tag, 8, 1) <> "X" And _
                             FindStoreProcFieldLink(tmpValorNumeroParametro, sddStoreProc) = True Then
                             Dim j As Char
-                            tmpNombreCampoFromTAG2 = Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Trim(sddControlSelected.Tag), Len(sddControlSelected.Tag) - 10)
+                            tmpNombreCampoFromTAG2 = Microsoft.VisualBasic.Mid(Microsoft.VisualBasic.Trim(sddControlSelected.Tag), 11)
                             For Each j In tmpNombreCampoFromTAG2
                                 If CStr(j) = "@" Then
                                     tmpNombreCampoFromTAG = Microsoft.VisualBasic.Right(tmpNombreCampoFromTAG2, Len(tmpNombreCampoFromTAG2) - Len(tmpNombreTablaFromTAG))
@@ -779,7 +779,7 @@ Partial Module ModuloControl
                             Mid(sddControlSelected.Tag, 8, 1) <> "N" And Mid(sddControlSelected.Tag, 8, 1) <> "X" And _
                             FindStoreProcFieldLink(tmpValorNumeroParametro, sddStoreProc) = True Then
                             Dim j As Char
-                            tmpNombreCampoFromTAG2 = Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Trim(sddControlSelected.Tag), Len(sddControlSelected.Tag) - 10)
+                            tmpNombreCampoFromTAG2 = Microsoft.VisualBasic.Mid(Microsoft.VisualBasic.Trim(sddControlSelected.Tag), 11)
                             For Each j In tmpNombreCampoFromTAG2
                                 If CStr(j) = "@" Then
                                     tmpNombreCampoFromTAG = Microsoft.VisualBasic.Right(tmpNombreCampoFromTAG2, Len(tmpNombreCampoFromTAG2) - Len(tmpNombreTablaFromTAG))
@@ -813,7 +813,7 @@ Partial Module ModuloControl
                             Mid(sddControlSelected.Tag, 8, 1) <> "N" And Mid(sddControlSelected.Tag, 8, 1) <> "X" And _
                             FindStoreProcFieldLink(tmpValorNumeroParametro, sddStoreProc) = True Then
                             Dim j As Char
-                            tmpNombreCampoFromTAG2 = Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Trim(sddControlSelected.Tag), Len(sddControlSelected.Tag) - 10)
+                            tmpNombreCampoFromTAG2 = Microsoft.VisualBasic.Mid(Microsoft.VisualBasic.Trim(sddControlSelected.Tag), 11)
                             For Each j In tmpNombreCampoFromTAG2
                                 If CStr(j) = "@" Then
                                     tmpNombreCampoFromTAG = Microsoft.VisualBasic.Right(tmpNombreCampoFromTAG2, Len(tmpNombreCampoFromTAG2) - Len(tmpNombreTablaFromTAG))
@@ -858,7 +858,8 @@ Partial Module ModuloControl
                             If tmpNombreTablaFromTAG.ToUpper = sddNombreTabla.ToUpper And _
                                 tmpNombreCampoFromTAG.ToUpper = sddNombreCampo.ToUpper Then
                                 m_lvStrNombreControlErrorCtrl = sddControlSelected.Name
-                                Dim tmpControl_Selected As CheckBox = sddControlSelected
+                                Dim tmpControl_Selected As Object = sddControlSelected
+                                tmpValor = tmpControl_Selected.Value
                                 Return tmpValor
                             End If
                         End If
