@@ -58,13 +58,13 @@ Partial Module ModuloControl
                     '-CHECKBOX
                     '-RADIOBUTON
 
-                    Select Case lcwFormulario.Controls(tlnIndiceControlFormulario).GetType().Name.ToUpper
+                    Select Case lcwFormulario.Controls(tlnIndiceControlFormulario).GetType().Name.ToUpperInvariant
                         ' Matching uses the exact runtime class name in upper case, without its
                         ' namespace. A control of a class derived from one of these under another
                         ' name reaches no Case and is skipped. DATAGRID matches only a class named
-                        ' DataGrid, not DataGridView. Buttons are handed over like data-entry
-                        ' controls.
-                        Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
+                        ' DataGrid, and DATAGRIDVIEW one named DataGridView. Buttons are handed over
+                        ' like data-entry controls.
+                        Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATAGRIDVIEW", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
 
                             lvControl = SetDataControlsCtrlDetails(lcwFormulario.Controls(tlnIndiceControlFormulario), _
                                                                     bcStrNombreTabla, _
@@ -98,7 +98,7 @@ Partial Module ModuloControl
                             'Primer nivel
 
                             For tlnIndiceControlLatExp = 0 To lcwFormulario.Controls(tlnIndiceControlFormulario).Controls.Count - 1
-                                Select Case lcwFormulario.Controls(tlnIndiceControlFormulario).Controls(tlnIndiceControlLatExp).GetType().Name.ToUpper
+                                Select Case lcwFormulario.Controls(tlnIndiceControlFormulario).Controls(tlnIndiceControlLatExp).GetType().Name.ToUpperInvariant
                                     Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
 
                                         lvControl = SetDataControlsCtrlDetails(lcwFormulario.Controls(tlnIndiceControlFormulario).Controls(tlnIndiceControlLatExp), _
@@ -118,7 +118,7 @@ Partial Module ModuloControl
                                         'Xpander Seguna Capa
                                         For tlnIndiceControlPanel = 0 To lcwFormulario.Controls(tlnIndiceControlFormulario).Controls(tlnIndiceControlLatExp).Controls.Count - 1
 
-                                            Select Case lcwFormulario.Controls(tlnIndiceControlFormulario).Controls(tlnIndiceControlLatExp).Controls(tlnIndiceControlPanel).GetType().Name.ToUpper
+                                            Select Case lcwFormulario.Controls(tlnIndiceControlFormulario).Controls(tlnIndiceControlLatExp).Controls(tlnIndiceControlPanel).GetType().Name.ToUpperInvariant
 
 
                                                 Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
@@ -139,7 +139,7 @@ Partial Module ModuloControl
 
                                         Dim tlnIndiceControlLatExpFil As Integer
                                         For tlnIndiceControlPanel = 0 To lcwFormulario.Controls(tlnIndiceControlFormulario).Controls(tlnIndiceControlLatExp).Controls.Count - 1
-                                            Select Case lcwFormulario.Controls(tlnIndiceControlFormulario).Controls(tlnIndiceControlLatExp).Controls(tlnIndiceControlPanel).GetType().Name.ToUpper
+                                            Select Case lcwFormulario.Controls(tlnIndiceControlFormulario).Controls(tlnIndiceControlLatExp).Controls(tlnIndiceControlPanel).GetType().Name.ToUpperInvariant
                                                 Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
 
                                                     lvControl = SetDataControlsCtrlDetails(lcwFormulario.Controls(tlnIndiceControlFormulario).Controls(tlnIndiceControlLatExp).Controls(tlnIndiceControlPanel), _
@@ -156,7 +156,7 @@ Partial Module ModuloControl
                                                     '* en caso de que sea un XPANDER
 
                                                     For tlnIndiceControlLatExpFil = 0 To lcwFormulario.Controls(tlnIndiceControlFormulario).Controls(tlnIndiceControlLatExp).Controls(tlnIndiceControlPanel).Controls.Count - 1
-                                                        Select Case lcwFormulario.Controls(tlnIndiceControlFormulario).Controls(tlnIndiceControlLatExp).Controls(tlnIndiceControlPanel).Controls(tlnIndiceControlLatExpFil).GetType().Name.ToUpper
+                                                        Select Case lcwFormulario.Controls(tlnIndiceControlFormulario).Controls(tlnIndiceControlLatExp).Controls(tlnIndiceControlPanel).Controls(tlnIndiceControlLatExpFil).GetType().Name.ToUpperInvariant
                                                             Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
 
                                                                 lvControl = SetDataControlsCtrlDetails(lcwFormulario.Controls(tlnIndiceControlFormulario).Controls(tlnIndiceControlLatExp).Controls(tlnIndiceControlPanel).Controls(tlnIndiceControlLatExpFil), _
@@ -190,12 +190,12 @@ Partial Module ModuloControl
                             For tlnIndiceControlesFormulario = 0 To lcwFormulario.Controls(tlnIndiceControlFormulario).Controls.Count - 1
 
                                 '**********Primer nivel tab
-                                Select Case lcwFormulario.Controls(tlnIndiceControlFormulario).Controls(tlnIndiceControlesFormulario).GetType().Name.ToUpper
+                                Select Case lcwFormulario.Controls(tlnIndiceControlFormulario).Controls(tlnIndiceControlesFormulario).GetType().Name.ToUpperInvariant
                                     Case "TABPAGE"
 
                                         For tlnIndiceControlTabPage = 0 To lcwFormulario.Controls(tlnIndiceControlFormulario).Controls(tlnIndiceControlesFormulario).Controls.Count - 1
 
-                                            Select Case lcwFormulario.Controls(tlnIndiceControlFormulario).Controls(tlnIndiceControlesFormulario).Controls(tlnIndiceControlTabPage).GetType().Name.ToUpper
+                                            Select Case lcwFormulario.Controls(tlnIndiceControlFormulario).Controls(tlnIndiceControlesFormulario).Controls(tlnIndiceControlTabPage).GetType().Name.ToUpperInvariant
                                                 Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
 
                                                     lvControl = SetDataControlsCtrlDetails(lcwFormulario.Controls(tlnIndiceControlFormulario).Controls(tlnIndiceControlesFormulario).Controls(tlnIndiceControlTabPage), _
@@ -212,7 +212,7 @@ Partial Module ModuloControl
                                                     'AQUI VIENE el GROUP BOX
                                                     For tlnIndiceGroupBox = 0 To lcwFormulario.Controls(tlnIndiceControlFormulario).Controls(tlnIndiceControlesFormulario).Controls(tlnIndiceControlTabPage).Controls.Count - 1
 
-                                                        Select Case lcwFormulario.Controls(tlnIndiceControlFormulario).Controls(tlnIndiceControlesFormulario).Controls(tlnIndiceControlTabPage).Controls(tlnIndiceGroupBox).GetType().Name.ToUpper
+                                                        Select Case lcwFormulario.Controls(tlnIndiceControlFormulario).Controls(tlnIndiceControlesFormulario).Controls(tlnIndiceControlTabPage).Controls(tlnIndiceGroupBox).GetType().Name.ToUpperInvariant
 
                                                             Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                                 lvControl = SetDataControlsCtrlDetails(lcwFormulario.Controls(tlnIndiceControlFormulario).Controls(tlnIndiceControlesFormulario).Controls(tlnIndiceControlTabPage).Controls(tlnIndiceGroupBox), _
@@ -234,7 +234,7 @@ Partial Module ModuloControl
 
                                                     'Quiere decir que vamos a buscar en los XPANDER
                                                     For tlnIndiceControlTabPageKind = 0 To lcwFormulario.Controls(tlnIndiceControlFormulario).Controls(tlnIndiceControlesFormulario).Controls(tlnIndiceControlTabPage).Controls.Count - 1
-                                                        Select Case lcwFormulario.Controls(tlnIndiceControlFormulario).Controls(tlnIndiceControlesFormulario).Controls(tlnIndiceControlTabPage).Controls(tlnIndiceControlTabPageKind).GetType().Name.ToUpper
+                                                        Select Case lcwFormulario.Controls(tlnIndiceControlFormulario).Controls(tlnIndiceControlesFormulario).Controls(tlnIndiceControlTabPage).Controls(tlnIndiceControlTabPageKind).GetType().Name.ToUpperInvariant
                                                             Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                                 lvControl = SetDataControlsCtrlDetails(lcwFormulario.Controls(tlnIndiceControlFormulario).Controls(tlnIndiceControlesFormulario).Controls(tlnIndiceControlTabPage).Controls(tlnIndiceControlTabPageKind), _
                                                                     bcStrNombreTabla, _
@@ -248,7 +248,7 @@ Partial Module ModuloControl
                                                                 Dim tlnpanel As Integer
                                                                 For tlnpanel = 0 To lcwFormulario.Controls(tlnIndiceControlFormulario).Controls(tlnIndiceControlesFormulario).Controls(tlnIndiceControlTabPage).Controls(tlnIndiceControlTabPageKind).Controls.Count - 1
 
-                                                                    Select Case lcwFormulario.Controls(tlnIndiceControlFormulario).Controls(tlnIndiceControlesFormulario).Controls(tlnIndiceControlTabPage).Controls(tlnIndiceControlTabPageKind).Controls(tlnpanel).GetType().Name.ToUpper
+                                                                    Select Case lcwFormulario.Controls(tlnIndiceControlFormulario).Controls(tlnIndiceControlesFormulario).Controls(tlnIndiceControlTabPage).Controls(tlnIndiceControlTabPageKind).Controls(tlnpanel).GetType().Name.ToUpperInvariant
                                                                         Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
 
                                                                             lvControl = SetDataControlsCtrlDetails(lcwFormulario.Controls(tlnIndiceControlFormulario).Controls(tlnIndiceControlesFormulario).Controls(tlnIndiceControlTabPage).Controls(tlnIndiceControlTabPageKind).Controls(tlnpanel), _
@@ -262,7 +262,7 @@ Partial Module ModuloControl
                                                                             Dim tlnpanel2 As Integer
                                                                             For tlnpanel2 = 0 To lcwFormulario.Controls(tlnIndiceControlFormulario).Controls(tlnIndiceControlesFormulario).Controls(tlnIndiceControlTabPage).Controls(tlnIndiceControlTabPageKind).Controls(tlnpanel).Controls.Count - 1
 
-                                                                                Select Case lcwFormulario.Controls(tlnIndiceControlFormulario).Controls(tlnIndiceControlesFormulario).Controls(tlnIndiceControlTabPage).Controls(tlnIndiceControlTabPageKind).Controls(tlnpanel).Controls(tlnpanel2).GetType().Name.ToUpper
+                                                                                Select Case lcwFormulario.Controls(tlnIndiceControlFormulario).Controls(tlnIndiceControlesFormulario).Controls(tlnIndiceControlTabPage).Controls(tlnIndiceControlTabPageKind).Controls(tlnpanel).Controls(tlnpanel2).GetType().Name.ToUpperInvariant
                                                                                     Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                                                         lvControl = SetDataControlsCtrlDetails(lcwFormulario.Controls(tlnIndiceControlFormulario).Controls(tlnIndiceControlesFormulario).Controls(tlnIndiceControlTabPage).Controls(tlnIndiceControlTabPageKind).Controls(tlnpanel).Controls(tlnpanel2), _
                                                                                                         bcStrNombreTabla, _
@@ -296,7 +296,7 @@ Partial Module ModuloControl
 
                             For tlnIndiceGroupBox = 0 To lcwFormulario.Controls(tlnIndiceControlFormulario).Controls.Count - 1
 
-                                Select Case lcwFormulario.Controls(tlnIndiceControlFormulario).Controls(tlnIndiceGroupBox).GetType().Name.ToUpper
+                                Select Case lcwFormulario.Controls(tlnIndiceControlFormulario).Controls(tlnIndiceGroupBox).GetType().Name.ToUpperInvariant
                                     Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                         lvControl = SetDataControlsCtrlDetails(lcwFormulario.Controls(tlnIndiceControlFormulario).Controls(tlnIndiceGroupBox), _
                                                 bcStrNombreTabla, _
@@ -312,10 +312,10 @@ Partial Module ModuloControl
                                         ' controls directly on its pages are handed over.
                                         ' Containers on those pages are not searched.
                                         For tlnIndiceControGroupBox = 0 To lcwFormulario.Controls(tlnIndiceControlFormulario).Controls(tlnIndiceGroupBox).Controls.Count - 1
-                                            Select Case lcwFormulario.Controls(tlnIndiceControlFormulario).Controls(tlnIndiceGroupBox).Controls(tlnIndiceControGroupBox).GetType().Name.ToUpper
+                                            Select Case lcwFormulario.Controls(tlnIndiceControlFormulario).Controls(tlnIndiceGroupBox).Controls(tlnIndiceControGroupBox).GetType().Name.ToUpperInvariant
                                                 Case "TABPAGE"
                                                     For tlnIndiceControlTabPage = 0 To lcwFormulario.Controls(tlnIndiceControlFormulario).Controls(tlnIndiceGroupBox).Controls(tlnIndiceControGroupBox).Controls.Count - 1
-                                                        Select Case lcwFormulario.Controls(tlnIndiceControlFormulario).Controls(tlnIndiceGroupBox).Controls(tlnIndiceControGroupBox).Controls(tlnIndiceControlTabPage).GetType().Name.ToUpper
+                                                        Select Case lcwFormulario.Controls(tlnIndiceControlFormulario).Controls(tlnIndiceGroupBox).Controls(tlnIndiceControGroupBox).Controls(tlnIndiceControlTabPage).GetType().Name.ToUpperInvariant
                                                             Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                                 lvControl = SetDataControlsCtrlDetails(lcwFormulario.Controls(tlnIndiceControlFormulario).Controls(tlnIndiceGroupBox).Controls(tlnIndiceControGroupBox).Controls(tlnIndiceControlTabPage), _
                                                                             bcStrNombreTabla, _
@@ -334,7 +334,7 @@ Partial Module ModuloControl
                                     ' controls are checked.
                                     Case "PANEL"
                                         For tlnIndiceControGroupBox = 0 To lcwFormulario.Controls(tlnIndiceControlFormulario).Controls(tlnIndiceGroupBox).Controls.Count - 1
-                                            Select Case lcwFormulario.Controls(tlnIndiceControlFormulario).Controls(tlnIndiceGroupBox).Controls(tlnIndiceControGroupBox).GetType().Name.ToUpper
+                                            Select Case lcwFormulario.Controls(tlnIndiceControlFormulario).Controls(tlnIndiceGroupBox).Controls(tlnIndiceControGroupBox).GetType().Name.ToUpperInvariant
                                                 Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                     lvControl = SetDataControlsCtrlDetails(lcwFormulario.Controls(tlnIndiceControlFormulario).Controls(tlnIndiceGroupBox).Controls(tlnIndiceControGroupBox), _
                                                     bcStrNombreTabla, _
@@ -350,7 +350,7 @@ Partial Module ModuloControl
                                     ' reached.
                                     Case "GROUPBOX"
                                         For tlnIndiceControGroupBox = 0 To lcwFormulario.Controls(tlnIndiceControlFormulario).Controls(tlnIndiceGroupBox).Controls.Count - 1
-                                            Select Case lcwFormulario.Controls(tlnIndiceControlFormulario).Controls(tlnIndiceGroupBox).Controls(tlnIndiceControGroupBox).GetType().Name.ToUpper
+                                            Select Case lcwFormulario.Controls(tlnIndiceControlFormulario).Controls(tlnIndiceGroupBox).Controls(tlnIndiceControGroupBox).GetType().Name.ToUpperInvariant
                                                 Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                     lvControl = SetDataControlsCtrlDetails(lcwFormulario.Controls(tlnIndiceControlFormulario).Controls(tlnIndiceGroupBox).Controls(tlnIndiceControGroupBox), _
                                                     bcStrNombreTabla, _
@@ -370,7 +370,7 @@ Partial Module ModuloControl
 
 
                             For tlnIndiceControlPanel = 0 To lcwFormulario.Controls(tlnIndiceControlFormulario).Controls.Count - 1
-                                Select Case lcwFormulario.Controls(tlnIndiceControlFormulario).Controls(tlnIndiceControlPanel).GetType().Name.ToUpper
+                                Select Case lcwFormulario.Controls(tlnIndiceControlFormulario).Controls(tlnIndiceControlPanel).GetType().Name.ToUpperInvariant
                                     Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                         lvControl = SetDataControlsCtrlDetails(lcwFormulario.Controls(tlnIndiceControlFormulario).Controls(tlnIndiceControlPanel), _
                                                 bcStrNombreTabla, _
@@ -386,11 +386,11 @@ Partial Module ModuloControl
                                         'Aqui Buscamos los Objetos que estan dentro de un tabControl Dentro de un panel
 
                                         For tlnIndiceControlTabPage = 0 To lcwFormulario.Controls(tlnIndiceControlFormulario).Controls(tlnIndiceControlPanel).Controls.Count - 1
-                                            Select Case lcwFormulario.Controls(tlnIndiceControlFormulario).Controls(tlnIndiceControlPanel).Controls(tlnIndiceControlTabPage).GetType().Name.ToUpper
+                                            Select Case lcwFormulario.Controls(tlnIndiceControlFormulario).Controls(tlnIndiceControlPanel).Controls(tlnIndiceControlTabPage).GetType().Name.ToUpperInvariant
                                                 Case "TABPAGE"
                                                     'AQUI sevienen los grupos
                                                     For tlnIndiceControlTabPageKind = 0 To lcwFormulario.Controls(tlnIndiceControlFormulario).Controls(tlnIndiceControlPanel).Controls(tlnIndiceControlTabPage).Controls.Count - 1
-                                                        Select Case lcwFormulario.Controls(tlnIndiceControlFormulario).Controls(tlnIndiceControlPanel).Controls(tlnIndiceControlTabPage).Controls(tlnIndiceControlTabPageKind).GetType().Name.ToUpper
+                                                        Select Case lcwFormulario.Controls(tlnIndiceControlFormulario).Controls(tlnIndiceControlPanel).Controls(tlnIndiceControlTabPage).Controls(tlnIndiceControlTabPageKind).GetType().Name.ToUpperInvariant
                                                             Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                                 'AQUI LOS ELEMENTOS DEL GRUPO
 
@@ -411,7 +411,7 @@ Partial Module ModuloControl
                                     ' are checked.
                                     Case "PANEL"
                                         For tlnIndiceControlTabPageKind = 0 To lcwFormulario.Controls(tlnIndiceControlFormulario).Controls(tlnIndiceControlPanel).Controls.Count - 1
-                                            Select Case lcwFormulario.Controls(tlnIndiceControlFormulario).Controls(tlnIndiceControlPanel).Controls(tlnIndiceControlTabPageKind).GetType().Name.ToUpper
+                                            Select Case lcwFormulario.Controls(tlnIndiceControlFormulario).Controls(tlnIndiceControlPanel).Controls(tlnIndiceControlTabPageKind).GetType().Name.ToUpperInvariant
                                                 Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
 
                                                     lvControl = SetDataControlsCtrlDetails(lcwFormulario.Controls(tlnIndiceControlFormulario).Controls(tlnIndiceControlPanel).Controls(tlnIndiceControlTabPageKind), _
@@ -428,7 +428,7 @@ Partial Module ModuloControl
                                     Case "GROUPBOX"
                                         'Aqui inicia la busqueda en los grupos
                                         For tlnIndiceControlTabPageKind = 0 To lcwFormulario.Controls(tlnIndiceControlFormulario).Controls(tlnIndiceControlPanel).Controls.Count - 1
-                                            Select Case lcwFormulario.Controls(tlnIndiceControlFormulario).Controls(tlnIndiceControlPanel).Controls(tlnIndiceControlTabPageKind).GetType().Name.ToUpper
+                                            Select Case lcwFormulario.Controls(tlnIndiceControlFormulario).Controls(tlnIndiceControlPanel).Controls(tlnIndiceControlTabPageKind).GetType().Name.ToUpperInvariant
                                                 Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                     'AQUI LOS ELEMENTOS DEL GRUPO
 
