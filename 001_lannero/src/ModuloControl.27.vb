@@ -17,7 +17,7 @@ Partial Module ModuloControl
             ' Dispatch uses only the runtime class's simple name in upper case. Namespaces and
             ' base classes are ignored, so a subclass under another name matches no Case and
             ' returns Nothing.
-            Select Case scdControlSelected.GetType.Name.ToUpper
+            Select Case scdControlSelected.GetType.Name.ToUpperInvariant
 
                 Case "TEXTBOX"
                     ' Header test for this branch: the tag must be longer than 10 characters, with
@@ -38,12 +38,11 @@ Partial Module ModuloControl
                             GoTo ExitSetDataControlsKeyCtrlDetail
                         End If
 
-                        ' The first 10 characters are the header, and Right keeps the rest. Len is
-                        ' taken on the untrimmed Tag while Right works on the trimmed text, so
-                        ' tags must carry no surrounding blanks for the name part to start at
-                        ' character 11. Example: "DASK000000ORDERS@TOTAL" has 22 characters, and
-                        ' Right(..., 12) gives "ORDERS@TOTAL".
-                        lvStrTmp = Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Trim(CType(CType(scdControlSelected.Tag, String), String)), Len(scdControlSelected.Tag) - 10)
+                        ' The first 10 characters are the header, and Mid keeps the rest of the
+                        ' trimmed Tag, so the name part starts at character 11. Example:
+                        ' "DASK000000ORDERS@TOTAL" has 22 characters, and Mid(..., 11) gives
+                        ' "ORDERS@TOTAL".
+                        lvStrTmp = Microsoft.VisualBasic.Mid(Microsoft.VisualBasic.Trim(CType(CType(scdControlSelected.Tag, String), String)), 11)
 
                         ' Characters before the first "@" build the table name. At that "@", the
                         ' rest of the text, "@" included, becomes the column, and any later "@"
@@ -131,7 +130,7 @@ Partial Module ModuloControl
                             GoTo ExitSetDataControlsKeyCtrlDetail
                         End If
 
-                        lvStrTmp = Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Trim(CType(CType(scdControlSelected.Tag, String), String)), Len(scdControlSelected.Tag) - 10)
+                        lvStrTmp = Microsoft.VisualBasic.Mid(Microsoft.VisualBasic.Trim(CType(CType(scdControlSelected.Tag, String), String)), 11)
 
                         For Each lvChar As Char In lvStrTmp
                             If CStr(lvChar) = "@" Then
@@ -388,7 +387,7 @@ Partial Module ModuloControl
                             GoTo ExitSetDataControlsKeyCtrlDetail
                         End If
 
-                        lvStrTmp = Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Trim(CType(scdControlSelected.Tag, String)), Len(scdControlSelected.Tag) - 10)
+                        lvStrTmp = Microsoft.VisualBasic.Mid(Microsoft.VisualBasic.Trim(CType(scdControlSelected.Tag, String)), 11)
 
                         For Each lvChar As Char In lvStrTmp
                             If CStr(lvChar) = "@" Then
@@ -448,7 +447,7 @@ Partial Module ModuloControl
                             GoTo ExitSetDataControlsKeyCtrlDetail
                         End If
 
-                        lvStrTmp = Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Trim(CType(scdControlSelected.Tag, String)), Len(scdControlSelected.Tag) - 10)
+                        lvStrTmp = Microsoft.VisualBasic.Mid(Microsoft.VisualBasic.Trim(CType(scdControlSelected.Tag, String)), 11)
 
                         For Each lvChar As Char In lvStrTmp
                             If CStr(lvChar) = "@" Then
@@ -508,7 +507,7 @@ Partial Module ModuloControl
                             GoTo ExitSetDataControlsKeyCtrlDetail
                         End If
 
-                        lvStrTmp = Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Trim(CType(scdControlSelected.Tag, String)), Len(scdControlSelected.Tag) - 10)
+                        lvStrTmp = Microsoft.VisualBasic.Mid(Microsoft.VisualBasic.Trim(CType(scdControlSelected.Tag, String)), 11)
 
                         For Each lvChar As Char In lvStrTmp
                             If CStr(lvChar) = "@" Then
@@ -533,12 +532,14 @@ Partial Module ModuloControl
                                     Else
                                         Exit Select
                                     End If
+                                    lvTmpValue = CType(lvTextControl.Text, Double)
                                 Case "I"
                                     '-- Campo de tipo Int
                                     If (scdControlSelected.Text <> "0") And (scdControlSelected.Text <> "") Then
                                     Else
                                         Exit Select
                                     End If
+                                    lvTmpValue = CType(lvTextControl.Text, Int32)
                                 ' Blank-only text passes this check, so the trimmed result can be
                                 ' "" rather than Nothing.
                                 Case "S"
@@ -579,7 +580,7 @@ Partial Module ModuloControl
                             GoTo ExitSetDataControlsKeyCtrlDetail
                         End If
 
-                        lvStrTmp = Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Trim(CType(scdControlSelected.Tag, String)), Len(scdControlSelected.Tag) - 10)
+                        lvStrTmp = Microsoft.VisualBasic.Mid(Microsoft.VisualBasic.Trim(CType(scdControlSelected.Tag, String)), 11)
 
                         For Each lvChar As Char In lvStrTmp
                             If CStr(lvChar) = "@" Then
@@ -637,7 +638,7 @@ Partial Module ModuloControl
                             GoTo ExitSetDataControlsKeyCtrlDetail
                         End If
 
-                        lvStrTmp = Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Trim(CType(scdControlSelected.Tag, String)), Len(scdControlSelected.Tag) - 10)
+                        lvStrTmp = Microsoft.VisualBasic.Mid(Microsoft.VisualBasic.Trim(CType(scdControlSelected.Tag, String)), 11)
 
                         For Each lvChar As Char In lvStrTmp
                             If CStr(lvChar) = "@" Then
@@ -697,7 +698,7 @@ Partial Module ModuloControl
                             GoTo ExitSetDataControlsKeyCtrlDetail
                         End If
 
-                        lvStrTmp = Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Trim(CType(scdControlSelected.Tag, String)), Len(scdControlSelected.Tag) - 10)
+                        lvStrTmp = Microsoft.VisualBasic.Mid(Microsoft.VisualBasic.Trim(CType(scdControlSelected.Tag, String)), 11)
 
                         For Each lvChar As Char In lvStrTmp
                             If CStr(lvChar) = "@" Then
@@ -773,7 +774,7 @@ Partial Module ModuloControl
                             GoTo ExitSetDataControlsKeyCtrlDetail
                         End If
 
-                        lvStrTmp = Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Trim(CType(scdControlSelected.Tag, String)), Len(scdControlSelected.Tag) - 10)
+                        lvStrTmp = Microsoft.VisualBasic.Mid(Microsoft.VisualBasic.Trim(CType(scdControlSelected.Tag, String)), 11)
 
                         For Each lvChar As Char In lvStrTmp
                             If CStr(lvChar) = "@" Then
@@ -794,24 +795,28 @@ Partial Module ModuloControl
                                     Else
                                         Exit Select
                                     End If
+                                    lvTmpValue = CType(lvComboControl.Text, Double)
                                 Case "I"
                                     '-- Campo de tipo Int
                                     If (scdControlSelected.Text <> "0") And (scdControlSelected.Text <> "") Then
                                     Else
                                         Exit Select
                                     End If
+                                    lvTmpValue = CType(lvComboControl.Text, Int32)
                                 Case "S"
                                     '-- Campo de tipo String
                                     If (scdControlSelected.Text <> "") Then
                                     Else
                                         Exit Select
                                     End If
+                                    lvTmpValue = lvComboControl.Text.ToString.Trim
                                 Case "B"
                                     '-- Campo de tipo Boolean
                                     If (scdControlSelected.Text.Trim <> "") Then
                                     Else
                                         Exit Select
                                     End If
+                                    lvTmpValue = CType(lvComboControl.Text, Boolean)
                             End Select
 
                             '-- Campo enlazado el Control.
@@ -837,7 +842,7 @@ Partial Module ModuloControl
                             GoTo ExitSetDataControlsKeyCtrlDetail
                         End If
 
-                        lvStrTmp = Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Trim(CType(scdControlSelected.Tag, String)), Len(scdControlSelected.Tag) - 10)
+                        lvStrTmp = Microsoft.VisualBasic.Mid(Microsoft.VisualBasic.Trim(CType(scdControlSelected.Tag, String)), 11)
 
                         For Each lvChar As Char In lvStrTmp
                             If CStr(lvChar) = "@" Then
@@ -906,7 +911,7 @@ Partial Module ModuloControl
                             GoTo ExitSetDataControlsKeyCtrlDetail
                         End If
 
-                        lvStrTmp = Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Trim(CType(scdControlSelected.Tag, String)), Len(scdControlSelected.Tag) - 10)
+                        lvStrTmp = Microsoft.VisualBasic.Mid(Microsoft.VisualBasic.Trim(CType(scdControlSelected.Tag, String)), 11)
 
                         For Each lvChar As Char In lvStrTmp
                             If CStr(lvChar) = "@" Then
@@ -972,7 +977,7 @@ Partial Module ModuloControl
                             GoTo ExitSetDataControlsKeyCtrlDetail
                         End If
 
-                        lvStrTmp = Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Trim(CType(scdControlSelected.Tag, String)), Len(scdControlSelected.Tag) - 10)
+                        lvStrTmp = Microsoft.VisualBasic.Mid(Microsoft.VisualBasic.Trim(CType(scdControlSelected.Tag, String)), 11)
 
                         For Each lvChar As Char In lvStrTmp
                             If CStr(lvChar) = "@" Then
@@ -1039,7 +1044,7 @@ Partial Module ModuloControl
                             GoTo ExitSetDataControlsKeyCtrlDetail
                         End If
 
-                        lvStrTmp = Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Trim(CType(scdControlSelected.Tag, String)), Len(scdControlSelected.Tag) - 10)
+                        lvStrTmp = Microsoft.VisualBasic.Mid(Microsoft.VisualBasic.Trim(CType(scdControlSelected.Tag, String)), 11)
 
                         For Each lvChar As Char In lvStrTmp
                             If CStr(lvChar) = "@" Then
@@ -1081,7 +1086,7 @@ Partial Module ModuloControl
                             GoTo ExitSetDataControlsKeyCtrlDetail
                         End If
 
-                        lvStrTmp = Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Trim(CType(scdControlSelected.Tag, String)), Len(scdControlSelected.Tag) - 10)
+                        lvStrTmp = Microsoft.VisualBasic.Mid(Microsoft.VisualBasic.Trim(CType(scdControlSelected.Tag, String)), 11)
 
                         For Each lvChar As Char In lvStrTmp
                             If CStr(lvChar) = "@" Then
@@ -1119,7 +1124,7 @@ Partial Module ModuloControl
                             GoTo ExitSetDataControlsKeyCtrlDetail
                         End If
 
-                        lvStrTmp = Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Trim(CType(scdControlSelected.Tag, String)), Len(scdControlSelected.Tag) - 10)
+                        lvStrTmp = Microsoft.VisualBasic.Mid(Microsoft.VisualBasic.Trim(CType(scdControlSelected.Tag, String)), 11)
 
                         For Each lvChar As Char In lvStrTmp
                             If CStr(lvChar) = "@" Then
@@ -1155,7 +1160,7 @@ Partial Module ModuloControl
                             GoTo ExitSetDataControlsKeyCtrlDetail
                         End If
 
-                        lvStrTmp = Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Trim(CType(scdControlSelected.Tag, String)), Len(scdControlSelected.Tag) - 10)
+                        lvStrTmp = Microsoft.VisualBasic.Mid(Microsoft.VisualBasic.Trim(CType(scdControlSelected.Tag, String)), 11)
 
                         For Each lvChar As Char In lvStrTmp
                             If CStr(lvChar) = "@" Then
@@ -1195,7 +1200,7 @@ Partial Module ModuloControl
                             GoTo ExitSetDataControlsKeyCtrlDetail
                         End If
 
-                        lvStrTmp = Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Trim(CType(scdControlSelected.Tag, String)), Len(scdControlSelected.Tag) - 10)
+                        lvStrTmp = Microsoft.VisualBasic.Mid(Microsoft.VisualBasic.Trim(CType(scdControlSelected.Tag, String)), 11)
 
                         For Each lvChar As Char In lvStrTmp
                             If CStr(lvChar) = "@" Then
@@ -1235,7 +1240,7 @@ Partial Module ModuloControl
                             GoTo ExitSetDataControlsKeyCtrlDetail
                         End If
 
-                        lvStrTmp = Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Trim(CType(scdControlSelected.Tag, String)), Len(scdControlSelected.Tag) - 10)
+                        lvStrTmp = Microsoft.VisualBasic.Mid(Microsoft.VisualBasic.Trim(CType(scdControlSelected.Tag, String)), 11)
 
                         For Each lvChar As Char In lvStrTmp
                             If CStr(lvChar) = "@" Then
@@ -1274,7 +1279,7 @@ Partial Module ModuloControl
                             GoTo ExitSetDataControlsKeyCtrlDetail
                         End If
 
-                        lvStrTmp = Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Trim(CType(scdControlSelected.Tag, String)), Len(scdControlSelected.Tag) - 10)
+                        lvStrTmp = Microsoft.VisualBasic.Mid(Microsoft.VisualBasic.Trim(CType(scdControlSelected.Tag, String)), 11)
 
                         For Each lvChar As Char In lvStrTmp
                             If CStr(lvChar) = "@" Then
@@ -1310,7 +1315,7 @@ Partial Module ModuloControl
                             GoTo ExitSetDataControlsKeyCtrlDetail
                         End If
 
-                        lvStrTmp = Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Trim(CType(scdControlSelected.Tag, String)), Len(scdControlSelected.Tag) - 10)
+                        lvStrTmp = Microsoft.VisualBasic.Mid(Microsoft.VisualBasic.Trim(CType(scdControlSelected.Tag, String)), 11)
 
                         For Each lvChar As Char In lvStrTmp
                             If CStr(lvChar) = "@" Then
@@ -1346,7 +1351,7 @@ Partial Module ModuloControl
                             GoTo ExitSetDataControlsKeyCtrlDetail
                         End If
 
-                        lvStrTmp = Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Trim(CType(scdControlSelected.Tag, String)), Len(scdControlSelected.Tag) - 10)
+                        lvStrTmp = Microsoft.VisualBasic.Mid(Microsoft.VisualBasic.Trim(CType(scdControlSelected.Tag, String)), 11)
 
                         For Each lvChar As Char In lvStrTmp
                             If CStr(lvChar) = "@" Then
@@ -1384,7 +1389,7 @@ Partial Module ModuloControl
                             GoTo ExitSetDataControlsKeyCtrlDetail
                         End If
 
-                        lvStrTmp = Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Trim(CType(scdControlSelected.Tag, String)), Len(scdControlSelected.Tag) - 10)
+                        lvStrTmp = Microsoft.VisualBasic.Mid(Microsoft.VisualBasic.Trim(CType(scdControlSelected.Tag, String)), 11)
 
                         For Each lvChar As Char In lvStrTmp
                             If CStr(lvChar) = "@" Then
