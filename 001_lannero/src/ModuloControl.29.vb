@@ -28,11 +28,10 @@ Partial Module ModuloControl
 
 
             ' The match is on the runtime class name without its namespace, upper-cased with the
-            ' current culture. A class derived from a listed type under another name is not
+            ' invariant culture. A class derived from a listed type under another name is not
             ' matched and yields Nothing. Any class carrying a listed name is matched, whatever
-            ' library it comes from. Under a culture with different casing rules for "i", names
-            ' such as RadioButton or DateTimePicker may not upper-case to the listed text.
-            Select Case stdControlSelected.GetType.Name.ToUpper
+            ' library it comes from. The result does not depend on the current culture.
+            Select Case stdControlSelected.GetType.Name.ToUpperInvariant
 
                 ' Every Case below repeats this same parsing. A change to the tag layout has to be
                 ' made in each of them.
@@ -46,11 +45,9 @@ Partial Module ModuloControl
                         ' only. So a key type with surrounding spaces can match only these three
                         ' control types.
                         If (Len(stdControlSelected.Tag) > 10) And (Mid(stdControlSelected.Tag, 4, 1) = stdTipoKey.Trim) Then
-                            ' Len is taken on the untrimmed Tag, but Right works on the trimmed
-                            ' one. With leading spaces the cut still falls after the 10th original
-                            ' character. Each trailing space moves the cut one character to the
-                            ' left.
-                            stdTablaCampo = Right(Trim(stdControlSelected.Tag), Len(stdControlSelected.Tag) - 10)
+                            ' The Tag is trimmed before its first 10 characters are dropped, so
+                            ' spaces around it do not move the cut.
+                            stdTablaCampo = Mid(Trim(stdControlSelected.Tag), 11)
                             ' The characters before the first "@" collect in stdTablaTran. Only
                             ' the first "@" splits, so any later "@" stays in the returned field
                             ' name.
@@ -89,7 +86,7 @@ Partial Module ModuloControl
                     Try
 
                         If (Len(stdControlSelected.Tag) > 10) And (Mid(stdControlSelected.Tag, 4, 1) = stdTipoKey.Trim) Then
-                            stdTablaCampo = Right(Trim(stdControlSelected.Tag), Len(stdControlSelected.Tag) - 10)
+                            stdTablaCampo = Mid(Trim(stdControlSelected.Tag), 11)
                             For Each stdChar As Char In stdTablaCampo
                                 If stdChar = "@" Then
                                     stdKeyCampoTran = Right(stdTablaCampo, Len(stdTablaCampo) - Len(stdTablaTran))
@@ -216,7 +213,7 @@ Partial Module ModuloControl
                     Try
 
                         If (Len(stdControlSelected.Tag) > 10) And (Mid(stdControlSelected.Tag, 4, 1) = stdTipoKey) Then
-                            stdTablaCampo = Right(Trim(stdControlSelected.Tag), Len(stdControlSelected.Tag) - 10)
+                            stdTablaCampo = Mid(Trim(stdControlSelected.Tag), 11)
                             For Each stdChar As Char In stdTablaCampo
                                 If stdChar = "@" Then
                                     stdKeyCampoTran = Right(stdTablaCampo, Len(stdTablaCampo) - Len(stdTablaTran))
@@ -239,7 +236,7 @@ Partial Module ModuloControl
                     Try
 
                         If (Len(stdControlSelected.Tag) > 10) And (Mid(stdControlSelected.Tag, 4, 1) = stdTipoKey) Then
-                            stdTablaCampo = Right(Trim(stdControlSelected.Tag), Len(stdControlSelected.Tag) - 10)
+                            stdTablaCampo = Mid(Trim(stdControlSelected.Tag), 11)
                             For Each stdChar As Char In stdTablaCampo
                                 If stdChar = "@" Then
                                     stdKeyCampoTran = Right(stdTablaCampo, Len(stdTablaCampo) - Len(stdTablaTran))
@@ -262,7 +259,7 @@ Partial Module ModuloControl
                     Try
 
                         If (Len(stdControlSelected.Tag) > 10) And (Mid(stdControlSelected.Tag, 4, 1) = stdTipoKey) Then
-                            stdTablaCampo = Right(Trim(stdControlSelected.Tag), Len(stdControlSelected.Tag) - 10)
+                            stdTablaCampo = Mid(Trim(stdControlSelected.Tag), 11)
                             For Each stdChar As Char In stdTablaCampo
                                 If stdChar = "@" Then
                                     stdKeyCampoTran = Right(stdTablaCampo, Len(stdTablaCampo) - Len(stdTablaTran))
@@ -285,7 +282,7 @@ Partial Module ModuloControl
                     Try
 
                         If (Len(stdControlSelected.Tag) > 10) And (Mid(stdControlSelected.Tag, 4, 1) = stdTipoKey) Then
-                            stdTablaCampo = Right(Trim(stdControlSelected.Tag), Len(stdControlSelected.Tag) - 10)
+                            stdTablaCampo = Mid(Trim(stdControlSelected.Tag), 11)
                             For Each stdChar As Char In stdTablaCampo
                                 If stdChar = "@" Then
                                     stdKeyCampoTran = Right(stdTablaCampo, Len(stdTablaCampo) - Len(stdTablaTran))
@@ -308,7 +305,7 @@ Partial Module ModuloControl
                     Try
 
                         If (Len(stdControlSelected.Tag) > 10) And (Mid(stdControlSelected.Tag, 4, 1) = stdTipoKey) Then
-                            stdTablaCampo = Right(Trim(stdControlSelected.Tag), Len(stdControlSelected.Tag) - 10)
+                            stdTablaCampo = Mid(Trim(stdControlSelected.Tag), 11)
                             For Each stdChar As Char In stdTablaCampo
                                 If stdChar = "@" Then
                                     stdKeyCampoTran = Right(stdTablaCampo, Len(stdTablaCampo) - Len(stdTablaTran))
@@ -331,7 +328,7 @@ Partial Module ModuloControl
                     Try
 
                         If (Len(stdControlSelected.Tag) > 10) And (Mid(stdControlSelected.Tag, 4, 1) = stdTipoKey) Then
-                            stdTablaCampo = Right(Trim(stdControlSelected.Tag), Len(stdControlSelected.Tag) - 10)
+                            stdTablaCampo = Mid(Trim(stdControlSelected.Tag), 11)
                             For Each stdChar As Char In stdTablaCampo
                                 If stdChar = "@" Then
                                     stdKeyCampoTran = Right(stdTablaCampo, Len(stdTablaCampo) - Len(stdTablaTran))
@@ -354,7 +351,7 @@ Partial Module ModuloControl
                     Try
 
                         If (Len(stdControlSelected.Tag) > 10) And (Mid(stdControlSelected.Tag, 4, 1) = stdTipoKey) Then
-                            stdTablaCampo = Right(Trim(stdControlSelected.Tag), Len(stdControlSelected.Tag) - 10)
+                            stdTablaCampo = Mid(Trim(stdControlSelected.Tag), 11)
                             For Each stdChar As Char In stdTablaCampo
                                 If stdChar = "@" Then
                                     stdKeyCampoTran = Right(stdTablaCampo, Len(stdTablaCampo) - Len(stdTablaTran))
@@ -377,7 +374,7 @@ Partial Module ModuloControl
                     Try
 
                         If (Len(stdControlSelected.Tag) > 10) And (Mid(stdControlSelected.Tag, 4, 1) = stdTipoKey) Then
-                            stdTablaCampo = Right(Trim(stdControlSelected.Tag), Len(stdControlSelected.Tag) - 10)
+                            stdTablaCampo = Mid(Trim(stdControlSelected.Tag), 11)
                             For Each stdChar As Char In stdTablaCampo
                                 If stdChar = "@" Then
                                     stdKeyCampoTran = Right(stdTablaCampo, Len(stdTablaCampo) - Len(stdTablaTran))
@@ -400,7 +397,7 @@ Partial Module ModuloControl
                     Try
 
                         If (Len(stdControlSelected.Tag) > 10) And (Mid(stdControlSelected.Tag, 4, 1) = stdTipoKey) Then
-                            stdTablaCampo = Right(Trim(stdControlSelected.Tag), Len(stdControlSelected.Tag) - 10)
+                            stdTablaCampo = Mid(Trim(stdControlSelected.Tag), 11)
                             For Each stdChar As Char In stdTablaCampo
                                 If stdChar = "@" Then
                                     stdKeyCampoTran = Right(stdTablaCampo, Len(stdTablaCampo) - Len(stdTablaTran))
@@ -423,7 +420,7 @@ Partial Module ModuloControl
                     Try
 
                         If (Len(stdControlSelected.Tag) > 10) And (Mid(stdControlSelected.Tag, 4, 1) = stdTipoKey) Then
-                            stdTablaCampo = Right(Trim(stdControlSelected.Tag), Len(stdControlSelected.Tag) - 10)
+                            stdTablaCampo = Mid(Trim(stdControlSelected.Tag), 11)
                             For Each stdChar As Char In stdTablaCampo
                                 If stdChar = "@" Then
                                     stdKeyCampoTran = Right(stdTablaCampo, Len(stdTablaCampo) - Len(stdTablaTran))
@@ -446,7 +443,7 @@ Partial Module ModuloControl
                     Try
 
                         If (Len(stdControlSelected.Tag) > 10) And (Mid(stdControlSelected.Tag, 4, 1) = stdTipoKey) Then
-                            stdTablaCampo = Right(Trim(stdControlSelected.Tag), Len(stdControlSelected.Tag) - 10)
+                            stdTablaCampo = Mid(Trim(stdControlSelected.Tag), 11)
                             For Each stdChar As Char In stdTablaCampo
                                 If stdChar = "@" Then
                                     stdKeyCampoTran = Right(stdTablaCampo, Len(stdTablaCampo) - Len(stdTablaTran))
@@ -469,7 +466,7 @@ Partial Module ModuloControl
                     Try
 
                         If (Len(stdControlSelected.Tag) > 10) And (Mid(stdControlSelected.Tag, 4, 1) = stdTipoKey) Then
-                            stdTablaCampo = Right(Trim(stdControlSelected.Tag), Len(stdControlSelected.Tag) - 10)
+                            stdTablaCampo = Mid(Trim(stdControlSelected.Tag), 11)
                             For Each stdChar As Char In stdTablaCampo
                                 If stdChar = "@" Then
                                     stdKeyCampoTran = Right(stdTablaCampo, Len(stdTablaCampo) - Len(stdTablaTran))
@@ -492,7 +489,7 @@ Partial Module ModuloControl
                     Try
 
                         If (Len(stdControlSelected.Tag) > 10) And (Mid(stdControlSelected.Tag, 4, 1) = stdTipoKey) Then
-                            stdTablaCampo = Right(Trim(stdControlSelected.Tag), Len(stdControlSelected.Tag) - 10)
+                            stdTablaCampo = Mid(Trim(stdControlSelected.Tag), 11)
                             For Each stdChar As Char In stdTablaCampo
                                 If stdChar = "@" Then
                                     stdKeyCampoTran = Right(stdTablaCampo, Len(stdTablaCampo) - Len(stdTablaTran))
@@ -515,7 +512,7 @@ Partial Module ModuloControl
                     Try
 
                         If (Len(stdControlSelected.Tag) > 10) And (Mid(stdControlSelected.Tag, 4, 1) = stdTipoKey) Then
-                            stdTablaCampo = Right(Trim(stdControlSelected.Tag), Len(stdControlSelected.Tag) - 10)
+                            stdTablaCampo = Mid(Trim(stdControlSelected.Tag), 11)
                             For Each stdChar As Char In stdTablaCampo
                                 If stdChar = "@" Then
                                     stdKeyCampoTran = Right(stdTablaCampo, Len(stdTablaCampo) - Len(stdTablaTran))
@@ -538,7 +535,7 @@ Partial Module ModuloControl
                     Try
 
                         If (Len(stdControlSelected.Tag) > 10) And (Mid(stdControlSelected.Tag, 4, 1) = stdTipoKey) Then
-                            stdTablaCampo = Right(Trim(stdControlSelected.Tag), Len(stdControlSelected.Tag) - 10)
+                            stdTablaCampo = Mid(Trim(stdControlSelected.Tag), 11)
                             For Each stdChar As Char In stdTablaCampo
                                 If stdChar = "@" Then
                                     stdKeyCampoTran = Right(stdTablaCampo, Len(stdTablaCampo) - Len(stdTablaTran))
@@ -561,7 +558,7 @@ Partial Module ModuloControl
                     Try
 
                         If (Len(stdControlSelected.Tag) > 10) And (Mid(stdControlSelected.Tag, 4, 1) = stdTipoKey) Then
-                            stdTablaCampo = Right(Trim(stdControlSelected.Tag), Len(stdControlSelected.Tag) - 10)
+                            stdTablaCampo = Mid(Trim(stdControlSelected.Tag), 11)
                             For Each stdChar As Char In stdTablaCampo
                                 If stdChar = "@" Then
                                     stdKeyCampoTran = Right(stdTablaCampo, Len(stdTablaCampo) - Len(stdTablaTran))
@@ -584,7 +581,7 @@ Partial Module ModuloControl
                     Try
 
                         If (Len(stdControlSelected.Tag) > 10) And (Mid(stdControlSelected.Tag, 4, 1) = stdTipoKey) Then
-                            stdTablaCampo = Right(Trim(stdControlSelected.Tag), Len(stdControlSelected.Tag) - 10)
+                            stdTablaCampo = Mid(Trim(stdControlSelected.Tag), 11)
                             For Each stdChar As Char In stdTablaCampo
                                 If stdChar = "@" Then
                                     stdKeyCampoTran = Right(stdTablaCampo, Len(stdTablaCampo) - Len(stdTablaTran))
@@ -607,7 +604,7 @@ Partial Module ModuloControl
                     Try
 
                         If (Len(stdControlSelected.Tag) > 10) And (Mid(stdControlSelected.Tag, 4, 1) = stdTipoKey) Then
-                            stdTablaCampo = Right(Trim(stdControlSelected.Tag), Len(stdControlSelected.Tag) - 10)
+                            stdTablaCampo = Mid(Trim(stdControlSelected.Tag), 11)
                             For Each stdChar As Char In stdTablaCampo
                                 If stdChar = "@" Then
                                     stdKeyCampoTran = Right(stdTablaCampo, Len(stdTablaCampo) - Len(stdTablaTran))
@@ -630,7 +627,7 @@ Partial Module ModuloControl
                     Try
 
                         If (Len(stdControlSelected.Tag) > 10) And (Mid(stdControlSelected.Tag, 4, 1) = stdTipoKey) Then
-                            stdTablaCampo = Right(Trim(stdControlSelected.Tag), Len(stdControlSelected.Tag) - 10)
+                            stdTablaCampo = Mid(Trim(stdControlSelected.Tag), 11)
                             For Each stdChar As Char In stdTablaCampo
                                 If stdChar = "@" Then
                                     stdKeyCampoTran = Right(stdTablaCampo, Len(stdTablaCampo) - Len(stdTablaTran))
@@ -653,7 +650,7 @@ Partial Module ModuloControl
                     Try
 
                         If (Len(stdControlSelected.Tag) > 10) And (Mid(stdControlSelected.Tag, 4, 1) = stdTipoKey) Then
-                            stdTablaCampo = Right(Trim(stdControlSelected.Tag), Len(stdControlSelected.Tag) - 10)
+                            stdTablaCampo = Mid(Trim(stdControlSelected.Tag), 11)
                             For Each stdChar As Char In stdTablaCampo
                                 If stdChar = "@" Then
                                     stdKeyCampoTran = Right(stdTablaCampo, Len(stdTablaCampo) - Len(stdTablaTran))
