@@ -18,7 +18,7 @@ Partial Module ModuloControl
             ' Matching is on the short class name, upper-cased, so a TextBox gives "TEXTBOX". A
             ' subclass with a name of its own matches no case and the call returns Nothing,
             ' whatever its Tag says.
-            crdControlType = crdControlSelected.GetType.Name.ToUpper
+            crdControlType = crdControlSelected.GetType.Name.ToUpperInvariant
             Select Case crdControlType
                 Case "TEXTBOX"
                     Try
@@ -82,8 +82,12 @@ Partial Module ModuloControl
                     Try
                         If (Mid(crdControlSelected.Tag, 2, 1) = "S") Then
                             Dim crdControlCurrentDate As DateTimePicker = (CType(crdControlSelected, DateTimePicker))
-                            crdControlSelected.BackColor = Color.OrangeRed
-                            Return crdControlNome
+                            If (crdControlCurrentDate.ShowCheckBox And Not crdControlCurrentDate.Checked) Then
+                                crdControlSelected.BackColor = Color.OrangeRed
+                                m_lvboolControlReady = False
+                                crdControlNome = crdControlSelected.Name
+                                Return crdControlNome
+                            End If
                         End If
                     Catch ex As Exception
                         MsgBox(Err.Description)
@@ -245,7 +249,11 @@ Partial Module ModuloControl
                     Try
                         If (Mid(crdControlSelected.Tag, 2, 1) = "S") Then
                             Dim crdControlCurrentDate As DateTimePicker = (CType(crdControlSelected, DateTimePicker))
-                            Return crdControlNome
+                            If (crdControlCurrentDate.ShowCheckBox And Not crdControlCurrentDate.Checked) Then
+                                m_lvboolControlReady = False
+                                crdControlNome = crdControlSelected.Name
+                                Return crdControlNome
+                            End If
                         End If
                     Catch ex As Exception
                         MsgBox(Err.Description)
