@@ -21,7 +21,7 @@ Partial Module ModuloControl
             ' nesting listed below it, and controls deeper than those levels are never checked.
             For llintI = 0 To lvintCantCtrl - 1  'ciclo para visualizar controles que no tienen tabpage
                 '***************para no TABCONTROL******************************************************
-                Select Case wformulario.Controls(llintI).GetType().Name.ToUpper  'nombre como nombre del textbox o boton ... 
+                Select Case wformulario.Controls(llintI).GetType().Name.ToUpperInvariant  'nombre como nombre del textbox o boton ... 
                     Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                         lvstrControl = CheckIfControlReadyCtrlDetail(wformulario.Controls(llintI))
                         ' The outcome is read from the module field m_lvboolControlReady right
@@ -38,7 +38,7 @@ Partial Module ModuloControl
 
                         For llintA = 0 To wformulario.Controls(llintI).Controls.Count - 1  'ciclo para visualizar controles que no tienen tabpage
                             '***************para no TABCONTROL******************************************************
-                            Select Case wformulario.Controls(llintI).Controls(llintA).GetType().Name.ToUpper  'nombre como nombre del textbox o boton ... 
+                            Select Case wformulario.Controls(llintI).Controls(llintA).GetType().Name.ToUpperInvariant  'nombre como nombre del textbox o boton ... 
                                 Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                     lvstrControl = CheckIfControlReadyCtrlDetail(wformulario.Controls(llintI).Controls(llintA))
                                     lvboolControlReady = m_lvboolControlReady
@@ -50,12 +50,12 @@ Partial Module ModuloControl
 
                                     For llintAC = 0 To wformulario.Controls(llintI).Controls(llintA).Controls.Count - 1  'ciclo para visualizar controles que no tienen tabpage
                                         '***************para no TABCONTROL******************************************************
-                                        Select Case wformulario.Controls(llintI).Controls(llintA).Controls(llintAC).GetType().Name.ToUpper  'nombre como nombre del textbox o boton ... 
+                                        Select Case wformulario.Controls(llintI).Controls(llintA).Controls(llintAC).GetType().Name.ToUpperInvariant  'nombre como nombre del textbox o boton ... 
                                             Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                 lvstrControl = CheckIfControlReadyCtrlDetail(wformulario.Controls(llintI).Controls(llintA).Controls(llintAC))
                                                 lvboolControlReady = m_lvboolControlReady
                                                 If lvboolControlReady = False Then
-                                                    Exit For
+                                                    GoTo end_rut
                                                 End If
                                         End Select
                                     Next
@@ -66,12 +66,12 @@ Partial Module ModuloControl
 
                                     For llintS = 0 To wformulario.Controls(llintI).Controls(llintA).Controls.Count - 1  'ciclo para visualizar controles que no tienen tabpage
                                         '***************para no TABCONTROL******************************************************
-                                        Select Case wformulario.Controls(llintI).Controls(llintA).Controls(llintS).GetType().Name.ToUpper  'nombre como nombre del textbox o boton ... 
+                                        Select Case wformulario.Controls(llintI).Controls(llintA).Controls(llintS).GetType().Name.ToUpperInvariant  'nombre como nombre del textbox o boton ... 
                                             Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                 lvstrControl = CheckIfControlReadyCtrlDetail(wformulario.Controls(llintI).Controls(llintA).Controls(llintS))
                                                 lvboolControlReady = m_lvboolControlReady
                                                 If lvboolControlReady = False Then
-                                                    Exit For
+                                                    GoTo end_rut
                                                 End If
 
                                             ' An Xpander inside an XpanderList is opened one more
@@ -79,12 +79,12 @@ Partial Module ModuloControl
                                             Case "XPANDER"
 
                                                 For llintAD = 0 To wformulario.Controls(llintI).Controls(llintA).Controls(llintS).Controls.Count - 1
-                                                    Select Case wformulario.Controls(llintI).Controls(llintA).Controls(llintS).Controls(llintAD).GetType().Name.ToUpper  'nombre como nombre del textbox o boton ... 
+                                                    Select Case wformulario.Controls(llintI).Controls(llintA).Controls(llintS).Controls(llintAD).GetType().Name.ToUpperInvariant  'nombre como nombre del textbox o boton ... 
                                                         Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                             lvstrControl = CheckIfControlReadyCtrlDetail(wformulario.Controls(llintI).Controls(llintA).Controls(llintS).Controls(llintAD))
                                                             lvboolControlReady = m_lvboolControlReady
                                                             If lvboolControlReady = False Then
-                                                                Exit For
+                                                                GoTo end_rut
                                                             End If
                                                     End Select
                                                 Next
@@ -96,18 +96,18 @@ Partial Module ModuloControl
                     Case "TABCONTROL"
 
                         For llintK = 0 To wformulario.Controls(llintI).Controls.Count - 1  'ciclo 2 para visualizar controles de los tipo tabpage
-                            Select Case wformulario.Controls(llintI).Controls(llintK).GetType().Name.ToUpper  'nombre como nombre del textbox o boton ... 
+                            Select Case wformulario.Controls(llintI).Controls(llintK).GetType().Name.ToUpperInvariant  'nombre como nombre del textbox o boton ... 
                                 ' A TabControl's children are its pages. Every page is walked, not
                                 ' only the selected one, so fields on tabs not in view are checked
                                 ' as well.
                                 Case "TABPAGE"
                                     For llintT = 0 To wformulario.Controls(llintI).Controls(llintK).Controls.Count - 1  'ciclo 3 para visualizar controles de los tipo tabpage
-                                        Select Case wformulario.Controls(llintI).Controls(llintK).Controls(llintT).GetType().Name.ToUpper  'nombre como nombre del textbox o boton ... 
+                                        Select Case wformulario.Controls(llintI).Controls(llintK).Controls(llintT).GetType().Name.ToUpperInvariant  'nombre como nombre del textbox o boton ... 
                                             Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                 lvstrControl = CheckIfControlReadyCtrlDetail(wformulario.Controls(llintI).Controls(llintK).Controls(llintT))
                                                 lvboolControlReady = m_lvboolControlReady
                                                 If lvboolControlReady = False Then
-                                                    Exit For
+                                                    GoTo end_rut
                                                 End If
 
                                             ' A GroupBox on a tab page is opened one level; a
@@ -116,12 +116,12 @@ Partial Module ModuloControl
                                             Case "GROUPBOX"
 
                                                 For d = 0 To wformulario.Controls(llintI).Controls(llintK).Controls(llintT).Controls.Count - 1    'ciclo 4 para visualizar controles de los tipo tabpage
-                                                    Select Case wformulario.Controls(llintI).Controls(llintK).Controls(llintT).Controls(d).GetType().Name.ToUpper  'nombre como nombre del textbox o boton ... 
+                                                    Select Case wformulario.Controls(llintI).Controls(llintK).Controls(llintT).Controls(d).GetType().Name.ToUpperInvariant  'nombre como nombre del textbox o boton ... 
                                                         Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                             lvstrControl = CheckIfControlReadyCtrlDetail(wformulario.Controls(llintI).Controls(llintK).Controls(llintT).Controls(d))
                                                             lvboolControlReady = m_lvboolControlReady
                                                             If lvboolControlReady = False Then
-                                                                Exit For
+                                                                GoTo end_rut
                                                             End If
                                                     End Select
                                                 Next
@@ -136,7 +136,7 @@ Partial Module ModuloControl
 
 
                         For llintD = 0 To wformulario.Controls(llintI).Controls.Count - 1
-                            Select Case wformulario.Controls(llintI).Controls(llintD).GetType().Name.ToUpper  'nombre como nombre del textbox o boton ... 
+                            Select Case wformulario.Controls(llintI).Controls(llintD).GetType().Name.ToUpperInvariant  'nombre como nombre del textbox o boton ... 
                                 Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                     lvstrControl = CheckIfControlReadyCtrlDetail(wformulario.Controls(llintI).Controls(llintD))
                                     lvboolControlReady = m_lvboolControlReady
@@ -147,15 +147,15 @@ Partial Module ModuloControl
                                 Case "TABCONTROL"
 
                                     For llintSA = 0 To wformulario.Controls(llintI).Controls(llintD).Controls.Count - 1  'ciclo 2 para visualizar controles de los tipo tabpage
-                                        Select Case wformulario.Controls(llintI).Controls(llintD).Controls(llintSA).GetType().Name.ToUpper  'nombre como nombre del textbox o boton ... 
+                                        Select Case wformulario.Controls(llintI).Controls(llintD).Controls(llintSA).GetType().Name.ToUpperInvariant  'nombre como nombre del textbox o boton ... 
                                             Case "TABPAGE"
                                                 For llintSS = 0 To wformulario.Controls(llintI).Controls(llintD).Controls(llintSA).Controls.Count - 1  'ciclo 3 para visualizar controles de los tipo tabpage
-                                                    Select Case wformulario.Controls(llintI).Controls(llintD).Controls(llintSA).Controls(llintSS).GetType().Name.ToUpper  'nombre como nombre del textbox o boton ... 
+                                                    Select Case wformulario.Controls(llintI).Controls(llintD).Controls(llintSA).Controls(llintSS).GetType().Name.ToUpperInvariant  'nombre como nombre del textbox o boton ... 
                                                         Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                             lvstrControl = CheckIfControlReadyCtrlDetail(wformulario.Controls(llintI).Controls(llintD).Controls(llintSA).Controls(llintSS))
                                                             lvboolControlReady = m_lvboolControlReady
                                                             If lvboolControlReady = False Then
-                                                                Exit For
+                                                                GoTo end_rut
                                                             End If
 
                                                     End Select
@@ -167,12 +167,12 @@ Partial Module ModuloControl
                                 Case "PANEL"
 
                                     For llintSD = 0 To wformulario.Controls(llintI).Controls(llintD).Controls.Count - 1
-                                        Select Case wformulario.Controls(llintI).Controls(llintD).Controls(llintSD).GetType().Name.ToUpper  'nombre como nombre del textbox o boton ... 
+                                        Select Case wformulario.Controls(llintI).Controls(llintD).Controls(llintSD).GetType().Name.ToUpperInvariant  'nombre como nombre del textbox o boton ... 
                                             Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                 lvstrControl = CheckIfControlReadyCtrlDetail(wformulario.Controls(llintI).Controls(llintD).Controls(llintSD))
                                                 lvboolControlReady = m_lvboolControlReady
                                                 If lvboolControlReady = False Then
-                                                    Exit For
+                                                    GoTo end_rut
                                                 End If
                                         End Select
                                     Next
@@ -180,12 +180,12 @@ Partial Module ModuloControl
                                 Case "GROUPBOX"
 
                                     For llintSD = 0 To wformulario.Controls(llintI).Controls(llintD).Controls.Count - 1
-                                        Select Case wformulario.Controls(llintI).Controls(llintD).Controls(llintSD).GetType().Name.ToUpper  'nombre como nombre del textbox o boton ... 
+                                        Select Case wformulario.Controls(llintI).Controls(llintD).Controls(llintSD).GetType().Name.ToUpperInvariant  'nombre como nombre del textbox o boton ... 
                                             Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                 lvstrControl = CheckIfControlReadyCtrlDetail(wformulario.Controls(llintI).Controls(llintD).Controls(llintSD))
                                                 lvboolControlReady = m_lvboolControlReady
                                                 If lvboolControlReady = False Then
-                                                    Exit For
+                                                    GoTo end_rut
                                                 End If
                                         End Select
                                     Next
@@ -198,26 +198,26 @@ Partial Module ModuloControl
 
 
                         For llintE = 0 To wformulario.Controls(llintI).Controls.Count - 1
-                            Select Case wformulario.Controls(llintI).Controls(llintE).GetType().Name.ToUpper  'nombre como nombre del textbox o boton ... 
+                            Select Case wformulario.Controls(llintI).Controls(llintE).GetType().Name.ToUpperInvariant  'nombre como nombre del textbox o boton ... 
                                 Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                     lvstrControl = CheckIfControlReadyCtrlDetail(wformulario.Controls(llintI).Controls(llintE))
                                     lvboolControlReady = m_lvboolControlReady
                                     If lvboolControlReady = False Then
-                                        Exit For
+                                        GoTo end_rut
                                     End If
 
                                 Case "TABCONTROL"
 
                                     For llintSA = 0 To wformulario.Controls(llintI).Controls(llintE).Controls.Count - 1  'ciclo 2 para visualizar controles de los tipo tabpage
-                                        Select Case wformulario.Controls(llintI).Controls(llintE).Controls(llintSA).GetType().Name.ToUpper  'nombre como nombre del textbox o boton ... 
+                                        Select Case wformulario.Controls(llintI).Controls(llintE).Controls(llintSA).GetType().Name.ToUpperInvariant  'nombre como nombre del textbox o boton ... 
                                             Case "TABPAGE"
                                                 For llintSS = 0 To wformulario.Controls(llintI).Controls(llintE).Controls(llintSA).Controls.Count - 1  'ciclo 3 para visualizar controles de los tipo tabpage
-                                                    Select Case wformulario.Controls(llintI).Controls(llintE).Controls(llintSA).Controls(llintSS).GetType().Name.ToUpper  'nombre como nombre del textbox o boton ... 
+                                                    Select Case wformulario.Controls(llintI).Controls(llintE).Controls(llintSA).Controls(llintSS).GetType().Name.ToUpperInvariant  'nombre como nombre del textbox o boton ... 
                                                         Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                             lvstrControl = CheckIfControlReadyCtrlDetail(wformulario.Controls(llintI).Controls(llintE).Controls(llintSA).Controls(llintSS))
                                                             lvboolControlReady = m_lvboolControlReady
                                                             If lvboolControlReady = False Then
-                                                                Exit For
+                                                                GoTo end_rut
                                                             End If
 
                                                     End Select
@@ -229,12 +229,12 @@ Partial Module ModuloControl
                                 Case "PANEL"
 
                                     For llintSD = 0 To wformulario.Controls(llintI).Controls(llintE).Controls.Count - 1
-                                        Select Case wformulario.Controls(llintI).Controls(llintE).Controls(llintSD).GetType().Name.ToUpper  'nombre como nombre del textbox o boton ... 
+                                        Select Case wformulario.Controls(llintI).Controls(llintE).Controls(llintSD).GetType().Name.ToUpperInvariant  'nombre como nombre del textbox o boton ... 
                                             Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                 lvstrControl = CheckIfControlReadyCtrlDetail(wformulario.Controls(llintI).Controls(llintE).Controls(llintSD))
                                                 lvboolControlReady = m_lvboolControlReady
                                                 If lvboolControlReady = False Then
-                                                    Exit For
+                                                    GoTo end_rut
                                                 End If
                                         End Select
                                     Next
@@ -242,12 +242,12 @@ Partial Module ModuloControl
                                 Case "GROUPBOX"
 
                                     For llintSD = 0 To wformulario.Controls(llintI).Controls(llintE).Controls.Count - 1
-                                        Select Case wformulario.Controls(llintI).Controls(llintE).Controls(llintSD).GetType().Name.ToUpper  'nombre como nombre del textbox o boton ... 
+                                        Select Case wformulario.Controls(llintI).Controls(llintE).Controls(llintSD).GetType().Name.ToUpperInvariant  'nombre como nombre del textbox o boton ... 
                                             Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                 lvstrControl = CheckIfControlReadyCtrlDetail(wformulario.Controls(llintI).Controls(llintE).Controls(llintSD))
                                                 lvboolControlReady = m_lvboolControlReady
                                                 If lvboolControlReady = False Then
-                                                    Exit For
+                                                    GoTo end_rut
                                                 End If
                                         End Select
                                     Next
@@ -255,12 +255,11 @@ Partial Module ModuloControl
                         Next
 
                 End Select
-' Target of the GoTo jumps out of the Xpander and GroupBox branches. It sits inside the top-level
-' loop just before Next, so the jump leaves the nested loops and the scan continues with the next
-' top-level control.
-end_rut:
 
             Next
+' Target of the GoTo jumps out of the nested branches. It sits after the top-level loop, so the
+' jump leaves every loop and the scan stops at the control that failed.
+end_rut:
 
         End If
 
