@@ -200,7 +200,7 @@ Partial Module ModuloControl
             If cantOpciones > 0 Then
                 For Indice = 0 To cantOpciones - 1 'menu principal
                     For indice2 = 0 To smiMainMenu.MenuItems.Item(Indice).MenuItems.Count - 1 'desplegables del menu principal
-                        SetearItems(smiMainMenu.MenuItems.Item(Indice).MenuItems.Item(indice2), "")
+                        SetearItems(smiMainMenu.MenuItems.Item(Indice).MenuItems.Item(indice2), smiMenuItems)
                         'sub-desplegables del menu principal
                         cantsubOpciones = smiMainMenu.MenuItems.Item(Indice).MenuItems.Item(indice2).MenuItems.Count
                         ' Entries are compared to the trimmed, uppercased item text, so they must
@@ -212,7 +212,7 @@ Partial Module ModuloControl
                         End If
                         If cantsubOpciones > 0 Then
                             For IndiceSub2 = 0 To cantsubOpciones - 1
-                                SetearItems(smiMainMenu.MenuItems.Item(Indice).MenuItems.Item(indice2).MenuItems.Item(IndiceSub2), "")
+                                SetearItems(smiMainMenu.MenuItems.Item(Indice).MenuItems.Item(indice2).MenuItems.Item(IndiceSub2), smiMenuItems)
                             Next
                         End If
                     Next
@@ -282,7 +282,7 @@ Partial Module ModuloControl
         End If
 
         'next loop may change when an array is populated with a real life database
-        For fplInd = 0 To m_lArrayStoreProceduresLinkedFields.GetUpperBound(fplIndex) - 1
+        For fplInd = 0 To m_lArrayStoreProceduresLinkedFields.GetUpperBound(1)
             If Not String.IsNullOrEmpty(m_lArrayStoreProceduresLinkedFields(fplIndex, fplInd)) Then
                 If m_lArrayStoreProceduresLinkedFields(fplIndex, fplInd).Trim.ToString() = fplStoreProcName.Trim() Then
                     fplFound = True
@@ -309,7 +309,13 @@ Partial Module ModuloControl
         Dim V_SQL As String = String.Empty
         Dim SelectFields As String() = Nothing
         Dim pc As String = String.Empty
-        dataAdap.Fill(dt)
+        Try
+            dataAdap.Fill(dt)
+        Finally
+            dataAdap.Dispose()
+            vCmd.Dispose()
+            pSpqlConexion.Dispose()
+        End Try
         If dt.Rows.Count > 0 Then
             For Each row As DataRow In dt.Rows
                 V_SQL += row(0)
