@@ -24,22 +24,22 @@ Partial Module ModuloControl
                 ' Matching uses the exact runtime type name, upper-cased, so a control of a class
                 ' derived from TextBox, ComboBox and so on is skipped unless its own class name is
                 ' in the list. Renaming a custom control class changes whether it is reached.
-                Select Case wformulario.Controls.Item(wlcontrol).GetType().Name.ToUpper
+                Select Case wformulario.Controls.Item(wlcontrol).GetType().Name.ToUpperInvariant
                     ' Controls are handed over one at a time in Controls collection order, each at
                     ' most once per call.
                     Case "TEXTBOX", "MASKEDTEXBOX", "COMBOBOX", "DATAGRID", "CHECKBOX", "DATETIMEPICKER", "RADIOBUTTON", "BUTTON", "AXMASKEDBOX"
                         SetearControlesCtrlDetail(wformulario.Controls.Item(wlcontrol), BAccion)
-                    Case "XPANDERLIST"
-                    ' An expander is entered. A nested expander or expander list inside it is
-                    ' entered one more level, and an expander inside that list one level further.
-                    Case "XPANDER"
+                    ' An expander or expander list is entered. A nested expander or expander list
+                    ' inside it is entered one more level, and an expander inside that list one
+                    ' level further.
+                    Case "XPANDERLIST", "XPANDER"
                         For l_i = 0 To wformulario.Controls.Item(wlcontrol).Controls.Count - 1
-                            Select Case wformulario.Controls.Item(wlcontrol).Controls.Item(l_i).GetType().Name.ToUpper
+                            Select Case wformulario.Controls.Item(wlcontrol).Controls.Item(l_i).GetType().Name.ToUpperInvariant
                                 Case "TEXTBOX", "MASKEDTEXBOX", "COMBOBOX", "DATAGRID", "CHECKBOX", "DATETIMEPICKER", "RADIOBUTTON", "BUTTON", "AXMASKEDBOX"
                                     SetearControlesCtrlDetail(wformulario.Controls.Item(wlcontrol).Controls.Item(l_i), BAccion)
                                 Case "XPANDER"
                                     For l_j = 0 To wformulario.Controls.Item(wlcontrol).Controls.Item(l_i).Controls.Count - 1
-                                        Select Case wformulario.Controls.Item(wlcontrol).Controls.Item(l_i).Controls.Item(l_j).GetType().Name.ToUpper
+                                        Select Case wformulario.Controls.Item(wlcontrol).Controls.Item(l_i).Controls.Item(l_j).GetType().Name.ToUpperInvariant
                                             Case "TEXTBOX", "MASKEDTEXBOX", "COMBOBOX", "DATAGRID", "CHECKBOX", "DATETIMEPICKER", "RADIOBUTTON", "BUTTON", "AXMASKEDBOX"
                                                 SetearControlesCtrlDetail(wformulario.Controls.Item(wlcontrol).Controls.Item(l_i).Controls.Item(l_j), BAccion)
                                         End Select
@@ -48,12 +48,12 @@ Partial Module ModuloControl
                                 ' containers inside the list are not entered.
                                 Case "XPANDERLIST"
                                     For l_j = 0 To wformulario.Controls.Item(wlcontrol).Controls.Item(l_i).Controls.Count - 1
-                                        Select Case wformulario.Controls.Item(wlcontrol).Controls.Item(l_i).Controls.Item(l_j).GetType().Name.ToUpper
+                                        Select Case wformulario.Controls.Item(wlcontrol).Controls.Item(l_i).Controls.Item(l_j).GetType().Name.ToUpperInvariant
                                             Case "TEXTBOX", "MASKEDTEXBOX", "COMBOBOX", "DATAGRID", "CHECKBOX", "DATETIMEPICKER", "RADIOBUTTON", "BUTTON", "AXMASKEDBOX"
                                                 SetearControlesCtrlDetail(wformulario.Controls.Item(wlcontrol).Controls.Item(l_i).Controls.Item(l_j), BAccion)
                                             Case "XPANDER"
                                                 For l_k = 0 To wformulario.Controls.Item(wlcontrol).Controls.Item(l_i).Controls.Item(l_j).Controls.Count - 1
-                                                    Select Case wformulario.Controls.Item(wlcontrol).Controls.Item(l_i).Controls.Item(l_j).Controls.Item(l_k).GetType().Name.ToUpper
+                                                    Select Case wformulario.Controls.Item(wlcontrol).Controls.Item(l_i).Controls.Item(l_j).Controls.Item(l_k).GetType().Name.ToUpperInvariant
                                                         Case "TEXTBOX", "MASKEDTEXBOX", "COMBOBOX", "DATAGRID", "CHECKBOX", "DATETIMEPICKER", "RADIOBUTTON", "BUTTON", "AXMASKEDBOX"
                                                             SetearControlesCtrlDetail(wformulario.Controls.Item(wlcontrol).Controls.Item(l_i).Controls.Item(l_j).Controls.Item(l_k), BAccion)
                                                     End Select
@@ -66,10 +66,10 @@ Partial Module ModuloControl
                     ' directly in the TabControl is ignored.
                     Case "TABCONTROL"
                         For c_t = 0 To wformulario.Controls.Item(wlcontrol).Controls.Count - 1
-                            Select Case wformulario.Controls.Item(wlcontrol).Controls.Item(c_t).GetType().Name.ToUpper
+                            Select Case wformulario.Controls.Item(wlcontrol).Controls.Item(c_t).GetType().Name.ToUpperInvariant
                                 Case "TABPAGE"
                                     For t_p = 0 To wformulario.Controls.Item(wlcontrol).Controls.Item(c_t).Controls.Count - 1
-                                        Select Case wformulario.Controls.Item(wlcontrol).Controls.Item(c_t).Controls.Item(t_p).GetType().Name.ToUpper
+                                        Select Case wformulario.Controls.Item(wlcontrol).Controls.Item(c_t).Controls.Item(t_p).GetType().Name.ToUpperInvariant
                                             Case "TEXTBOX", "MASKEDTEXBOX", "COMBOBOX", "DATAGRID", "CHECKBOX", "DATETIMEPICKER", "RADIOBUTTON", "BUTTON", "AXMASKEDBOX"
                                                 SetearControlesCtrlDetail(wformulario.Controls.Item(wlcontrol).Controls.Item(c_t).Controls.Item(t_p), BAccion)
                                             ' This is the deepest level under a top-level tab
@@ -77,7 +77,7 @@ Partial Module ModuloControl
                                             ' not entered.
                                             Case "GROUPBOX"
                                                 For c_gr = 0 To wformulario.Controls.Item(wlcontrol).Controls.Item(c_t).Controls.Item(t_p).Controls.Count - 1
-                                                    Select Case wformulario.Controls.Item(wlcontrol).Controls.Item(c_t).Controls.Item(t_p).Controls.Item(c_gr).GetType().Name.ToUpper
+                                                    Select Case wformulario.Controls.Item(wlcontrol).Controls.Item(c_t).Controls.Item(t_p).Controls.Item(c_gr).GetType().Name.ToUpperInvariant
                                                         Case "TEXTBOX", "MASKEDTEXBOX", "COMBOBOX", "DATAGRID", "CHECKBOX", "DATETIMEPICKER", "RADIOBUTTON", "BUTTON", "AXMASKEDBOX"
                                                             SetearControlesCtrlDetail(wformulario.Controls.Item(wlcontrol).Controls.Item(c_t).Controls.Item(t_p).Controls.Item(c_gr), BAccion)
                                                     End Select
@@ -88,7 +88,7 @@ Partial Module ModuloControl
                         Next c_t
                     Case "GROUPBOX"
                         For g_rb = 0 To wformulario.Controls.Item(wlcontrol).Controls.Count - 1
-                            Select Case wformulario.Controls.Item(wlcontrol).Controls.Item(g_rb).GetType().Name.ToUpper
+                            Select Case wformulario.Controls.Item(wlcontrol).Controls.Item(g_rb).GetType().Name.ToUpperInvariant
                                 Case "TEXTBOX", "MASKEDTEXBOX", "COMBOBOX", "DATAGRID", "CHECKBOX", "DATETIMEPICKER", "RADIOBUTTON", "BUTTON", "AXMASKEDBOX"
                                     SetearControlesCtrlDetail(wformulario.Controls.Item(wlcontrol).Controls.Item(g_rb), BAccion)
                                 ' Under a group box, a tab control's pages are entered, but only
@@ -96,10 +96,10 @@ Partial Module ModuloControl
                                 ' pages are skipped.
                                 Case "TABCONTROL"
                                     For c_t = 0 To wformulario.Controls.Item(wlcontrol).Controls.Item(g_rb).Controls.Count - 1
-                                        Select Case wformulario.Controls.Item(wlcontrol).Controls.Item(g_rb).Controls.Item(c_t).GetType().Name.ToUpper
+                                        Select Case wformulario.Controls.Item(wlcontrol).Controls.Item(g_rb).Controls.Item(c_t).GetType().Name.ToUpperInvariant
                                             Case "TABPAGE"
                                                 For t_p = 0 To wformulario.Controls.Item(wlcontrol).Controls.Item(g_rb).Controls.Item(c_t).Controls.Count - 1
-                                                    Select Case wformulario.Controls.Item(wlcontrol).Controls.Item(g_rb).Controls.Item(c_t).Controls.Item(t_p).GetType().Name.ToUpper
+                                                    Select Case wformulario.Controls.Item(wlcontrol).Controls.Item(g_rb).Controls.Item(c_t).Controls.Item(t_p).GetType().Name.ToUpperInvariant
                                                         Case "TEXTBOX", "MASKEDTEXBOX", "COMBOBOX", "DATAGRID", "CHECKBOX", "DATETIMEPICKER", "RADIOBUTTON", "BUTTON", "AXMASKEDBOX"
                                                             SetearControlesCtrlDetail(wformulario.Controls.Item(wlcontrol).Controls.Item(g_rb).Controls.Item(c_t).Controls.Item(t_p), BAccion)
                                                     End Select
@@ -110,14 +110,14 @@ Partial Module ModuloControl
                                 ' level only.
                                 Case "PANEL"
                                     For g_pa = 0 To wformulario.Controls.Item(wlcontrol).Controls.Item(g_rb).Controls.Count - 1
-                                        Select Case wformulario.Controls.Item(wlcontrol).Controls.Item(g_rb).Controls.Item(g_pa).GetType().Name.ToUpper
+                                        Select Case wformulario.Controls.Item(wlcontrol).Controls.Item(g_rb).Controls.Item(g_pa).GetType().Name.ToUpperInvariant
                                             Case "TEXTBOX", "MASKEDTEXBOX", "COMBOBOX", "DATAGRID", "CHECKBOX", "DATETIMEPICKER", "RADIOBUTTON", "BUTTON", "AXMASKEDBOX"
                                                 SetearControlesCtrlDetail(wformulario.Controls.Item(wlcontrol).Controls.Item(g_rb).Controls.Item(g_pa), BAccion)
                                         End Select
                                     Next g_pa
                                 Case "GROUPBOX"
                                     For g_gr = 0 To wformulario.Controls.Item(wlcontrol).Controls.Item(g_rb).Controls.Count - 1
-                                        Select Case wformulario.Controls.Item(wlcontrol).Controls.Item(g_rb).Controls.Item(g_gr).GetType().Name.ToUpper
+                                        Select Case wformulario.Controls.Item(wlcontrol).Controls.Item(g_rb).Controls.Item(g_gr).GetType().Name.ToUpperInvariant
                                             Case "TEXTBOX", "MASKEDTEXBOX", "COMBOBOX", "DATAGRID", "CHECKBOX", "DATETIMEPICKER", "RADIOBUTTON", "BUTTON", "AXMASKEDBOX"
                                                 SetearControlesCtrlDetail(wformulario.Controls.Item(wlcontrol).Controls.Item(g_rb).Controls.Item(g_gr), BAccion)
                                         End Select
@@ -129,15 +129,15 @@ Partial Module ModuloControl
                     ' handed over.
                     Case "PANEL"
                         For p_a = 0 To wformulario.Controls.Item(wlcontrol).Controls.Count - 1
-                            Select Case wformulario.Controls.Item(wlcontrol).Controls.Item(p_a).GetType().Name.ToUpper
+                            Select Case wformulario.Controls.Item(wlcontrol).Controls.Item(p_a).GetType().Name.ToUpperInvariant
                                 Case "TEXTBOX", "MASKEDTEXBOX", "COMBOBOX", "DATAGRID", "CHECKBOX", "DATETIMEPICKER", "RADIOBUTTON", "BUTTON", "AXMASKEDBOX"
                                     SetearControlesCtrlDetail(wformulario.Controls.Item(wlcontrol).Controls.Item(p_a), BAccion)
                                 Case "TABCONTROL"
                                     For c_t = 0 To wformulario.Controls.Item(wlcontrol).Controls.Item(p_a).Controls.Count - 1
-                                        Select Case wformulario.Controls.Item(wlcontrol).Controls.Item(p_a).Controls.Item(c_t).GetType().Name.ToUpper
+                                        Select Case wformulario.Controls.Item(wlcontrol).Controls.Item(p_a).Controls.Item(c_t).GetType().Name.ToUpperInvariant
                                             Case "TABPAGE"
                                                 For t_p = 0 To wformulario.Controls.Item(wlcontrol).Controls.Item(p_a).Controls.Item(c_t).Controls.Count - 1
-                                                    Select Case wformulario.Controls.Item(wlcontrol).Controls.Item(p_a).Controls.Item(c_t).Controls.Item(t_p).GetType().Name.ToUpper
+                                                    Select Case wformulario.Controls.Item(wlcontrol).Controls.Item(p_a).Controls.Item(c_t).Controls.Item(t_p).GetType().Name.ToUpperInvariant
                                                         Case "TEXTBOX", "MASKEDTEXBOX", "COMBOBOX", "DATAGRID", "CHECKBOX", "DATETIMEPICKER", "RADIOBUTTON", "BUTTON", "AXMASKEDBOX"
                                                             SetearControlesCtrlDetail(wformulario.Controls.Item(wlcontrol).Controls.Item(p_a).Controls.Item(c_t).Controls.Item(t_p), BAccion)
                                                     End Select
@@ -146,14 +146,14 @@ Partial Module ModuloControl
                                     Next c_t
                                 Case "PANEL"
                                     For t_p = 0 To wformulario.Controls.Item(wlcontrol).Controls.Item(p_a).Controls.Count - 1
-                                        Select Case wformulario.Controls.Item(wlcontrol).Controls.Item(p_a).Controls.Item(t_p).GetType().Name.ToUpper
+                                        Select Case wformulario.Controls.Item(wlcontrol).Controls.Item(p_a).Controls.Item(t_p).GetType().Name.ToUpperInvariant
                                             Case "TEXTBOX", "MASKEDTEXBOX", "COMBOBOX", "DATAGRID", "CHECKBOX", "DATETIMEPICKER", "RADIOBUTTON", "BUTTON", "AXMASKEDBOX"
                                                 SetearControlesCtrlDetail(wformulario.Controls.Item(wlcontrol).Controls.Item(p_a).Controls.Item(t_p), BAccion)
                                         End Select
                                     Next t_p
                                 Case "GROUPBOX"
                                     For g_rp = 0 To wformulario.Controls.Item(wlcontrol).Controls.Item(p_a).Controls.Count - 1
-                                        Select Case wformulario.Controls.Item(wlcontrol).Controls.Item(p_a).Controls.Item(g_rp).GetType().Name.ToUpper
+                                        Select Case wformulario.Controls.Item(wlcontrol).Controls.Item(p_a).Controls.Item(g_rp).GetType().Name.ToUpperInvariant
                                             Case "TEXTBOX", "MASKEDTEXBOX", "COMBOBOX", "DATAGRID", "CHECKBOX", "DATETIMEPICKER", "RADIOBUTTON", "BUTTON", "AXMASKEDBOX"
                                                 SetearControlesCtrlDetail(wformulario.Controls.Item(wlcontrol).Controls.Item(p_a).Controls.Item(g_rp), BAccion)
                                         End Select
