@@ -29,7 +29,7 @@ Partial Module ModuloControl
             ' Matching is on the runtime class name alone, upper-cased and without namespace. A
             ' subclass with any other name falls past every case and is left untouched. A class
             ' with a listed name from any library is handled by that case.
-            strNombreControl = fcdControlSelected.GetType.Name.ToUpper
+            strNombreControl = fcdControlSelected.GetType.Name.ToUpperInvariant
 
             Select Case strNombreControl
 
@@ -41,11 +41,10 @@ Partial Module ModuloControl
                         ' fewer simply fails this test.
                         If Len(fcdControlSelected.Tag) > 10 And Mid(fcdControlSelected.Tag, 5, 1) = "S" Then
                             ' Worked example: the tag "DxxxSxxxxxOrders@Total" has 22 characters,
-                            ' so Right keeps 22 - 10 = 12 of them, giving "Orders@Total". Len is
-                            ' taken from the untrimmed tag while Right works on the trimmed one.
-                            ' The 10-character offset therefore holds only when the tag has no
-                            ' leading or trailing spaces.
-                            strTagNombreTabla = Right(Trim(fcdControlSelected.Tag), Len(fcdControlSelected.Tag) - 10)
+                            ' so Mid from position 11 keeps 22 - 10 = 12 of them, giving
+                            ' "Orders@Total". The tag is trimmed first, so spaces around it do
+                            ' not reach the names.
+                            strTagNombreTabla = Mid(Trim(fcdControlSelected.Tag), 11)
 
                             ' The characters before the first "@" form the table name. For
                             ' "Orders@Total" the loop stops at the "@" holding "Orders". With no
@@ -108,7 +107,7 @@ Partial Module ModuloControl
                     Try
 
                         If Len(fcdControlSelected.Tag) > 10 And Mid(fcdControlSelected.Tag, 5, 1) = "S" Then
-                            strTagNombreTabla = Right(Trim(fcdControlSelected.Tag), Len(fcdControlSelected.Tag) - 10)
+                            strTagNombreTabla = Mid(Trim(fcdControlSelected.Tag), 11)
 
                             For Each strAscii In strTagNombreTabla
                                 If strAscii = "@" Then
@@ -145,7 +144,7 @@ Partial Module ModuloControl
                     Try
 
                         If Len(fcdControlSelected.Tag) > 10 And Mid(fcdControlSelected.Tag, 5, 1) = "S" Then
-                            strTagNombreTabla = Right(Trim(fcdControlSelected.Tag), Len(fcdControlSelected.Tag) - 10)
+                            strTagNombreTabla = Mid(Trim(fcdControlSelected.Tag), 11)
 
                             For Each strAscii In strTagNombreTabla
                                 If strAscii = "@" Then
@@ -211,10 +210,10 @@ Partial Module ModuloControl
                                 If intIndiceCombo = -1 And Not String.IsNullOrEmpty(fcdValorCampo.ToString) And fcdValorCampo.ToString.Trim.ToLower <> "null" Then
 
                                     ' The value object itself is added, not its string form.
-                                    cmbFill.Items.Add(fcdValorCampo)
+                                    intIndiceCombo = cmbFill.Items.Add(fcdValorCampo)
 
                                 End If
-                                ' The index used is the one found before any item was added. A
+                                ' The index used is the one found, or that of the item just added. A
                                 ' value of -1 clears the selection.
                                 cmbFill.SelectedIndex = intIndiceCombo
 
@@ -257,11 +256,14 @@ Partial Module ModuloControl
                                 ' the picker unchanged.
                                 dtp.Value = fcdValorCampo
                                 dtp.Refresh()
+                                FillControlsCtrlDetails = True
+                                strTagNombreCampo = ""
+                                strTagNombreOtraTabla = ""
+                                Exit Function
                             End If
                         End If
-                        ' Also reached after a write, because this branch neither sets the result
-                        ' nor returns early. A date picker that was written is still reported with
-                        ' the default result.
+                        ' Reached whenever the tag does not match; the result stays at its
+                        ' default.
                         strTagNombreCampo = ""
                         strTagNombreOtraTabla = ""
 
@@ -360,7 +362,7 @@ Partial Module ModuloControl
                     Try
 
                         If Len(fcdControlSelected.Tag) > 10 And Mid(fcdControlSelected.Tag, 5, 1) = "S" Then
-                            strTagNombreTabla = Right(Trim(fcdControlSelected.Tag), Len(fcdControlSelected.Tag) - 10)
+                            strTagNombreTabla = Mid(Trim(fcdControlSelected.Tag), 11)
 
                             For Each strAscii In strTagNombreTabla
                                 If strAscii = "@" Then
@@ -398,7 +400,7 @@ Partial Module ModuloControl
                     Try
 
                         If Len(fcdControlSelected.Tag) > 10 And Mid(fcdControlSelected.Tag, 5, 1) = "S" Then
-                            strTagNombreTabla = Right(Trim(fcdControlSelected.Tag), Len(fcdControlSelected.Tag) - 10)
+                            strTagNombreTabla = Mid(Trim(fcdControlSelected.Tag), 11)
 
                             For Each strAscii In strTagNombreTabla
                                 If strAscii = "@" Then
@@ -430,7 +432,7 @@ Partial Module ModuloControl
                     Try
 
                         If Len(fcdControlSelected.Tag) > 10 And Mid(fcdControlSelected.Tag, 5, 1) = "S" Then
-                            strTagNombreTabla = Right(Trim(fcdControlSelected.Tag), Len(fcdControlSelected.Tag) - 10)
+                            strTagNombreTabla = Mid(Trim(fcdControlSelected.Tag), 11)
 
                             For Each strAscii In strTagNombreTabla
                                 If strAscii = "@" Then
@@ -462,7 +464,7 @@ Partial Module ModuloControl
                     Try
 
                         If Len(fcdControlSelected.Tag) > 10 And Mid(fcdControlSelected.Tag, 5, 1) = "S" Then
-                            strTagNombreTabla = Right(Trim(fcdControlSelected.Tag), Len(fcdControlSelected.Tag) - 10)
+                            strTagNombreTabla = Mid(Trim(fcdControlSelected.Tag), 11)
 
                             For Each strAscii In strTagNombreTabla
                                 If strAscii = "@" Then
@@ -493,7 +495,7 @@ Partial Module ModuloControl
                     Try
 
                         If Len(fcdControlSelected.Tag) > 10 And Mid(fcdControlSelected.Tag, 5, 1) = "S" Then
-                            strTagNombreTabla = Right(Trim(fcdControlSelected.Tag), Len(fcdControlSelected.Tag) - 10)
+                            strTagNombreTabla = Mid(Trim(fcdControlSelected.Tag), 11)
 
                             For Each strAscii In strTagNombreTabla
                                 If strAscii = "@" Then
@@ -852,13 +854,12 @@ Partial Module ModuloControl
                     Catch ex As Exception
                         MsgBox(Err.Description)
                     End Try
-                ' The tag is trimmed here as in the text cases, so the same no-padding rule for
-                ' the offset applies.
+                ' The tag is trimmed here as in the text cases.
                 Case "DOMAINUPDOWNEXT"
                     Try
 
                         If Len(fcdControlSelected.Tag) > 10 And Mid(fcdControlSelected.Tag, 5, 1) = "S" Then
-                            strTagNombreTabla = Right(Trim(fcdControlSelected.Tag), Len(fcdControlSelected.Tag) - 10)
+                            strTagNombreTabla = Mid(Trim(fcdControlSelected.Tag), 11)
 
                             For Each strAscii In strTagNombreTabla
                                 If strAscii = "@" Then
