@@ -251,6 +251,7 @@ Partial Public Class frmLanneRo
                                         End Try
 
                                         vintLogTrackErrorCounter = 17
+                                        vMdIdmenu = -1
                                         Try
 
                                             ' Ex13 is opened and closed once per slot, and both
@@ -917,7 +918,7 @@ Partial Public Class frmLanneRo
                                             ' space. Example: "Xtra-Cheese!" gives "Xtra Cheese".
                                             ' This keeps markup characters out of <moddsc> in this
                                             ' path.
-                                            For i = 1 To dmoAttributeName.Trim.Length - 1
+                                            For i = 1 To dmoAttributeName.Trim.Length
 
                                                 strValidatemodifier = Mid(dmoAttributeName.Trim, i, 1)
                                                 If (Asc(strValidatemodifier) >= 65 And Asc(strValidatemodifier) <= 90) Or
@@ -944,9 +945,9 @@ Partial Public Class frmLanneRo
                                             vstrXML = vstrXML & "<Modifier" & vIntCallTransactLine.ToString.Trim & ">"
                                             vstrXML = vstrXML & "<id>" & vMdIdmenu.ToString.Trim & "</id>"
                                             vstrXML = vstrXML & "<grp>" & vIntCallTransactLine.ToString.Trim & "</grp>"
-                                            vstrXML = vstrXML & "<mdid>" & vMdId.Trim & "</mdid>"
+                                            vstrXML = vstrXML & "<mdid>" & System.Security.SecurityElement.Escape(vMdId.Trim) & "</mdid>"
                                             vstrXML = vstrXML & "<idmnu>" & vIntCallTransactLine.ToString.Trim & "</idmnu>"
-                                            vstrXML = vstrXML & "<moddsc>" & dmoAttributeName.Trim & "</moddsc>"
+                                            vstrXML = vstrXML & "<moddsc>" & System.Security.SecurityElement.Escape(dmoAttributeName.Trim) & "</moddsc>"
 
                                             vstrXML = vstrXML & "<max>" & vlngModifiersMaximum.ToString.Trim & "</max>"
                                             vstrXML = vstrXML & "<min>" & vlngModifiersMinumum.ToString.Trim & "</min>"
@@ -1560,9 +1561,9 @@ Partial Public Class frmLanneRo
                                     vstrXML = vstrXML & "<Modifier" & vIntCallTransactLine.ToString.Trim & ">"
                                     vstrXML = vstrXML & "<id>" & vMdIdmenu.ToString.Trim & "</id>"
                                     vstrXML = vstrXML & "<grp>" & vIntCallTransactLine.ToString.Trim & "</grp>"
-                                    vstrXML = vstrXML & "<mdid>" & vMdId.Trim & "</mdid>"
+                                    vstrXML = vstrXML & "<mdid>" & System.Security.SecurityElement.Escape(vMdId.Trim) & "</mdid>"
                                     vstrXML = vstrXML & "<idmnu>" & vIntCallTransactLine.ToString.Trim & "</idmnu>"
-                                    vstrXML = vstrXML & "<moddsc>" & dmoAttributeName.Trim & "</moddsc>"
+                                    vstrXML = vstrXML & "<moddsc>" & System.Security.SecurityElement.Escape(dmoAttributeName.Trim) & "</moddsc>"
 
                                     vstrXML = vstrXML & "<max>" & vlngModifiersMaximum.ToString.Trim & "</max>"
                                     vstrXML = vstrXML & "<min>" & vlngModifiersMinumum.ToString.Trim & "</min>"
@@ -1606,8 +1607,8 @@ Partial Public Class frmLanneRo
 
             vintLogTrackErrorCounter = 64
 
-            ' LoadXml rejects text holding markup characters such as "&" or "<". The unsanitized
-            ' values are the group code in <mdid>, and in the Access path the name in <moddsc>. On
+            ' LoadXml rejects text holding markup characters such as "&" or "<". The group code in
+            ' <mdid> and the name in <moddsc> are escaped when added. On
             ' a rejection nothing is saved and the message reports step 64; a failed Save reports
             ' 65.
             vwXMLdocument.LoadXml(vstrXML)
