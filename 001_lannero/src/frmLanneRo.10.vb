@@ -114,8 +114,8 @@ Partial Public Class frmLanneRo
         Dim vstrProcedure As String = ""
         Dim vDataControles As New ClassDataControles
         Try
-            ' The shared table is cleared first. If the refill fails, the error is swallowed and
-            ' the table stays empty.
+            ' The shared table is cleared first. If the refill fails, ReFillGeneralDataTables
+            ' shows the error and the table stays empty.
             EvviTixVariables.dtRtOpGr75103MenuOptions_DT.Clear()
             vdtTable = New DataTable
             ' vdtTable points at the shared table, so the refill lands in EvviTixVariables and not
@@ -431,6 +431,7 @@ Partial Public Class frmLanneRo
                         ModuloConexion.sqlConncnConEvviTix6.Close()
                     Catch ex As Exception
                         ModuloConexion.sqlConncnConEvviTix6.Close()
+                        MsgBox("Error, " & ex.Message & ". Please contact your system manager. " & CStr(vintStep), MsgBoxStyle.OkOnly)
                     End Try
                 End If
                 vintStep = 450
@@ -491,6 +492,7 @@ Partial Public Class frmLanneRo
                     vOleDbReader.Close()
                 Catch ex As Exception
                     ModuloConexion.OledbConnEvviTix6.Close()
+                    MsgBox("Error, " & ex.Message & ". Please contact your system manager. " & CStr(vintStep), MsgBoxStyle.OkOnly)
                 End Try
             End If
         Catch ex As Exception
