@@ -146,14 +146,14 @@ Partial Public Class frmLanneRo
                                         intOption = 11
                                         ' si vBoolCBAcceptOnOffering , permite poner en disponible inclusive , cuando se usa lista de agentes conectados por lineas de telefono tradicionales.
                                         ' Por default para lista de agentes conectados por demora , esta desactivada para lista de agentes conectados por lineas vop.
-                                        If Not String.IsNullOrEmpty(drDatarow81013(intTotalDataRowsReturn).Item("AccOnOffr")) And drDatarow81013(intTotalDataRowsReturn).Item("AccOnOffr") = True Then
+                                        If Not String.IsNullOrEmpty(drDatarow81013(intTotalDataRowsReturn).Item("AccOnOffr").ToString) AndAlso drDatarow81013(intTotalDataRowsReturn).Item("AccOnOffr") = True Then
                                             vBoolCBAcceptOnOffering = True
                                         Else
                                             vBoolCBAcceptOnOffering = False
                                         End If
 
                                         intOption = 12
-                                        If Not String.IsNullOrEmpty(drDatarow81013(intTotalDataRowsReturn).Item("AnsOnOffr")) And drDatarow81013(intTotalDataRowsReturn).Item("AnsOnOffr") = True Then
+                                        If Not String.IsNullOrEmpty(drDatarow81013(intTotalDataRowsReturn).Item("AnsOnOffr").ToString) AndAlso drDatarow81013(intTotalDataRowsReturn).Item("AnsOnOffr") = True Then
                                             vBoolCbAnswerOnOffering = True
                                         Else
                                             vBoolCbAnswerOnOffering = False
@@ -205,7 +205,7 @@ Partial Public Class frmLanneRo
                                         ' C:\Orders. The current directory can differ from the
                                         ' program folder, so the fallback moves whenever the
                                         ' current directory changes.
-                                        If Not String.IsNullOrEmpty(drDatarow81013(intTotalDataRowsReturn).Item("CallRecPath")) And drDatarow81013(intTotalDataRowsReturn).Item("CallRecPath") <> "" Then
+                                        If Not String.IsNullOrEmpty(drDatarow81013(intTotalDataRowsReturn).Item("CallRecPath").ToString) AndAlso drDatarow81013(intTotalDataRowsReturn).Item("CallRecPath") <> "" Then
                                             vStrPathToRecordCall = drDatarow81013(intTotalDataRowsReturn).Item("CallRecPath")
                                         Else
                                             vStrPathToRecordCall = Directory.GetCurrentDirectory() + "\Monitoring"
@@ -367,56 +367,56 @@ Partial Public Class frmLanneRo
                                         ' The eight codec and audio options are stored as the
                                         ' integers 1 or 0 rather than as Booleans. Only a
                                         ' value that compares equal to True gives 1.
-                                        If Not String.IsNullOrEmpty(drDatarow81013(intTotalDataRowsReturn).Item("cdcGSM610")) And drDatarow81013(intTotalDataRowsReturn).Item("cdcGSM610") = True Then
+                                        If Not String.IsNullOrEmpty(drDatarow81013(intTotalDataRowsReturn).Item("cdcGSM610").ToString) AndAlso drDatarow81013(intTotalDataRowsReturn).Item("cdcGSM610") = True Then
                                             vIntchkCheckGSM610 = 1
                                         Else
                                             vIntchkCheckGSM610 = 0
                                         End If
 
                                         intOption = 36
-                                        If Not String.IsNullOrEmpty(drDatarow81013(intTotalDataRowsReturn).Item("cdcILBC")) And drDatarow81013(intTotalDataRowsReturn).Item("cdcILBC") = True Then
+                                        If Not String.IsNullOrEmpty(drDatarow81013(intTotalDataRowsReturn).Item("cdcILBC").ToString) AndAlso drDatarow81013(intTotalDataRowsReturn).Item("cdcILBC") = True Then
                                             vIntchkCheckiLBC = 1
                                         Else
                                             vIntchkCheckiLBC = 0
                                         End If
 
                                         intOption = 37
-                                        If Not String.IsNullOrEmpty(drDatarow81013(intTotalDataRowsReturn).Item("cdcG711A")) And drDatarow81013(intTotalDataRowsReturn).Item("cdcG711A") = True Then
+                                        If Not String.IsNullOrEmpty(drDatarow81013(intTotalDataRowsReturn).Item("cdcG711A").ToString) AndAlso drDatarow81013(intTotalDataRowsReturn).Item("cdcG711A") = True Then
                                             vIntchkCheckG711A = 1
                                         Else
                                             vIntchkCheckG711A = 0
                                         End If
 
                                         intOption = 38
-                                        If Not String.IsNullOrEmpty(drDatarow81013(intTotalDataRowsReturn).Item("cdcG711U")) And drDatarow81013(intTotalDataRowsReturn).Item("cdcG711U") = True Then
+                                        If Not String.IsNullOrEmpty(drDatarow81013(intTotalDataRowsReturn).Item("cdcG711U").ToString) AndAlso drDatarow81013(intTotalDataRowsReturn).Item("cdcG711U") = True Then
                                             vIntchkCheckG711U = 1
                                         Else
                                             vIntchkCheckG711U = 0
                                         End If
 
                                         intOption = 39
-                                        If Not String.IsNullOrEmpty(drDatarow81013(intTotalDataRowsReturn).Item("vopEchoCncl")) And drDatarow81013(intTotalDataRowsReturn).Item("vopEchoCncl") = True Then
+                                        If Not String.IsNullOrEmpty(drDatarow81013(intTotalDataRowsReturn).Item("vopEchoCncl").ToString) AndAlso drDatarow81013(intTotalDataRowsReturn).Item("vopEchoCncl") = True Then
                                             vIntchkCheckEchoCancel = 1
                                         Else
                                             vIntchkCheckEchoCancel = 0
                                         End If
 
                                         intOption = 40
-                                        If Not String.IsNullOrEmpty(drDatarow81013(intTotalDataRowsReturn).Item("vopAGC")) And drDatarow81013(intTotalDataRowsReturn).Item("vopAGC") = True Then
+                                        If Not String.IsNullOrEmpty(drDatarow81013(intTotalDataRowsReturn).Item("vopAGC").ToString) AndAlso drDatarow81013(intTotalDataRowsReturn).Item("vopAGC") = True Then
                                             vIntchkCheckAGC = 1
                                         Else
                                             vIntchkCheckAGC = 0
                                         End If
 
                                         intOption = 41
-                                        If Not String.IsNullOrEmpty(drDatarow81013(intTotalDataRowsReturn).Item("vopMicBoost")) And drDatarow81013(intTotalDataRowsReturn).Item("vopMicBoost") = True Then
+                                        If Not String.IsNullOrEmpty(drDatarow81013(intTotalDataRowsReturn).Item("vopMicBoost").ToString) AndAlso drDatarow81013(intTotalDataRowsReturn).Item("vopMicBoost") = True Then
                                             vIntchkCheckMicBoost = 1
                                         Else
                                             vIntchkCheckMicBoost = 0
                                         End If
 
                                         intOption = 42
-                                        If Not String.IsNullOrEmpty(drDatarow81013(intTotalDataRowsReturn).Item("vopNDisturb")) And drDatarow81013(intTotalDataRowsReturn).Item("vopNDisturb") = True Then
+                                        If Not String.IsNullOrEmpty(drDatarow81013(intTotalDataRowsReturn).Item("vopNDisturb").ToString) AndAlso drDatarow81013(intTotalDataRowsReturn).Item("vopNDisturb") = True Then
                                             vIntchkCheckDisturb = 1
                                         Else
                                             vIntchkCheckDisturb = 0
@@ -703,14 +703,14 @@ Partial Public Class frmLanneRo
                                     intOption = 11
                                     ' si vBoolCBAcceptOnOffering , permite poner en disponible inclusive , cuando se usa lista de agentes conectados por lineas de telefono tradicionales.
                                     ' Por default para lista de agentes conectados por demora , esta desactivada para lista de agentes conectados por lineas vop.
-                                    If Not String.IsNullOrEmpty(dtrOdbreaderConfigSettingsSipSrvrAccount("AccOnOffr")) And dtrOdbreaderConfigSettingsSipSrvrAccount("AccOnOffr") = True Then
+                                    If Not String.IsNullOrEmpty(dtrOdbreaderConfigSettingsSipSrvrAccount("AccOnOffr").ToString) AndAlso dtrOdbreaderConfigSettingsSipSrvrAccount("AccOnOffr") = True Then
                                         vBoolCBAcceptOnOffering = True
                                     Else
                                         vBoolCBAcceptOnOffering = False
                                     End If
 
                                     intOption = 12
-                                    If Not String.IsNullOrEmpty(dtrOdbreaderConfigSettingsSipSrvrAccount("AnsOnOffr")) And dtrOdbreaderConfigSettingsSipSrvrAccount("AnsOnOffr") = True Then
+                                    If Not String.IsNullOrEmpty(dtrOdbreaderConfigSettingsSipSrvrAccount("AnsOnOffr").ToString) AndAlso dtrOdbreaderConfigSettingsSipSrvrAccount("AnsOnOffr") = True Then
                                         vBoolCbAnswerOnOffering = True
                                     Else
                                         vBoolCbAnswerOnOffering = False
@@ -750,7 +750,7 @@ Partial Public Class frmLanneRo
                                     intOption = 19
                                     ' The same current-directory Monitoring fallback as in the
                                     ' cache loop applies to all three recording paths.
-                                    If Not String.IsNullOrEmpty(dtrOdbreaderConfigSettingsSipSrvrAccount("CallRecPath")) And dtrOdbreaderConfigSettingsSipSrvrAccount("CallRecPath") <> "" Then
+                                    If Not String.IsNullOrEmpty(dtrOdbreaderConfigSettingsSipSrvrAccount("CallRecPath").ToString) AndAlso dtrOdbreaderConfigSettingsSipSrvrAccount("CallRecPath") <> "" Then
                                         vStrPathToRecordCall = dtrOdbreaderConfigSettingsSipSrvrAccount("CallRecPath")
                                     Else
                                         vStrPathToRecordCall = Directory.GetCurrentDirectory() + "\Monitoring"
@@ -893,56 +893,56 @@ Partial Public Class frmLanneRo
                                     intOption = 35
                                     ' The codec and audio options are again stored as 1 or 0.
                                     ' Only a value equal to True gives 1.
-                                    If Not String.IsNullOrEmpty(dtrOdbreaderConfigSettingsSipSrvrAccount("cdcGSM610")) And dtrOdbreaderConfigSettingsSipSrvrAccount("cdcGSM610") = True Then
+                                    If Not String.IsNullOrEmpty(dtrOdbreaderConfigSettingsSipSrvrAccount("cdcGSM610").ToString) AndAlso dtrOdbreaderConfigSettingsSipSrvrAccount("cdcGSM610") = True Then
                                         vIntchkCheckGSM610 = 1
                                     Else
                                         vIntchkCheckGSM610 = 0
                                     End If
 
                                     intOption = 36
-                                    If Not String.IsNullOrEmpty(dtrOdbreaderConfigSettingsSipSrvrAccount("cdcILBC")) And dtrOdbreaderConfigSettingsSipSrvrAccount("cdcILBC") = True Then
+                                    If Not String.IsNullOrEmpty(dtrOdbreaderConfigSettingsSipSrvrAccount("cdcILBC").ToString) AndAlso dtrOdbreaderConfigSettingsSipSrvrAccount("cdcILBC") = True Then
                                         vIntchkCheckiLBC = 1
                                     Else
                                         vIntchkCheckiLBC = 0
                                     End If
 
                                     intOption = 37
-                                    If Not String.IsNullOrEmpty(dtrOdbreaderConfigSettingsSipSrvrAccount("cdcG711A")) And dtrOdbreaderConfigSettingsSipSrvrAccount("cdcG711A") = True Then
+                                    If Not String.IsNullOrEmpty(dtrOdbreaderConfigSettingsSipSrvrAccount("cdcG711A").ToString) AndAlso dtrOdbreaderConfigSettingsSipSrvrAccount("cdcG711A") = True Then
                                         vIntchkCheckG711A = 1
                                     Else
                                         vIntchkCheckG711A = 0
                                     End If
 
                                     intOption = 38
-                                    If Not String.IsNullOrEmpty(dtrOdbreaderConfigSettingsSipSrvrAccount("cdcG711U")) And dtrOdbreaderConfigSettingsSipSrvrAccount("cdcG711U") = True Then
+                                    If Not String.IsNullOrEmpty(dtrOdbreaderConfigSettingsSipSrvrAccount("cdcG711U").ToString) AndAlso dtrOdbreaderConfigSettingsSipSrvrAccount("cdcG711U") = True Then
                                         vIntchkCheckG711U = 1
                                     Else
                                         vIntchkCheckG711U = 0
                                     End If
 
                                     intOption = 39
-                                    If Not String.IsNullOrEmpty(dtrOdbreaderConfigSettingsSipSrvrAccount("vopEchoCncl")) And dtrOdbreaderConfigSettingsSipSrvrAccount("vopEchoCncl") = True Then
+                                    If Not String.IsNullOrEmpty(dtrOdbreaderConfigSettingsSipSrvrAccount("vopEchoCncl").ToString) AndAlso dtrOdbreaderConfigSettingsSipSrvrAccount("vopEchoCncl") = True Then
                                         vIntchkCheckEchoCancel = 1
                                     Else
                                         vIntchkCheckEchoCancel = 0
                                     End If
 
                                     intOption = 40
-                                    If Not String.IsNullOrEmpty(dtrOdbreaderConfigSettingsSipSrvrAccount("vopAGC")) And dtrOdbreaderConfigSettingsSipSrvrAccount("vopAGC") = True Then
+                                    If Not String.IsNullOrEmpty(dtrOdbreaderConfigSettingsSipSrvrAccount("vopAGC").ToString) AndAlso dtrOdbreaderConfigSettingsSipSrvrAccount("vopAGC") = True Then
                                         vIntchkCheckAGC = 1
                                     Else
                                         vIntchkCheckAGC = 0
                                     End If
 
                                     intOption = 41
-                                    If Not String.IsNullOrEmpty(dtrOdbreaderConfigSettingsSipSrvrAccount("vopMicBoost")) And dtrOdbreaderConfigSettingsSipSrvrAccount("vopMicBoost") = True Then
+                                    If Not String.IsNullOrEmpty(dtrOdbreaderConfigSettingsSipSrvrAccount("vopMicBoost").ToString) AndAlso dtrOdbreaderConfigSettingsSipSrvrAccount("vopMicBoost") = True Then
                                         vIntchkCheckMicBoost = 1
                                     Else
                                         vIntchkCheckMicBoost = 0
                                     End If
 
                                     intOption = 42
-                                    If Not String.IsNullOrEmpty(dtrOdbreaderConfigSettingsSipSrvrAccount("vopNDisturb")) And dtrOdbreaderConfigSettingsSipSrvrAccount("vopNDisturb") = True Then
+                                    If Not String.IsNullOrEmpty(dtrOdbreaderConfigSettingsSipSrvrAccount("vopNDisturb").ToString) AndAlso dtrOdbreaderConfigSettingsSipSrvrAccount("vopNDisturb") = True Then
                                         vIntchkCheckDisturb = 1
                                     Else
                                         vIntchkCheckDisturb = 0
@@ -1206,14 +1206,14 @@ Partial Public Class frmLanneRo
                                 intOption = 11
                                 ' si vBoolCBAcceptOnOffering , permite poner en disponible inclusive , cuando se usa lista de agentes conectados por lineas de telefono tradicionales.
                                 ' Por default para lista de agentes conectados por demora , esta desactivada para lista de agentes conectados por lineas vop.
-                                If Not String.IsNullOrEmpty(OledbDtrConfigSettingsSipSrvrAcc("AccOnOffr")) And OledbDtrConfigSettingsSipSrvrAcc("AccOnOffr") = True Then
+                                If Not String.IsNullOrEmpty(OledbDtrConfigSettingsSipSrvrAcc("AccOnOffr").ToString) AndAlso OledbDtrConfigSettingsSipSrvrAcc("AccOnOffr") = True Then
                                     vBoolCBAcceptOnOffering = True
                                 Else
                                     vBoolCBAcceptOnOffering = False
                                 End If
 
                                 intOption = 12
-                                If Not String.IsNullOrEmpty(OledbDtrConfigSettingsSipSrvrAcc("AnsOnOffr")) And OledbDtrConfigSettingsSipSrvrAcc("AnsOnOffr") = True Then
+                                If Not String.IsNullOrEmpty(OledbDtrConfigSettingsSipSrvrAcc("AnsOnOffr").ToString) AndAlso OledbDtrConfigSettingsSipSrvrAcc("AnsOnOffr") = True Then
                                     vBoolCbAnswerOnOffering = True
                                 Else
                                     vBoolCbAnswerOnOffering = False
@@ -1255,7 +1255,7 @@ Partial Public Class frmLanneRo
                                 intOption = 19
                                 ' The same current-directory Monitoring fallback applies to
                                 ' all three recording paths.
-                                If Not String.IsNullOrEmpty(OledbDtrConfigSettingsSipSrvrAcc("CallRecPath")) And OledbDtrConfigSettingsSipSrvrAcc("CallRecPath") <> "" Then
+                                If Not String.IsNullOrEmpty(OledbDtrConfigSettingsSipSrvrAcc("CallRecPath").ToString) AndAlso OledbDtrConfigSettingsSipSrvrAcc("CallRecPath") <> "" Then
                                     vStrPathToRecordCall = OledbDtrConfigSettingsSipSrvrAcc("CallRecPath")
                                 Else
                                     vStrPathToRecordCall = Directory.GetCurrentDirectory() + "\Monitoring"
@@ -1397,56 +1397,56 @@ Partial Public Class frmLanneRo
                                 intOption = 35
                                 ' The codec and audio options are stored as 1 or 0. Only a
                                 ' value equal to True gives 1.
-                                If Not String.IsNullOrEmpty(OledbDtrConfigSettingsSipSrvrAcc("cdcGSM610")) And OledbDtrConfigSettingsSipSrvrAcc("cdcGSM610") = True Then
+                                If Not String.IsNullOrEmpty(OledbDtrConfigSettingsSipSrvrAcc("cdcGSM610").ToString) AndAlso OledbDtrConfigSettingsSipSrvrAcc("cdcGSM610") = True Then
                                     vIntchkCheckGSM610 = 1
                                 Else
                                     vIntchkCheckGSM610 = 0
                                 End If
 
                                 intOption = 36
-                                If Not String.IsNullOrEmpty(OledbDtrConfigSettingsSipSrvrAcc("cdcILBC")) And OledbDtrConfigSettingsSipSrvrAcc("cdcILBC") = True Then
+                                If Not String.IsNullOrEmpty(OledbDtrConfigSettingsSipSrvrAcc("cdcILBC").ToString) AndAlso OledbDtrConfigSettingsSipSrvrAcc("cdcILBC") = True Then
                                     vIntchkCheckiLBC = 1
                                 Else
                                     vIntchkCheckiLBC = 0
                                 End If
 
                                 intOption = 37
-                                If Not String.IsNullOrEmpty(OledbDtrConfigSettingsSipSrvrAcc("cdcG711A")) And OledbDtrConfigSettingsSipSrvrAcc("cdcG711A") = True Then
+                                If Not String.IsNullOrEmpty(OledbDtrConfigSettingsSipSrvrAcc("cdcG711A").ToString) AndAlso OledbDtrConfigSettingsSipSrvrAcc("cdcG711A") = True Then
                                     vIntchkCheckG711A = 1
                                 Else
                                     vIntchkCheckG711A = 0
                                 End If
 
                                 intOption = 38
-                                If Not String.IsNullOrEmpty(OledbDtrConfigSettingsSipSrvrAcc("cdcG711U")) And OledbDtrConfigSettingsSipSrvrAcc("cdcG711U") = True Then
+                                If Not String.IsNullOrEmpty(OledbDtrConfigSettingsSipSrvrAcc("cdcG711U").ToString) AndAlso OledbDtrConfigSettingsSipSrvrAcc("cdcG711U") = True Then
                                     vIntchkCheckG711U = 1
                                 Else
                                     vIntchkCheckG711U = 0
                                 End If
 
                                 intOption = 39
-                                If Not String.IsNullOrEmpty(OledbDtrConfigSettingsSipSrvrAcc("vopEchoCncl")) And OledbDtrConfigSettingsSipSrvrAcc("vopEchoCncl") = True Then
+                                If Not String.IsNullOrEmpty(OledbDtrConfigSettingsSipSrvrAcc("vopEchoCncl").ToString) AndAlso OledbDtrConfigSettingsSipSrvrAcc("vopEchoCncl") = True Then
                                     vIntchkCheckEchoCancel = 1
                                 Else
                                     vIntchkCheckEchoCancel = 0
                                 End If
 
                                 intOption = 40
-                                If Not String.IsNullOrEmpty(OledbDtrConfigSettingsSipSrvrAcc("vopAGC")) And OledbDtrConfigSettingsSipSrvrAcc("vopAGC") = True Then
+                                If Not String.IsNullOrEmpty(OledbDtrConfigSettingsSipSrvrAcc("vopAGC").ToString) AndAlso OledbDtrConfigSettingsSipSrvrAcc("vopAGC") = True Then
                                     vIntchkCheckAGC = 1
                                 Else
                                     vIntchkCheckAGC = 0
                                 End If
 
                                 intOption = 41
-                                If Not String.IsNullOrEmpty(OledbDtrConfigSettingsSipSrvrAcc("vopMicBoost")) And OledbDtrConfigSettingsSipSrvrAcc("vopMicBoost") = True Then
+                                If Not String.IsNullOrEmpty(OledbDtrConfigSettingsSipSrvrAcc("vopMicBoost").ToString) AndAlso OledbDtrConfigSettingsSipSrvrAcc("vopMicBoost") = True Then
                                     vIntchkCheckMicBoost = 1
                                 Else
                                     vIntchkCheckMicBoost = 0
                                 End If
 
                                 intOption = 42
-                                If Not String.IsNullOrEmpty(OledbDtrConfigSettingsSipSrvrAcc("vopNDisturb")) And OledbDtrConfigSettingsSipSrvrAcc("vopNDisturb") = True Then
+                                If Not String.IsNullOrEmpty(OledbDtrConfigSettingsSipSrvrAcc("vopNDisturb").ToString) AndAlso OledbDtrConfigSettingsSipSrvrAcc("vopNDisturb") = True Then
                                     vIntchkCheckDisturb = 1
                                 Else
                                     vIntchkCheckDisturb = 0
