@@ -80,8 +80,8 @@ Partial Public Class frmLanneRo
         End Try
         Try
             ' Stopped while the queued commands run so a handler that pumps messages or shows a
-            ' dialog cannot re-enter this tick. It is switched back on only at the end of this
-            ' block.
+            ' dialog cannot re-enter this tick. It is switched back on at the end of this block,
+            ' and also when a command fails.
             TimerNotify.Enabled = False
             ' Each command flag is cleared before its handler runs, so a request runs once even if
             ' the handler fails or re-enters.
@@ -227,6 +227,7 @@ Partial Public Class frmLanneRo
 
             TimerNotify.Enabled = True
         Catch ex As Exception
+            TimerNotify.Enabled = True
         End Try
     End Sub
     Private Sub TimerBreakTime_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles TimerBreakTime.Tick
@@ -260,10 +261,10 @@ Partial Public Class frmLanneRo
                                         CalculateLoginTimeDuration()
                                         varLoginDialerStartTime = Now
                                     End If
-                                    ' These flags change before uninitialising, so later ticks
+                                    ' These flags are set before uninitialising, so later ticks
                                     ' take the countdown branch instead of starting the break
                                     ' again. Exit Sub also skips the logoff counter for this tick.
-                                    m_vdteDialerUserRunBrakTimeEnabled = False
+                                    m_vdteDialerUserRunBrakTimeEnabled = True
                                     m_vboolUnInitilizingForBreakTime = True
                                     m_vboolDialerUserBrakTimeAlreadyRunning = True
                                     If EvviTixVariables.m_gvboolAsteriskQueueEnabled Then fLogginQueueOff()
@@ -329,7 +330,7 @@ Partial Public Class frmLanneRo
                 ElseIf Now.ToString("HH:mm:ss") < m_vdteDialerUserRunBrakTimeIni.ToString("HH:mm:ss") And m_vdteDialerUserRunBrakTimeEnabled = True And m_vboolDialerUserBrakTimeAlreadyRunning = False And m_vboolAgentNotifyAutoBreakTimeEnabledCampaign = True Then
                     m_vstrDurationForBreakStart = ElapsedTimeMS(m_vdteDialerUserRunBrakTimeIni.ToString("HH:mm:ss"), Now.ToString("HH:mm:ss"))
                     m_vlongTimeForBreakTimeStart = Abs(Hour(m_vstrDurationForBreakStart) * 3600 + Minute(m_vstrDurationForBreakStart) * 60 + Second(m_vstrDurationForBreakStart))
-                    If m_vlongTimeForBreakTimeStart >= m_vLongAgentCounterNotifyAutoBreakTimeCampaign Then
+                    If m_vlongTimeForBreakTimeStart <= m_vLongAgentCounterNotifyAutoBreakTimeCampaign Then
                         If tlpBreakTime.Visible = False Then
                             tlpBreakTime.BringToFront()
                             tlpBreakTime.Top = 205
@@ -378,8 +379,8 @@ Partial Public Class frmLanneRo
                 End If
             End If
             If varRestartDialerByTimer Then
-                ' "hh" is the 12-hour clock, 01 to 12, so 15:00 gives "03".
-                If Now.ToString("hh") >= varHourTimeToRestartDialer Then
+                ' "HH" is the 24-hour clock, 00 to 23, so 15:00 gives "15".
+                If Now.ToString("HH") >= varHourTimeToRestartDialer Then
                     EvviTixVariables.varTimeCountForLogoffTimer = 0
                     varRestartDialerByTimer = False
                 End If
