@@ -162,13 +162,12 @@ Partial Public Class frmLanneRo
 
                 'Getting elapsed time
 
-                If (Trim(varLoginDialerStartTime).Substring(0, 2) > Trim(varLoginDialerEndTime).Substring(0, 2)) Then
+                If (varLoginDialerStartTime.ToString("HH") > varLoginDialerEndTime.ToString("HH")) Then
 
-                    ' This branch is taken when the first two characters of the trimmed start text
-                    ' sort after those of the end text. The session is then treated as crossing
+                    ' This branch is taken when the two-digit start hour sorts after the end
+                    ' hour. The session is then treated as crossing
                     ' midnight and measured in two pieces that are added together. The test
-                    ' compares text, not numbers, using whatever string form the current culture
-                    ' gives the two values.
+                    ' compares the two-digit hours as text.
                     vvintErrLocation = 7
 
                     vvValueSeconds2 = 0
@@ -265,9 +264,8 @@ Partial Public Class frmLanneRo
                         Try
 
                             ' Opened only for this read, and closed after the loop or in the
-                            ' catch. A failure while opening or reading is swallowed. Whatever the
-                            ' last fully handled row set, or the empty and zero starting values,
-                            ' is what gets stored.
+                            ' catch. A failure while opening or reading is passed on, and no
+                            ' record is stored.
                             sqlConncnConEvviTix.Open()
 
                             vvOdbcrstLm = vvOdbccmdLm.ExecuteReader()
@@ -335,7 +333,7 @@ Partial Public Class frmLanneRo
 
                                                 ' An empty rate column falls back to zero, so the
                                                 ' time is still recorded but priced at nothing.
-                                                If Not String.IsNullOrEmpty(vvOdbcrstLm.Item("hPrc")) Then
+                                                If Not String.IsNullOrEmpty(vvOdbcrstLm.Item("hPrc").ToString) Then
 
                                                     vvvarIniPricePart1 = vvOdbcrstLm.Item("hPrc")
                                                 Else
@@ -352,7 +350,7 @@ Partial Public Class frmLanneRo
                                             'Getting elapsed time
                                             '-----------------------------------------------
 
-                                            If (Trim(varLoginDialerStartTime).Substring(0, 2) > Trim(varLoginDialerEndTime).Substring(0, 2)) Then
+                                            If (varLoginDialerStartTime.ToString("HH") > varLoginDialerEndTime.ToString("HH")) Then
 
                                                 vvValueSeconds2 = 0
                                                 vvValueSeconds1 = 0
@@ -413,7 +411,7 @@ Partial Public Class frmLanneRo
 
                                             Else
 
-                                                If Not String.IsNullOrEmpty(vvOdbcrstLm.Item("hePrc")) Then
+                                                If Not String.IsNullOrEmpty(vvOdbcrstLm.Item("hePrc").ToString) Then
 
                                                     vvdblLmLgTmFin = vvOdbcrstLm.Item("hePrc")
                                                 Else
@@ -430,7 +428,7 @@ Partial Public Class frmLanneRo
                                             'Getting elapsed time
                                             '-----------------------------------------------
 
-                                            If (Trim(varLoginDialerStartTime).Substring(0, 2) > Trim(varLoginDialerEndTime).Substring(0, 2)) Then
+                                            If (varLoginDialerStartTime.ToString("HH") > varLoginDialerEndTime.ToString("HH")) Then
 
                                                 vvValueSeconds2 = 0
                                                 vvValueSeconds1 = 0
@@ -520,7 +518,7 @@ Partial Public Class frmLanneRo
 
                                         'Calculating part 1
 
-                                        If (Trim(varLoginDialerStartTime).Substring(0, 2) > Trim(vvvarTmFin).Substring(0, 2)) Then
+                                        If (varLoginDialerStartTime.ToString("HH") > vvvarTmFin.ToString("HH")) Then
 
                                             ' Part 1, from start to ntmFin, when it crosses
                                             ' midnight. It is measured in two pieces as above and
@@ -562,7 +560,7 @@ Partial Public Class frmLanneRo
 
                                         'Calculating part 2
 
-                                        If (Trim(vvvarTmFin).Substring(0, 2) > Trim(varLoginDialerEndTime).Substring(0, 2)) Then
+                                        If (vvvarTmFin.ToString("HH") > varLoginDialerEndTime.ToString("HH")) Then
 
                                             ' Part 2, from ntmFin to end, when it crosses
                                             ' midnight. It becomes extra time.
@@ -646,7 +644,7 @@ Partial Public Class frmLanneRo
 
                                         ' The regular part comes first here: ntmIni to the end
                                         ' time.
-                                        If (Trim(vvvarTmFin).Substring(0, 2) > Trim(varLoginDialerEndTime).Substring(0, 2)) Then
+                                        If (vvvarTmFin.ToString("HH") > varLoginDialerEndTime.ToString("HH")) Then
 
                                             vvValueSeconds2 = 0
                                             vvValueSeconds1 = 0
@@ -687,7 +685,7 @@ Partial Public Class frmLanneRo
                                         End If
 
                                         ' The extra part: start time to ntmIni.
-                                        If (Trim(varLoginDialerStartTime).Substring(0, 2) > Trim(vvvarTmFin).Substring(0, 2)) Then
+                                        If (varLoginDialerStartTime.ToString("HH") > vvvarTmFin.ToString("HH")) Then
 
                                             vvValueSeconds2 = 0
                                             vvValueSeconds1 = 0
@@ -765,7 +763,7 @@ Partial Public Class frmLanneRo
 
                                         ' When the span crosses midnight, the values from this
                                         ' block replace the single-piece ones set just above.
-                                        If (Trim(varLoginDialerStartTime).Substring(0, 2) > Trim(varLoginDialerEndTime).Substring(0, 2)) Then
+                                        If (varLoginDialerStartTime.ToString("HH") > varLoginDialerEndTime.ToString("HH")) Then
 
                                             vvValueSeconds2 = 0
                                             vvValueSeconds1 = 0
@@ -827,6 +825,7 @@ Partial Public Class frmLanneRo
                         Catch myerror As System.Exception
 
                             sqlConncnConEvviTix.Close()
+                            Throw
 
                         End Try
 
@@ -901,7 +900,7 @@ Partial Public Class frmLanneRo
 
                                             Else
 
-                                                If Not String.IsNullOrEmpty(vvrstLm.Item("hPrc")) Then
+                                                If Not String.IsNullOrEmpty(vvrstLm.Item("hPrc").ToString) Then
 
                                                     vvvarIniPricePart1 = vvrstLm.Item("hPrc")
                                                 Else
@@ -916,7 +915,7 @@ Partial Public Class frmLanneRo
                                             'Getting elapsed time
                                             '-----------------------------------------------
 
-                                            If (Trim(varLoginDialerStartTime).Substring(0, 2) > Trim(varLoginDialerEndTime).Substring(0, 2)) Then
+                                            If (varLoginDialerStartTime.ToString("HH") > varLoginDialerEndTime.ToString("HH")) Then
 
                                                 vvValueSeconds2 = 0
                                                 vvValueSeconds1 = 0
@@ -973,7 +972,7 @@ Partial Public Class frmLanneRo
 
                                             Else
 
-                                                If Not String.IsNullOrEmpty(vvrstLm.Item("hePrc")) Then
+                                                If Not String.IsNullOrEmpty(vvrstLm.Item("hePrc").ToString) Then
 
                                                     vvdblLmLgTmFin = vvrstLm.Item("hePrc")
                                                 Else
@@ -988,7 +987,7 @@ Partial Public Class frmLanneRo
                                             'Getting elapsed time
                                             '-----------------------------------------------
 
-                                            If (Trim(varLoginDialerStartTime).Substring(0, 2) > Trim(varLoginDialerEndTime).Substring(0, 2)) Then
+                                            If (varLoginDialerStartTime.ToString("HH") > varLoginDialerEndTime.ToString("HH")) Then
 
                                                 vvValueSeconds2 = 0
                                                 vvValueSeconds1 = 0
@@ -1072,7 +1071,7 @@ Partial Public Class frmLanneRo
 
                                         'Calculating part 1
 
-                                        If (Trim(varLoginDialerStartTime).Substring(0, 2) > Trim(vvvarTmFin).Substring(0, 2)) Then
+                                        If (varLoginDialerStartTime.ToString("HH") > vvvarTmFin.ToString("HH")) Then
 
                                             vvValueSeconds2 = 0
                                             vvValueSeconds1 = 0
@@ -1111,7 +1110,7 @@ Partial Public Class frmLanneRo
 
                                         'Calculating part 2
 
-                                        If (Trim(vvvarTmFin).Substring(0, 2) > Trim(varLoginDialerEndTime).Substring(0, 2)) Then
+                                        If (vvvarTmFin.ToString("HH") > varLoginDialerEndTime.ToString("HH")) Then
 
                                             vvValueSeconds2 = 0
                                             vvValueSeconds1 = 0
@@ -1187,7 +1186,7 @@ Partial Public Class frmLanneRo
 
                                         End If
 
-                                        If (Trim(vvvarTmFin).Substring(0, 2) > Trim(varLoginDialerEndTime).Substring(0, 2)) Then
+                                        If (vvvarTmFin.ToString("HH") > varLoginDialerEndTime.ToString("HH")) Then
 
                                             vvValueSeconds2 = 0
                                             vvValueSeconds1 = 0
@@ -1227,7 +1226,7 @@ Partial Public Class frmLanneRo
 
                                         End If
 
-                                        If (Trim(varLoginDialerStartTime).Substring(0, 2) > Trim(vvvarTmFin).Substring(0, 2)) Then
+                                        If (varLoginDialerStartTime.ToString("HH") > vvvarTmFin.ToString("HH")) Then
 
                                             vvValueSeconds2 = 0
                                             vvValueSeconds1 = 0
@@ -1299,7 +1298,7 @@ Partial Public Class frmLanneRo
                                         vvvarLoginTimeSf = ElapsedTimeMS(varLoginDialerStartTime, varLoginDialerEndTime)
                                         vvvarFinalPrice = ElapsedTimeInSecondsAmount(varLoginDialerStartTime, varLoginDialerEndTime, vvdblLmLgTmFin)
 
-                                        If (Trim(varLoginDialerStartTime).Substring(0, 2) > Trim(varLoginDialerEndTime).Substring(0, 2)) Then
+                                        If (varLoginDialerStartTime.ToString("HH") > varLoginDialerEndTime.ToString("HH")) Then
 
                                             vvValueSeconds2 = 0
                                             vvValueSeconds1 = 0
@@ -1360,12 +1359,13 @@ Partial Public Class frmLanneRo
                         Catch myerror As System.Exception
 
                             OledbConnEvviTix1.Close()
+                            Throw
 
                         End Try
                     End If
 
                 Catch myerror As System.Exception
-
+                    Throw
                 End Try
 
             End If
@@ -1385,7 +1385,7 @@ Partial Public Class frmLanneRo
 
             ' Total up-time runs from start to end regardless of holiday or bands, with the same
             ' midnight split. This is the value later passed on for station monitoring.
-            If (Trim(varLoginDialerStartTime).Substring(0, 2) > Trim(varLoginDialerEndTime).Substring(0, 2)) Then
+            If (varLoginDialerStartTime.ToString("HH") > varLoginDialerEndTime.ToString("HH")) Then
 
                 vvValueSeconds2 = 0
                 vvValueSeconds1 = 0
@@ -1427,12 +1427,12 @@ Partial Public Class frmLanneRo
             Try
 
 
-                ' Cuts each text to "HH:mm:ss" when it is longer. A value shorter than eight
-                ' characters throws, and the catch skips the remaining lines. An empty vvvarUpTime
-                ' therefore leaves vvvarLoginTimeSf uncut. vvvarLoginTime is not cut here at all.
+                ' Cuts each text to "HH:mm:ss" when it is longer. A vvvarUpTime shorter than eight
+                ' characters throws, and the catch skips the remaining lines, leaving the other
+                ' two uncut.
                 vvvarUpTime = vvvarUpTime.Substring(0, 8)
-                vvvarLoginTimeSf = vvvarLoginTimeSf.Substring(0, 8)
-                vvvarUpTime = vvvarUpTime.Substring(0, 8)
+                vvvarLoginTimeSf = VB.Left(vvvarLoginTimeSf, 8)
+                vvvarLoginTime = VB.Left(vvvarLoginTime, 8)
 
             Catch ex As Exception
 
@@ -1588,7 +1588,7 @@ Partial Public Class frmLanneRo
 
                     Try
                         ' A failed open or insert is logged and the connection closed. The method
-                        ' then carries on, logs success and updates station monitoring.
+                        ' then ends without logging success or updating station monitoring.
                         sqlConncnConCallCenterDEx.Open()
 
                         vvintErrLocation = 469
@@ -1600,6 +1600,7 @@ Partial Public Class frmLanneRo
                     Catch myerror As System.Exception
                         sqlConncnConCallCenterDEx.Close()
                         WriteLogFilesCallCenter("Error updating Login Time")
+                        Exit Sub
                     End Try
 
                     vvintErrLocation = 471
@@ -1659,9 +1660,11 @@ Partial Public Class frmLanneRo
                         OledbConnEvviTix3.Close()
 
                     Catch myerror As System.Exception
-                        ' A failed insert here is closed without any log entry, and the success
-                        ' message below is still written.
+                        ' A failed insert here is closed and logged, and the method ends before
+                        ' the success message below.
                         OledbConnEvviTix3.Close()
+                        WriteLogFilesCallCenter("Error updating Login Time")
+                        Exit Sub
 
                     End Try
 
@@ -1679,7 +1682,7 @@ Partial Public Class frmLanneRo
 
             vvintErrLocation = 101
 
-            ' Written after either path, including when the insert raised an error and was caught.
+            ' Written after either path unless an earlier exit was taken.
             WriteLogFilesCallCenter("Login Time succesfully updated")
 
 
