@@ -205,8 +205,8 @@ Partial Public Class frmLanneRo
                     End Try
                     Try
                         ' The connection is a shared field. If it is already open, Open throws and
-                        ' the Catch at the end of this block only closes it, so the form stays
-                        ' cleared with no message.
+                        ' the Catch at the end of this block closes it and reports the error, so
+                        ' the form stays cleared.
                         sqlConncnConEvviTixSrcClt.Open()
 
                         Dim sqlReaderFindClient As Odbc.OdbcDataReader = sqlCommand5.ExecuteReader()
@@ -499,7 +499,7 @@ Partial Public Class frmLanneRo
                                         varPDLastRxOrderClientCallingNow(cboLineSel.SelectedIndex) = sqlReaderFindClient.Item("flstrxnm").ToString.Trim
                                     End If
                                     lintCursp = 14
-                                    If cmbStores.Items.Count >= 0 And sqlReaderFindClient.Item("flstrxnm").ToString.Trim <> "" Then
+                                    If cmbStores.Items.Count > 0 And sqlReaderFindClient.Item("flstrxnm").ToString.Trim <> "" Then
                                         lintCursp = 15
                                         Try
                                             ' Raised while this block changes the branch
@@ -861,7 +861,7 @@ Partial Public Class frmLanneRo
 
                                                         lintCursp = 3
                                                         Try
-                                                            drlocvalues2 = dtIvDlzn15112DeliveryZoneList_DT.Select("dzne = '" & sqlReaderFindClient.Item("fdzne").ToString.Trim & "'")
+                                                            drlocvalues2 = dtIvDlzn15112DeliveryZoneList_DT.Select("dzne = '" & sqlReaderFindClient.Item("fdzne").ToString.Trim.Replace("'", "''") & "'")
                                                             lintCursp = 4
                                                             If Not drlocvalues2 Is Nothing Then
                                                                 Try
@@ -1359,9 +1359,11 @@ Partial Public Class frmLanneRo
 
                     Catch ExCmd2 As Exception
                         ' Any exception while reading rows ends here. The connection is closed
-                        ' with no message, and controls already filled keep their values while the
-                        ' rest keep the cleared state.
+                        ' and the error is logged and shown, and controls already filled keep their
+                        ' values while the rest keep the cleared state.
                         sqlConncnConEvviTixSrcClt.Close()
+                        UpdateLog("Error, " & ExCmd2.Message & ". Please contact your system manager. " & lintCursp, CurDir.Trim & "\Logfile.txt")
+                        MsgBox("Error, " & ExCmd2.Message & ". Please contact your system manager. " & lintCursp)
                     End Try
                     lintCursp = 450
                 Else
@@ -1601,7 +1603,9 @@ Partial Public Class frmLanneRo
                                     If m_gvstrcustomerphotopath.Trim <> "" Then
                                         Try
                                             If System.IO.File.Exists(m_gvstrcustomerphotopath) Then
+                                                Dim oldContactImg As Image = pictContactImg.Image
                                                 pictContactImg.Image = Image.FromFile(m_gvstrcustomerphotopath)
+                                                If oldContactImg IsNot Nothing Then oldContactImg.Dispose()
                                                 pictContactImg.Refresh()
                                             End If
                                         Catch Exp123 As Exception
