@@ -65,6 +65,7 @@ Partial Public Class frmLanneRo
                         ModuloConexion.sqlConncnConEvviTix.Close()
                     Catch ex As Exception
                         ModuloConexion.sqlConncnConEvviTix.Close()
+                        MsgBox("Error " & ex.Message & ". Please contact your system manager. ")
                     End Try
 
                 Else
@@ -95,10 +96,12 @@ Partial Public Class frmLanneRo
                         readerAux.Close()
                     Catch ex As Exception
                         OledbConnEvviTix1.Close()
+                        MsgBox("Error " & ex.Message & ". Please contact your system manager. ")
                     End Try
                 End If
 
             Catch ex As Exception
+                MsgBox("Error " & ex.Message & ". Please contact your system manager. ")
             End Try
 
             vFields = ""
@@ -151,19 +154,19 @@ Partial Public Class frmLanneRo
                     vValues = vValues & "'" & txtPhoneClient.Text.Trim & "'"
                     vFields = vFields & ",Rsdtlph"
                     vValues = vValues & ",'" & "'"
-                    strSQL = strSQL & ", Rsdtlph = '" & "'"
+                    strSQL = strSQL & ", Rsdtlph = ?"
 
                     vFields = vFields & ",OffcePh"
                     vValues = vValues & ",'" & "'"
-                    strSQL = strSQL & ", OffcePh = '" & "'"
+                    strSQL = strSQL & ", OffcePh = ?"
 
                     vFields = vFields & ",BperPh"
                     vValues = vValues & ",'" & "'"
-                    strSQL = strSQL & ", BperPh = '" & "'"
+                    strSQL = strSQL & ", BperPh = ?"
 
                     vFields = vFields & ",Celph"
                     vValues = vValues & ",'" & "'"
-                    strSQL = strSQL & ", Celph = '" & "'"
+                    strSQL = strSQL & ", Celph = ?"
 
                     vFields = vFields & ",FxNo"
                     vValues = vValues & ",'" & "'"
@@ -182,7 +185,7 @@ Partial Public Class frmLanneRo
                     ' neither branch inserts a row, and the grid refresh at the end still runs.
                     If bExists Then
                         ' A table name cannot be bound as a parameter, so it is concatenated, and
-                        ' only the phone value goes through the "?" marker.
+                        ' the phone values go through "?" markers, bound in order.
                         strSQLAux = "Update " & vgstrClientTableNameCampaign.Trim & " set " & strSQL & " where ph = ?"
                         Try
                             OledbConnEvviTix3 = New OleDbConnection(gStrConnectionStringDB1)
@@ -192,6 +195,10 @@ Partial Public Class frmLanneRo
                         End Try
                         cmdOleDbAux = New OleDbCommand(strSQLAux, OledbConnEvviTix3)
                         cmdOleDbAux.CommandType = CommandType.Text
+                        cmdOleDbAux.Parameters.AddWithValue("@Rsdtlph", txtResidentialPhone.Text.Trim)
+                        cmdOleDbAux.Parameters.AddWithValue("@OffcePh", txtOfficePhone.Text.Trim)
+                        cmdOleDbAux.Parameters.AddWithValue("@BperPh", txtWorkPhone.Text.Trim)
+                        cmdOleDbAux.Parameters.AddWithValue("@Celph", txtMobilePhone.Text.Trim)
                         cmdOleDbAux.Parameters.AddWithValue("@ph", txtPhoneClient.Text.Trim)
                         Try
                             OledbConnEvviTix3.Open()
@@ -342,9 +349,14 @@ Partial Public Class frmLanneRo
                             OledbConnEvviTix1.Close()
                             readerAux.Close()
                         Catch ex As Exception
-                            ' Errors in this branch are not reported. The connection is closed and
-                            ' the boxes keep what they had.
+                            ' Errors in this branch are reported. The connection is closed and
+                            ' the boxes are cleared.
                             OledbConnEvviTix1.Close()
+                            txtResidentialPhone.Text = ""
+                            txtOfficePhone.Text = ""
+                            txtWorkPhone.Text = ""
+                            txtMobilePhone.Text = ""
+                            MsgBox("Error " & ex.Message & ". Please contact your system manager. " & intControlWhere)
                         End Try
                     End If
                 Catch ex As Exception
@@ -358,7 +370,7 @@ Partial Public Class frmLanneRo
     End Sub
 
     ''' <summary>
-    ''' Splits ccpName into the form-level arrayNames, one entry per word that a blank ends.
+    ''' Splits ccpName into the form-level arrayNames, one entry per word.
     ''' </summary>
     Public Sub SetFirstLastName(ByVal ccpName As String)
         Dim vAux As String = ""
@@ -379,6 +391,7 @@ Partial Public Class frmLanneRo
             End If
 
             k = 1
+            ReDim arrayNames(0)
 
             vAux = ccpName.Trim
             intLen = Len(vAux)
@@ -399,6 +412,8 @@ Partial Public Class frmLanneRo
                     vAux2 = vAux2 & vAux1
                 End If
             Next
+            ReDim Preserve arrayNames(k - 1)
+            arrayNames(k - 1) = vAux2.Trim
         Catch ex As Exception
             Modgrl.UpdateLog("Error 210012 " & ex.Message, CurDir.Trim & "\Logfile.txt")
             Exit Sub
