@@ -320,12 +320,9 @@ Partial Public Class frmLanneRo
             End If
             If vboolItemisComment = True Then
                 vboolItemisComment = False
-                If m_gvintPOSOnlineInterfaceInUse = 1 Then
-                    If m_gvstrPixelNCFTypeCommentCode.Trim <> "" Then
-                        vstrItemCommentText = "Ncf Type: " & (lblSalesNcfTypePixel.Text.Trim)
-                    End If
-                End If
-                If m_gvintPOSOnlineInterfaceInUse = 1 Or _
+                If m_gvintPOSOnlineInterfaceInUse = 1 And m_gvstrPixelNCFTypeCommentCode.Trim <> "" Then
+                    vstrItemCommentText = "Ncf Type: " & (lblSalesNcfTypePixel.Text.Trim)
+                ElseIf m_gvintPOSOnlineInterfaceInUse = 1 Or _
                     m_gvintPOSOnlineInterfaceInUse = 2 Or _
                     m_gvintPOSOnlineInterfaceInUse = 3 Or _
                     m_gvintPOSOnlineInterfaceInUse = 4 Then
