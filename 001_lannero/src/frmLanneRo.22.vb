@@ -103,9 +103,9 @@ Partial Public Class frmLanneRo
         End If
 
         If varCallTypeRecordingCallNow(srcdLineNo).Trim.ToLower = "inbound" Then
-            If (varPDPhoneClientCallingInboundNow(srcdLineNo) = "" Or varPDPhoneClientCallingNow(srcdLineNo) = "NOPHONE") And txtPhoneClient.Text.Trim <> "" Then
+            If (varPDPhoneClientCallingInboundNow(srcdLineNo) = "" Or varPDPhoneClientCallingInboundNow(srcdLineNo) = "NOPHONE") And txtPhoneClient.Text.Trim <> "" Then
                 varPDPhoneClientCallingInboundNow(srcdLineNo) = txtPhoneClient.Text.Trim
-            Else
+            ElseIf varPDPhoneClientCallingInboundNow(srcdLineNo) = "" Then
                 varPDPhoneClientCallingInboundNow(srcdLineNo) = "NOPHONE"
             End If
             lvarStrPhoneClientCalling = varPDPhoneClientCallingInboundNow(srcdLineNo).Trim
@@ -418,7 +418,7 @@ Partial Public Class frmLanneRo
                     strfields = strfields & ",dt"
 
                     strvalues = strvalues & ",?"
-                    lvarLstValues.Add(Now.Date)
+                    lvarLstValues.Add(varRecordingCallStartTime(srcdLineNo).Date)
 
                     lSTRExtNo = 19
 
@@ -514,6 +514,7 @@ Partial Public Class frmLanneRo
 
                     Catch ex As Exception
                         OledbConnEvviTix3.Close()
+                        Throw
 
                     End Try
                 End If
