@@ -47,6 +47,8 @@ Partial Public Class frmLanneRo
         Dim varstrTmcall As String = ""
         Dim Intcount As Integer = 0
 
+        Erase vstrArrayPhoneCallBack, vstrArrayNameCallBack, vstrArrayAgentNameCallBack, vstrArrayAgentIdCallBack, vstrArrayStatusCallBack, vstrArrayTimeToCallCallBack
+
         Try
 
             If EvviTixVariables.m_gvintWorkingDatabaseType_SQLServer_Access = 1 Then
@@ -145,7 +147,7 @@ Partial Public Class frmLanneRo
                 varStrSqlCallBacksSql = "select * FROM dtCrAtty60100"
                 ' Access date literals are delimited by #. Only rows whose activity type is
                 ' CALLBACKS are selected.
-                varStrAndSqlCallBacksSql = " Where dtcall = #" & Now.ToString("yyyy/MM/dd") & "# and tpActvty = 'CALLBACKS'"
+                varStrAndSqlCallBacksSql = " Where dtcall = #" & Now.ToString("yyyy/MM/dd", System.Globalization.CultureInfo.InvariantCulture) & "# and tpActvty = 'CALLBACKS'"
 
                 varStrQrySql = varStrSqlCallBacksSql & varStrAndSqlCallBacksSql
                 Try
@@ -163,7 +165,7 @@ Partial Public Class frmLanneRo
 
 
 
-                    If varReader.HasRows AndAlso varReader.Read Then
+                    While varReader.Read
                         If Not String.IsNullOrEmpty(varReader("ph").ToString) Then
                             varstrPh = varReader("ph")
                         Else
@@ -211,7 +213,7 @@ Partial Public Class frmLanneRo
                         vstrArrayTimeToCallCallBack(Intcount) = varstrTmcall.Trim
                         cmbNumberToDial.Items.Add(varstrPh.Trim)
                         Intcount = Intcount + 1
-                    End If
+                    End While
                     OledbConnEvviTix1.Close()
 
 
@@ -332,6 +334,8 @@ Partial Public Class frmLanneRo
             SetOffOnLineCallStationMonStatistic(True, pStatus.Trim, varSalesmanName, EvviTixVariables.varStationOnSales)
 
         Catch ex As Exception
+
+            UpdateLog("Error GoBreakTime " & ex.Message, CurDir.Trim() & "\Logfile.txt")
 
         End Try
 
