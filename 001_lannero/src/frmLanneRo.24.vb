@@ -9,6 +9,8 @@ Imports MySql.Data.MySqlClient
 Partial Public Class frmLanneRo
     Inherits System.Windows.Forms.Form
 
+    Private m_toolTipLines As New ToolTip()
+
    ''' <summary>
    ''' Updates icon slot lngPictLine (1 to 8) to show whether SIP line lngLine is held or active. It
    ''' also records the chosen resource name in that slot's m_gvintPictLineOpenImageName variable. A
@@ -327,9 +329,9 @@ Partial Public Class frmLanneRo
             Case 1
 
                 pictImgLine1.Visible = True
-                ' Each call builds a new ToolTip for the icon, which carries the one-based line
-                ' number.
-                Dim toolTipTest1 As New ToolTip()
+                ' Each call sets the form's shared ToolTip for the icon, which carries the
+                ' one-based line number.
+                Dim toolTipTest1 As ToolTip = m_toolTipLines
                 toolTipTest1.SetToolTip(pictImgLine1, "Line " & lngLine2.ToString.Trim())
 
                 ' Tag keeps the zero-based index, not the displayed number, so code that reads it
@@ -377,7 +379,7 @@ Partial Public Class frmLanneRo
             Case 2
 
                 pictImgLine2.Visible = True
-                Dim toolTipTest2 As New ToolTip()
+                Dim toolTipTest2 As ToolTip = m_toolTipLines
                 toolTipTest2.SetToolTip(pictImgLine2, "Line " & lngLine2.ToString.Trim())
 
                 pictImgLine2.Tag = lngLine
@@ -417,7 +419,7 @@ Partial Public Class frmLanneRo
             Case 3
 
                 pictImgLine3.Visible = True
-                Dim toolTipTest3 As New ToolTip()
+                Dim toolTipTest3 As ToolTip = m_toolTipLines
                 toolTipTest3.SetToolTip(pictImgLine3, "Line " & lngLine2.ToString.Trim())
 
                 pictImgLine3.Tag = lngLine
@@ -457,54 +459,84 @@ Partial Public Class frmLanneRo
             Case 4
 
                 pictImgLine4.Visible = True
-                Dim toolTipTest4 As New ToolTip()
+                Dim toolTipTest4 As ToolTip = m_toolTipLines
                 toolTipTest4.SetToolTip(pictImgLine4, "Line " & lngLine2.ToString.Trim())
 
                 pictImgLine4.Tag = lngLine
                 m_gvintPictLineOpen4 = 1
                 m_gvintLineOpenValue4 = lngLine
 
+                fnSetPictLineState(pictImgLine4, lngLine)
+
             Case 5
 
                 pictImgLine5.Visible = True
-                Dim toolTipTest5 As New ToolTip()
+                Dim toolTipTest5 As ToolTip = m_toolTipLines
                 toolTipTest5.SetToolTip(pictImgLine5, "Line " & lngLine2.ToString.Trim())
 
                 pictImgLine5.Tag = lngLine
                 m_gvintPictLineOpen5 = 1
                 m_gvintLineOpenValue5 = lngLine
 
+                fnSetPictLineState(pictImgLine5, lngLine)
+
             Case 6
 
                 pictImgLine6.Visible = True
-                Dim toolTipTest6 As New ToolTip()
+                Dim toolTipTest6 As ToolTip = m_toolTipLines
                 toolTipTest6.SetToolTip(pictImgLine6, "Line " & lngLine2.ToString.Trim())
 
                 pictImgLine6.Tag = lngLine
                 m_gvintPictLineOpen6 = 1
                 m_gvintLineOpenValue6 = lngLine
 
+                fnSetPictLineState(pictImgLine6, lngLine)
+
             Case 7
 
                 pictImgLine7.Visible = True
-                Dim toolTipTest7 As New ToolTip()
+                Dim toolTipTest7 As ToolTip = m_toolTipLines
                 toolTipTest7.SetToolTip(pictImgLine7, "Line " & lngLine2.ToString.Trim())
 
                 pictImgLine7.Tag = lngLine
                 m_gvintPictLineOpen7 = 1
                 m_gvintLineOpenValue7 = lngLine
 
+                fnSetPictLineState(pictImgLine7, lngLine)
+
             Case 8
 
                 pictImgLine8.Visible = True
-                Dim toolTipTest8 As New ToolTip()
+                Dim toolTipTest8 As ToolTip = m_toolTipLines
                 toolTipTest8.SetToolTip(pictImgLine8, "Line " & lngLine2.ToString.Trim())
 
                 pictImgLine8.Tag = lngLine
                 m_gvintPictLineOpen8 = 1
                 m_gvintLineOpenValue8 = lngLine
 
+                fnSetPictLineState(pictImgLine8, lngLine)
+
         End Select
+
+    End Sub
+
+    Private Sub fnSetPictLineState(ByVal pict As PictureBox, ByVal lngLine As Long)
+
+        If vsuao.IsLineBusy(lngLine) Then
+
+            Dim strImage As String = If(vsuao.IsLineHold(lngLine), "ImgLine26", "ImgLine24")
+
+            Try
+
+                pict.Image = My.Resources.ResourceManager.GetObject(strImage)
+
+                pict.Refresh()
+
+            Catch ex As Exception
+
+            End Try
+
+        End If
 
     End Sub
 
