@@ -142,7 +142,7 @@ Partial Public Class frmLanneRo
                         Do While myCmd.Read
 
                             ' calculate number of users online
-                            If Not String.IsNullOrEmpty(myCmd("oln").ToString.Trim()) And myCmd("oln") = True Then
+                            If Not String.IsNullOrEmpty(myCmd("oln").ToString.Trim()) AndAlso myCmd("oln") = True Then
                                 vnumTotalOnLineAgents = vnumTotalOnLineAgents + 1
                             End If
 
@@ -181,7 +181,7 @@ Partial Public Class frmLanneRo
                             ' counted while the counter is still at or below the cap. The test
                             ' runs before the increment, so with a cap of 16 up to 17 idle agents
                             ' are counted.
-                            If Not String.IsNullOrEmpty(myCmd("sttus").ToString) And myCmd("sttus").ToString.Trim.ToLower = "idle" And Not String.IsNullOrEmpty(myCmd("oln").ToString) And CType(myCmd("oln").ToString, Boolean) And vintAcdNumberofUservalidtologinCounter <= m_gvintAcdNumberofUservalidtologin AndAlso Not String.IsNullOrEmpty(myCmd("usrExt").ToString) Then
+                            If Not String.IsNullOrEmpty(myCmd("sttus").ToString) AndAlso myCmd("sttus").ToString.Trim.ToLower = "idle" AndAlso Not String.IsNullOrEmpty(myCmd("oln").ToString) AndAlso CType(myCmd("oln").ToString, Boolean) AndAlso vintAcdNumberofUservalidtologinCounter <= m_gvintAcdNumberofUservalidtologin AndAlso Not String.IsNullOrEmpty(myCmd("usrExt").ToString) Then
 
                                 vntcontUserForStastus = vntcontUserForStastus + 1
 
@@ -388,7 +388,7 @@ Partial Public Class frmLanneRo
                         Do While sqlCmd.Read
 
                             ' calculate number of users online
-                            If Not String.IsNullOrEmpty(sqlCmd("oln").ToString.Trim()) And sqlCmd("oln") = True Then
+                            If Not String.IsNullOrEmpty(sqlCmd("oln").ToString.Trim()) AndAlso sqlCmd("oln") = True Then
                                 vnumTotalOnLineAgents = vnumTotalOnLineAgents + 1
                             End If
 
@@ -423,7 +423,7 @@ Partial Public Class frmLanneRo
                                 vStrHostName = ""
                             End If
 
-                            If Not String.IsNullOrEmpty(sqlCmd("sttus").ToString) And sqlCmd("sttus").ToString.Trim.ToLower = "idle" And Not String.IsNullOrEmpty(sqlCmd("oln").ToString) And CType(sqlCmd("oln").ToString, Boolean) And vintAcdNumberofUservalidtologinCounter <= m_gvintAcdNumberofUservalidtologin AndAlso Not String.IsNullOrEmpty(sqlCmd("usrExt").ToString) Then
+                            If Not String.IsNullOrEmpty(sqlCmd("sttus").ToString) AndAlso sqlCmd("sttus").ToString.Trim.ToLower = "idle" AndAlso Not String.IsNullOrEmpty(sqlCmd("oln").ToString) AndAlso CType(sqlCmd("oln").ToString, Boolean) AndAlso vintAcdNumberofUservalidtologinCounter <= m_gvintAcdNumberofUservalidtologin AndAlso Not String.IsNullOrEmpty(sqlCmd("usrExt").ToString) Then
 
                                 vntcontUserForStastus = vntcontUserForStastus + 1
 
@@ -721,6 +721,7 @@ Partial Public Class frmLanneRo
                                 VstrSipDir = Directory.GetCurrentDirectory & "\" & "EntryBackup"
                                 Try
                                     System.IO.Directory.CreateDirectory(VstrSipDir)
+                                    vbolError = False
 
                                 Catch ex As Exception
                                     vbolError = True
