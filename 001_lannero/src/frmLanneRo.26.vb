@@ -269,8 +269,8 @@ Partial Public Class frmLanneRo
 
                                         strXml += "<Modifier>"
                                         strXml = strXml + "<id>" + vlngId.ToString().Trim + "</id>"
-                                        strXml = strXml + "<grp>" + dmoMenu.Trim + "</grp>"
-                                        strXml = strXml + "<mdid>" + vstrModId.Trim + "</mdid>"
+                                        strXml = strXml + "<grp>" + System.Security.SecurityElement.Escape(dmoMenu.Trim) + "</grp>"
+                                        strXml = strXml + "<mdid>" + System.Security.SecurityElement.Escape(vstrModId.Trim) + "</mdid>"
                                         strXml = strXml + "<idmnu>" + vintIdMnu.ToString.Trim + "</idmnu>"
                                         strXml += "</Modifier>"
 
@@ -363,7 +363,7 @@ Partial Public Class frmLanneRo
                                         ' grp fill the two ? markers by position, so the
                                         ' AddWithValue calls below must stay in mdId, then grp
                                         ' order.
-                                        sqlString = "Update dtRtModL75106 set IdMnu = " & vintIdMnu & " where id = " & vlngId & " and mdId = ? and grp = ?"
+                                        sqlString = "Update dtRtModL75106 set IdMnu = " & vintIdMnu & " where id = " & vlngId & " and mdId = ? and (grp & '') = ?"
 
                                         Dim cmd1 As OleDbCommand
 
@@ -384,7 +384,7 @@ Partial Public Class frmLanneRo
                                         cmd1 = New OleDbCommand(sqlString, OledbConnEvviTix5)
                                         cmd1.CommandType = CommandType.Text
                                         cmd1.Parameters.AddWithValue("@mdId", vstrModId)
-                                        cmd1.Parameters.AddWithValue("@grp", dmoMenu.Trim().ToUpper())
+                                        cmd1.Parameters.AddWithValue("@grp", dtrDataReader3.Item("grp").ToString())
 
                                         Try
                                             OledbConnEvviTix5.Open()
@@ -421,8 +421,8 @@ Partial Public Class frmLanneRo
                 MsgBox("Error #288273, " + Err.Description + ". Please contact your system manager. " & vintCodTrazError)
             End Try
 
-            ' LoadXml parses the joined text, so a value containing < or & makes it throw. The
-            ' outer handler then shows 288274 and no file is saved.
+            ' LoadXml parses the joined text, so the text values are escaped when they are joined.
+            ' If it still throws, the outer handler shows 288274 and no file is saved.
             strXml += "</Submodifiers>"
             'Creating the XML file
             xmlDoc.LoadXml(strXml)
