@@ -305,7 +305,7 @@ Partial Public Class frmLanneRo
                                             vlngModifiersRowCountItemSelMin_Ini(rr) = CLng("")
                                         End If
                                     Catch ex As Exception
-                                        vlngModifiersRowCountItemSelMin_Ini(rr) = CLng("")
+                                        vlngModifiersRowCountItemSelMin_Ini(rr) = 0
                                     End Try
 
                                     ' rr advances only after every field of the entry has been
@@ -439,7 +439,7 @@ Partial Public Class frmLanneRo
                                             vlngModifiersRowCountItemSelMin_End(rrEnd) = CLng("")
                                         End If
                                     Catch ex As Exception
-                                        vlngModifiersRowCountItemSelMin_End(rrEnd) = CLng("")
+                                        vlngModifiersRowCountItemSelMin_End(rrEnd) = 0
                                     End Try
 
                                     rrEnd = rrEnd + 1
@@ -474,7 +474,7 @@ Partial Public Class frmLanneRo
                     End If
                 End Try
 
-                If c > 0 Then
+                If c > 0 And rr > 1 Then
                     boolValidIniArray = True
                 End If
 
