@@ -403,6 +403,16 @@ Partial Public Class frmLanneRo
                                         ' the repeated terms do not change the result of an
                                         ' or-joined filter.
                                         If CheckIfReqModifierHasItems(strReqModifierId) = 1 Then
+                                            Try
+                                                intAutoSequential1 = Array.IndexOf(arrayTempModifiers, strReqModifierId.Trim)
+                                            Catch ex As Exception
+                                                intAutoSequential1 = -1
+                                            End Try
+                                            If intAutoSequential1 < 0 Then
+                                                arrayTempRowCount = arrayTempRowCount + 1
+                                                ReDim Preserve arrayTempModifiers(arrayTempRowCount)
+                                                arrayTempModifiers(arrayTempRowCount - 1) = strReqModifierId.Trim
+                                            End If
                                             If strWhereMdId = " where " Then
                                                 ' Single quotes inside the id are doubled so the SQL
                                                 ' literal stays closed. Example: the id O'K is
@@ -1020,7 +1030,7 @@ Partial Public Class frmLanneRo
                                                         End If
                                                         intReturnStep = 114
                                                         ReDim Preserve vlngModifiersFreeItem(intNextItemArrayModifier)
-                                                        vlngModifiersFreeItem(intNextItemArrayModifier - 1) = intNextNumberGroup
+                                                        vlngModifiersFreeItem(intNextItemArrayModifier - 1) = 1
                                                         ' vlngModifiersFreeItemAdded is sized from the count
                                                         ' of vlngModifiersFreeItem and gets 0 at the same
                                                         ' index.
@@ -1136,8 +1146,8 @@ Partial Public Class frmLanneRo
                                                             intNextItemArrayModifier = intNextItemArrayModifier + 1
                                                         End If
 
-                                                        ReDim Preserve vlngComboModTypeRequiredItemIdMax(intNextItemArrayModifier)
-                                                        vlngComboModTypeRequiredItemIdMax(intNextItemArrayModifier) = 0
+                                                        ReDim Preserve vlngComboModTypeRequiredItemIdFree(intNextItemArrayModifier)
+                                                        vlngComboModTypeRequiredItemIdFree(intNextItemArrayModifier) = 0
 
                                                     End If
                                                 End If
@@ -1201,12 +1211,7 @@ Partial Public Class frmLanneRo
                                                     strXmlModifiers = strXmlModifiers & "<Modifier" & intNextArrayItemId.ToString.Trim & ">"
                                                     strXmlModifiers = strXmlModifiers & "<id>" & lngModifierRowId.ToString.Trim & "</id>"
                                                     strXmlModifiers = strXmlModifiers & "<grp>" & intNextArrayItemId.ToString.Trim & "</grp>"
-                                                    ' Only moddsc goes through SecurityElement.Escape;
-                                                    ' mdid is written as it is. A mdid holding <, > or &
-                                                    ' makes LoadXml below throw. The outer catch then
-                                                    ' reports error 181878, and no modifier.xml is
-                                                    ' written.
-                                                    strXmlModifiers = strXmlModifiers & "<mdid>" & strCurrentModifierId.Trim & "</mdid>"
+                                                    strXmlModifiers = strXmlModifiers & "<mdid>" & System.Security.SecurityElement.Escape(strCurrentModifierId.Trim) & "</mdid>"
                                                     strXmlModifiers = strXmlModifiers & "<idmnu>" & intNextArrayItemId.ToString.Trim & "</idmnu>"
                                                     ' Escape replaces <, >, &, " and ' with entity
                                                     ' references, so a short name cannot break the
@@ -1879,8 +1884,8 @@ Partial Public Class frmLanneRo
                                                         intNextItemArrayModifier = intNextItemArrayModifier + 1
                                                     End If
 
-                                                    ReDim Preserve vlngComboModTypeRequiredItemIdMax(intNextItemArrayModifier)
-                                                    vlngComboModTypeRequiredItemIdMax(intNextItemArrayModifier) = 0
+                                                    ReDim Preserve vlngComboModTypeRequiredItemIdFree(intNextItemArrayModifier)
+                                                    vlngComboModTypeRequiredItemIdFree(intNextItemArrayModifier) = 0
 
                                                 End If
 
@@ -1987,7 +1992,7 @@ Partial Public Class frmLanneRo
                                                 strXmlModifiers = strXmlModifiers & "<Modifier" & intNextArrayItemId.ToString.Trim & ">"
                                                 strXmlModifiers = strXmlModifiers & "<id>" & lngModifierRowId.ToString.Trim & "</id>"
                                                 strXmlModifiers = strXmlModifiers & "<grp>" & intNextArrayItemId.ToString.Trim & "</grp>"
-                                                strXmlModifiers = strXmlModifiers & "<mdid>" & strCurrentModifierId.Trim & "</mdid>"
+                                                strXmlModifiers = strXmlModifiers & "<mdid>" & System.Security.SecurityElement.Escape(strCurrentModifierId.Trim) & "</mdid>"
                                                 strXmlModifiers = strXmlModifiers & "<idmnu>" & intNextArrayItemId.ToString.Trim & "</idmnu>"
                                                 strXmlModifiers = strXmlModifiers & "<moddsc>" & System.Security.SecurityElement.Escape(strShortName.Trim) & "</moddsc>"
                                                 strXmlModifiers = strXmlModifiers & "<max>" & vlngModifiersMaximum.ToString.Trim & "</max>"
@@ -2098,7 +2103,7 @@ Partial Public Class frmLanneRo
 
                                                 intReturnStep = 151
                                                 ReDim Preserve vlngModifiersMinumumItem(intNextItemArrayModifier)
-                                                vlngModifiersMinumumItem(intNextItemArrayModifier - 1) = 1
+                                                vlngModifiersMinumumItem(intNextItemArrayModifier - 1) = drMCO_dtRtMdMi75110.Item("minimum")
 
                                                 intReturnStep = 152
                                                 booNextArrayItem = False
@@ -2602,8 +2607,8 @@ Partial Public Class frmLanneRo
                                                     intNextItemArrayModifier = intNextItemArrayModifier + 1
                                                 End If
 
-                                                ReDim Preserve vlngComboModTypeRequiredItemIdMax(intNextItemArrayModifier)
-                                                vlngComboModTypeRequiredItemIdMax(intNextItemArrayModifier) = 0
+                                                ReDim Preserve vlngComboModTypeRequiredItemIdFree(intNextItemArrayModifier)
+                                                vlngComboModTypeRequiredItemIdFree(intNextItemArrayModifier) = 0
 
                                             End If
                                         End If
@@ -2652,7 +2657,7 @@ Partial Public Class frmLanneRo
                                             strXmlModifiers = strXmlModifiers & "<Modifier" & intNextArrayItemId.ToString.Trim & ">"
                                             strXmlModifiers = strXmlModifiers & "<id>" & lngModifierRowId.ToString.Trim & "</id>"
                                             strXmlModifiers = strXmlModifiers & "<grp>" & intNextArrayItemId.ToString.Trim & "</grp>"
-                                            strXmlModifiers = strXmlModifiers & "<mdid>" & strCurrentModifierId.Trim & "</mdid>"
+                                            strXmlModifiers = strXmlModifiers & "<mdid>" & System.Security.SecurityElement.Escape(strCurrentModifierId.Trim) & "</mdid>"
                                             strXmlModifiers = strXmlModifiers & "<idmnu>" & intNextArrayItemId.ToString.Trim & "</idmnu>"
                                             strXmlModifiers = strXmlModifiers & "<moddsc>" & System.Security.SecurityElement.Escape(strShortName.Trim) & "</moddsc>"
                                             strXmlModifiers = strXmlModifiers & "<max>" & vlngModifiersMaximum.ToString.Trim & "</max>"
