@@ -348,6 +348,18 @@ Partial Public Class frmLanneRo
                                         vntPlace = 20
 
                                         If Modgrl.CheckIfReqModifierHasItems(vstrModifierItemId) = 1 Then
+                                            Try
+                                                vintArrayOperation = Array.IndexOf(vArrayModifierItems, vstrModifierItemId.Trim)
+                                            Catch exArr As Exception
+                                                vintArrayOperation = -1
+                                            End Try
+
+                                            If vintArrayOperation < 0 Then
+                                                vArrayModifierItemsPlace = vArrayModifierItemsPlace + 1
+                                                ReDim Preserve vArrayModifierItems(vArrayModifierItemsPlace)
+                                                vArrayModifierItems(vArrayModifierItemsPlace - 1) = vstrModifierItemId.Trim
+                                            End If
+
                                             ' Here the ids are written into vstrNMSql as quoted
                                             ' literals with quotes doubled, not as ? markers. A
                                             ' repeated id is written again.
@@ -934,7 +946,7 @@ Partial Public Class frmLanneRo
 
                                                     vntPlace = 114
                                                     ReDim Preserve vlngModifiersFreeItem(vintModifierAddedItem)     'resize
-                                                    vlngModifiersFreeItem(vintModifierAddedItem - 1) = vintModifiersGroupId
+                                                    vlngModifiersFreeItem(vintModifierAddedItem - 1) = 1
 
                                                     ReDim Preserve vlngModifiersFreeItemAdded(vintModifierAddedItem)     'resize
                                                     vlngModifiersFreeItemAdded(vintModifierAddedItem - 1) = 0
@@ -1049,8 +1061,8 @@ Partial Public Class frmLanneRo
                                                         vintModifierAddedItem = vintModifierAddedItem + 1
                                                     End If
 
-                                                    ReDim Preserve vlngComboModTypeRequiredItemIdMax(vintModifierAddedItem)        'resize
-                                                    vlngComboModTypeRequiredItemIdMax(vintModifierAddedItem) = 0
+                                                    ReDim Preserve vlngComboModTypeRequiredItemIdFree(vintModifierAddedItem)        'resize
+                                                    vlngComboModTypeRequiredItemIdFree(vintModifierAddedItem) = 0
                                                     '0 -> normal modifier. 
                                                 End If
 
@@ -1765,8 +1777,8 @@ Partial Public Class frmLanneRo
                                                     vintModifierAddedItem = vintModifierAddedItem + 1
                                                 End If
 
-                                                ReDim Preserve vlngComboModTypeRequiredItemIdMax(vintModifierAddedItem)        'resize
-                                                vlngComboModTypeRequiredItemIdMax(vintModifierAddedItem) = 0
+                                                ReDim Preserve vlngComboModTypeRequiredItemIdFree(vintModifierAddedItem)        'resize
+                                                vlngComboModTypeRequiredItemIdFree(vintModifierAddedItem) = 0
                                                 '0 -> normal modifier. 
                                             End If
                                         End If
@@ -1788,7 +1800,6 @@ Partial Public Class frmLanneRo
                                                 vintArrayOperation = 1
                                             End Try
                                         End If
-                                        MsgBox("Required to add : " & vstrNameToShow)
 
                                         ' On this path, a row that gets a button also triggers the
                                         ' stored-position call below. A row skipped as a duplicate
@@ -1804,8 +1815,6 @@ Partial Public Class frmLanneRo
                                             vintNwt = ctToolBarModifiers.Items.Add(ToolStripItem2)
                                             AddHandler ToolStripItem2.Click, New EventHandler _
                                                 (AddressOf ToolStripButtonBarModifiers_Click)
-
-                                            MsgBox("result item idx " & vintNwt & " " & vlngRtb)
 
                                             vntPlace = 128
                                             'Save the modifier order id here in dtRtModL75106bPro 
@@ -2490,8 +2499,8 @@ Partial Public Class frmLanneRo
                                                 vintModifierAddedItem = vintModifierAddedItem + 1
                                             End If
 
-                                            ReDim Preserve vlngComboModTypeRequiredItemIdMax(vintModifierAddedItem)        'resize
-                                            vlngComboModTypeRequiredItemIdMax(vintModifierAddedItem) = 0
+                                            ReDim Preserve vlngComboModTypeRequiredItemIdFree(vintModifierAddedItem)        'resize
+                                            vlngComboModTypeRequiredItemIdFree(vintModifierAddedItem) = 0
                                             '0 -> normal modifier. 
                                         End If
                                     End If
@@ -2588,8 +2597,6 @@ Partial Public Class frmLanneRo
                 ' appended already closed, so the string is complete at this point.
                 vstrModifiersItemsResult = vstrModifiersItemsResult & "</Submodifiers>"
 
-                MsgBox(vstrModifiersItemsResult)
-
                 ' LoadXml checks that the built string is well-formed before it is written. If it
                 ' throws, the outer catch reports Error #181878, and no modifier.xml exists
                 ' because the old one was deleted at the start.
@@ -2603,7 +2610,6 @@ Partial Public Class frmLanneRo
                 ' the cached rows returned True.
                 If vboolLastItemComeFromCombo Then
                     vboolLastItemComeFromCombo = False
-                    MsgBox("Going to divide ")
                     UnifyDividedArrayComboRequiredMicros()
                 End If
             Catch ex As Exception
