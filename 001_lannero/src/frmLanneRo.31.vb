@@ -969,19 +969,18 @@ Partial Public Class frmLanneRo
 
                                     intError = 101
 
-                                    ' Values are pasted in without escaping. A name or id
-                                    ' containing markup characters makes LoadXml throw at the end,
-                                    ' and then no file is saved.
+                                    ' The mdid and name text is escaped, so markup characters in
+                                    ' them still give a document that LoadXml accepts.
                                     xdoc = xdoc + "<Modifier" + idCount.ToString.Trim + ">"
 
                                     xdoc = xdoc + "<id>" + lngModifiersId.ToString.Trim + "</id>"
                                     ' grp and idmnu both take idCount, so the two fields always
                                     ' match.
                                     xdoc = xdoc + "<grp>" + idCount.ToString.Trim + "</grp>"
-                                    xdoc = xdoc + "<mdid>" + keyMdId.Trim + "</mdid>"
+                                    xdoc = xdoc + "<mdid>" + System.Security.SecurityElement.Escape(keyMdId.Trim) + "</mdid>"
 
                                     xdoc = xdoc + "<idmnu>" + idCount.ToString.Trim + "</idmnu>"
-                                    xdoc = xdoc + "<moddsc>" + strModifiersMDSHNM.Trim + "</moddsc>"
+                                    xdoc = xdoc + "<moddsc>" + System.Security.SecurityElement.Escape(strModifiersMDSHNM.Trim) + "</moddsc>"
 
                                     xdoc = xdoc + "<max>" + vlngModifiersMaximum.ToString.Trim + "</max>"
                                     xdoc = xdoc + "<min>" + vlngModifiersMinumum.ToString.Trim + "</min>"
@@ -1164,7 +1163,6 @@ Partial Public Class frmLanneRo
                                         End If
                                         ReDim Preserve vlngModifiersRequiredGroupIdMin(xUbound)
                                         vlngModifiersRequiredGroupIdMin(xUbound - 1) = strModifiersIDValue.Trim
-                                        MsgBox(strModifiersIDValue.Trim)
 
                                         rowdisplayed = False
                                         Try
@@ -1573,7 +1571,7 @@ Partial Public Class frmLanneRo
                                         OledbConnEvviTix6.Close()
 
                                     Catch ex As Exception
-                                        OledbConnEvviTix3.Close()
+                                        OledbConnEvviTix6.Close()
                                         MsgBox("Error #161836 " & Err.Description & ". Please contact your system manager. " & intError)
                                     End Try
                                     intError = 147
@@ -1581,10 +1579,10 @@ Partial Public Class frmLanneRo
 
                                     xdoc = xdoc + "<id>" + lngModifiersId.ToString.Trim + "</id>"
                                     xdoc = xdoc + "<grp>" + idCount.ToString.Trim + "</grp>"
-                                    xdoc = xdoc + "<mdid>" + keyMdId.Trim + "</mdid>"
+                                    xdoc = xdoc + "<mdid>" + System.Security.SecurityElement.Escape(keyMdId.Trim) + "</mdid>"
 
                                     xdoc = xdoc + "<idmnu>" + idCount.ToString.Trim + "</idmnu>"
-                                    xdoc = xdoc + "<moddsc>" + strModifiersMDSHNM.Trim + "</moddsc>"
+                                    xdoc = xdoc + "<moddsc>" + System.Security.SecurityElement.Escape(strModifiersMDSHNM.Trim) + "</moddsc>"
 
                                     xdoc = xdoc + "<max>" + vlngModifiersMaximum.ToString.Trim + "</max>"
                                     xdoc = xdoc + "<min>" + vlngModifiersMinumum.ToString.Trim + "</min>"
