@@ -123,7 +123,7 @@ Partial Public Class frmLanneRo
                             ' failure.
                             sqlConncnConEvviTix5.Close()
                         Catch excErr As Exception
-
+                            WriteLogFilesACD("logcall.log", "Error 104402, Finding Item Modifiers. Please Contact your system manager." & excErr.Message.ToString)
                             sqlConncnConEvviTix5.Close()
                         End Try
                     Else
@@ -146,11 +146,12 @@ Partial Public Class frmLanneRo
                                 Do While loleDbReader.Read
                                     If Not String.IsNullOrEmpty(loleDbReader.Item("mdId").ToString) Then
                                         lstrsph = loleDbReader.Item("mdId").ToString.Trim
+                                        lintCount = lintCount + 1
 
                                         If lstrWhere = " where " Then
-                                            lstrWhere = lstrWhere & " MdId = '" & lstrsph.Trim & "'"
+                                            lstrWhere = lstrWhere & " MdId = '" & lstrsph.Trim.Replace("'", "''") & "'"
                                         Else
-                                            lstrWhere = lstrWhere & " or MdId = '" & lstrsph.Trim & "'"
+                                            lstrWhere = lstrWhere & " or MdId = '" & lstrsph.Trim.Replace("'", "''") & "'"
                                         End If
                                     End If
                                 Loop
@@ -776,19 +777,16 @@ Partial Public Class frmLanneRo
                                         strXMLModifiers = strXMLModifiers & "<Modifier" & lintCntModCount.ToString.Trim & ">"
                                         strXMLModifiers = strXMLModifiers & "<id>" & llngId.ToString.Trim & "</id>"
                                         strXMLModifiers = strXMLModifiers & "<grp>" & lintCntModCount.ToString.Trim & "</grp>"
-                                        strXMLModifiers = strXMLModifiers & "<mdid>" & lstrModID.Trim & "</mdid>"
+                                        strXMLModifiers = strXMLModifiers & "<mdid>" & System.Security.SecurityElement.Escape(lstrModID.Trim) & "</mdid>"
                                         strXMLModifiers = strXMLModifiers & "<idmnu>" & lintCntModCount.ToString.Trim & "</idmnu>"
-                                        ' Values are concatenated without escaping. A name or id
-                                        ' must be valid XML text, or the parse before saving
-                                        ' throws and modifier.xml is not written.
-                                        strXMLModifiers = strXMLModifiers & "<moddsc>" & lstrModDsc.Trim & "</moddsc>"
-                                        ' The max, min and free elements read the shared scalars.
-                                        ' Those are set only when the column is non-null and
-                                        ' dmoAddRequirement is True. Otherwise the entry carries a
-                                        ' value left over from an earlier row or an earlier call.
-                                        strXMLModifiers = strXMLModifiers & "<max>" & vlngModifiersMaximum.ToString.Trim & "</max>"
-                                        strXMLModifiers = strXMLModifiers & "<min>" & vlngModifiersMinumum.ToString.Trim & "</min>"
-                                        strXMLModifiers = strXMLModifiers & "<free>" & vlngModifiersFree.ToString.Trim & "</free>"
+                                        ' The id and name are escaped, so markup characters in
+                                        ' them still give a document that LoadXml accepts.
+                                        strXMLModifiers = strXMLModifiers & "<moddsc>" & System.Security.SecurityElement.Escape(lstrModDsc.Trim) & "</moddsc>"
+                                        ' The max, min and free elements take this row's columns
+                                        ' and are empty when the column is null.
+                                        strXMLModifiers = strXMLModifiers & "<max>" & lodbcReader.Item("maximum").ToString.Trim & "</max>"
+                                        strXMLModifiers = strXMLModifiers & "<min>" & lodbcReader.Item("minimum").ToString.Trim & "</min>"
+                                        strXMLModifiers = strXMLModifiers & "<free>" & lodbcReader.Item("free").ToString.Trim & "</free>"
                                         strXMLModifiers = strXMLModifiers & "</Modifier" & lintCntModCount.ToString.Trim & ">"
 
                                         ' The counter steps by two between modifiers and by one
@@ -811,10 +809,10 @@ Partial Public Class frmLanneRo
                         sqlConncnConEvviTix5.Close()
                     End Try
                 Else
-                    ' Unlike the SQL Server path, this reads every row of dtRtModL75106 with no
-                    ' MdId filter, in descending MdId order. Button order and numbering therefore
-                    ' follow MdId.
-                    lstrSQLString = "select * from dtRtModL75106  order by MdId DESC"
+                    ' Unlike the SQL Server path, this reads the rows of dtRtModL75106 matching the
+                    ' collected MdId filter in descending MdId order. Button order and numbering
+                    ' therefore follow MdId.
+                    lstrSQLString = "select * from dtRtModL75106 " & lstrWhere & " order by MdId DESC"
                     Try
                         OledbConnEvviTix5 = New OleDb.OleDbConnection(gStrConnectionStringDB1)
                     Catch excErr As Exception
@@ -948,7 +946,6 @@ Partial Public Class frmLanneRo
                                             vlngModifiersRequiredGroupIdMin(lngs - 1) = lstrModID.Trim
 
 
-                                            MsgBox(lstrModID.Trim)
                                             lblnErrorOccur = False
                                             Try
                                                 lngs = UBound(vlngModifiersRowCountItemSelMin)
@@ -1349,12 +1346,12 @@ Partial Public Class frmLanneRo
                                         strXMLModifiers = strXMLModifiers & "<Modifier" & lintCntModCount.ToString.Trim & ">"
                                         strXMLModifiers = strXMLModifiers & "<id>" & llngId.ToString.Trim & "</id>"
                                         strXMLModifiers = strXMLModifiers & "<grp>" & lintCntModCount.ToString.Trim & "</grp>"
-                                        strXMLModifiers = strXMLModifiers & "<mdid>" & lstrModID.Trim & "</mdid>"
+                                        strXMLModifiers = strXMLModifiers & "<mdid>" & System.Security.SecurityElement.Escape(lstrModID.Trim) & "</mdid>"
                                         strXMLModifiers = strXMLModifiers & "<idmnu>" & lintCntModCount.ToString.Trim & "</idmnu>"
-                                        strXMLModifiers = strXMLModifiers & "<moddsc>" & lstrModDsc.Trim & "</moddsc>"
-                                        strXMLModifiers = strXMLModifiers & "<max>" & vlngModifiersMaximum.ToString.Trim & "</max>"
-                                        strXMLModifiers = strXMLModifiers & "<min>" & vlngModifiersMinumum.ToString.Trim & "</min>"
-                                        strXMLModifiers = strXMLModifiers & "<free>" & vlngModifiersFree.ToString.Trim & "</free>"
+                                        strXMLModifiers = strXMLModifiers & "<moddsc>" & System.Security.SecurityElement.Escape(lstrModDsc.Trim) & "</moddsc>"
+                                        strXMLModifiers = strXMLModifiers & "<max>" & loleDbReader.Item("maximum").ToString.Trim & "</max>"
+                                        strXMLModifiers = strXMLModifiers & "<min>" & loleDbReader.Item("minimum").ToString.Trim & "</min>"
+                                        strXMLModifiers = strXMLModifiers & "<free>" & loleDbReader.Item("free").ToString.Trim & "</free>"
                                         strXMLModifiers = strXMLModifiers & "</Modifier" & lintCntModCount.ToString.Trim & ">"
                                         ' This steps the same way as the SQL Server path. For
                                         ' three named modifiers the values are 1, 3 and 5, and the
