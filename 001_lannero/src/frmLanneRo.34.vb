@@ -218,10 +218,11 @@ Partial Public Class frmLanneRo
 
                                                 sqlConncnConEvviTix13.Open()
 
-                                                ' intCountComp is not reset per ID. When the lookup
+                                                ' intCountComp is reset to 0 per ID. When the lookup
                                                 ' returns no row, or CLng on Id throws into the
-                                                ' Catch, it keeps the previous ID's value (0 before
-                                                ' the first). With several rows, the last one wins.
+                                                ' Catch before any row set it, it stays 0. With
+                                                ' several rows, the last one wins.
+                                                intCountComp = 0
                                                 bCmdCount = _Cmd.ExecuteReader()
                                                 intCountRecheadId = 4
                                                 If bCmdCount.HasRows Then
@@ -725,9 +726,9 @@ Partial Public Class frmLanneRo
                                                 xmlStr = xmlStr & "<Modifier" & intRow.ToString.Trim & ">"
                                                 xmlStr = xmlStr & "<id>" & intCountComp.ToString.Trim & "</id>"
                                                 xmlStr = xmlStr & "<grp>" & intRow.ToString.Trim & "</grp>"
-                                                xmlStr = xmlStr & "<mdid>" & strModifiersItemID.Trim & "</mdid>"
+                                                xmlStr = xmlStr & "<mdid>" & System.Security.SecurityElement.Escape(strModifiersItemID.Trim) & "</mdid>"
                                                 xmlStr = xmlStr & "<idmnu>" & intRow.ToString.Trim & "</idmnu>"
-                                                xmlStr = xmlStr & "<moddsc>" & dmoMdDesc.Trim & "</moddsc>"
+                                                xmlStr = xmlStr & "<moddsc>" & System.Security.SecurityElement.Escape(dmoMdDesc.Trim) & "</moddsc>"
                                                 ' When dmoAddRequirement is False,
                                                 ' vlngModifiersMaximum, vlngModifiersMinumum and
                                                 ' vlngModifiersFree are not assigned in this method.
@@ -897,7 +898,6 @@ Partial Public Class frmLanneRo
                                         ReDim Preserve vlngModifiersRequiredGroupIdMin(intCountCompleted)
                                         ' Holds this row's MdId.
                                         vlngModifiersRequiredGroupIdMin(intCountCompleted - 1) = strWorkingMdId.Trim
-                                        MsgBox(strWorkingMdId.Trim)
                                         '=====================================
                                         boolArrrayExist = False
                                         Try
@@ -1195,9 +1195,8 @@ Partial Public Class frmLanneRo
                                 End If
                                 ' dmoMdDesc is "" when mdshnm is empty, so such a row keeps its
                                 ' records above but gets no button, no update and no XML record.
-                                ' Here mdshnm goes into the XML without the character filter, so
-                                ' it must not contain markup characters such as & or <, or LoadXml
-                                ' fails at the end.
+                                ' Here mdshnm goes into the XML without the character filter;
+                                ' markup characters such as & or < are escaped instead.
                                 If dmoMdDesc.Trim <> "" Then
                                     Dim menuItem As New ToolStripButton
                                     menuItem.Text = dmoMdDesc.Trim
@@ -1226,15 +1225,15 @@ Partial Public Class frmLanneRo
                                         _CommandIdMenu.ExecuteNonQuery()
                                         OledbConnEvviTix6.Close()
                                     Catch ex As Exception
-                                        OledbConnEvviTix3.Close()
+                                        OledbConnEvviTix6.Close()
                                     End Try
 
                                     xmlStr = xmlStr & "<Modifier" & intRow.ToString.Trim & ">"
                                     xmlStr = xmlStr & "<id>" & intCountComp.ToString.Trim & "</id>"
                                     xmlStr = xmlStr & "<grp>" & intRow.ToString.Trim & "</grp>"
-                                    xmlStr = xmlStr & "<mdid>" & dmoMdid.Trim & "</mdid>"
+                                    xmlStr = xmlStr & "<mdid>" & System.Security.SecurityElement.Escape(dmoMdid.Trim) & "</mdid>"
                                     xmlStr = xmlStr & "<idmnu>" & intRow.ToString.Trim & "</idmnu>"
-                                    xmlStr = xmlStr & "<moddsc>" & dmoMdDesc.Trim & "</moddsc>"
+                                    xmlStr = xmlStr & "<moddsc>" & System.Security.SecurityElement.Escape(dmoMdDesc.Trim) & "</moddsc>"
                                     xmlStr = xmlStr & "<max>" & vlngModifiersMaximum.ToString.Trim & "</max>"
                                     xmlStr = xmlStr & "<min>" & vlngModifiersMinumum.ToString.Trim & "</min>"
                                     xmlStr = xmlStr & "<free>" & vlngModifiersFree.ToString.Trim & "</free>"
