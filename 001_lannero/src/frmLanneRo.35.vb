@@ -346,9 +346,12 @@ Partial Public Class frmLanneRo
       ' Group numbering starts at 1.
       counterGrupo = 1
 
-      ' vlngindex is the number of distinct ids held in arrayModIds. It also caps the extra step
-      ' in the group numbering.
+      ' vlngindex is the number of distinct ids held in arrayModIds, or in lstAccessMdIds on the
+      ' Access path. It also caps the extra step in the group numbering.
       vlngindex = intArrayModId
+      If m_gvintWorkingDatabaseType_SQLServer_Access <> 1 Then
+        vlngindex = lstAccessMdIds.Distinct().Count
+      End If
 
       ' Zero ids means nothing to show. This return also comes before the toolbar is cleared.
       If vlngindex <= 0 Then
@@ -473,7 +476,7 @@ Partial Public Class frmLanneRo
                       pathXmlAllowedModifiers = pathXmlAllowedModifiers & "<Modifier" & counterGrupo.ToString.Trim & ">"
                       pathXmlAllowedModifiers = pathXmlAllowedModifiers & "<id>" & vlngMnuId.ToString.Trim & "</id>"
                       pathXmlAllowedModifiers = pathXmlAllowedModifiers & "<grp>" & counterGrupo.ToString.Trim & "</grp>"
-                      pathXmlAllowedModifiers = pathXmlAllowedModifiers & "<mdid>" & strmenuCateg.Trim & "</mdid>"
+                      pathXmlAllowedModifiers = pathXmlAllowedModifiers & "<mdid>" & System.Security.SecurityElement.Escape(strmenuCateg.Trim) & "</mdid>"
                       pathXmlAllowedModifiers = pathXmlAllowedModifiers & "<idmnu>" & counterGrupo.ToString.Trim & "</idmnu>"
 
                       'Tag to be changed after the modifier has been purchased, holding the modifier dsc.
@@ -649,7 +652,7 @@ Partial Public Class frmLanneRo
                     pathXmlAllowedModifiers = pathXmlAllowedModifiers & "<Modifier" & counterGrupo.ToString.Trim & ">"
                     pathXmlAllowedModifiers = pathXmlAllowedModifiers & "<id>" & vlngMnuId.ToString.Trim & "</id>"
                     pathXmlAllowedModifiers = pathXmlAllowedModifiers & "<grp>" & counterGrupo.ToString.Trim & "</grp>"
-                    pathXmlAllowedModifiers = pathXmlAllowedModifiers & "<mdid>" & strmenuCateg.Trim & "</mdid>"
+                    pathXmlAllowedModifiers = pathXmlAllowedModifiers & "<mdid>" & System.Security.SecurityElement.Escape(strmenuCateg.Trim) & "</mdid>"
                     pathXmlAllowedModifiers = pathXmlAllowedModifiers & "<idmnu>" & counterGrupo.ToString.Trim & "</idmnu>"
 
                     'Tag to be changed after the modifier has been purchased, holding the modifier dsc.
@@ -763,7 +766,7 @@ Partial Public Class frmLanneRo
                     cmd3.ExecuteNonQuery()
                     OledbConnEvviTix5.Close()
                   Catch ex As Exception
-                    OledbConnEvviTix3.Close()
+                    OledbConnEvviTix5.Close()
                     MsgBox("Error #341735 " & Err.Description & ". Please contact your system manager." & intLine)
                   End Try
 
@@ -771,7 +774,7 @@ Partial Public Class frmLanneRo
                   pathXmlAllowedModifiers = pathXmlAllowedModifiers & "<Modifier" & counterGrupo.ToString.Trim & ">"
                   pathXmlAllowedModifiers = pathXmlAllowedModifiers & "<id>" & vlngMnuId.ToString.Trim & "</id>"
                   pathXmlAllowedModifiers = pathXmlAllowedModifiers & "<grp>" & counterGrupo.ToString.Trim & "</grp>"
-                  pathXmlAllowedModifiers = pathXmlAllowedModifiers & "<mdid>" & strmenuCateg.Trim & "</mdid>"
+                  pathXmlAllowedModifiers = pathXmlAllowedModifiers & "<mdid>" & System.Security.SecurityElement.Escape(strmenuCateg.Trim) & "</mdid>"
                   pathXmlAllowedModifiers = pathXmlAllowedModifiers & "<idmnu>" & counterGrupo.ToString.Trim & "</idmnu>"
 
                   'Tag to be changed after the modifier has been purchased, holding the modifier dsc.
