@@ -1123,6 +1123,10 @@ Partial Public Class frmLanneRo
                         sqlConncnConEvviTix6.Close()
                     Catch objException As Exception
                         sqlConncnConEvviTix6.Close()
+                        MsgBox("Error 1458607, " & Err.Description & ". Please contact your system manager. " & lngMessageLastCommand)
+                        ' Leaving here skips the XML save and the side item display, so
+                        ' modifier.xml stays deleted for this call.
+                        Exit Sub
                     End Try
                     lngMessageLastCommand = 123
                 Else
@@ -1163,7 +1167,7 @@ Partial Public Class frmLanneRo
                 xmlString_CallManagedKitchen = xmlString_CallManagedKitchen & "<Modifier" & intIdMnu.ToString.Trim & ">"
                 xmlString_CallManagedKitchen = xmlString_CallManagedKitchen & "<id>" & lngIdModifier.ToString.Trim & "</id>"
                 xmlString_CallManagedKitchen = xmlString_CallManagedKitchen & "<grp>" & intIdMnu.ToString.Trim & "</grp>"
-                xmlString_CallManagedKitchen = xmlString_CallManagedKitchen & "<mdid>C" & strModId.Trim & "</mdid>"
+                xmlString_CallManagedKitchen = xmlString_CallManagedKitchen & "<mdid>C" & System.Security.SecurityElement.Escape(strModId.Trim) & "</mdid>"
                 xmlString_CallManagedKitchen = xmlString_CallManagedKitchen & "<idmnu>" & intIdMnu.ToString.Trim & "</idmnu>"
                 ' Escape replaces <, >, &, quote and apostrophe so a description containing them
                 ' still parses at LoadXml.
