@@ -212,6 +212,7 @@ Partial Public Class frmLanneRo
                                     Dim i34x102 As Integer = 0
                                     Dim rowssd102() As DataRow
                                     vlngCmboItemsCntr = 113
+                                    vlngCmboItemsID95105 = 0
                                     Try
                                         ' The group is looked up as "C" plus the group code. Only
                                         ' the first matching row with a non-empty mdid is used.
@@ -227,9 +228,8 @@ Partial Public Class frmLanneRo
                                                         If Not String.IsNullOrEmpty(rowssd102(i34x102).Item("id").ToString) Then
                                                             ' An empty id becomes -1. When no cached row
                                                             ' matches, this line is never reached, so
-                                                            ' vlngCmboItemsID95105 keeps the previous group's id
-                                                            ' (0 for the first group) unless the external lookup
-                                                            ' below sets it.
+                                                            ' vlngCmboItemsID95105 stays 0 unless the external
+                                                            ' lookup below sets it.
                                                             vlngCmboItemsID95105 = rowssd102(i34x102).Item("id")
                                                         Else
                                                             vlngCmboItemsID95105 = -1
@@ -252,12 +252,19 @@ Partial Public Class frmLanneRo
                                     ' The external lookup runs only when the cached modifier list
                                     ' has no row for this group.
                                     If vblnFoundX102 = False Then
-                                        strSTR75106srcExtSql = "{call spGetSQLSpdtRtModL75106srcExt2 (?)}"
+                                        If pTypeMultiCpny = 1 Then
+                                            strSTR75106srcExtSql = "{call spGetSQLSpdtRtModL75106srcExt2Cpny (?,?)}"
+                                        Else
+                                            strSTR75106srcExtSql = "{call spGetSQLSpdtRtModL75106srcExt2 (?)}"
+                                        End If
                                         Dim dcomm102 As New OdbcCommand(strSTR75106srcExtSql, sqlConncnConEvviTixCboSd)
                                         dcomm102.CommandType = CommandType.StoredProcedure
                                         vlngCmboItemsCntr = 15
                                         Try
                                             dcomm102.Parameters.Add("@mdid", OdbcType.NVarChar, 20).Value = "C" & strSTR95105.Trim
+                                            If pTypeMultiCpny = 1 Then
+                                                dcomm102.Parameters.Add("@CpnyID", OdbcType.Int).Value = pCpnyID
+                                            End If
                                         Catch ex As Exception
                                             MsgBox("Error #478674 " + Err.Description + ". Please contact your system manager." & vlngCmboItemsCntr)
                                         End Try
@@ -269,11 +276,6 @@ Partial Public Class frmLanneRo
                                             vlngCmboItemsCntr = 17
                                             If dreadCmboItemsCnt3.HasRows Then
                                                 vlngCmboItemsCntr = 18
-                                                ' Resetting vlngCmboItemsCnt here changes the
-                                                ' menu-number step. Once this lookup returns rows,
-                                                ' the count is 0 for every later group in this call,
-                                                ' so later menu numbers advance by 1 only.
-                                                vlngCmboItemsCnt = 0
                                                 ' Here the last returned row wins, whereas the
                                                 ' cached lookup above keeps the first.
                                                 While dreadCmboItemsCnt3.Read
@@ -960,14 +962,13 @@ Partial Public Class frmLanneRo
                                         vlngCmboItemsCntr = 92
                                         ' The element name carries the menu number, for example
                                         ' <Modifier2>...</Modifier2>. The description text is
-                                        ' inserted as is. A description containing & or < makes
-                                        ' LoadXml throw, and then no file is saved for this call.
+                                        ' escaped before it is inserted.
                                         strXMl = strXMl & "<Modifier" & vlngCmboItemsMenuItemId.ToString.Trim & ">"
                                         strXMl = strXMl & "<id>" & vlngCmboItemsID95105.ToString.Trim & "</id>"
                                         strXMl = strXMl & "<grp>" & vlngCmboItemsMenuItemId.ToString.Trim & "</grp>"
-                                        strXMl = strXMl & "<mdid>C" & vstrModIdDsc2.Trim & "</mdid>"
+                                        strXMl = strXMl & "<mdid>C" & System.Security.SecurityElement.Escape(vstrModIdDsc2.Trim) & "</mdid>"
                                         strXMl = strXMl & "<idmnu>" & vlngCmboItemsMenuItemId.ToString.Trim & "</idmnu>"
-                                        strXMl = strXMl & "<moddsc>" & vstrstring.Trim & "</moddsc>"
+                                        strXMl = strXMl & "<moddsc>" & System.Security.SecurityElement.Escape(vstrstring.Trim) & "</moddsc>"
                                         ' These three are class-level fields. They hold this
                                         ' group's values only when dmoAddRequirement is True;
                                         ' otherwise they hold values from a previous group or
@@ -1081,7 +1082,7 @@ Partial Public Class frmLanneRo
                                 vlngCmboItemsCntr = 13
                                 vlngCmboItemsCntr = 14
 
-                                ' Unlike the fallback in the cached pass, this lookup passes the
+                                ' As does the fallback in the cached pass, this lookup passes the
                                 ' company id when running multi-company.
                                 If pTypeMultiCpny = 1 Then
                                     strSTR75106srcExtSql = "{call spGetSQLSpdtRtModL75106srcExt2Cpny (?,?)}"
@@ -1106,24 +1107,20 @@ Partial Public Class frmLanneRo
                                     MsgBox("Error #478674 " + Err.Description + ". Please contact your system manager." & vlngCmboItemsCntr)
                                 End Try
                                 vlngCmboItemsCntr = 16
+                                vlngCmboItemsID95105 = 0
                                 Try
                                     sqlConncnConEvviTixCboSd.Open()
                                     dreadCmboItemsCnt3 = dcomm102.ExecuteReader
                                     vlngCmboItemsCntr = 17
                                     If dreadCmboItemsCnt3.HasRows Then
                                         vlngCmboItemsCntr = 18
-                                        ' As in the cached pass, a modifier lookup that returns
-                                        ' rows sets vlngCmboItemsCnt to 0. From then on the menu
-                                        ' number advances by 1 per group in this loop.
-                                        vlngCmboItemsCnt = 0
 
                                         While dreadCmboItemsCnt3.Read
 
                                             vlngCmboItemsCntr = 19
                                             If Not String.IsNullOrEmpty(dreadCmboItemsCnt3.Item("id").ToString) Then
                                                 ' The last row returned wins. With no rows the id
-                                                ' from the previous group, or 0 for the first group,
-                                                ' is kept and goes into the write-back and the XML.
+                                                ' stays 0 and goes into the write-back and the XML.
                                                 vlngCmboItemsID95105 = dreadCmboItemsCnt3.Item("id")
                                             Else
                                                 vlngCmboItemsID95105 = -1
@@ -1766,9 +1763,8 @@ Partial Public Class frmLanneRo
 
                                     vlngCmboItemsCntr = 89
                                     Try
-                                        ' vlngCmboItemsID95105 can be -1 (empty id) or the id
-                                        ' carried over from an earlier group when the lookup
-                                        ' returned no row.
+                                        ' vlngCmboItemsID95105 can be -1 (empty id) or 0 when
+                                        ' the lookup returned no row.
                                         cmdm.Parameters.Add("@pid", OdbcType.BigInt).Value = (vlngCmboItemsID95105)
                                         cmdm.Parameters.Add("@pmdId", OdbcType.NVarChar, 20).Value = "C" & vstrModIdDsc2.Trim
                                         cmdm.Parameters.Add("@pIdmnu", OdbcType.Int).Value = vlngCmboItemsMenuItemId
@@ -1810,9 +1806,9 @@ Partial Public Class frmLanneRo
                                     strXMl = strXMl & "<Modifier" & vlngCmboItemsMenuItemId.ToString.Trim & ">"
                                     strXMl = strXMl & "<id>" & vlngCmboItemsID95105.ToString.Trim & "</id>"
                                     strXMl = strXMl & "<grp>" & vlngCmboItemsMenuItemId.ToString.Trim & "</grp>"
-                                    strXMl = strXMl & "<mdid>C" & vstrModIdDsc2.Trim & "</mdid>"
+                                    strXMl = strXMl & "<mdid>C" & System.Security.SecurityElement.Escape(vstrModIdDsc2.Trim) & "</mdid>"
                                     strXMl = strXMl & "<idmnu>" & vlngCmboItemsMenuItemId.ToString.Trim & "</idmnu>"
-                                    strXMl = strXMl & "<moddsc>" & vstrstring.Trim & "</moddsc>"
+                                    strXMl = strXMl & "<moddsc>" & System.Security.SecurityElement.Escape(vstrstring.Trim) & "</moddsc>"
                                     strXMl = strXMl & "<max>" & vlngModifiersMaximum.ToString.Trim & "</max>"
                                     strXMl = strXMl & "<min>" & vlngModifiersMinumum.ToString.Trim & "</min>"
                                     strXMl = strXMl & "<free>" & vlngModifiersFree.ToString.Trim & "</free>"
@@ -1948,6 +1944,7 @@ Partial Public Class frmLanneRo
                             Dim OleDbCommand3 As New OleDb.OleDbCommand(strSTRItemSql, OledbConnEvviTix1SboSd)
                             OleDbCommand3.CommandType = CommandType.Text
                             OleDbCommand3.Parameters.AddWithValue("@mdid", "C" & strSTR95105.Trim)
+                            vlngCmboItemsID95105 = 0
                             Try
                                 OledbConnEvviTix1SboSd.Open()
                                 daterItem75106 = OleDbCommand3.ExecuteReader
@@ -1957,8 +1954,7 @@ Partial Public Class frmLanneRo
                                     While daterItem75106.Read
                                         If Not String.IsNullOrEmpty(daterItem75106.Item("id").ToString) Then
                                             ' The last row read wins. If the query returns
-                                            ' nothing, the id from the previous group, or 0 for
-                                            ' the first group, is kept for the update and the XML
+                                            ' nothing, the id stays 0 for the update and the XML
                                             ' entry.
                                             vlngCmboItemsID95105 = daterItem75106.Item("id")
                                         Else
@@ -2501,9 +2497,9 @@ Partial Public Class frmLanneRo
                                 strXMl = strXMl & "<Modifier" & vlngCmboItemsMenuItemId.ToString.Trim & ">"
                                 strXMl = strXMl & "<id>" & vlngCmboItemsID95105.ToString.Trim & "</id>"
                                 strXMl = strXMl & "<grp>" & vlngCmboItemsMenuItemId.ToString.Trim & "</grp>"
-                                strXMl = strXMl & "<mdid>C" & vstrModIdDsc2.Trim & "</mdid>"
+                                strXMl = strXMl & "<mdid>C" & System.Security.SecurityElement.Escape(vstrModIdDsc2.Trim) & "</mdid>"
                                 strXMl = strXMl & "<idmnu>" & vlngCmboItemsMenuItemId.ToString.Trim & "</idmnu>"
-                                strXMl = strXMl & "<moddsc>" & vstrstring.Trim & "</moddsc>"
+                                strXMl = strXMl & "<moddsc>" & System.Security.SecurityElement.Escape(vstrstring.Trim) & "</moddsc>"
                                 strXMl = strXMl & "<max>" & vlngModifiersMaximum.ToString.Trim & "</max>"
                                 strXMl = strXMl & "<min>" & vlngModifiersMinumum.ToString.Trim & "</min>"
                                 strXMl = strXMl & "<free>" & vlngModifiersFree.ToString.Trim & "</free>"
