@@ -51,9 +51,9 @@ Partial Public Class frmLanneRo
                     If pTypeMultiCpny = 1 Then
                         ' The company condition is added only when pTypeMultiCpny is 1. Rows are
                         ' sorted by IdMnu, and the loop below keeps the first usable one.
-                        vRowArrayOption = dtRtOpGr75103MenuOptions_DT.Select("IdMnu = " & fmoId & " and grp = '" & fmoMenuGroup.Trim & "' and CpnyID = " & pCpnyID, "IdMnu")
+                        vRowArrayOption = dtRtOpGr75103MenuOptions_DT.Select("IdMnu = " & fmoId & " and grp = '" & fmoMenuGroup.Trim.Replace("'", "''") & "' and CpnyID = " & pCpnyID, "IdMnu")
                     Else
-                        vRowArrayOption = dtRtOpGr75103MenuOptions_DT.Select("IdMnu = " & fmoId & " and grp = '" & fmoMenuGroup.Trim & "'", "IdMnu")
+                        vRowArrayOption = dtRtOpGr75103MenuOptions_DT.Select("IdMnu = " & fmoId & " and grp = '" & fmoMenuGroup.Trim.Replace("'", "''") & "'", "IdMnu")
                     End If
                     m = 4
                     If Not (vRowArrayOption Is Nothing) Then
@@ -151,11 +151,12 @@ Partial Public Class frmLanneRo
                             End While
                         End If
                         ' The connection is closed on both success and error so the next lookup
-                        ' can open it again. Errors here are silently dropped and the defaults
-                        ' stay.
+                        ' can open it again. Errors here are reported by the outer handler and
+                        ' the defaults stay.
                         sqlConncnConEvviTix6.Close()
                     Catch ex As Exception
                         sqlConncnConEvviTix6.Close()
+                        Throw
                     End Try
                 End If
                 m = 450
@@ -266,9 +267,9 @@ Partial Public Class frmLanneRo
                 m = 3
                 Try
                     If pTypeMultiCpny = 1 Then
-                        vRowArrayOption = dtRtOpGr75103MenuOptions_DT.Select("KeyOpt = '" & fKeyOpt.Trim & "' and grp = '" & fmoMenuGroup.Trim & "' and CpnyID = " & pCpnyID, "IdMnu")
+                        vRowArrayOption = dtRtOpGr75103MenuOptions_DT.Select("KeyOpt = '" & fKeyOpt.Trim.Replace("'", "''") & "' and grp = '" & fmoMenuGroup.Trim.Replace("'", "''") & "' and CpnyID = " & pCpnyID, "IdMnu")
                     Else
-                        vRowArrayOption = dtRtOpGr75103MenuOptions_DT.Select("KeyOpt = '" & fKeyOpt.Trim & "' and grp = '" & fmoMenuGroup.Trim & "'", "IdMnu")
+                        vRowArrayOption = dtRtOpGr75103MenuOptions_DT.Select("KeyOpt = '" & fKeyOpt.Trim.Replace("'", "''") & "' and grp = '" & fmoMenuGroup.Trim.Replace("'", "''") & "'", "IdMnu")
                     End If
                     m = 4
                     If Not (vRowArrayOption Is Nothing) Then
@@ -353,6 +354,7 @@ Partial Public Class frmLanneRo
 
                     Catch ex As Exception
                         sqlConncnConEvviTix6.Close()
+                        Throw
                     End Try
                 End If
                 m = 450
