@@ -81,7 +81,7 @@ Partial Public Class frmLanneRo
             End If
             CustomErrMSG = 7
             strIT75 = txtCPInf67OrdRefBranch.Text.Trim
-            If cmbStores.Items.Count >= 0 And strIT75.Trim <> "" Then
+            If cmbStores.Items.Count > 0 And strIT75.Trim <> "" Then
                 CustomErrMSG = 15
                 Try
                     ' The flag is raised for all branch index changes below. It is cleared on both
@@ -336,12 +336,15 @@ Partial Public Class frmLanneRo
                                 MsgBox("Error #615230, " & Err.Description & ". Please contact your system manager. " & CustomErrMSG)
                             End Try
                             If vboolDZFounded = False Then
+                                intIndex = vClassDataControles.BuscarIndiceCombo(ctCmbDeliveryZone, strDeliveryZone.Trim)
+                                ctCmbDeliveryZone.SelectedIndex = intIndex
                             End If
                         Else
                             intIndex = vClassDataControles.BuscarIndiceCombo(ctCmbDeliveryZone, strDeliveryZone.Trim)
                             ctCmbDeliveryZone.SelectedIndex = intIndex
                         End If
 
+                        vComboDeliveryZoneUniqueID(0).SelectedIndex = ctCmbDeliveryZone.SelectedIndex
                         cmbDeliveryZoneReadyTime.SelectedIndex = ctCmbDeliveryZone.SelectedIndex
                         ctCmbDeliveryZoneID.SelectedIndex = ctCmbDeliveryZone.SelectedIndex
                         ' The flag is cleared before the time combos are reset, so those resets
@@ -375,11 +378,15 @@ Partial Public Class frmLanneRo
                     ctCmbDeliveryZone.SelectedIndex = vClassDataControles.BuscarIndiceCombo(ctCmbDeliveryZone, strDeliveryZone.Trim)
 
                     vComboDeliveryZoneUniqueID(0).SelectedIndex = ctCmbDeliveryZone.SelectedIndex
-                    cmbDeliveryZoneReadyTime.SelectedIndex = ctCmbDeliveryZone.SelectedIndex
-                    ctCmbDeliveryZoneID.SelectedIndex = ctCmbDeliveryZone.SelectedIndex
-                    vComboDeliveryZoneTimeStart(0).SelectedIndex = ctCmbDeliveryZone.SelectedIndex
-                    vComboDeliveryZoneTimeEnd(0).SelectedIndex = ctCmbDeliveryZone.SelectedIndex
-                    vComboDeliveryZoneEnabledTime(0).SelectedIndex = ctCmbDeliveryZone.SelectedIndex
+                    Try
+                        cmbDeliveryZoneReadyTime.SelectedIndex = ctCmbDeliveryZone.SelectedIndex
+                        ctCmbDeliveryZoneID.SelectedIndex = ctCmbDeliveryZone.SelectedIndex
+                        vComboDeliveryZoneTimeStart(0).SelectedIndex = ctCmbDeliveryZone.SelectedIndex
+                        vComboDeliveryZoneTimeEnd(0).SelectedIndex = ctCmbDeliveryZone.SelectedIndex
+                        vComboDeliveryZoneEnabledTime(0).SelectedIndex = ctCmbDeliveryZone.SelectedIndex
+                    Catch ex As Exception
+
+                    End Try
                 End If
 
 
