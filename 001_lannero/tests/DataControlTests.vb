@@ -21,4 +21,12 @@ Public Class DataControlTests
         Assert.Null(fnCheckIfCtrlReadyRecursive(frm))
     End Sub
 
+    ' A value holding a comma is kept in comma-separated text with the comma as «; the inserts turn
+    ' it back with its spaces.
+    <Fact>
+    Public Sub CommaOfAValueComesBackWithItsSpaces()
+        Dim objDataControles As New ClassDataControles
+        Assert.Equal("Calle 5, apto 3", objDataControles.RetornarComaDatosCampos(objDataControles.RemoverComaDatosCampos("Calle 5, apto 3")))
+    End Sub
+
 End Class
