@@ -252,6 +252,28 @@ Public Class OrderingTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub TheModifierGroupOfAReportCategoryIsShownByItsWholeName()
+        EvviTixVariables.m_gvintPOSOnlineInterfaceInUse = 2
+        Sql("UPDATE dtRtLitm75101 SET UseItmCat = 1, rprtno = 'R1' WHERE itmcd = 'D200'")
+        Sql("INSERT INTO dtRtPxCt75801 (rprtno, mdfsc1, CpnyID) VALUES ('R1', 'M1', 1)")
+        Try
+            Using frm As frmLanneRo = NewOrder()
+                Category(frm, "DRINKS")
+                Product(frm, "D200")
+                SelectLine(frm, 0)
+                GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm.grdShoppingCar, {EventArgs.Empty})
+                Assert.Equal({"Meats"}, frm.ctToolBarModifiers.Items.Cast(Of ToolStripItem).Select(Function(btn) btn.Text).ToArray)
+                frm.ctToolBarModifiers.Items(0).PerformClick()
+                Assert.EndsWith("»Meats", frm.lblHInfo14MenuSelections.Text)
+            End Using
+        Finally
+            Sql("DELETE FROM dtRtPxCt75801 WHERE rprtno = 'R1'")
+            Sql("UPDATE dtRtLitm75101 SET UseItmCat = NULL, rprtno = NULL WHERE itmcd = 'D200'")
+            EvviTixVariables.m_gvintPOSOnlineInterfaceInUse = 0
+        End Try
+    End Sub
+
 #End Region
 
 #Region "L21 forced questions and combos"
