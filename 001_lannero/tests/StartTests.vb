@@ -77,6 +77,18 @@ Public Class StartTests
     End Sub
 
     <Fact>
+    Public Sub TheDataFolderOfCcdbInitIsTheOneUsed()
+        Dim strIni As String = System.IO.Directory.GetCurrentDirectory & "\ccdbInit.ini"
+        Dim strFolder As String = System.IO.Directory.CreateDirectory("DataFolder").FullName & System.IO.Path.DirectorySeparatorChar
+        System.IO.File.WriteAllText(strIni, strFolder & ",0" & vbCrLf)
+        Try
+            Assert.Equal(strFolder, ConnModule.vLoadRuta())
+        Finally
+            System.IO.File.Delete(strIni)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ConfigurationValuesComeFromTheDatabaseAndTheSecurityFileIsNotThere()
         TestDb.Connect()
         Assert.Equal("1", FindIdFieldValue("IdLngge"))
