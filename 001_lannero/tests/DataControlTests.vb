@@ -29,4 +29,16 @@ Public Class DataControlTests
         Assert.Equal("Calle 5, apto 3", objDataControles.RetornarComaDatosCampos(objDataControles.RemoverComaDatosCampos("Calle 5, apto 3")))
     End Sub
 
+    <Fact>
+    Public Sub LoadedValueMissingFromTheComboListIsShown()
+        Dim frm As New Form
+        Dim cmbCountry As New ComboBox With {.Name = "cmbCountry", .Tag = "SNSNSNSXX.dtctMstr10101@Cntry"}
+        cmbCountry.Items.Add("Chile")
+        frm.Controls.Add(cmbCountry)
+
+        LLenarControles(frm, "dtctMstr10101", "Cntry", "Peru")
+
+        Assert.Equal("Peru", cmbCountry.Text)
+    End Sub
+
 End Class
