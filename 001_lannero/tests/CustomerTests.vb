@@ -194,6 +194,18 @@ Public Class CustomerTests
         End Using
     End Sub
 
+    ' L12: a known caller's last branch is listed and selected when the store list is empty.
+    <Fact>
+    Public Sub LastBranchOfAKnownCallerIsSelectedWithAnEmptyStoreList()
+        AddCustomer("5550101404", "Lea Branch", "7 Oak Road", "Main City")
+        Rows("UPDATE dtCtMstr10101 SET lstrxNm = 'North Store' WHERE ph = ?", "5550101404")
+        Using frm As frmLanneRo = LanneroForm.Create()
+            frm.cmbStores.Items.Clear()
+            frm.FindClientDataFields("5550101404")
+            Assert.Equal("North Store", frm.cmbStores.Text)
+        End Using
+    End Sub
+
     ' L14: the address typed is offered the suggestions of the maps service (autocomplete timer),
     ' asked with the default city when the policy says so; the text typed stays. Fewer than three
     ' letters ask for nothing.
