@@ -242,6 +242,24 @@ Public Class OrderingTests
     End Sub
 
     <Fact>
+    Public Sub AMeatGroupWhoseNameHasAnAmpersandStillOffersItsMeats()
+        Rows("UPDATE dtRtModL75106 SET mdshnm = 'Meats & Cheese' WHERE MdId = 'M1'")
+        Try
+            Using frm As frmLanneRo = NewOrder()
+                Category(frm, "PIZZAS")
+                Product(frm, "P100")
+                Assert.Equal({"Meats & Cheese"}, frm.ctToolBarModifiers.Items.Cast(Of ToolStripItem).Select(Function(btn) btn.Text).ToArray)
+                frm.ctToolBarModifiers.Items(0).PerformClick()
+                Product(frm, "T10")
+                Assert.Equal({"Cheese Pizza", "Pepperoni"}, Lines(frm))
+                Assert.Empty(Told())
+            End Using
+        Finally
+            Rows("UPDATE dtRtModL75106 SET mdshnm = 'Meats' WHERE MdId = 'M1'")
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub APizzaTakesNoMoreMeatsThanItsMaximum()
         Using frm As frmLanneRo = NewOrder()
             PizzaWithPepperoni(frm)
