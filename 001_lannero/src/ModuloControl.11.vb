@@ -54,7 +54,7 @@ Partial Module ModuloControl
                         If Len(cfdControlSelected.Tag) > 10 And Mid(cfdControlSelected.Tag, 7, 1) = "S" Then
                             ' Drops the ten header characters. For example, a 20-character Tag
                             ' leaves its last 10 characters, such as "ORDERS@QTY".
-                            cfdClearControl = Microsoft.VisualBasic.Right(Trim(cfdControlSelected.Tag), Len(cfdControlSelected.Tag) - 10)
+                            cfdClearControl = Mid(Trim(cfdControlSelected.Tag), 11)
                             ' Splits the tail at its first "@". The characters before it form the
                             ' table name. With no "@" the whole tail becomes the table name and
                             ' the field name stays "", so it can only match a call that passes ""
@@ -116,7 +116,7 @@ Partial Module ModuloControl
 
                     Try
                         If Len(cfdControlSelected.Tag) > 10 And Mid(cfdControlSelected.Tag, 7, 1) = "S" Then
-                            cfdClearControl = Microsoft.VisualBasic.Right(Trim(cfdControlSelected.Tag), Len(cfdControlSelected.Tag) - 10)
+                            cfdClearControl = Mid(Trim(cfdControlSelected.Tag), 11)
                             For Each cfdChar In cfdClearControl
                                 If cfdChar = "@" Then
                                     cfdNomcampo = Microsoft.VisualBasic.Right(cfdClearControl, Len(cfdClearControl) - (Len(cfdNomTabla) + 1))
@@ -313,7 +313,7 @@ Partial Module ModuloControl
 
                     Try
                         If Len(cfdControlSelected.Tag) > 10 And Mid(cfdControlSelected.Tag, 7, 1) = "S" Then
-                            cfdClearControl = Microsoft.VisualBasic.Right(Trim(cfdControlSelected.Tag), Len(cfdControlSelected.Tag) - 10)
+                            cfdClearControl = Mid(Trim(cfdControlSelected.Tag), 11)
                             For Each cfdChar In cfdClearControl
                                 If cfdChar = "@" Then
                                     cfdNomcampo = Microsoft.VisualBasic.Right(cfdClearControl, Len(cfdClearControl) - (Len(cfdNomTabla) + 1))
@@ -348,7 +348,7 @@ Partial Module ModuloControl
 
                     Try
                         If Len(cfdControlSelected.Tag) > 10 And Mid(cfdControlSelected.Tag, 7, 1) = "S" Then
-                            cfdClearControl = Microsoft.VisualBasic.Right(Trim(cfdControlSelected.Tag), Len(cfdControlSelected.Tag) - 10)
+                            cfdClearControl = Mid(Trim(cfdControlSelected.Tag), 11)
                             For Each cfdChar In cfdClearControl
                                 If cfdChar = "@" Then
                                     cfdNomcampo = Microsoft.VisualBasic.Right(cfdClearControl, Len(cfdClearControl) - (Len(cfdNomTabla) + 1))
@@ -379,7 +379,7 @@ Partial Module ModuloControl
 
                     Try
                         If Len(cfdControlSelected.Tag) > 10 And Mid(cfdControlSelected.Tag, 7, 1) = "S" Then
-                            cfdClearControl = Microsoft.VisualBasic.Right(Trim(cfdControlSelected.Tag), Len(cfdControlSelected.Tag) - 10)
+                            cfdClearControl = Mid(Trim(cfdControlSelected.Tag), 11)
                             For Each cfdChar In cfdClearControl
                                 If cfdChar = "@" Then
                                     cfdNomcampo = Microsoft.VisualBasic.Right(cfdClearControl, Len(cfdClearControl) - (Len(cfdNomTabla) + 1))
@@ -407,7 +407,7 @@ Partial Module ModuloControl
 
                     Try
                         If Len(cfdControlSelected.Tag) > 10 And Mid(cfdControlSelected.Tag, 7, 1) = "S" Then
-                            cfdClearControl = Microsoft.VisualBasic.Right(Trim(cfdControlSelected.Tag), Len(cfdControlSelected.Tag) - 10)
+                            cfdClearControl = Mid(Trim(cfdControlSelected.Tag), 11)
                             For Each cfdChar In cfdClearControl
                                 If cfdChar = "@" Then
                                     cfdNomcampo = Microsoft.VisualBasic.Right(cfdClearControl, Len(cfdClearControl) - (Len(cfdNomTabla) + 1))
@@ -436,7 +436,7 @@ Partial Module ModuloControl
 
                     Try
                         If Len(cfdControlSelected.Tag) > 10 And Mid(cfdControlSelected.Tag, 7, 1) = "S" Then
-                            cfdClearControl = Microsoft.VisualBasic.Right(Trim(cfdControlSelected.Tag), Len(cfdControlSelected.Tag) - 10)
+                            cfdClearControl = Mid(Trim(cfdControlSelected.Tag), 11)
                             For Each cfdChar In cfdClearControl
                                 If cfdChar = "@" Then
                                     cfdNomcampo = Microsoft.VisualBasic.Right(cfdClearControl, Len(cfdClearControl) - (Len(cfdNomTabla) + 1))

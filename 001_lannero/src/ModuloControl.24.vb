@@ -31,7 +31,7 @@ Partial Module ModuloControl
                         If Len(sddControlSelected.Tag) > 10 And Mid(sddControlSelected.Tag, 3, 1) = "S" Then
                             ' Worked example: the 24-character Tag "D-S-------CLIENTES@SALDO"
                             ' keeps its last 24 - 10 = 14 characters, "CLIENTES@SALDO".
-                            strTablaCampo = Right(Trim(sddControlSelected.Tag), Len(sddControlSelected.Tag) - 10)
+                            strTablaCampo = Mid(Trim(sddControlSelected.Tag), 11)
                             ' Every character before the first "@" is collected into strTabla; any
                             ' later "@" stays in the field part. If there is no "@", strTabla
                             ' takes the whole text and strCampo stays "", so only an empty field
@@ -101,7 +101,7 @@ Partial Module ModuloControl
                 Case "MASKEDTEXTBOX"
                     Try
                         If Len(sddControlSelected.Tag) > 10 And Mid(sddControlSelected.Tag, 3, 1) = "S" Then
-                            strTablaCampo = Right(Trim(sddControlSelected.Tag), Len(sddControlSelected.Tag) - 10)
+                            strTablaCampo = Mid(Trim(sddControlSelected.Tag), 11)
                             For Each chrValor In strTablaCampo
                                 If chrValor = "@" Then
                                     strCampo = Right(strTablaCampo, Len(strTablaCampo) - Len(strTabla))
@@ -256,7 +256,7 @@ Partial Module ModuloControl
                     ' Métdos automaticos de textboxext
                     Try
                         If Len(sddControlSelected.Tag) > 10 And Mid(sddControlSelected.Tag, 3, 1) = "S" Then
-                            strTablaCampo = Right(Trim(sddControlSelected.Tag), Len(sddControlSelected.Tag) - 10)
+                            strTablaCampo = Mid(Trim(sddControlSelected.Tag), 11)
                             For Each chrValor In strTablaCampo
                                 If chrValor = "@" Then
                                     strCampo = Right(strTablaCampo, Len(strTablaCampo) - Len(strTabla))
@@ -288,7 +288,7 @@ Partial Module ModuloControl
                 Case "CURRENCYTEXTBOX"
                     Try
                         If Len(sddControlSelected.Tag) > 10 And Mid(sddControlSelected.Tag, 3, 1) = "S" Then
-                            strTablaCampo = Right(Trim(sddControlSelected.Tag), Len(sddControlSelected.Tag) - 10)
+                            strTablaCampo = Mid(Trim(sddControlSelected.Tag), 11)
                             For Each chrValor In strTablaCampo
                                 If chrValor = "@" Then
                                     strCampo = Right(strTablaCampo, Len(strTablaCampo) - Len(strTabla))
@@ -321,7 +321,7 @@ Partial Module ModuloControl
                 Case "PERCENTTEXTBOX"
                     Try
                         If Len(sddControlSelected.Tag) > 10 And Mid(sddControlSelected.Tag, 3, 1) = "S" Then
-                            strTablaCampo = Right(Trim(sddControlSelected.Tag), Len(sddControlSelected.Tag) - 10)
+                            strTablaCampo = Mid(Trim(sddControlSelected.Tag), 11)
                             For Each chrValor In strTablaCampo
                                 If chrValor = "@" Then
                                     strCampo = Right(strTablaCampo, Len(strTablaCampo) - Len(strTabla))
@@ -356,7 +356,7 @@ Partial Module ModuloControl
                 Case "MASKEDEDITBOX"
                     Try
                         If Len(sddControlSelected.Tag) > 10 And Mid(sddControlSelected.Tag, 3, 1) = "S" Then  'Si lo obligatorio, sí es obligatorio
-                            strTablaCampo = Right(Trim(sddControlSelected.Tag), Len(sddControlSelected.Tag) - 10)
+                            strTablaCampo = Mid(Trim(sddControlSelected.Tag), 11)
                             For Each chrValor In strTablaCampo
                                 If chrValor = "@" Then
                                     strCampo = Right(strTablaCampo, Len(strTablaCampo) - Len(strTabla))
@@ -388,7 +388,7 @@ Partial Module ModuloControl
                 Case "CURRENCYEDIT"
                     Try
                         If Len(sddControlSelected.Tag) > 10 And Mid(sddControlSelected.Tag, 3, 1) = "S" Then  'Si lo obligatorio, sí es obligatorio
-                            strTablaCampo = Right(Trim(sddControlSelected.Tag), Len(sddControlSelected.Tag) - 10)
+                            strTablaCampo = Mid(Trim(sddControlSelected.Tag), 11)
                             For Each chrValor In strTablaCampo
                                 If chrValor = "@" Then
                                     strCampo = Right(strTablaCampo, Len(strTablaCampo) - Len(strTabla))
@@ -671,7 +671,7 @@ Partial Module ModuloControl
                 Case "MONTHCALENDARADV"
                     Try
                         If Len(sddControlSelected.Tag) > 10 And Mid(sddControlSelected.Tag, 3, 1) = "S" Then  'Si lo obligatorio, sí es obligatorio
-                            strTablaCampo = Right(Trim(sddControlSelected.Tag), Len(sddControlSelected.Tag) - 10)
+                            strTablaCampo = Mid(Trim(sddControlSelected.Tag), 11)
                             For Each chrValor In strTablaCampo
                                 If chrValor = "@" Then
                                     strCampo = Right(strTablaCampo, Len(strTablaCampo) - Len(strTabla))
@@ -695,7 +695,7 @@ Partial Module ModuloControl
                 Case "FONTCOMBOBOX"
                     Try
                         If Len(sddControlSelected.Tag) > 10 And Mid(sddControlSelected.Tag, 3, 1) = "S" Then  'Si lo obligatorio, sí es obligatorio
-                            strTablaCampo = Right(Trim(sddControlSelected.Tag), Len(sddControlSelected.Tag) - 10)
+                            strTablaCampo = Mid(Trim(sddControlSelected.Tag), 11)
                             For Each chrValor In strTablaCampo
                                 If chrValor = "@" Then
                                     strCampo = Right(strTablaCampo, Len(strTablaCampo) - Len(strTabla))
@@ -721,7 +721,7 @@ Partial Module ModuloControl
                 Case "FONTLISTBOX"
                     Try
                         If Len(sddControlSelected.Tag) > 10 And Mid(sddControlSelected.Tag, 3, 1) = "S" Then  'Si lo obligatorio, sí es obligatorio
-                            strTablaCampo = Right(Trim(sddControlSelected.Tag), Len(sddControlSelected.Tag) - 10)
+                            strTablaCampo = Mid(Trim(sddControlSelected.Tag), 11)
                             For Each chrValor In strTablaCampo
                                 If chrValor = "@" Then
                                     strCampo = Right(strTablaCampo, Len(strTablaCampo) - Len(strTabla))

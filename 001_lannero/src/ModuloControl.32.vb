@@ -40,7 +40,7 @@ Partial Module ModuloControl
                             stpValueKey = ""
                             '***
 
-                            stpValueKeyLoop = Right(Trim(skdControlSelected.Tag), Len(skdControlSelected.Tag) - 10)
+                            stpValueKeyLoop = Mid(Trim(skdControlSelected.Tag), 11)
                             ' The scanned text is the Tag without its first 10 characters; for
                             ' "0123456789ID@42" (length 15) that is the last 5, "ID@42". The loop
                             ' stops at the first "@". Later "@" characters stay in the result, so
@@ -94,7 +94,7 @@ Partial Module ModuloControl
                             stpValueKey = ""
                             '***
 
-                            stpValueKeyLoop = Right(Trim(skdControlSelected.Tag), Len(skdControlSelected.Tag) - 10)
+                            stpValueKeyLoop = Mid(Trim(skdControlSelected.Tag), 11)
                             For Each stpValueKeyFrg In stpValueKeyLoop
                                 If stpValueKeyFrg = "@" Then
                                     stpValueKey = Right(stpValueKeyLoop, Len(stpValueKeyLoop) - Len(stpValueKeyBack))
@@ -237,7 +237,7 @@ Partial Module ModuloControl
                             stpValueKey = ""
                             '***
 
-                            stpValueKeyLoop = Right(Trim(skdControlSelected.Tag), Len(skdControlSelected.Tag) - 10)
+                            stpValueKeyLoop = Mid(Trim(skdControlSelected.Tag), 11)
                             For Each stpValueKeyFrg In stpValueKeyLoop
                                 If stpValueKeyFrg = "@" Then
                                     stpValueKey = Right(stpValueKeyLoop, Len(stpValueKeyLoop) - Len(stpValueKeyBack))
@@ -271,7 +271,7 @@ Partial Module ModuloControl
                             stpValueKey = ""
                             '***
 
-                            stpValueKeyLoop = Right(Trim(skdControlSelected.Tag), Len(skdControlSelected.Tag) - 10)
+                            stpValueKeyLoop = Mid(Trim(skdControlSelected.Tag), 11)
                             For Each stpValueKeyFrg In stpValueKeyLoop
                                 If stpValueKeyFrg = "@" Then
                                     stpValueKey = Right(stpValueKeyLoop, Len(stpValueKeyLoop) - Len(stpValueKeyBack))
@@ -305,7 +305,7 @@ Partial Module ModuloControl
                             stpValueKey = ""
                             '***
 
-                            stpValueKeyLoop = Right(Trim(skdControlSelected.Tag), Len(skdControlSelected.Tag) - 10)
+                            stpValueKeyLoop = Mid(Trim(skdControlSelected.Tag), 11)
                             For Each stpValueKeyFrg In stpValueKeyLoop
                                 If stpValueKeyFrg = "@" Then
                                     stpValueKey = Right(stpValueKeyLoop, Len(stpValueKeyLoop) - Len(stpValueKeyBack))
@@ -339,7 +339,7 @@ Partial Module ModuloControl
                             stpValueKey = ""
                             '***
 
-                            stpValueKeyLoop = Right(Trim(skdControlSelected.Tag), Len(skdControlSelected.Tag) - 10)
+                            stpValueKeyLoop = Mid(Trim(skdControlSelected.Tag), 11)
                             For Each stpValueKeyFrg In stpValueKeyLoop
                                 If stpValueKeyFrg = "@" Then
                                     stpValueKey = Right(stpValueKeyLoop, Len(stpValueKeyLoop) - Len(stpValueKeyBack))
@@ -373,7 +373,7 @@ Partial Module ModuloControl
                             stpValueKey = ""
                             '***
 
-                            stpValueKeyLoop = Right(Trim(skdControlSelected.Tag), Len(skdControlSelected.Tag) - 10)
+                            stpValueKeyLoop = Mid(Trim(skdControlSelected.Tag), 11)
                             For Each stpValueKeyFrg In stpValueKeyLoop
                                 If stpValueKeyFrg = "@" Then
                                     stpValueKey = Right(stpValueKeyLoop, Len(stpValueKeyLoop) - Len(stpValueKeyBack))
@@ -408,7 +408,7 @@ Partial Module ModuloControl
                             stpValueKey = ""
                             '***
 
-                            stpValueKeyLoop = Right(Trim(skdControlSelected.Tag), Len(skdControlSelected.Tag) - 10)
+                            stpValueKeyLoop = Mid(Trim(skdControlSelected.Tag), 11)
 
                             For Each stpValueKeyFrg In stpValueKeyLoop
                                 If stpValueKeyFrg = "@" Then
@@ -443,7 +443,7 @@ Partial Module ModuloControl
                             stpValueKey = ""
                             '***
 
-                            stpValueKeyLoop = Right(Trim(skdControlSelected.Tag), Len(skdControlSelected.Tag) - 10)
+                            stpValueKeyLoop = Mid(Trim(skdControlSelected.Tag), 11)
                             For Each stpValueKeyFrg In stpValueKeyLoop
                                 If stpValueKeyFrg = "@" Then
                                     stpValueKey = Right(stpValueKeyLoop, Len(stpValueKeyLoop) - Len(stpValueKeyBack))
@@ -476,7 +476,7 @@ Partial Module ModuloControl
                             stpValueKey = ""
                             '***
 
-                            stpValueKeyLoop = Right(Trim(skdControlSelected.Tag), Len(skdControlSelected.Tag) - 10)
+                            stpValueKeyLoop = Mid(Trim(skdControlSelected.Tag), 11)
 
                             For Each stpValueKeyFrg In stpValueKeyLoop
                                 If stpValueKeyFrg = "@" Then
@@ -511,7 +511,7 @@ Partial Module ModuloControl
                             stpValueKey = ""
                             '***
 
-                            stpValueKeyLoop = Right(Trim(skdControlSelected.Tag), Len(skdControlSelected.Tag) - 10)
+                            stpValueKeyLoop = Mid(Trim(skdControlSelected.Tag), 11)
 
                             For Each stpValueKeyFrg In stpValueKeyLoop
                                 If stpValueKeyFrg = "@" Then
@@ -546,7 +546,7 @@ Partial Module ModuloControl
                             stpValueKey = ""
                             '***
 
-                            stpValueKeyLoop = Right(Trim(skdControlSelected.Tag), Len(skdControlSelected.Tag) - 10)
+                            stpValueKeyLoop = Mid(Trim(skdControlSelected.Tag), 11)
 
                             For Each stpValueKeyFrg In stpValueKeyLoop
                                 If stpValueKeyFrg = "@" Then
@@ -581,7 +581,7 @@ Partial Module ModuloControl
                             stpValueKey = ""
                             '***
 
-                            stpValueKeyLoop = Right(Trim(skdControlSelected.Tag), Len(skdControlSelected.Tag) - 10)
+                            stpValueKeyLoop = Mid(Trim(skdControlSelected.Tag), 11)
 
                             For Each stpValueKeyFrg In stpValueKeyLoop
                                 If stpValueKeyFrg = "@" Then
@@ -616,7 +616,7 @@ Partial Module ModuloControl
                             stpValueKey = ""
                             '***
 
-                            stpValueKeyLoop = Right(Trim(skdControlSelected.Tag), Len(skdControlSelected.Tag) - 10)
+                            stpValueKeyLoop = Mid(Trim(skdControlSelected.Tag), 11)
 
                             For Each stpValueKeyFrg In stpValueKeyLoop
                                 If stpValueKeyFrg = "@" Then
@@ -651,7 +651,7 @@ Partial Module ModuloControl
                             stpValueKey = ""
                             '***
 
-                            stpValueKeyLoop = Right(Trim(skdControlSelected.Tag), Len(skdControlSelected.Tag) - 10)
+                            stpValueKeyLoop = Mid(Trim(skdControlSelected.Tag), 11)
 
                             For Each stpValueKeyFrg In stpValueKeyLoop
                                 If stpValueKeyFrg = "@" Then
@@ -686,7 +686,7 @@ Partial Module ModuloControl
                             stpValueKey = ""
                             '***
 
-                            stpValueKeyLoop = Right(Trim(skdControlSelected.Tag), Len(skdControlSelected.Tag) - 10)
+                            stpValueKeyLoop = Mid(Trim(skdControlSelected.Tag), 11)
                             For Each stpValueKeyFrg In stpValueKeyLoop
                                 If stpValueKeyFrg = "@" Then
                                     stpValueKey = Right(stpValueKeyLoop, Len(stpValueKeyLoop) - Len(stpValueKeyBack))
@@ -720,7 +720,7 @@ Partial Module ModuloControl
                             stpValueKey = ""
                             '***
 
-                            stpValueKeyLoop = Right(Trim(skdControlSelected.Tag), Len(skdControlSelected.Tag) - 10)
+                            stpValueKeyLoop = Mid(Trim(skdControlSelected.Tag), 11)
 
                             For Each stpValueKeyFrg In stpValueKeyLoop
                                 If stpValueKeyFrg = "@" Then
@@ -755,7 +755,7 @@ Partial Module ModuloControl
                             stpValueKey = ""
                             '***
 
-                            stpValueKeyLoop = Right(Trim(skdControlSelected.Tag), Len(skdControlSelected.Tag) - 10)
+                            stpValueKeyLoop = Mid(Trim(skdControlSelected.Tag), 11)
 
                             For Each stpValueKeyFrg In stpValueKeyLoop
                                 If stpValueKeyFrg = "@" Then
@@ -790,7 +790,7 @@ Partial Module ModuloControl
                             stpValueKey = ""
                             '***
 
-                            stpValueKeyLoop = Right(Trim(skdControlSelected.Tag), Len(skdControlSelected.Tag) - 10)
+                            stpValueKeyLoop = Mid(Trim(skdControlSelected.Tag), 11)
 
                             For Each stpValueKeyFrg In stpValueKeyLoop
                                 If stpValueKeyFrg = "@" Then
@@ -825,7 +825,7 @@ Partial Module ModuloControl
                             stpValueKey = ""
                             '***
 
-                            stpValueKeyLoop = Right(Trim(skdControlSelected.Tag), Len(skdControlSelected.Tag) - 10)
+                            stpValueKeyLoop = Mid(Trim(skdControlSelected.Tag), 11)
 
                             For Each stpValueKeyFrg In stpValueKeyLoop
                                 If stpValueKeyFrg = "@" Then
@@ -862,7 +862,7 @@ Partial Module ModuloControl
                             stpValueKey = ""
                             '***
 
-                            stpValueKeyLoop = Right(Trim(skdControlSelected.Tag), Len(skdControlSelected.Tag) - 10)
+                            stpValueKeyLoop = Mid(Trim(skdControlSelected.Tag), 11)
 
                             For Each stpValueKeyFrg In stpValueKeyLoop
                                 If stpValueKeyFrg = "@" Then
@@ -897,7 +897,7 @@ Partial Module ModuloControl
                             stpValueKey = ""
                             '***
 
-                            stpValueKeyLoop = Right(Trim(skdControlSelected.Tag), Len(skdControlSelected.Tag) - 10)
+                            stpValueKeyLoop = Mid(Trim(skdControlSelected.Tag), 11)
 
                             For Each stpValueKeyFrg In stpValueKeyLoop
                                 If stpValueKeyFrg = "@" Then
