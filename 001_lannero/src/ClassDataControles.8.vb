@@ -419,7 +419,7 @@ Partial Public Class ClassDataControles
         Dim btnButton As Button
 
         Try
-            cfdTIpoObjeto = (cfdControlSelected.GetType.Name.ToUpper)
+            cfdTIpoObjeto = (cfdControlSelected.GetType.Name.ToUpperInvariant)
             ' Matches the exact type name, so classes derived from Button are not treated as
             ' buttons here.
             If cfdTIpoObjeto = "BUTTON" Then
@@ -460,7 +460,7 @@ Partial Public Class ClassDataControles
             ' name; later buttons with the same name are not touched.
             If lcwControlSel.Controls.Count > 0 Then
                 For X = 0 To lcwControlSel.Controls.Count - 1
-                    hStr = lcwControlSel.Controls.Item(X).GetType.Name.ToUpper.Trim
+                    hStr = lcwControlSel.Controls.Item(X).GetType.Name.ToUpperInvariant.Trim
                     Select Case hStr
                         Case "BUTTON"
                             iReturn = ClearButtonEmptyInfoCtrlDetail(lcwControlSel.Controls.Item(X), bcStrNombreControlButton)
@@ -500,7 +500,7 @@ Partial Public Class ClassDataControles
         Dim btnButton As Button
 
         Try
-            cfdTIpoObjeto = (cfdControlSelected.GetType.Name.ToUpper)
+            cfdTIpoObjeto = (cfdControlSelected.GetType.Name.ToUpperInvariant)
             If cfdTIpoObjeto = "BUTTON" Then
                 Try
                     ' Names are compared trimmed and case-insensitive.
@@ -541,7 +541,7 @@ Partial Public Class ClassDataControles
         Dim btnButton As Button
 
         Try
-            cfdTIpoObjeto = (cfdControlSelected.GetType.Name.ToUpper)
+            cfdTIpoObjeto = (cfdControlSelected.GetType.Name.ToUpperInvariant)
             If cfdTIpoObjeto = "BUTTON" Then
                 Try
                     If cfdControlSelected.Name.ToString.Trim.ToUpper = cfdNombreControlToSearch.Trim.ToUpper Then
@@ -589,7 +589,7 @@ Partial Public Class ClassDataControles
         Try
             If lcwControlSel.Controls.Count > 0 Then
                 For X = 0 To lcwControlSel.Controls.Count - 1
-                    hStr = lcwControlSel.Controls.Item(X).GetType.Name.ToUpper.Trim
+                    hStr = lcwControlSel.Controls.Item(X).GetType.Name.ToUpperInvariant.Trim
                     Select Case hStr
                         Case "BUTTON"
                             iReturn = DisplayInfoCtrlDetail(lcwControlSel.Controls.Item(X), bcStrNombreControlButton, bcTextToDisplay, bcValueTag, bcToolTipText, bcToolTipCtrl, bcBackColor, bcForeColor)

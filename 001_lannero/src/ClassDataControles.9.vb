@@ -15,7 +15,7 @@ Partial Public Class ClassDataControles
                 Dim i As Integer
                 For i = 0 To lcwControlSel.Controls.Count - 1
                     '-- Type of Control
-                    Dim strTypeControl = lcwControlSel.Controls(i).GetType().Name.ToUpper().Trim()
+                    Dim strTypeControl = lcwControlSel.Controls(i).GetType().Name.ToUpperInvariant().Trim()
                     ' Matches the exact type name, so a class derived from Button is searched as a
                     ' container instead of handled as a button. The children of a Button are never
                     ' searched.

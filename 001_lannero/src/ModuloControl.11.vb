@@ -39,7 +39,7 @@ Partial Module ModuloControl
             ' Dispatch is on the short name of the runtime type, upper-cased. A subclass with its
             ' own name is not matched. A same-named type from another namespace is matched by name
             ' alone. An unlisted type falls through and nothing is cleared.
-            Select Case cfdControlSelected.GetType().Name.ToUpper
+            Select Case cfdControlSelected.GetType().Name.ToUpperInvariant
 
                 Case "TEXTBOX"
 

@@ -32,7 +32,7 @@ Partial Module ModuloControl
                     ' Matching uses the exact runtime class name, so a control subclass with its
                     ' own class name is not sent to the detail routine and is searched as a
                     ' container instead.
-                    lvStrNombreControl = lcwControlSel.Controls.Item(lvIndice).GetType.Name.ToUpper.Trim
+                    lvStrNombreControl = lcwControlSel.Controls.Item(lvIndice).GetType.Name.ToUpperInvariant.Trim
 
                     Select Case lvStrNombreControl
 

@@ -36,7 +36,7 @@ Partial Module ModuloControl
                     ' Matching uses the unqualified type name in upper case. A subclass with its
                     ' own type name falls through every Case, and any type sharing one of these
                     ' short names from another namespace is treated as a field.
-                    lcStrNombreControl = lcwFormulario.Controls(lnIndice).GetType().Name.ToUpper
+                    lcStrNombreControl = lcwFormulario.Controls(lnIndice).GetType().Name.ToUpperInvariant
 
                     Select Case lcStrNombreControl
                         ' Matched controls are handed over as leaves. Their children, such as the
@@ -53,7 +53,7 @@ Partial Module ModuloControl
                             'Empieza simulacion de recorrido recursivo en XPander
                             '-----------------------------------------------------------
                             For r = 0 To lcwFormulario.Controls(lnIndice).Controls.Count - 1
-                                Dim lcStrNombreControl2 As String = lcwFormulario.Controls(lnIndice).Controls(r).GetType().Name.ToUpper
+                                Dim lcStrNombreControl2 As String = lcwFormulario.Controls(lnIndice).Controls(r).GetType().Name.ToUpperInvariant
                                 Select Case lcStrNombreControl2
                                     Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", _
                                       "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
@@ -64,7 +64,7 @@ Partial Module ModuloControl
                                     Case "XPANDER"
 
                                         For j = 0 To lcwFormulario.Controls(lnIndice).Controls(r).Controls.Count - 1
-                                            Dim lcStrNombreControl23 As String = lcwFormulario.Controls(lnIndice).Controls(r).Controls(j).GetType().Name.ToUpper
+                                            Dim lcStrNombreControl23 As String = lcwFormulario.Controls(lnIndice).Controls(r).Controls(j).GetType().Name.ToUpperInvariant
                                             Select Case lcStrNombreControl23
                                                 Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", _
                                                   "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
@@ -79,7 +79,7 @@ Partial Module ModuloControl
                                     Case "XPANDERLIST"
 
                                         For j = 0 To lcwFormulario.Controls(lnIndice).Controls(r).Controls.Count - 1
-                                            Dim lcStrNombreControl34 As String = lcwFormulario.Controls(lnIndice).Controls(r).Controls(j).GetType().Name.ToUpper
+                                            Dim lcStrNombreControl34 As String = lcwFormulario.Controls(lnIndice).Controls(r).Controls(j).GetType().Name.ToUpperInvariant
                                             Select Case lcStrNombreControl34
                                                 Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                     ClearControlsFieldsCtrlDetail(lcwFormulario.Controls(lnIndice).Controls(r).Controls(j), bcStrNombreTabla, bcStrNombreCampo)
@@ -91,7 +91,7 @@ Partial Module ModuloControl
 
 
                                                     For k = 0 To lcwFormulario.Controls(lnIndice).Controls(r).Controls(j).Controls.Count - 1
-                                                        Dim lcStrNombreControl345 As String = lcwFormulario.Controls(lnIndice).Controls(r).Controls(j).Controls(k).GetType().Name.ToUpper
+                                                        Dim lcStrNombreControl345 As String = lcwFormulario.Controls(lnIndice).Controls(r).Controls(j).Controls(k).GetType().Name.ToUpperInvariant
                                                         Select Case lcStrNombreControl345
                                                             Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", _
                                                               "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
@@ -113,11 +113,11 @@ Partial Module ModuloControl
                             'Empieza simulacion de recorrido recursivo en TAbControl
                             '-----------------------------------------------------------
                             For auxTabControl As Integer = 0 To lcwFormulario.Controls(lnIndice).Controls.Count - 1
-                                Dim lcStrNombreControl2 As String = lcwFormulario.Controls(lnIndice).Controls(auxTabControl).GetType().Name.ToUpper
+                                Dim lcStrNombreControl2 As String = lcwFormulario.Controls(lnIndice).Controls(auxTabControl).GetType().Name.ToUpperInvariant
 
                                 If lcStrNombreControl2 = "TABPAGE" Then
                                     For auxTabPage As Integer = 0 To lcwFormulario.Controls(lnIndice).Controls(auxTabControl).Controls.Count - 1
-                                        Dim lcStrNombreControl3 As String = lcwFormulario.Controls(lnIndice).Controls(auxTabControl).Controls(auxTabPage).GetType().Name.ToUpper
+                                        Dim lcStrNombreControl3 As String = lcwFormulario.Controls(lnIndice).Controls(auxTabControl).Controls(auxTabPage).GetType().Name.ToUpperInvariant
 
                                         Select Case lcStrNombreControl3
                                             Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", _
@@ -130,7 +130,7 @@ Partial Module ModuloControl
                                             Case "GROUPBOX"
 
                                                 For aux_GroupBox As Integer = 0 To lcwFormulario.Controls(lnIndice).Controls(auxTabControl).Controls(auxTabPage).Controls.Count - 1
-                                                    Dim lcStrNombreControl9 As String = lcwFormulario.Controls(lnIndice).Controls(auxTabControl).Controls(auxTabPage).Controls(aux_GroupBox).GetType().Name.ToUpper
+                                                    Dim lcStrNombreControl9 As String = lcwFormulario.Controls(lnIndice).Controls(auxTabControl).Controls(auxTabPage).Controls(aux_GroupBox).GetType().Name.ToUpperInvariant
 
 
                                                     Select Case lcStrNombreControl9
@@ -152,7 +152,7 @@ Partial Module ModuloControl
                         Case "GROUPBOX"
 
                             For aux_GroupBox As Integer = 0 To lcwFormulario.Controls(lnIndice).Controls.Count - 1
-                                Dim lcStrNombreControl9 As String = lcwFormulario.Controls(lnIndice).Controls(aux_GroupBox).GetType().Name.ToUpper
+                                Dim lcStrNombreControl9 As String = lcwFormulario.Controls(lnIndice).Controls(aux_GroupBox).GetType().Name.ToUpperInvariant
 
 
                                 Select Case lcStrNombreControl9
@@ -166,11 +166,11 @@ Partial Module ModuloControl
                                     Case "TABCONTROL"
 
                                         For aux_TabControl As Integer = 0 To lcwFormulario.Controls(lnIndice).Controls(aux_GroupBox).Controls.Count - 1
-                                            Dim lcStrNombreControl2 As String = lcwFormulario.Controls(lnIndice).Controls(aux_GroupBox).Controls(aux_TabControl).GetType().Name.ToUpper
+                                            Dim lcStrNombreControl2 As String = lcwFormulario.Controls(lnIndice).Controls(aux_GroupBox).Controls(aux_TabControl).GetType().Name.ToUpperInvariant
 
                                             If lcStrNombreControl2 = "TABPAGE" Then
                                                 For auxTabPage As Integer = 0 To lcwFormulario.Controls(lnIndice).Controls(aux_GroupBox).Controls(aux_TabControl).Controls.Count - 1
-                                                    Dim lcStrNombreControl3 As String = lcwFormulario.Controls(lnIndice).Controls(aux_GroupBox).Controls(aux_TabControl).Controls(auxTabPage).GetType().Name.ToUpper
+                                                    Dim lcStrNombreControl3 As String = lcwFormulario.Controls(lnIndice).Controls(aux_GroupBox).Controls(aux_TabControl).Controls(auxTabPage).GetType().Name.ToUpperInvariant
 
                                                     Select Case lcStrNombreControl3
                                                         Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", _
@@ -187,7 +187,7 @@ Partial Module ModuloControl
                                     ' inside it are not opened.
                                     Case "PANEL"
                                         For aux_Panel As Integer = 0 To lcwFormulario.Controls(lnIndice).Controls(aux_GroupBox).Controls.Count - 1
-                                            Dim lcStrNombreControl2 As String = lcwFormulario.Controls(lnIndice).Controls(aux_GroupBox).Controls(aux_Panel).GetType().Name.ToUpper
+                                            Dim lcStrNombreControl2 As String = lcwFormulario.Controls(lnIndice).Controls(aux_GroupBox).Controls(aux_Panel).GetType().Name.ToUpperInvariant
 
                                             Select Case lcStrNombreControl2
                                                 Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", _
@@ -201,7 +201,7 @@ Partial Module ModuloControl
                                     ' third level of nesting is never reached.
                                     Case "GROUPBOX"
                                         For aux_GroupBox0 As Integer = 0 To lcwFormulario.Controls(lnIndice).Controls(aux_GroupBox).Controls.Count - 1
-                                            Dim lcStrNombreControl2 As String = lcwFormulario.Controls(lnIndice).Controls(aux_GroupBox).Controls(aux_GroupBox0).GetType().Name.ToUpper
+                                            Dim lcStrNombreControl2 As String = lcwFormulario.Controls(lnIndice).Controls(aux_GroupBox).Controls(aux_GroupBox0).GetType().Name.ToUpperInvariant
 
                                             Select Case lcStrNombreControl2
                                                 Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", _
@@ -219,7 +219,7 @@ Partial Module ModuloControl
                         Case "PANEL"
 
                             For aux_Panel As Integer = 0 To lcwFormulario.Controls(lnIndice).Controls.Count - 1
-                                Dim lcStrNombreControl2 As String = lcwFormulario.Controls(lnIndice).Controls(aux_Panel).GetType().Name.ToUpper
+                                Dim lcStrNombreControl2 As String = lcwFormulario.Controls(lnIndice).Controls(aux_Panel).GetType().Name.ToUpperInvariant
                                 Select Case lcStrNombreControl2
                                     Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", _
                                        "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
@@ -229,11 +229,11 @@ Partial Module ModuloControl
                                     ' their direct field children.
                                     Case "TABCONTROL"
                                         For auxTabControl As Integer = 0 To lcwFormulario.Controls(lnIndice).Controls(aux_Panel).Controls.Count - 1
-                                            Dim lcStrNombreControl3 As String = lcwFormulario.Controls(lnIndice).Controls(aux_Panel).Controls(auxTabControl).GetType().Name.ToUpper
+                                            Dim lcStrNombreControl3 As String = lcwFormulario.Controls(lnIndice).Controls(aux_Panel).Controls(auxTabControl).GetType().Name.ToUpperInvariant
 
                                             If lcStrNombreControl3 = "TABPAGE" Then
                                                 For auxTabPage0 As Integer = 0 To lcwFormulario.Controls(lnIndice).Controls(aux_Panel).Controls(auxTabControl).Controls.Count - 1
-                                                    Dim lcStrNombreControl32 As String = lcwFormulario.Controls(lnIndice).Controls(aux_Panel).Controls(auxTabControl).Controls(auxTabPage0).GetType().Name.ToUpper
+                                                    Dim lcStrNombreControl32 As String = lcwFormulario.Controls(lnIndice).Controls(aux_Panel).Controls(auxTabControl).Controls(auxTabPage0).GetType().Name.ToUpperInvariant
 
                                                     Select Case lcStrNombreControl32
                                                         Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", _
@@ -248,7 +248,7 @@ Partial Module ModuloControl
                                     ' Nested Panel, one level deep only.
                                     Case "PANEL"
                                         For aux_Panel0 As Integer = 0 To lcwFormulario.Controls(lnIndice).Controls(aux_Panel).Controls.Count - 1
-                                            Dim lcStrNombreControl3 As String = lcwFormulario.Controls(lnIndice).Controls(aux_Panel).Controls(aux_Panel0).GetType().Name.ToUpper
+                                            Dim lcStrNombreControl3 As String = lcwFormulario.Controls(lnIndice).Controls(aux_Panel).Controls(aux_Panel0).GetType().Name.ToUpperInvariant
 
                                             Select Case lcStrNombreControl3
                                                 Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", _
@@ -261,7 +261,7 @@ Partial Module ModuloControl
                                     ' A GroupBox inside a Panel, one level deep only.
                                     Case "GROUPBOX"
                                         For aux_GroupBox0 As Integer = 0 To lcwFormulario.Controls(lnIndice).Controls(aux_Panel).Controls.Count - 1
-                                            Dim lcStrNombreControl3 As String = lcwFormulario.Controls(lnIndice).Controls(aux_Panel).Controls(aux_GroupBox0).GetType().Name.ToUpper
+                                            Dim lcStrNombreControl3 As String = lcwFormulario.Controls(lnIndice).Controls(aux_Panel).Controls(aux_GroupBox0).GetType().Name.ToUpperInvariant
 
                                             Select Case lcStrNombreControl3
                                                 Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", _

@@ -10,7 +10,7 @@ Partial Module ModuloControl
                 For k As Integer = 0 To lcwControlSel.Controls.Count - 1
                     ' Matching is by exact runtime type name, so a derived control with its own
                     ' class name falls to the recursive branch.
-                    Select Case lcwControlSel.Controls(k).GetType.Name.ToUpper.Trim
+                    Select Case lcwControlSel.Controls(k).GetType.Name.ToUpperInvariant.Trim
                         Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON", "LABEL"
                             lnControl = ClearControlsTableCtrlDetail(lcwControlSel.Controls.Item(k), bcStrNombreTabla.Trim)
                         Case Else

@@ -26,7 +26,7 @@ Partial Module ModuloControl
                     ' Matching is on the runtime class name, upper-cased, so it ignores case but
                     ' not inheritance. A subclass with its own name, such as a custom text box,
                     ' falls through every Case and is skipped without notice.
-                    Select Case lcwFormulario.Controls(llIndx).GetType().Name.ToUpper()
+                    Select Case lcwFormulario.Controls(llIndx).GetType().Name.ToUpperInvariant()
 
                         ' This same type list appears 15 times. A new data-entry type must be
                         ' added to every copy, or it is only handled at some nesting levels.
@@ -38,12 +38,12 @@ Partial Module ModuloControl
                         Case "XPANDER"
 
                             For lltbc1 = 0 To lcwFormulario.Controls(llIndx).Controls.Count - 1
-                                Select Case lcwFormulario.Controls(llIndx).Controls(lltbc1).GetType().Name.ToUpper()
+                                Select Case lcwFormulario.Controls(llIndx).Controls(lltbc1).GetType().Name.ToUpperInvariant()
                                     Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                         ClearControlsTableCtrlDetail(lcwFormulario.Controls(llIndx).Controls(lltbc1), bcStrNombreTabla)
                                     Case "XPANDER"
                                         For llintGrpCtr = 0 To lcwFormulario.Controls(llIndx).Controls(lltbc1).Controls.Count - 1
-                                            Select Case lcwFormulario.Controls(llIndx).Controls(lltbc1).Controls(llintGrpCtr).GetType().Name.ToUpper()
+                                            Select Case lcwFormulario.Controls(llIndx).Controls(lltbc1).Controls(llintGrpCtr).GetType().Name.ToUpperInvariant()
                                                 Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                     ClearControlsTableCtrlDetail(lcwFormulario.Controls(llIndx).Controls(lltbc1).Controls(llintGrpCtr), bcStrNombreTabla)
                                             End Select
@@ -53,13 +53,13 @@ Partial Module ModuloControl
                                     Case "XPANDERLIST"
                                         For lltbc2 = 0 To lcwFormulario.Controls(llIndx).Controls(lltbc1).Controls.Count - 1
 
-                                            Select Case lcwFormulario.Controls(llIndx).Controls(lltbc1).Controls(lltbc2).GetType().Name.ToUpper()
+                                            Select Case lcwFormulario.Controls(llIndx).Controls(lltbc1).Controls(lltbc2).GetType().Name.ToUpperInvariant()
 
                                                 Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                     ClearControlsTableCtrlDetail(lcwFormulario.Controls(llIndx).Controls(lltbc1).Controls(lltbc2), bcStrNombreTabla)
                                                 Case "XPANDER"
                                                     For lltbc3 = 0 To lcwFormulario.Controls(llIndx).Controls(lltbc1).Controls(lltbc2).Controls.Count - 1
-                                                        Select Case lcwFormulario.Controls(llIndx).Controls(lltbc1).Controls(lltbc2).Controls(lltbc3).GetType().Name.ToUpper()
+                                                        Select Case lcwFormulario.Controls(llIndx).Controls(lltbc1).Controls(lltbc2).Controls(lltbc3).GetType().Name.ToUpperInvariant()
                                                             Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                                 ClearControlsTableCtrlDetail(lcwFormulario.Controls(llIndx).Controls(lltbc1).Controls(lltbc2).Controls(lltbc3), bcStrNombreTabla)
                                                         End Select
@@ -76,15 +76,15 @@ Partial Module ModuloControl
                         Case "TABCONTROL" 'Recorre los controles que se encuentran en tabpages
 
                             For lltbc = 0 To lcwFormulario.Controls(llIndx).Controls.Count - 1
-                                Select Case lcwFormulario.Controls(llIndx).Controls(lltbc).GetType().Name.ToUpper()
+                                Select Case lcwFormulario.Controls(llIndx).Controls(lltbc).GetType().Name.ToUpperInvariant()
                                     Case "TABPAGE"
                                         For lltbp = 0 To lcwFormulario.Controls(llIndx).Controls(lltbc).Controls.Count - 1
-                                            Select Case lcwFormulario.Controls(llIndx).Controls(lltbc).Controls(lltbp).GetType().Name.ToUpper()
+                                            Select Case lcwFormulario.Controls(llIndx).Controls(lltbc).Controls(lltbp).GetType().Name.ToUpperInvariant()
                                                 Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                     ClearControlsTableCtrlDetail(lcwFormulario.Controls(llIndx).Controls(lltbc).Controls(lltbp), bcStrNombreTabla)
                                                 Case "GROUPBOX"
                                                     For llIndxGrp = 0 To lcwFormulario.Controls(llIndx).Controls(lltbc).Controls(lltbp).Controls.Count - 1
-                                                        Select Case lcwFormulario.Controls(llIndx).Controls(lltbc).Controls(lltbp).Controls(llIndxGrp).GetType().Name.ToUpper()
+                                                        Select Case lcwFormulario.Controls(llIndx).Controls(lltbc).Controls(lltbp).Controls(llIndxGrp).GetType().Name.ToUpperInvariant()
                                                             Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                                 ClearControlsTableCtrlDetail(lcwFormulario.Controls(llIndx).Controls(lltbc).Controls(lltbp).Controls(llIndxGrp), bcStrNombreTabla)
                                                         End Select
@@ -96,17 +96,17 @@ Partial Module ModuloControl
                         Case "GROUPBOX" 'Recorre los controles que se encuentran en groupbox
 
                             For llIndxGrp = 0 To lcwFormulario.Controls(llIndx).Controls.Count - 1
-                                Select Case lcwFormulario.Controls(llIndx).Controls(llIndxGrp).GetType().Name.ToUpper()
+                                Select Case lcwFormulario.Controls(llIndx).Controls(llIndxGrp).GetType().Name.ToUpperInvariant()
                                     Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                         ClearControlsTableCtrlDetail(lcwFormulario.Controls(llIndx).Controls(llIndxGrp), bcStrNombreTabla)
                                     ' On tab pages nested in a group box, only direct children are
                                     ' visited. A group box on such a page is skipped.
                                     Case "TABCONTROL"
                                         For lltbc = 0 To lcwFormulario.Controls(llIndx).Controls(llIndxGrp).Controls.Count - 1
-                                            Select Case lcwFormulario.Controls(llIndx).Controls(llIndxGrp).Controls(lltbc).GetType().Name.ToUpper()
+                                            Select Case lcwFormulario.Controls(llIndx).Controls(llIndxGrp).Controls(lltbc).GetType().Name.ToUpperInvariant()
                                                 Case "TABPAGE"
                                                     For lltbp = 0 To lcwFormulario.Controls(llIndx).Controls(llIndxGrp).Controls(lltbc).Controls.Count - 1
-                                                        Select Case lcwFormulario.Controls(llIndx).Controls(llIndxGrp).Controls(lltbc).Controls(lltbp).GetType().Name.ToUpper()
+                                                        Select Case lcwFormulario.Controls(llIndx).Controls(llIndxGrp).Controls(lltbc).Controls(lltbp).GetType().Name.ToUpperInvariant()
                                                             Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                                 ClearControlsTableCtrlDetail(lcwFormulario.Controls(llIndx).Controls(llIndxGrp).Controls(lltbc).Controls(lltbp), bcStrNombreTabla)
                                                         End Select
@@ -117,7 +117,7 @@ Partial Module ModuloControl
                                     Case "PANEL"
 
                                         For lltbc = 0 To lcwFormulario.Controls(llIndx).Controls(llIndxGrp).Controls.Count - 1
-                                            Select Case lcwFormulario.Controls(llIndx).Controls(llIndxGrp).Controls(lltbc).GetType().Name.ToUpper()
+                                            Select Case lcwFormulario.Controls(llIndx).Controls(llIndxGrp).Controls(lltbc).GetType().Name.ToUpperInvariant()
                                                 Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                     ClearControlsTableCtrlDetail(lcwFormulario.Controls(llIndx).Controls(llIndxGrp).Controls(lltbc), bcStrNombreTabla)
                                             End Select
@@ -125,7 +125,7 @@ Partial Module ModuloControl
 
                                     Case "GROUPBOX"
                                         For lltbc = 0 To lcwFormulario.Controls(llIndx).Controls(llIndxGrp).Controls.Count - 1
-                                            Select Case lcwFormulario.Controls(llIndx).Controls(llIndxGrp).Controls(lltbc).GetType().Name.ToUpper()
+                                            Select Case lcwFormulario.Controls(llIndx).Controls(llIndxGrp).Controls(lltbc).GetType().Name.ToUpperInvariant()
                                                 Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                     ClearControlsTableCtrlDetail(lcwFormulario.Controls(llIndx).Controls(llIndxGrp).Controls(lltbc), bcStrNombreTabla)
                                             End Select
@@ -137,16 +137,16 @@ Partial Module ModuloControl
                         Case "PANEL" 'Recorre los controles que se encuentran en panel
 
                             For llIndxGrp = 0 To lcwFormulario.Controls(llIndx).Controls.Count - 1
-                                Select Case lcwFormulario.Controls(llIndx).Controls(llIndxGrp).GetType().Name.ToUpper()
+                                Select Case lcwFormulario.Controls(llIndx).Controls(llIndxGrp).GetType().Name.ToUpperInvariant()
 
                                     Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                         ClearControlsTableCtrlDetail(lcwFormulario.Controls(llIndx).Controls(llIndxGrp), bcStrNombreTabla)
                                     Case "TABCONTROL"
                                         For lltbc = 0 To lcwFormulario.Controls(llIndx).Controls(llIndxGrp).Controls.Count - 1
-                                            Select Case lcwFormulario.Controls(llIndx).Controls(llIndxGrp).Controls(lltbc).GetType().Name.ToUpper()
+                                            Select Case lcwFormulario.Controls(llIndx).Controls(llIndxGrp).Controls(lltbc).GetType().Name.ToUpperInvariant()
                                                 Case "TABPAGE"
                                                     For lltbp = 0 To lcwFormulario.Controls(llIndx).Controls(llIndxGrp).Controls(lltbc).Controls.Count - 1
-                                                        Select Case lcwFormulario.Controls(llIndx).Controls(llIndxGrp).Controls(lltbc).Controls(lltbp).GetType().Name.ToUpper()
+                                                        Select Case lcwFormulario.Controls(llIndx).Controls(llIndxGrp).Controls(lltbc).Controls(lltbp).GetType().Name.ToUpperInvariant()
                                                             Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                                 ClearControlsTableCtrlDetail(lcwFormulario.Controls(llIndx).Controls(llIndxGrp).Controls(lltbc).Controls(lltbp), bcStrNombreTabla)
                                                         End Select
@@ -157,7 +157,7 @@ Partial Module ModuloControl
                                     Case "PANEL"
 
                                         For lltbc = 0 To lcwFormulario.Controls(llIndx).Controls(llIndxGrp).Controls.Count - 1
-                                            Select Case lcwFormulario.Controls(llIndx).Controls(llIndxGrp).Controls(lltbc).GetType().Name.ToUpper()
+                                            Select Case lcwFormulario.Controls(llIndx).Controls(llIndxGrp).Controls(lltbc).GetType().Name.ToUpperInvariant()
                                                 Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                     ClearControlsTableCtrlDetail(lcwFormulario.Controls(llIndx).Controls(llIndxGrp).Controls(lltbc), bcStrNombreTabla)
                                             End Select
@@ -165,7 +165,7 @@ Partial Module ModuloControl
 
                                     Case "GROUPBOX"
                                         For lltbc = 0 To lcwFormulario.Controls(llIndx).Controls(llIndxGrp).Controls.Count - 1
-                                            Select Case lcwFormulario.Controls(llIndx).Controls(llIndxGrp).Controls(lltbc).GetType().Name.ToUpper()
+                                            Select Case lcwFormulario.Controls(llIndx).Controls(llIndxGrp).Controls(lltbc).GetType().Name.ToUpperInvariant()
                                                 Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                     ClearControlsTableCtrlDetail(lcwFormulario.Controls(llIndx).Controls(llIndxGrp).Controls(lltbc), bcStrNombreTabla)
                                             End Select

@@ -31,7 +31,7 @@ Partial Module ModuloControl
             If xTotalForms > 0 Then
                 For i = 0 To xTotalForms - 1
                     'El primer for es por si el control lo contiene una tabcontrol
-                    Select Case lcwFormulario.Controls(i).GetType().Name.ToUpper
+                    Select Case lcwFormulario.Controls(i).GetType().Name.ToUpperInvariant
                         ' Button, CheckBox and RadioButton count as input controls here and
                         ' receive the same table and field as the text inputs.
                         Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
@@ -41,12 +41,12 @@ Partial Module ModuloControl
                         ' those of the Xpanders inside that list.
                         Case "XPANDER"
                             For w = 0 To lcwFormulario.Controls(i).Controls.Count - 1
-                                Select Case lcwFormulario.Controls(i).Controls(w).GetType().Name.ToUpper
+                                Select Case lcwFormulario.Controls(i).Controls(w).GetType().Name.ToUpperInvariant
                                     Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                         SetControlsFieldsCtrlDetail(lcwFormulario.Controls(i).Controls(w), BAccion, bcStrNombreTabla, bcStrNombreCampo)
                                     Case "XPANDER"
                                         For z = 0 To lcwFormulario.Controls(i).Controls(w).Controls.Count - 1
-                                            Select Case lcwFormulario.Controls(i).Controls(w).Controls(z).GetType().Name.ToUpper
+                                            Select Case lcwFormulario.Controls(i).Controls(w).Controls(z).GetType().Name.ToUpperInvariant
                                                 Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                     SetControlsFieldsCtrlDetail(lcwFormulario.Controls(i).Controls(w).Controls(z), BAccion, bcStrNombreTabla, bcStrNombreCampo)
                                             End Select
@@ -55,12 +55,12 @@ Partial Module ModuloControl
                                     ' container inside the list is skipped.
                                     Case "XPANDERLIST"
                                         For v = 0 To lcwFormulario.Controls(i).Controls(w).Controls.Count - 1
-                                            Select Case lcwFormulario.Controls(i).Controls(w).Controls(v).GetType().Name.ToUpper
+                                            Select Case lcwFormulario.Controls(i).Controls(w).Controls(v).GetType().Name.ToUpperInvariant
                                                 Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                     SetControlsFieldsCtrlDetail(lcwFormulario.Controls(i).Controls(w).Controls(v), BAccion, bcStrNombreTabla, bcStrNombreCampo)
                                                 Case "XPANDER"
                                                     For y = 0 To lcwFormulario.Controls(i).Controls(w).Controls(v).Controls.Count - 1
-                                                        Select Case lcwFormulario.Controls(i).Controls(w).Controls(v).Controls(y).GetType().Name.ToUpper
+                                                        Select Case lcwFormulario.Controls(i).Controls(w).Controls(v).Controls(y).GetType().Name.ToUpperInvariant
                                                             Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                                 SetControlsFieldsCtrlDetail(lcwFormulario.Controls(i).Controls(w).Controls(v).Controls(y), BAccion, bcStrNombreTabla, bcStrNombreCampo)
                                                         End Select
@@ -75,15 +75,15 @@ Partial Module ModuloControl
                                 ' Only TabPage children of a TabControl are searched. Inside a
                                 ' page, only inputs and GroupBoxes one level down are handled, so
                                 ' a Panel on a tab page is skipped.
-                                If lcwFormulario.Controls(i).Controls(j).GetType().Name.ToUpper = "TABPAGE" Then
+                                If lcwFormulario.Controls(i).Controls(j).GetType().Name.ToUpperInvariant = "TABPAGE" Then
                                     For k = 0 To lcwFormulario.Controls(i).Controls(j).Controls.Count - 1
-                                        Select Case lcwFormulario.Controls(i).Controls(j).Controls(k).GetType().Name.ToUpper
+                                        Select Case lcwFormulario.Controls(i).Controls(j).Controls(k).GetType().Name.ToUpperInvariant
                                             Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                 SetControlsFieldsCtrlDetail(lcwFormulario.Controls(i).Controls(j).Controls(k), BAccion, bcStrNombreTabla, bcStrNombreCampo)
                                             Case "GROUPBOX"
                                                 'Revisar si hay algun textbox o combobox para asignarle los datos
                                                 For x = 0 To lcwFormulario.Controls(i).Controls(j).Controls(k).Controls.Count - 1
-                                                    Select Case lcwFormulario.Controls(i).Controls(j).Controls(k).Controls(x).GetType().Name.ToUpper
+                                                    Select Case lcwFormulario.Controls(i).Controls(j).Controls(k).Controls(x).GetType().Name.ToUpperInvariant
                                                         Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                             SetControlsFieldsCtrlDetail(lcwFormulario.Controls(i).Controls(j).Controls(k).Controls(x), BAccion, bcStrNombreTabla, bcStrNombreCampo)
                                                     End Select
@@ -97,7 +97,7 @@ Partial Module ModuloControl
                         ' skipped.
                         Case "GROUPBOX"
                             For x = 0 To lcwFormulario.Controls(i).Controls.Count - 1
-                                Select Case lcwFormulario.Controls(i).Controls(x).GetType().Name.ToUpper
+                                Select Case lcwFormulario.Controls(i).Controls(x).GetType().Name.ToUpperInvariant
                                     Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                         SetControlsFieldsCtrlDetail(lcwFormulario.Controls(i).Controls(x), BAccion, bcStrNombreTabla, bcStrNombreCampo)
                                     Case "TABCONTROL"
@@ -106,9 +106,9 @@ Partial Module ModuloControl
                                             ' A TabPage inside a GroupBox only has its direct
                                             ' inputs handled. Unlike the top-level TabControl
                                             ' branch, a GroupBox on the page is not entered.
-                                            If lcwFormulario.Controls(i).Controls(x).Controls(j).GetType().Name.ToUpper = "TABPAGE" Then
+                                            If lcwFormulario.Controls(i).Controls(x).Controls(j).GetType().Name.ToUpperInvariant = "TABPAGE" Then
                                                 For k = 0 To lcwFormulario.Controls(i).Controls(x).Controls(j).Controls.Count - 1
-                                                    Select Case lcwFormulario.Controls(i).Controls(x).Controls(j).Controls(k).GetType().Name.ToUpper
+                                                    Select Case lcwFormulario.Controls(i).Controls(x).Controls(j).Controls(k).GetType().Name.ToUpperInvariant
                                                         Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                             SetControlsFieldsCtrlDetail(lcwFormulario.Controls(i).Controls(x).Controls(j).Controls(k), BAccion, bcStrNombreTabla, bcStrNombreCampo)
                                                     End Select
@@ -117,14 +117,14 @@ Partial Module ModuloControl
                                         Next
                                     Case "PANEL"
                                         For j = 0 To lcwFormulario.Controls(i).Controls(x).Controls.Count - 1
-                                            Select Case lcwFormulario.Controls(i).Controls(x).Controls(j).GetType().Name.ToUpper
+                                            Select Case lcwFormulario.Controls(i).Controls(x).Controls(j).GetType().Name.ToUpperInvariant
                                                 Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                     SetControlsFieldsCtrlDetail(lcwFormulario.Controls(i).Controls(x).Controls(j), BAccion, bcStrNombreTabla, bcStrNombreCampo)
                                             End Select
                                         Next
                                     Case "GROUPBOX"
                                         For j = 0 To lcwFormulario.Controls(i).Controls(x).Controls.Count - 1
-                                            Select Case lcwFormulario.Controls(i).Controls(x).Controls(j).GetType().Name.ToUpper
+                                            Select Case lcwFormulario.Controls(i).Controls(x).Controls(j).GetType().Name.ToUpperInvariant
                                                 Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                     SetControlsFieldsCtrlDetail(lcwFormulario.Controls(i).Controls(x).Controls(j), BAccion, bcStrNombreTabla, bcStrNombreCampo)
                                             End Select
@@ -136,15 +136,15 @@ Partial Module ModuloControl
                         ' deeper.
                         Case "PANEL"
                             For x = 0 To lcwFormulario.Controls(i).Controls.Count - 1
-                                Select Case lcwFormulario.Controls(i).Controls(x).GetType().Name.ToUpper
+                                Select Case lcwFormulario.Controls(i).Controls(x).GetType().Name.ToUpperInvariant
                                     Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                         SetControlsFieldsCtrlDetail(lcwFormulario.Controls(i).Controls(x), BAccion, bcStrNombreTabla, bcStrNombreCampo)
                                     Case "TABCONTROL"
                                         'Vuelvo a buscar por si hay algun Tabpage
                                         For j = 0 To lcwFormulario.Controls(i).Controls(x).Controls.Count - 1
-                                            If lcwFormulario.Controls(i).Controls(x).Controls(j).GetType().Name.ToUpper = "TABPAGE" Then
+                                            If lcwFormulario.Controls(i).Controls(x).Controls(j).GetType().Name.ToUpperInvariant = "TABPAGE" Then
                                                 For k = 0 To lcwFormulario.Controls(i).Controls(x).Controls(j).Controls.Count - 1
-                                                    Select Case lcwFormulario.Controls(i).Controls(x).Controls(j).Controls(k).GetType().Name.ToUpper
+                                                    Select Case lcwFormulario.Controls(i).Controls(x).Controls(j).Controls(k).GetType().Name.ToUpperInvariant
                                                         Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                             SetControlsFieldsCtrlDetail(lcwFormulario.Controls(i).Controls(x).Controls(j).Controls(k), BAccion, bcStrNombreTabla, bcStrNombreCampo)
                                                     End Select
@@ -153,14 +153,14 @@ Partial Module ModuloControl
                                         Next
                                     Case "PANEL"
                                         For j = 0 To lcwFormulario.Controls(i).Controls(x).Controls.Count - 1
-                                            Select Case lcwFormulario.Controls(i).Controls(x).Controls(j).GetType().Name.ToUpper
+                                            Select Case lcwFormulario.Controls(i).Controls(x).Controls(j).GetType().Name.ToUpperInvariant
                                                 Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                     SetControlsFieldsCtrlDetail(lcwFormulario.Controls(i).Controls(x).Controls(j), BAccion, bcStrNombreTabla, bcStrNombreCampo)
                                             End Select
                                         Next
                                     Case "GROUPBOX"
                                         For j = 0 To lcwFormulario.Controls(i).Controls(x).Controls.Count - 1
-                                            Select Case lcwFormulario.Controls(i).Controls(x).Controls(j).GetType().Name.ToUpper
+                                            Select Case lcwFormulario.Controls(i).Controls(x).Controls(j).GetType().Name.ToUpperInvariant
                                                 Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                     SetControlsFieldsCtrlDetail(lcwFormulario.Controls(i).Controls(x).Controls(j), BAccion, bcStrNombreTabla, bcStrNombreCampo)
                                             End Select

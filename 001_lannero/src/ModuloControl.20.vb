@@ -12,7 +12,7 @@ Partial Module ModuloControl
                 For lc As Integer = 0 To lcwControlSel.Controls.Count - 1
                     ' Matches only the exact runtime type name, so a subclass with another
                     ' name is treated as a container and searched instead.
-                    Select Case lcwControlSel.Controls(lc).GetType().Name.ToUpper.Trim
+                    Select Case lcwControlSel.Controls(lc).GetType().Name.ToUpperInvariant.Trim
                         Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON", "LABEL"
                             lvObjReturn = SetControlsTableCtrlDetail(lcwControlSel.Controls(lc), BAccion, bcStrNombreTabla)
                         Case Else

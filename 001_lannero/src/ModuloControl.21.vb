@@ -25,7 +25,7 @@ Partial Module ModuloControl
                 ' later controls down one index, so one is skipped and the last index then throws.
                 For i = 0 To nCantFilas - 1
                     Dim lcCtrlCollectionName As String = lcwFormulario.Controls(i).Name
-                    Dim lcCtrlName As String = lcwFormulario.Controls(i).GetType().Name.ToUpper
+                    Dim lcCtrlName As String = lcwFormulario.Controls(i).GetType().Name.ToUpperInvariant
                     ' Children are handled depth first in Controls collection order: everything
                     ' inside a container is set up before its next sibling. Any type not listed in
                     ' the Select Case at its level is skipped, together with everything inside it.
@@ -48,7 +48,7 @@ Partial Module ModuloControl
 
                             For n = 0 To lcwFormulario.Controls(i).Controls.Count() - 1
                                 Dim lcCtrlCollectionName1 As String = lcwFormulario.Controls(i).Controls(n).Name
-                                Dim lcCtrlName1 As String = lcwFormulario.Controls(i).Controls(n).GetType().Name.ToUpper
+                                Dim lcCtrlName1 As String = lcwFormulario.Controls(i).Controls(n).GetType().Name.ToUpperInvariant
                                 Select Case lcCtrlName1
                                     Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                         '****************
@@ -65,7 +65,7 @@ Partial Module ModuloControl
                                         '****************
                                         For ncountconta = 0 To lcwFormulario.Controls(i).Controls(n).Controls.Count() - 1
                                             Dim lcCtrlCollectionName2 As String = lcwFormulario.Controls(i).Controls(n).Controls(ncountconta).Name
-                                            Dim lcCtrlName2 As String = lcwFormulario.Controls(i).Controls(n).Controls(ncountconta).GetType().Name.ToUpper
+                                            Dim lcCtrlName2 As String = lcwFormulario.Controls(i).Controls(n).Controls(ncountconta).GetType().Name.ToUpperInvariant
                                             Select Case lcCtrlName2
                                                 Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                     SetControlsTableCtrlDetail(lcwFormulario.Controls(i).Controls(n).Controls(ncountconta), BAccion, bcStrNombreTabla)
@@ -76,7 +76,7 @@ Partial Module ModuloControl
                                     Case "XPANDERLIST"
                                         For ncountop = 0 To lcwFormulario.Controls(i).Controls(n).Controls.Count() - 1
                                             Dim lcCtrlCollectionName2 As String = lcwFormulario.Controls(i).Controls(n).Controls(ncountop).Name
-                                            Dim lcCtrlName2 As String = lcwFormulario.Controls(i).Controls(n).Controls(ncountop).GetType().Name.ToUpper
+                                            Dim lcCtrlName2 As String = lcwFormulario.Controls(i).Controls(n).Controls(ncountop).GetType().Name.ToUpperInvariant
                                             Select Case lcCtrlName2
                                                 Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                     '****************
@@ -94,7 +94,7 @@ Partial Module ModuloControl
                                                     '****************
                                                     For o = 0 To lcwFormulario.Controls(i).Controls(n).Controls(ncountop).Controls.Count() - 1
                                                         Dim lcCtrlCollectionName3 As String = lcwFormulario.Controls(i).Controls(n).Controls(ncountop).Controls(o).Name
-                                                        Dim lcCtrlName3 As String = lcwFormulario.Controls(i).Controls(n).Controls(ncountop).Controls(o).GetType().Name.ToUpper
+                                                        Dim lcCtrlName3 As String = lcwFormulario.Controls(i).Controls(n).Controls(ncountop).Controls(o).GetType().Name.ToUpperInvariant
                                                         Select Case lcCtrlName3
                                                             Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                                 SetControlsTableCtrlDetail(lcwFormulario.Controls(i).Controls(n).Controls(ncountop).Controls(o), BAccion, bcStrNombreTabla)
@@ -113,7 +113,7 @@ Partial Module ModuloControl
                             '****************
                             For j = 0 To lcwFormulario.Controls(i).Controls.Count() - 1
                                 Dim lcCtrlCollectionName1 As String = lcwFormulario.Controls(i).Controls(j).Name
-                                Dim lcCtrlName1 As String = lcwFormulario.Controls(i).Controls(j).GetType().Name.ToUpper
+                                Dim lcCtrlName1 As String = lcwFormulario.Controls(i).Controls(j).GetType().Name.ToUpperInvariant
                                 Select Case lcCtrlName1
                                     Case "TABPAGE"
                                         '****************
@@ -122,7 +122,7 @@ Partial Module ModuloControl
                                         '****************
                                         For k = 0 To lcwFormulario.Controls(i).Controls(j).Controls.Count() - 1
                                             Dim lcCtrlCollectionName2 As String = lcwFormulario.Controls(i).Controls(j).Controls(k).Name
-                                            Dim lcCtrlName2 As String = lcwFormulario.Controls(i).Controls(j).Controls(k).GetType().Name.ToUpper
+                                            Dim lcCtrlName2 As String = lcwFormulario.Controls(i).Controls(j).Controls(k).GetType().Name.ToUpperInvariant
                                             Select Case lcCtrlName2
                                                 Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                     '****************
@@ -143,7 +143,7 @@ Partial Module ModuloControl
                                                     '****************
                                                     For m = 0 To lcwFormulario.Controls(i).Controls(j).Controls(k).Controls.Count() - 1
                                                         Dim lcCtrlCollectionName3 As String = lcwFormulario.Controls(i).Controls(j).Controls(k).Controls(m).Name
-                                                        Dim lcCtrlName3 As String = lcwFormulario.Controls(i).Controls(j).Controls(k).Controls(m).GetType().Name.ToUpper
+                                                        Dim lcCtrlName3 As String = lcwFormulario.Controls(i).Controls(j).Controls(k).Controls(m).GetType().Name.ToUpperInvariant
                                                         Select Case lcCtrlName3
                                                             Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                                 '****************
@@ -169,7 +169,7 @@ Partial Module ModuloControl
                             '****************
                             For m = 0 To lcwFormulario.Controls(i).Controls.Count() - 1
                                 Dim lcCtrlCollectionName1 As String = lcwFormulario.Controls(i).Controls(m).Name
-                                Dim lcCtrlName1 As String = lcwFormulario.Controls(i).Controls(m).GetType().Name.ToUpper
+                                Dim lcCtrlName1 As String = lcwFormulario.Controls(i).Controls(m).GetType().Name.ToUpperInvariant
                                 Select Case lcCtrlName1
                                     Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                         '****************
@@ -187,7 +187,7 @@ Partial Module ModuloControl
                                         '****************
                                         For j = 0 To lcwFormulario.Controls(i).Controls(m).Controls.Count() - 1
                                             Dim lcCtrlCollectionName2 As String = lcwFormulario.Controls(i).Controls(m).Controls(j).Name
-                                            Dim lcCtrlName2 As String = lcwFormulario.Controls(i).Controls(m).Controls(j).GetType().Name.ToUpper
+                                            Dim lcCtrlName2 As String = lcwFormulario.Controls(i).Controls(m).Controls(j).GetType().Name.ToUpperInvariant
                                             Select Case lcCtrlName2
                                                 Case "TABPAGE"
                                                     '****************
@@ -196,7 +196,7 @@ Partial Module ModuloControl
                                                     '****************
                                                     For k = 0 To lcwFormulario.Controls(i).Controls(m).Controls(j).Controls.Count() - 1
                                                         Dim lcCtrlCollectionName3 As String = lcwFormulario.Controls(i).Controls(m).Controls(j).Controls(k).Name
-                                                        Dim lcCtrlName3 As String = lcwFormulario.Controls(i).Controls(m).Controls(j).Controls(k).GetType().Name.ToUpper
+                                                        Dim lcCtrlName3 As String = lcwFormulario.Controls(i).Controls(m).Controls(j).Controls(k).GetType().Name.ToUpperInvariant
                                                         Select Case lcCtrlName3
                                                             Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                                 '****************
@@ -217,7 +217,7 @@ Partial Module ModuloControl
                                         '****************
                                         For j = 0 To lcwFormulario.Controls(i).Controls(m).Controls.Count() - 1
                                             Dim lcCtrlCollectionName2 As String = lcwFormulario.Controls(i).Controls(m).Controls(j).Name
-                                            Dim lcCtrlName2 As String = lcwFormulario.Controls(i).Controls(m).Controls(j).GetType().Name.ToUpper
+                                            Dim lcCtrlName2 As String = lcwFormulario.Controls(i).Controls(m).Controls(j).GetType().Name.ToUpperInvariant
                                             Select Case lcCtrlName2
                                                 Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                     SetControlsTableCtrlDetail(lcwFormulario.Controls(i).Controls(m).Controls(j), BAccion, bcStrNombreTabla)
@@ -232,7 +232,7 @@ Partial Module ModuloControl
                                         '****************
                                         For j = 0 To lcwFormulario.Controls(i).Controls(m).Controls.Count() - 1
                                             Dim lcCtrlCollectionName2 As String = lcwFormulario.Controls(i).Controls(m).Controls(j).Name
-                                            Dim lcCtrlName2 As String = lcwFormulario.Controls(i).Controls(m).Controls(j).GetType().Name.ToUpper
+                                            Dim lcCtrlName2 As String = lcwFormulario.Controls(i).Controls(m).Controls(j).GetType().Name.ToUpperInvariant
                                             Select Case lcCtrlName2
                                                 Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                     SetControlsTableCtrlDetail(lcwFormulario.Controls(i).Controls(m).Controls(j), BAccion, bcStrNombreTabla)
@@ -247,7 +247,7 @@ Partial Module ModuloControl
 
                             For m = 0 To lcwFormulario.Controls(i).Controls.Count() - 1
                                 Dim lcCtrlCollectionName1 As String = lcwFormulario.Controls(i).Controls(m).Name
-                                Dim lcCtrlName1 As String = lcwFormulario.Controls(i).Controls(m).GetType().Name.ToUpper
+                                Dim lcCtrlName1 As String = lcwFormulario.Controls(i).Controls(m).GetType().Name.ToUpperInvariant
                                 Select Case lcCtrlName1
                                     Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                         '****************
@@ -264,7 +264,7 @@ Partial Module ModuloControl
                                         '****************
                                         For j = 0 To lcwFormulario.Controls(i).Controls(m).Controls.Count() - 1
                                             Dim lcCtrlCollectionName2 As String = lcwFormulario.Controls(i).Controls(m).Controls(j).Name
-                                            Dim lcCtrlName2 As String = lcwFormulario.Controls(i).Controls(m).Controls(j).GetType().Name.ToUpper
+                                            Dim lcCtrlName2 As String = lcwFormulario.Controls(i).Controls(m).Controls(j).GetType().Name.ToUpperInvariant
                                             Select Case lcCtrlName2
                                                 Case "TABPAGE"
                                                     '****************
@@ -273,7 +273,7 @@ Partial Module ModuloControl
                                                     '****************
                                                     For k = 0 To lcwFormulario.Controls(i).Controls(m).Controls(j).Controls.Count() - 1
                                                         Dim lcCtrlCollectionName3 As String = lcwFormulario.Controls(i).Controls(m).Controls(j).Controls(k).Name
-                                                        Dim lcCtrlName3 As String = lcwFormulario.Controls(i).Controls(m).Controls(j).Controls(k).GetType().Name.ToUpper
+                                                        Dim lcCtrlName3 As String = lcwFormulario.Controls(i).Controls(m).Controls(j).Controls(k).GetType().Name.ToUpperInvariant
                                                         Select Case lcCtrlName3
                                                             Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                                 SetControlsTableCtrlDetail(lcwFormulario.Controls(i).Controls(m).Controls(j).Controls(k), BAccion, bcStrNombreTabla)
@@ -291,7 +291,7 @@ Partial Module ModuloControl
                                         '****************
                                         For j = 0 To lcwFormulario.Controls(i).Controls(m).Controls.Count() - 1
                                             Dim lcCtrlCollectionName2 As String = lcwFormulario.Controls(i).Controls(m).Controls(j).Name
-                                            Dim lcCtrlName2 As String = lcwFormulario.Controls(i).Controls(m).Controls(j).GetType().Name.ToUpper
+                                            Dim lcCtrlName2 As String = lcwFormulario.Controls(i).Controls(m).Controls(j).GetType().Name.ToUpperInvariant
                                             Select Case lcCtrlName2
                                                 Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                     SetControlsTableCtrlDetail(lcwFormulario.Controls(i).Controls(m).Controls(j), BAccion, bcStrNombreTabla)
@@ -306,7 +306,7 @@ Partial Module ModuloControl
                                         '****************
                                         For j = 0 To lcwFormulario.Controls(i).Controls(m).Controls.Count() - 1
                                             Dim lcCtrlCollectionName2 As String = lcwFormulario.Controls(i).Controls(m).Controls(j).Name
-                                            Dim lcCtrlName2 As String = lcwFormulario.Controls(i).Controls(m).Controls(j).GetType().Name.ToUpper
+                                            Dim lcCtrlName2 As String = lcwFormulario.Controls(i).Controls(m).Controls(j).GetType().Name.ToUpperInvariant
                                             Select Case lcCtrlName2
                                                 Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                     SetControlsTableCtrlDetail(lcwFormulario.Controls(i).Controls(m).Controls(j), BAccion, bcStrNombreTabla)

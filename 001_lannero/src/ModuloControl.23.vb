@@ -30,7 +30,7 @@ Partial Module ModuloControl
                     ' Matching uses the runtime class name, made case-insensitive by ToUpper. A
                     ' class derived from TextBox but named differently, or a DataGridView, is not
                     ' matched. Only these exact names count.
-                    Select Case lcwFormulario.Controls.Item(liIndice).GetType.Name.ToUpper
+                    Select Case lcwFormulario.Controls.Item(liIndice).GetType.Name.ToUpperInvariant
                         ' These are the leaf types handed to SetDataControlsSPCtrlDetails. Labels
                         ' and any unlisted type are ignored at every level.
                         Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
@@ -51,7 +51,7 @@ Partial Module ModuloControl
                         ' XPANDERLIST placed straight on the form is not searched.
                         Case "XPANDER"
                             For liIndice2 = 0 To lcwFormulario.Controls.Item(liIndice).Controls.Count - 1
-                                Select Case lcwFormulario.Controls.Item(liIndice).Controls.Item(liIndice2).GetType.Name.ToUpper
+                                Select Case lcwFormulario.Controls.Item(liIndice).Controls.Item(liIndice2).GetType.Name.ToUpperInvariant
                                     Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                         lvRet = SetDataControlsSPCtrlDetails(lcwFormulario.Controls.Item(liIndice).Controls.Item(liIndice2), bcStrNombreTabla, bcStrNombreCampo, bcStrStoreProc)
                                         If Not (lvRet Is Nothing) Then
@@ -63,7 +63,7 @@ Partial Module ModuloControl
                                     ' inside it are skipped.
                                     Case "XPANDER"
                                         For liIndice3 = 0 To lcwFormulario.Controls.Item(liIndice).Controls.Item(liIndice2).Controls.Count - 1
-                                            Select Case lcwFormulario.Controls.Item(liIndice).Controls.Item(liIndice2).Controls.Item(liIndice3).GetType.Name.ToUpper
+                                            Select Case lcwFormulario.Controls.Item(liIndice).Controls.Item(liIndice2).Controls.Item(liIndice3).GetType.Name.ToUpperInvariant
                                                 Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                     lvRet = SetDataControlsSPCtrlDetails(lcwFormulario.Controls.Item(liIndice).Controls.Item(liIndice2).Controls.Item(liIndice3), bcStrNombreTabla, bcStrNombreCampo, bcStrStoreProc)
                                                     If Not (lvRet Is Nothing) Then
@@ -77,7 +77,7 @@ Partial Module ModuloControl
                                     ' XPANDER level.
                                     Case "XPANDERLIST"
                                         For liIndice3 = 0 To lcwFormulario.Controls.Item(liIndice).Controls.Item(liIndice2).Controls.Count - 1
-                                            Select Case lcwFormulario.Controls.Item(liIndice).Controls.Item(liIndice2).Controls.Item(liIndice3).GetType.Name.ToUpper
+                                            Select Case lcwFormulario.Controls.Item(liIndice).Controls.Item(liIndice2).Controls.Item(liIndice3).GetType.Name.ToUpperInvariant
                                                 Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                     lvRet = SetDataControlsSPCtrlDetails(lcwFormulario.Controls.Item(liIndice).Controls.Item(liIndice2).Controls.Item(liIndice3), bcStrNombreTabla, bcStrNombreCampo, bcStrStoreProc)
                                                     If Not (lvRet Is Nothing) Then
@@ -87,7 +87,7 @@ Partial Module ModuloControl
                                                     End If
                                                 Case "XPANDER"
                                                     For liIndice4 = 0 To lcwFormulario.Controls.Item(liIndice).Controls.Item(liIndice2).Controls.Item(liIndice3).Controls.Count - 1
-                                                        Select Case lcwFormulario.Controls.Item(liIndice).Controls.Item(liIndice2).Controls.Item(liIndice3).Controls.Item(liIndice4).GetType.Name.ToUpper
+                                                        Select Case lcwFormulario.Controls.Item(liIndice).Controls.Item(liIndice2).Controls.Item(liIndice3).Controls.Item(liIndice4).GetType.Name.ToUpperInvariant
                                                             Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                                 lvRet = SetDataControlsSPCtrlDetails(lcwFormulario.Controls.Item(liIndice).Controls.Item(liIndice2).Controls.Item(liIndice3).Controls.Item(liIndice4), bcStrNombreTabla, bcStrNombreCampo, bcStrStoreProc)
                                                                 If Not (lvRet Is Nothing) Then
@@ -105,14 +105,14 @@ Partial Module ModuloControl
                         ' is searched, whether or not it is selected.
                         Case "TABCONTROL"
                             For liIndice2 = 0 To lcwFormulario.Controls.Item(liIndice).Controls.Count - 1
-                                Select Case lcwFormulario.Controls.Item(liIndice).Controls.Item(liIndice2).GetType.Name.ToUpper
+                                Select Case lcwFormulario.Controls.Item(liIndice).Controls.Item(liIndice2).GetType.Name.ToUpperInvariant
                                     ' Inside a page, the search covers leaves, GROUPBOX (one
                                     ' level), and XPANDER, which may hold an XPANDERLIST that in
                                     ' turn holds an XPANDER. PANEL and TABCONTROL are not searched
                                     ' inside a page.
                                     Case "TABPAGE"
                                         For liIndice3 = 0 To lcwFormulario.Controls.Item(liIndice).Controls.Item(liIndice2).Controls.Count - 1
-                                            Select Case lcwFormulario.Controls.Item(liIndice).Controls.Item(liIndice2).Controls.Item(liIndice3).GetType.Name.ToUpper
+                                            Select Case lcwFormulario.Controls.Item(liIndice).Controls.Item(liIndice2).Controls.Item(liIndice3).GetType.Name.ToUpperInvariant
                                                 Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                     lvRet = SetDataControlsSPCtrlDetails(lcwFormulario.Controls.Item(liIndice).Controls.Item(liIndice2).Controls.Item(liIndice3), bcStrNombreTabla, bcStrNombreCampo, bcStrStoreProc)
                                                     If Not (lvRet Is Nothing) Then
@@ -125,7 +125,7 @@ Partial Module ModuloControl
                                                 ' visited.
                                                 Case "GROUPBOX"
                                                     For liIndice10 = 0 To lcwFormulario.Controls.Item(liIndice).Controls.Item(liIndice2).Controls.Item(liIndice3).Controls.Count - 1
-                                                        Select Case lcwFormulario.Controls.Item(liIndice).Controls.Item(liIndice2).Controls.Item(liIndice3).Controls.Item(liIndice10).GetType.Name.ToUpper
+                                                        Select Case lcwFormulario.Controls.Item(liIndice).Controls.Item(liIndice2).Controls.Item(liIndice3).Controls.Item(liIndice10).GetType.Name.ToUpperInvariant
                                                             Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                                 lvRet = SetDataControlsSPCtrlDetails(lcwFormulario.Controls.Item(liIndice).Controls.Item(liIndice2).Controls.Item(liIndice3).Controls.Item(liIndice10), bcStrNombreTabla, bcStrNombreCampo, bcStrStoreProc)
                                                                 If Not (lvRet Is Nothing) Then
@@ -140,7 +140,7 @@ Partial Module ModuloControl
                                                 ' is six levels below the form.
                                                 Case "XPANDER"
                                                     For liIndice4 = 0 To lcwFormulario.Controls.Item(liIndice).Controls.Item(liIndice2).Controls.Item(liIndice3).Controls.Count - 1
-                                                        Select Case lcwFormulario.Controls.Item(liIndice).Controls.Item(liIndice2).Controls.Item(liIndice3).Controls.Item(liIndice4).GetType.Name.ToUpper
+                                                        Select Case lcwFormulario.Controls.Item(liIndice).Controls.Item(liIndice2).Controls.Item(liIndice3).Controls.Item(liIndice4).GetType.Name.ToUpperInvariant
                                                             Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                                 lvRet = SetDataControlsSPCtrlDetails(lcwFormulario.Controls.Item(liIndice).Controls.Item(liIndice2).Controls.Item(liIndice3).Controls.Item(liIndice4), bcStrNombreTabla, bcStrNombreCampo, bcStrStoreProc)
                                                                 If Not (lvRet Is Nothing) Then
@@ -151,7 +151,7 @@ Partial Module ModuloControl
                                                             ' Only reachable through an XPANDER on a tab page.
                                                             Case "XPANDERLIST"
                                                                 For liIndice5 = 0 To lcwFormulario.Controls.Item(liIndice).Controls.Item(liIndice2).Controls.Item(liIndice3).Controls.Item(liIndice4).Controls.Count - 1
-                                                                    Select Case lcwFormulario.Controls.Item(liIndice).Controls.Item(liIndice2).Controls.Item(liIndice3).Controls.Item(liIndice4).Controls.Item(liIndice5).GetType.Name.ToUpper
+                                                                    Select Case lcwFormulario.Controls.Item(liIndice).Controls.Item(liIndice2).Controls.Item(liIndice3).Controls.Item(liIndice4).Controls.Item(liIndice5).GetType.Name.ToUpperInvariant
                                                                         Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                                             lvRet = SetDataControlsSPCtrlDetails(lcwFormulario.Controls.Item(liIndice).Controls.Item(liIndice2).Controls.Item(liIndice3).Controls.Item(liIndice4).Controls.Item(liIndice5), bcStrNombreTabla, bcStrNombreCampo, bcStrStoreProc)
                                                                             If Not (lvRet Is Nothing) Then
@@ -163,7 +163,7 @@ Partial Module ModuloControl
                                                                         ' here is not opened.
                                                                         Case "XPANDER"
                                                                             For liIndice6 = 0 To lcwFormulario.Controls.Item(liIndice).Controls.Item(liIndice2).Controls.Item(liIndice3).Controls.Item(liIndice4).Controls.Item(liIndice5).Controls.Count - 1
-                                                                                Select Case lcwFormulario.Controls.Item(liIndice).Controls.Item(liIndice2).Controls.Item(liIndice3).Controls.Item(liIndice4).Controls.Item(liIndice5).Controls.Item(liIndice6).GetType.Name.ToUpper
+                                                                                Select Case lcwFormulario.Controls.Item(liIndice).Controls.Item(liIndice2).Controls.Item(liIndice3).Controls.Item(liIndice4).Controls.Item(liIndice5).Controls.Item(liIndice6).GetType.Name.ToUpperInvariant
                                                                                     Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                                                         lvRet = SetDataControlsSPCtrlDetails(lcwFormulario.Controls.Item(liIndice).Controls.Item(liIndice2).Controls.Item(liIndice3).Controls.Item(liIndice4).Controls.Item(liIndice5).Controls.Item(liIndice6), bcStrNombreTabla, bcStrNombreCampo, bcStrStoreProc)
                                                                                         If Not (lvRet Is Nothing) Then
@@ -185,7 +185,7 @@ Partial Module ModuloControl
                         ' TABCONTROL, PANEL or GROUPBOX. XPANDER children are not searched here.
                         Case "GROUPBOX"
                             For liIndice2 = 0 To lcwFormulario.Controls.Item(liIndice).Controls.Count - 1
-                                Select Case lcwFormulario.Controls.Item(liIndice).Controls.Item(liIndice2).GetType.Name.ToUpper
+                                Select Case lcwFormulario.Controls.Item(liIndice).Controls.Item(liIndice2).GetType.Name.ToUpperInvariant
                                     Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                         lvRet = SetDataControlsSPCtrlDetails(lcwFormulario.Controls.Item(liIndice).Controls.Item(liIndice2), bcStrNombreTabla, bcStrNombreCampo, bcStrStoreProc)
                                         If Not (lvRet Is Nothing) Then
@@ -198,10 +198,10 @@ Partial Module ModuloControl
                                     ' skipped.
                                     Case "TABCONTROL"
                                         For liIndice3 = 0 To lcwFormulario.Controls.Item(liIndice).Controls.Item(liIndice2).Controls.Count - 1
-                                            Select Case lcwFormulario.Controls.Item(liIndice).Controls.Item(liIndice2).Controls.Item(liIndice3).GetType.Name.ToUpper
+                                            Select Case lcwFormulario.Controls.Item(liIndice).Controls.Item(liIndice2).Controls.Item(liIndice3).GetType.Name.ToUpperInvariant
                                                 Case "TABPAGE"
                                                     For liIndice4 = 0 To lcwFormulario.Controls.Item(liIndice).Controls.Item(liIndice2).Controls.Item(liIndice3).Controls.Count - 1
-                                                        Select Case lcwFormulario.Controls.Item(liIndice).Controls.Item(liIndice2).Controls.Item(liIndice3).Controls.Item(liIndice4).GetType.Name.ToUpper
+                                                        Select Case lcwFormulario.Controls.Item(liIndice).Controls.Item(liIndice2).Controls.Item(liIndice3).Controls.Item(liIndice4).GetType.Name.ToUpperInvariant
                                                             Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                                 lvRet = SetDataControlsSPCtrlDetails(lcwFormulario.Controls.Item(liIndice).Controls.Item(liIndice2).Controls.Item(liIndice3).Controls.Item(liIndice4), bcStrNombreTabla, bcStrNombreCampo, bcStrStoreProc)
                                                                 If Not (lvRet Is Nothing) Then
@@ -216,7 +216,7 @@ Partial Module ModuloControl
                                     ' A Panel inside a GroupBox is searched for leaves only.
                                     Case "PANEL"
                                         For liIndice3 = 0 To lcwFormulario.Controls.Item(liIndice).Controls.Item(liIndice2).Controls.Count - 1
-                                            Select Case lcwFormulario.Controls.Item(liIndice).Controls.Item(liIndice2).Controls.Item(liIndice3).GetType.Name.ToUpper
+                                            Select Case lcwFormulario.Controls.Item(liIndice).Controls.Item(liIndice2).Controls.Item(liIndice3).GetType.Name.ToUpperInvariant
                                                 Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                     lvRet = SetDataControlsSPCtrlDetails(lcwFormulario.Controls.Item(liIndice).Controls.Item(liIndice2).Controls.Item(liIndice3), bcStrNombreTabla, bcStrNombreCampo, bcStrStoreProc)
                                                     If Not (lvRet Is Nothing) Then
@@ -229,7 +229,7 @@ Partial Module ModuloControl
                                     ' A GroupBox inside a GroupBox is searched for leaves only.
                                     Case "GROUPBOX"
                                         For liIndice3 = 0 To lcwFormulario.Controls.Item(liIndice).Controls.Item(liIndice2).Controls.Count - 1
-                                            Select Case lcwFormulario.Controls.Item(liIndice).Controls.Item(liIndice2).Controls.Item(liIndice3).GetType.Name.ToUpper
+                                            Select Case lcwFormulario.Controls.Item(liIndice).Controls.Item(liIndice2).Controls.Item(liIndice3).GetType.Name.ToUpperInvariant
                                                 Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                     lvRet = SetDataControlsSPCtrlDetails(lcwFormulario.Controls.Item(liIndice).Controls.Item(liIndice2).Controls.Item(liIndice3), bcStrNombreTabla, bcStrNombreCampo, bcStrStoreProc)
                                                     If Not (lvRet Is Nothing) Then
@@ -245,7 +245,7 @@ Partial Module ModuloControl
                         ' leaves, then one TABCONTROL, PANEL or GROUPBOX level.
                         Case "PANEL"
                             For liIndice2 = 0 To lcwFormulario.Controls.Item(liIndice).Controls.Count - 1
-                                Select Case lcwFormulario.Controls.Item(liIndice).Controls.Item(liIndice2).GetType.Name.ToUpper
+                                Select Case lcwFormulario.Controls.Item(liIndice).Controls.Item(liIndice2).GetType.Name.ToUpperInvariant
                                     Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                         lvRet = SetDataControlsSPCtrlDetails(lcwFormulario.Controls.Item(liIndice).Controls.Item(liIndice2), bcStrNombreTabla, bcStrNombreCampo, bcStrStoreProc)
                                         If Not (lvRet Is Nothing) Then
@@ -256,10 +256,10 @@ Partial Module ModuloControl
                                     ' Only leaves directly on each page are checked.
                                     Case "TABCONTROL"
                                         For liIndice3 = 0 To lcwFormulario.Controls.Item(liIndice).Controls.Item(liIndice2).Controls.Count - 1
-                                            Select Case lcwFormulario.Controls.Item(liIndice).Controls.Item(liIndice2).Controls.Item(liIndice3).GetType.Name.ToUpper
+                                            Select Case lcwFormulario.Controls.Item(liIndice).Controls.Item(liIndice2).Controls.Item(liIndice3).GetType.Name.ToUpperInvariant
                                                 Case "TABPAGE"
                                                     For liIndice4 = 0 To lcwFormulario.Controls.Item(liIndice).Controls.Item(liIndice2).Controls.Item(liIndice3).Controls.Count - 1
-                                                        Select Case lcwFormulario.Controls.Item(liIndice).Controls.Item(liIndice2).Controls.Item(liIndice3).Controls.Item(liIndice4).GetType.Name.ToUpper
+                                                        Select Case lcwFormulario.Controls.Item(liIndice).Controls.Item(liIndice2).Controls.Item(liIndice3).Controls.Item(liIndice4).GetType.Name.ToUpperInvariant
                                                             Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                                 lvRet = SetDataControlsSPCtrlDetails(lcwFormulario.Controls.Item(liIndice).Controls.Item(liIndice2).Controls.Item(liIndice3).Controls.Item(liIndice4), bcStrNombreTabla, bcStrNombreCampo, bcStrStoreProc)
                                                                 If Not (lvRet Is Nothing) Then
@@ -274,7 +274,7 @@ Partial Module ModuloControl
                                     ' A Panel inside a Panel is searched for leaves only.
                                     Case "PANEL"
                                         For liIndice3 = 0 To lcwFormulario.Controls.Item(liIndice).Controls.Item(liIndice2).Controls.Count - 1
-                                            Select Case lcwFormulario.Controls.Item(liIndice).Controls.Item(liIndice2).Controls.Item(liIndice3).GetType.Name.ToUpper
+                                            Select Case lcwFormulario.Controls.Item(liIndice).Controls.Item(liIndice2).Controls.Item(liIndice3).GetType.Name.ToUpperInvariant
                                                 Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                     lvRet = SetDataControlsSPCtrlDetails(lcwFormulario.Controls.Item(liIndice).Controls.Item(liIndice2).Controls.Item(liIndice3), bcStrNombreTabla, bcStrNombreCampo, bcStrStoreProc)
                                                     If Not (lvRet Is Nothing) Then
@@ -287,7 +287,7 @@ Partial Module ModuloControl
                                     ' A GroupBox inside a Panel is searched for leaves only.
                                     Case "GROUPBOX"
                                         For liIndice3 = 0 To lcwFormulario.Controls.Item(liIndice).Controls.Item(liIndice2).Controls.Count - 1
-                                            Select Case lcwFormulario.Controls.Item(liIndice).Controls.Item(liIndice2).Controls.Item(liIndice3).GetType.Name.ToUpper
+                                            Select Case lcwFormulario.Controls.Item(liIndice).Controls.Item(liIndice2).Controls.Item(liIndice3).GetType.Name.ToUpperInvariant
                                                 Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                     lvRet = SetDataControlsSPCtrlDetails(lcwFormulario.Controls.Item(liIndice).Controls.Item(liIndice2).Controls.Item(liIndice3), bcStrNombreTabla, bcStrNombreCampo, bcStrStoreProc)
                                                     If Not (lvRet Is Nothing) Then

@@ -22,7 +22,7 @@ Partial Module ModuloControl
             ' Dispatch uses only the simple runtime class name, upper-cased, with no namespace and
             ' no base-class check. A control whose class has any other name, even one deriving
             ' from TextBox, falls through every case and yields Nothing.
-            Select Case sddControlSelected.GetType().Name.ToUpper()
+            Select Case sddControlSelected.GetType().Name.ToUpperInvariant()
                 Case "TEXTBOX"
                     Try
                         ' And evaluates both operands, so Mid runs even when the length test

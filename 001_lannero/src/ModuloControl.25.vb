@@ -34,7 +34,7 @@ Partial Module ModuloControl
                 For i = 0 To lcwControlSel.Controls.Count - 1
                     ' Matches the exact runtime type name, so a subclass with its own name goes to
                     ' Case Else and is searched for children instead of being filled.
-                    Select Case lcwControlSel.Controls.Item(i).GetType.Name.ToUpper.Trim
+                    Select Case lcwControlSel.Controls.Item(i).GetType.Name.ToUpperInvariant.Trim
                         Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON", "LABEL"
                             lcyObjResultado = SetDataControlsCtrlDetails(lcwControlSel.Controls.Item(i), bcStrNombreTabla, bcStrNombreCampo)
                             If (Not m_lvStrNombreControlErrorCtrl Is Nothing) Then

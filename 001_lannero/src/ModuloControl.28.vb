@@ -36,7 +36,7 @@ Partial Module ModuloControl
                     ' namespace. A subclass with a different class name is not recognised, even if
                     ' it derives from one of the listed types. Upper-casing only affects how the
                     ' names below must be spelled.
-                    lcStrCntNombre = lcwFormulario.Controls(bcIntFormularioCampo).GetType().Name.ToUpper
+                    lcStrCntNombre = lcwFormulario.Controls(bcIntFormularioCampo).GetType().Name.ToUpperInvariant
 
                     Select Case lcStrCntNombre
 
@@ -72,7 +72,7 @@ Partial Module ModuloControl
                             '------------------------------------------------------------------
                             For bcIntFormularioSubCampo1 = 0 To lcwFormulario.Controls(bcIntFormularioCampo).Controls.Count - 1
 
-                                lcStrCntNombreDato = lcwFormulario.Controls(bcIntFormularioCampo).Controls(bcIntFormularioSubCampo1).GetType().Name.ToUpper
+                                lcStrCntNombreDato = lcwFormulario.Controls(bcIntFormularioCampo).Controls(bcIntFormularioSubCampo1).GetType().Name.ToUpperInvariant
 
                                 Select Case lcStrCntNombreDato
 
@@ -92,7 +92,7 @@ Partial Module ModuloControl
 
                                         For bcIntFormularioContenido1 = 0 To lcwFormulario.Controls(bcIntFormularioCampo).Controls(bcIntFormularioSubCampo1).Controls.Count - 1
 
-                                            Dim lcStrCntNombreSubDato1 As String = lcwFormulario.Controls(bcIntFormularioCampo).Controls(bcIntFormularioSubCampo1).Controls(bcIntFormularioContenido1).GetType().Name.ToUpper
+                                            Dim lcStrCntNombreSubDato1 As String = lcwFormulario.Controls(bcIntFormularioCampo).Controls(bcIntFormularioSubCampo1).Controls(bcIntFormularioContenido1).GetType().Name.ToUpperInvariant
 
                                             Select Case lcStrCntNombreSubDato1
 
@@ -116,7 +116,7 @@ Partial Module ModuloControl
 
                                         For bcStrForm_Campo3 = 0 To lcwFormulario.Controls(bcIntFormularioCampo).Controls(bcIntFormularioSubCampo1).Controls.Count - 1
 
-                                            Dim lcStrCntNombreSubDato1 As String = lcwFormulario.Controls(bcIntFormularioCampo).Controls(bcIntFormularioSubCampo1).Controls(bcStrForm_Campo3).GetType().Name.ToUpper
+                                            Dim lcStrCntNombreSubDato1 As String = lcwFormulario.Controls(bcIntFormularioCampo).Controls(bcIntFormularioSubCampo1).Controls(bcStrForm_Campo3).GetType().Name.ToUpperInvariant
 
                                             Select Case lcStrCntNombreSubDato1
 
@@ -137,7 +137,7 @@ Partial Module ModuloControl
 
                                                     For bcIntFormularioSubCampo6 = 0 To lcwFormulario.Controls(bcIntFormularioCampo).Controls(bcIntFormularioSubCampo1).Controls(bcStrForm_Campo3).Controls.Count - 1
 
-                                                        Dim lcStrCntNombreSubDato2 As String = lcwFormulario.Controls(bcIntFormularioCampo).Controls(bcIntFormularioSubCampo1).Controls(bcStrForm_Campo3).Controls(bcIntFormularioSubCampo6).GetType().Name.ToUpper
+                                                        Dim lcStrCntNombreSubDato2 As String = lcwFormulario.Controls(bcIntFormularioCampo).Controls(bcIntFormularioSubCampo1).Controls(bcStrForm_Campo3).Controls(bcIntFormularioSubCampo6).GetType().Name.ToUpperInvariant
 
                                                         Select Case lcStrCntNombreSubDato2
 
@@ -168,7 +168,7 @@ Partial Module ModuloControl
                             '------------------------------------------------------------------
                             For bcIntFormularioSubCampo1 = 0 To lcwFormulario.Controls(bcIntFormularioCampo).Controls.Count - 1
 
-                                lcStrCntNombreDato = lcwFormulario.Controls(bcIntFormularioCampo).Controls(bcIntFormularioSubCampo1).GetType().Name.ToUpper
+                                lcStrCntNombreDato = lcwFormulario.Controls(bcIntFormularioCampo).Controls(bcIntFormularioSubCampo1).GetType().Name.ToUpperInvariant
 
                                 ' Any child of the TabControl that is not a TabPage is skipped.
                                 If lcStrCntNombreDato = "TABPAGE" Then
@@ -178,7 +178,7 @@ Partial Module ModuloControl
                                     '------------------------------------------------------------------
                                     For bcIntFormularioSubCampo2 = 0 To lcwFormulario.Controls(bcIntFormularioCampo).Controls(bcIntFormularioSubCampo1).Controls.Count - 1
 
-                                        lcStrCntNombreSubDato = lcwFormulario.Controls(bcIntFormularioCampo).Controls(bcIntFormularioSubCampo1).Controls(bcIntFormularioSubCampo2).GetType().Name.ToUpper
+                                        lcStrCntNombreSubDato = lcwFormulario.Controls(bcIntFormularioCampo).Controls(bcIntFormularioSubCampo1).Controls(bcIntFormularioSubCampo2).GetType().Name.ToUpperInvariant
 
                                         Select Case lcStrCntNombreSubDato
 
@@ -198,7 +198,7 @@ Partial Module ModuloControl
                                                 '------------------------------------------------------------------
                                                 For bcIntFormularioSubCampo5 = 0 To lcwFormulario.Controls(bcIntFormularioCampo).Controls(bcIntFormularioSubCampo1).Controls(bcIntFormularioSubCampo2).Controls.Count - 1
 
-                                                    Dim lcStrCntNombreSubDato1 As String = lcwFormulario.Controls(bcIntFormularioCampo).Controls(bcIntFormularioSubCampo1).Controls(bcIntFormularioSubCampo2).Controls(bcIntFormularioSubCampo5).GetType().Name.ToUpper
+                                                    Dim lcStrCntNombreSubDato1 As String = lcwFormulario.Controls(bcIntFormularioCampo).Controls(bcIntFormularioSubCampo1).Controls(bcIntFormularioSubCampo2).Controls(bcIntFormularioSubCampo5).GetType().Name.ToUpperInvariant
 
                                                     Select Case lcStrCntNombreSubDato1
 
@@ -233,7 +233,7 @@ Partial Module ModuloControl
                             '------------------------------------------------------------------
                             For bcIntFormularioSubCampo2 = 0 To lcwFormulario.Controls(bcIntFormularioCampo).Controls.Count - 1
 
-                                lcStrCntNombreDato = lcwFormulario.Controls(bcIntFormularioCampo).Controls(bcIntFormularioSubCampo2).GetType().Name.ToUpper
+                                lcStrCntNombreDato = lcwFormulario.Controls(bcIntFormularioCampo).Controls(bcIntFormularioSubCampo2).GetType().Name.ToUpperInvariant
 
                                 Select Case lcStrCntNombreDato
 
@@ -250,7 +250,7 @@ Partial Module ModuloControl
                                         '------------------------------------------------------------------
                                         For bcIntFormularioSubCampo3 = 0 To lcwFormulario.Controls(bcIntFormularioCampo).Controls(bcIntFormularioSubCampo2).Controls.Count - 1
 
-                                            lcStrCntNombreSubDato = lcwFormulario.Controls(bcIntFormularioCampo).Controls(bcIntFormularioSubCampo2).Controls(bcIntFormularioSubCampo3).GetType().Name.ToUpper
+                                            lcStrCntNombreSubDato = lcwFormulario.Controls(bcIntFormularioCampo).Controls(bcIntFormularioSubCampo2).Controls(bcIntFormularioSubCampo3).GetType().Name.ToUpperInvariant
 
                                             ' The type name is tested here before the inner loop
                                             ' starts. That is why the loop below can reuse the
@@ -265,7 +265,7 @@ Partial Module ModuloControl
                                                     ' This overwrites the TabPage name tested above.
                                                     ' That value is no longer needed once the loop has
                                                     ' started.
-                                                    lcStrCntNombreSubDato = lcwFormulario.Controls(bcIntFormularioCampo).Controls(bcIntFormularioSubCampo2).Controls(bcIntFormularioSubCampo3).Controls(bcIntFormularioSubCampo4).GetType().Name.ToUpper
+                                                    lcStrCntNombreSubDato = lcwFormulario.Controls(bcIntFormularioCampo).Controls(bcIntFormularioSubCampo2).Controls(bcIntFormularioSubCampo3).Controls(bcIntFormularioSubCampo4).GetType().Name.ToUpperInvariant
 
                                                     Select Case lcStrCntNombreSubDato
 
@@ -291,7 +291,7 @@ Partial Module ModuloControl
                                         '------------------------------------------------------------------
                                         For bcIntFormularioSubCampo3 = 0 To lcwFormulario.Controls(bcIntFormularioCampo).Controls(bcIntFormularioSubCampo2).Controls.Count - 1
 
-                                            lcStrCntNombreSubDato = lcwFormulario.Controls(bcIntFormularioCampo).Controls(bcIntFormularioSubCampo2).Controls(bcIntFormularioSubCampo3).GetType().Name.ToUpper
+                                            lcStrCntNombreSubDato = lcwFormulario.Controls(bcIntFormularioCampo).Controls(bcIntFormularioSubCampo2).Controls(bcIntFormularioSubCampo3).GetType().Name.ToUpperInvariant
 
                                             Select Case lcStrCntNombreSubDato
 
@@ -313,7 +313,7 @@ Partial Module ModuloControl
                                         '------------------------------------------------------------------
                                         For bcIntFormularioSubCampo3 = 0 To lcwFormulario.Controls(bcIntFormularioCampo).Controls(bcIntFormularioSubCampo2).Controls.Count - 1
 
-                                            lcStrCntNombreSubDato = lcwFormulario.Controls(bcIntFormularioCampo).Controls(bcIntFormularioSubCampo2).Controls(bcIntFormularioSubCampo3).GetType().Name.ToUpper
+                                            lcStrCntNombreSubDato = lcwFormulario.Controls(bcIntFormularioCampo).Controls(bcIntFormularioSubCampo2).Controls(bcIntFormularioSubCampo3).GetType().Name.ToUpperInvariant
 
                                             Select Case lcStrCntNombreSubDato
 
@@ -341,7 +341,7 @@ Partial Module ModuloControl
                             '------------------------------------------------------------------
                             For bcIntFormularioSubCampo2 = 0 To lcwFormulario.Controls(bcIntFormularioCampo).Controls.Count - 1
 
-                                lcStrCntNombreDato = lcwFormulario.Controls(bcIntFormularioCampo).Controls(bcIntFormularioSubCampo2).GetType().Name.ToUpper
+                                lcStrCntNombreDato = lcwFormulario.Controls(bcIntFormularioCampo).Controls(bcIntFormularioSubCampo2).GetType().Name.ToUpperInvariant
 
                                 Select Case lcStrCntNombreDato
 
@@ -358,7 +358,7 @@ Partial Module ModuloControl
                                         '------------------------------------------------------------------
                                         For bcIntFormularioSubCampo3 = 0 To lcwFormulario.Controls(bcIntFormularioCampo).Controls(bcIntFormularioSubCampo2).Controls.Count - 1
 
-                                            lcStrCntNombreSubDato = lcwFormulario.Controls(bcIntFormularioCampo).Controls(bcIntFormularioSubCampo2).Controls(bcIntFormularioSubCampo3).GetType().Name.ToUpper
+                                            lcStrCntNombreSubDato = lcwFormulario.Controls(bcIntFormularioCampo).Controls(bcIntFormularioSubCampo2).Controls(bcIntFormularioSubCampo3).GetType().Name.ToUpperInvariant
 
                                             If lcStrCntNombreSubDato = "TABPAGE" Then
 
@@ -367,7 +367,7 @@ Partial Module ModuloControl
                                                 '------------------------------------------------------------------
                                                 For bcIntFormularioSubCampo4 = 0 To lcwFormulario.Controls(bcIntFormularioCampo).Controls(bcIntFormularioSubCampo2).Controls(bcIntFormularioSubCampo3).Controls.Count - 1
 
-                                                    lcStrCntNombreSubDato = lcwFormulario.Controls(bcIntFormularioCampo).Controls(bcIntFormularioSubCampo2).Controls(bcIntFormularioSubCampo3).Controls(bcIntFormularioSubCampo4).GetType().Name.ToUpper
+                                                    lcStrCntNombreSubDato = lcwFormulario.Controls(bcIntFormularioCampo).Controls(bcIntFormularioSubCampo2).Controls(bcIntFormularioSubCampo3).Controls(bcIntFormularioSubCampo4).GetType().Name.ToUpperInvariant
 
                                                     Select Case lcStrCntNombreSubDato
 
@@ -393,7 +393,7 @@ Partial Module ModuloControl
                                         '------------------------------------------------------------------
                                         For bcIntFormularioSubCampo3 = 0 To lcwFormulario.Controls(bcIntFormularioCampo).Controls(bcIntFormularioSubCampo2).Controls.Count - 1
 
-                                            lcStrCntNombreSubDato = lcwFormulario.Controls(bcIntFormularioCampo).Controls(bcIntFormularioSubCampo2).Controls(bcIntFormularioSubCampo3).GetType().Name.ToUpper
+                                            lcStrCntNombreSubDato = lcwFormulario.Controls(bcIntFormularioCampo).Controls(bcIntFormularioSubCampo2).Controls(bcIntFormularioSubCampo3).GetType().Name.ToUpperInvariant
 
                                             Select Case lcStrCntNombreSubDato
 
@@ -415,7 +415,7 @@ Partial Module ModuloControl
                                         '------------------------------------------------------------------
                                         For bcIntFormularioSubCampo3 = 0 To lcwFormulario.Controls(bcIntFormularioCampo).Controls(bcIntFormularioSubCampo2).Controls.Count - 1
 
-                                            lcStrCntNombreSubDato = lcwFormulario.Controls(bcIntFormularioCampo).Controls(bcIntFormularioSubCampo2).Controls(bcIntFormularioSubCampo3).GetType().Name.ToUpper
+                                            lcStrCntNombreSubDato = lcwFormulario.Controls(bcIntFormularioCampo).Controls(bcIntFormularioSubCampo2).Controls(bcIntFormularioSubCampo3).GetType().Name.ToUpperInvariant
 
                                             Select Case lcStrCntNombreSubDato
 

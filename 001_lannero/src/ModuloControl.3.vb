@@ -36,7 +36,7 @@ Partial Module ModuloControl
                     ' Matching uses the short type name in upper case. The test therefore ignores
                     ' namespace and letter case, but not inheritance: a class derived from TextBox
                     ' under another name falls through every Case and is skipped.
-                    Select Case lcwFormulario.Controls.Item(lnIndexPadre).GetType.Name.ToUpper
+                    Select Case lcwFormulario.Controls.Item(lnIndexPadre).GetType.Name.ToUpperInvariant
                         ' This list of input types is repeated in every Select below and must be
                         ' kept the same everywhere. It names DATAGRID, not DATAGRIDVIEW, so a
                         ' DataGridView never matches. Labels and any other unlisted type are
@@ -53,7 +53,7 @@ Partial Module ModuloControl
                         Case "XPANDER"
                             For lnIndexCtrlN = 0 To lcwFormulario.Controls.Item(lnIndexPadre).Controls.Count - 1
 
-                                Select Case lcwFormulario.Controls.Item(lnIndexPadre).Controls(lnIndexCtrlN).GetType.Name.ToUpper
+                                Select Case lcwFormulario.Controls.Item(lnIndexPadre).Controls(lnIndexCtrlN).GetType.Name.ToUpperInvariant
                                     Case Is = "TEXTBOX", "COMBOBOX", "MASKEDTEXTBOX",
                                             "DATAGRID", "DATETIMEPICKER",
                                             "CHECKBOX", "RADIOBUTTON",
@@ -65,7 +65,7 @@ Partial Module ModuloControl
                                     Case "XPANDER"
                                         For lnIndexCtrlC = 0 To lcwFormulario.Controls.Item(lnIndexPadre).Controls.Item(lnIndexCtrlN).Controls.Count - 1
 
-                                            Select Case lcwFormulario.Controls.Item(lnIndexPadre).Controls.Item(lnIndexCtrlN).Controls(lnIndexCtrlC).GetType.Name.ToUpper
+                                            Select Case lcwFormulario.Controls.Item(lnIndexPadre).Controls.Item(lnIndexCtrlN).Controls(lnIndexCtrlC).GetType.Name.ToUpperInvariant
                                                 Case Is = "TEXTBOX", "COMBOBOX", "MASKEDTEXTBOX",
                                                     "DATAGRID", "DATETIMEPICKER",
                                                     "CHECKBOX", "RADIOBUTTON",
@@ -80,7 +80,7 @@ Partial Module ModuloControl
                                     Case "XPANDERLIST"
                                         For lnIndexCtrlT = 0 To lcwFormulario.Controls.Item(lnIndexPadre).Controls.Item(lnIndexCtrlN).Controls.Count - 1
 
-                                            Select Case lcwFormulario.Controls.Item(lnIndexPadre).Controls.Item(lnIndexCtrlN).Controls(lnIndexCtrlT).GetType.Name.ToUpper
+                                            Select Case lcwFormulario.Controls.Item(lnIndexPadre).Controls.Item(lnIndexCtrlN).Controls(lnIndexCtrlT).GetType.Name.ToUpperInvariant
                                                 Case Is = "TEXTBOX", "COMBOBOX", "MASKEDTEXTBOX",
                                                     "DATAGRID", "DATETIMEPICKER",
                                                     "CHECKBOX", "RADIOBUTTON",
@@ -90,7 +90,7 @@ Partial Module ModuloControl
                                                 Case "XPANDER"
                                                     For lnIndexCtrlC = 0 To lcwFormulario.Controls.Item(lnIndexPadre).Controls.Item(lnIndexCtrlN).Controls.Item(lnIndexCtrlT).Controls.Count - 1
 
-                                                        Select Case lcwFormulario.Controls.Item(lnIndexPadre).Controls.Item(lnIndexCtrlN).Controls.Item(lnIndexCtrlT).Controls(lnIndexCtrlC).GetType.Name.ToUpper
+                                                        Select Case lcwFormulario.Controls.Item(lnIndexPadre).Controls.Item(lnIndexCtrlN).Controls.Item(lnIndexCtrlT).Controls(lnIndexCtrlC).GetType.Name.ToUpperInvariant
                                                             Case Is = "TEXTBOX", "COMBOBOX", "MASKEDTEXTBOX",
                                                             "DATAGRID", "DATETIMEPICKER",
                                                             "CHECKBOX", "RADIOBUTTON",
@@ -110,11 +110,11 @@ Partial Module ModuloControl
                         ' page is skipped.
                         Case "TABCONTROL"
                             For lnIndex = 0 To lcwFormulario.Controls.Item(lnIndexPadre).Controls.Count - 1
-                                Select Case lcwFormulario.Controls.Item(lnIndexPadre).Controls.Item(lnIndex).GetType.Name.ToUpper
+                                Select Case lcwFormulario.Controls.Item(lnIndexPadre).Controls.Item(lnIndex).GetType.Name.ToUpperInvariant
                                     Case Is = "TABPAGE"
                                         For lnIndex2 = 0 To lcwFormulario.Controls.Item(lnIndexPadre).Controls.Item(lnIndex).Controls.Count - 1
 
-                                            Select Case lcwFormulario.Controls.Item(lnIndexPadre).Controls.Item(lnIndex).Controls.Item(lnIndex2).GetType.Name.ToUpper
+                                            Select Case lcwFormulario.Controls.Item(lnIndexPadre).Controls.Item(lnIndex).Controls.Item(lnIndex2).GetType.Name.ToUpperInvariant
                                                 Case Is = "TEXTBOX", "COMBOBOX", "MASKEDTEXTBOX",
                                                     "DATAGRID", "DATETIMEPICKER",
                                                     "CHECKBOX", "RADIOBUTTON",
@@ -126,7 +126,7 @@ Partial Module ModuloControl
                                                 Case "GROUPBOX"
                                                     For lnIndexCtrlG = 0 To lcwFormulario.Controls.Item(lnIndexPadre).Controls.Item(lnIndex).Controls.Item(lnIndex2).Controls.Count - 1
 
-                                                        Select Case lcwFormulario.Controls.Item(lnIndexPadre).Controls.Item(lnIndex).Controls.Item(lnIndex2).Controls(lnIndexCtrlG).GetType.Name.ToUpper
+                                                        Select Case lcwFormulario.Controls.Item(lnIndexPadre).Controls.Item(lnIndex).Controls.Item(lnIndex2).Controls(lnIndexCtrlG).GetType.Name.ToUpperInvariant
                                                             Case Is = "TEXTBOX", "COMBOBOX", "MASKEDTEXTBOX",
                                                                 "DATAGRID", "DATETIMEPICKER",
                                                                 "CHECKBOX", "RADIOBUTTON",
@@ -144,7 +144,7 @@ Partial Module ModuloControl
                                                 Case "XPANDER"
                                                     For lnIndexCtrlC = 0 To lcwFormulario.Controls.Item(lnIndexPadre).Controls.Item(lnIndex).Controls.Item(lnIndex2).Controls.Count - 1
 
-                                                        Select Case lcwFormulario.Controls.Item(lnIndexPadre).Controls.Item(lnIndex).Controls.Item(lnIndex2).Controls(lnIndexCtrlC).GetType.Name.ToUpper
+                                                        Select Case lcwFormulario.Controls.Item(lnIndexPadre).Controls.Item(lnIndex).Controls.Item(lnIndex2).Controls(lnIndexCtrlC).GetType.Name.ToUpperInvariant
                                                             Case Is = "TEXTBOX", "COMBOBOX", "MASKEDTEXTBOX",
                                                             "DATAGRID", "DATETIMEPICKER",
                                                             "CHECKBOX", "RADIOBUTTON",
@@ -154,7 +154,7 @@ Partial Module ModuloControl
                                                             Case "XPANDERLIST"
                                                                 For lnIndexCtrlT = 0 To lcwFormulario.Controls(lnIndexPadre).Controls.Item(lnIndex).Controls.Item(lnIndex2).Controls.Item(lnIndexCtrlC).Controls.Count - 1
 
-                                                                    Select Case lcwFormulario.Controls(lnIndexPadre).Controls.Item(lnIndex).Controls.Item(lnIndex2).Controls.Item(lnIndexCtrlC).Controls.Item(lnIndexCtrlT).GetType.Name.ToUpper
+                                                                    Select Case lcwFormulario.Controls(lnIndexPadre).Controls.Item(lnIndex).Controls.Item(lnIndex2).Controls.Item(lnIndexCtrlC).Controls.Item(lnIndexCtrlT).GetType.Name.ToUpperInvariant
                                                                         Case Is = "TEXTBOX", "COMBOBOX", "MASKEDTEXTBOX",
                                                                     "DATAGRID", "DATETIMEPICKER",
                                                                     "CHECKBOX", "RADIOBUTTON",
@@ -164,7 +164,7 @@ Partial Module ModuloControl
                                                                         Case "XPANDER"
                                                                             For lnIndexCtrlP = 0 To lcwFormulario.Controls(lnIndexPadre).Controls.Item(lnIndex).Controls.Item(lnIndex2).Controls.Item(lnIndexCtrlC).Controls.Item(lnIndexCtrlT).Controls.Count - 1
 
-                                                                                Select Case lcwFormulario.Controls.Item(lnIndexPadre).Controls.Item(lnIndex).Controls.Item(lnIndex2).Controls.Item(lnIndexCtrlC).Controls.Item(lnIndexCtrlT).Controls(lnIndexCtrlP).GetType.Name.ToUpper
+                                                                                Select Case lcwFormulario.Controls.Item(lnIndexPadre).Controls.Item(lnIndex).Controls.Item(lnIndex2).Controls.Item(lnIndexCtrlC).Controls.Item(lnIndexCtrlT).Controls(lnIndexCtrlP).GetType.Name.ToUpperInvariant
                                                                                     Case Is = "TEXTBOX", "COMBOBOX", "MASKEDTEXTBOX",
                                                                                     "DATAGRID", "DATETIMEPICKER",
                                                                                     "CHECKBOX", "RADIOBUTTON",
@@ -189,7 +189,7 @@ Partial Module ModuloControl
                         Case "GROUPBOX"
                             For lnIndex = 0 To lcwFormulario.Controls.Item(lnIndexPadre).Controls.Count - 1
 
-                                Select Case lcwFormulario.Controls.Item(lnIndexPadre).Controls.Item(lnIndex).GetType.Name.ToUpper
+                                Select Case lcwFormulario.Controls.Item(lnIndexPadre).Controls.Item(lnIndex).GetType.Name.ToUpperInvariant
                                     Case Is = "TEXTBOX", "COMBOBOX", "MASKEDTEXTBOX",
                                             "DATAGRID", "DATETIMEPICKER",
                                             "CHECKBOX", "RADIOBUTTON",
@@ -199,7 +199,7 @@ Partial Module ModuloControl
                                     Case "TABCONTROL"
                                         For lnIndex2 = 0 To lcwFormulario.Controls.Item(lnIndexPadre).Controls.Item(lnIndex).Controls.Count - 1
 
-                                            Select Case lcwFormulario.Controls.Item(lnIndexPadre).Controls.Item(lnIndex).Controls.Item(lnIndex2).GetType.Name.ToUpper
+                                            Select Case lcwFormulario.Controls.Item(lnIndexPadre).Controls.Item(lnIndex).Controls.Item(lnIndex2).GetType.Name.ToUpperInvariant
                                                 ' Only direct inputs of each tab page are bound.
                                                 ' This differs from a TABCONTROL placed on the form
                                                 ' itself, where group boxes and expanders on the
@@ -207,7 +207,7 @@ Partial Module ModuloControl
                                                 Case Is = "TABPAGE"
                                                     For lnIndex3 = 0 To lcwFormulario.Controls.Item(lnIndexPadre).Controls.Item(lnIndex).Controls.Item(lnIndex2).Controls.Count - 1
 
-                                                        Select Case lcwFormulario.Controls.Item(lnIndexPadre).Controls.Item(lnIndex).Controls.Item(lnIndex2).Controls.Item(lnIndex3).GetType.Name.ToUpper
+                                                        Select Case lcwFormulario.Controls.Item(lnIndexPadre).Controls.Item(lnIndex).Controls.Item(lnIndex2).Controls.Item(lnIndex3).GetType.Name.ToUpperInvariant
                                                             Case Is = "TEXTBOX", "COMBOBOX", "MASKEDTEXTBOX",
                                                                 "DATAGRID", "DATETIMEPICKER",
                                                                 "CHECKBOX", "RADIOBUTTON",
@@ -222,7 +222,7 @@ Partial Module ModuloControl
                                     Case "PANEL"
                                         For lnIndex2 = 0 To lcwFormulario.Controls.Item(lnIndexPadre).Controls.Item(lnIndex).Controls.Count - 1
 
-                                            Select Case lcwFormulario.Controls.Item(lnIndexPadre).Controls.Item(lnIndex).Controls.Item(lnIndex2).GetType.Name.ToUpper
+                                            Select Case lcwFormulario.Controls.Item(lnIndexPadre).Controls.Item(lnIndex).Controls.Item(lnIndex2).GetType.Name.ToUpperInvariant
                                                 Case Is = "TEXTBOX", "COMBOBOX", "MASKEDTEXTBOX",
                                                         "DATAGRID", "DATETIMEPICKER",
                                                         "CHECKBOX", "RADIOBUTTON",
@@ -235,7 +235,7 @@ Partial Module ModuloControl
                                     Case "GROUPBOX"
                                         For lnIndex2 = 0 To lcwFormulario.Controls.Item(lnIndexPadre).Controls.Item(lnIndex).Controls.Count - 1
 
-                                            Select Case lcwFormulario.Controls.Item(lnIndexPadre).Controls.Item(lnIndex).Controls.Item(lnIndex2).GetType.Name.ToUpper
+                                            Select Case lcwFormulario.Controls.Item(lnIndexPadre).Controls.Item(lnIndex).Controls.Item(lnIndex2).GetType.Name.ToUpperInvariant
                                                 Case Is = "TEXTBOX", "COMBOBOX", "MASKEDTEXTBOX",
                                                         "DATAGRID", "DATETIMEPICKER",
                                                         "CHECKBOX", "RADIOBUTTON",
@@ -252,7 +252,7 @@ Partial Module ModuloControl
                         Case "PANEL"
                             For lnIndex = 0 To lcwFormulario.Controls.Item(lnIndexPadre).Controls.Count - 1
 
-                                Select Case lcwFormulario.Controls.Item(lnIndexPadre).Controls.Item(lnIndex).GetType.Name.ToUpper
+                                Select Case lcwFormulario.Controls.Item(lnIndexPadre).Controls.Item(lnIndex).GetType.Name.ToUpperInvariant
                                     Case Is = "TEXTBOX", "COMBOBOX", "MASKEDTEXTBOX",
                                             "DATAGRID", "DATETIMEPICKER",
                                             "CHECKBOX", "RADIOBUTTON",
@@ -262,11 +262,11 @@ Partial Module ModuloControl
                                     Case "TABCONTROL"
                                         For lnIndex2 = 0 To lcwFormulario.Controls.Item(lnIndexPadre).Controls.Item(lnIndex).Controls.Count - 1
 
-                                            Select Case lcwFormulario.Controls.Item(lnIndexPadre).Controls.Item(lnIndex).Controls.Item(lnIndex2).GetType.Name.ToUpper
+                                            Select Case lcwFormulario.Controls.Item(lnIndexPadre).Controls.Item(lnIndex).Controls.Item(lnIndex2).GetType.Name.ToUpperInvariant
                                                 Case Is = "TABPAGE"
                                                     For lnIndex3 = 0 To lcwFormulario.Controls.Item(lnIndexPadre).Controls.Item(lnIndex).Controls.Item(lnIndex2).Controls.Count - 1
 
-                                                        Select Case lcwFormulario.Controls.Item(lnIndexPadre).Controls.Item(lnIndex).Controls.Item(lnIndex2).Controls.Item(lnIndex3).GetType.Name.ToUpper
+                                                        Select Case lcwFormulario.Controls.Item(lnIndexPadre).Controls.Item(lnIndex).Controls.Item(lnIndex2).Controls.Item(lnIndex3).GetType.Name.ToUpperInvariant
                                                             Case Is = "TEXTBOX", "COMBOBOX", "MASKEDTEXTBOX",
                                                                 "DATAGRID", "DATETIMEPICKER",
                                                                 "CHECKBOX", "RADIOBUTTON",
@@ -281,7 +281,7 @@ Partial Module ModuloControl
                                     Case "PANEL"
                                         For lnIndex2 = 0 To lcwFormulario.Controls.Item(lnIndexPadre).Controls.Item(lnIndex).Controls.Count - 1
 
-                                            Select Case lcwFormulario.Controls.Item(lnIndexPadre).Controls.Item(lnIndex).Controls.Item(lnIndex2).GetType.Name.ToUpper
+                                            Select Case lcwFormulario.Controls.Item(lnIndexPadre).Controls.Item(lnIndex).Controls.Item(lnIndex2).GetType.Name.ToUpperInvariant
                                                 Case Is = "TEXTBOX", "COMBOBOX", "MASKEDTEXTBOX",
                                                         "DATAGRID", "DATETIMEPICKER",
                                                         "CHECKBOX", "RADIOBUTTON",
@@ -294,7 +294,7 @@ Partial Module ModuloControl
                                     Case "GROUPBOX"
                                         For lnIndex2 = 0 To lcwFormulario.Controls.Item(lnIndexPadre).Controls.Item(lnIndex).Controls.Count - 1
 
-                                            Select Case lcwFormulario.Controls.Item(lnIndexPadre).Controls.Item(lnIndex).Controls.Item(lnIndex2).GetType.Name.ToUpper
+                                            Select Case lcwFormulario.Controls.Item(lnIndexPadre).Controls.Item(lnIndex).Controls.Item(lnIndex2).GetType.Name.ToUpperInvariant
                                                 Case Is = "TEXTBOX", "COMBOBOX", "MASKEDTEXTBOX",
                                                         "DATAGRID", "DATETIMEPICKER",
                                                         "CHECKBOX", "RADIOBUTTON",

@@ -16,7 +16,7 @@ Partial Module ModuloControl
                 For lnI = 0 To lcwControlSel.Controls.Count - 1
                     ' Matches the runtime type's own name, so a subclass named differently is not
                     ' treated as a listed control and is walked like a container.
-                    Select Case lcwControlSel.Controls(lnI).GetType.Name.ToUpper.Trim
+                    Select Case lcwControlSel.Controls(lnI).GetType.Name.ToUpperInvariant.Trim
                         Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON", "LABEL"
                             lcwControlLop = SetKeyTableCtrlDetail(lcwControlSel.Controls(lnI), bcStrTipoKey)
                             If lcwControlLop Is Nothing Then

@@ -22,7 +22,7 @@ Partial Module ModuloControl
                 ' form is never visited.
                 For m1 = 0 To liLimite - 1 'Comenzar a revisar desde el primer elemento del formulario hasta el último
                     'Buscar en los controles del formulario elementos de control de datos.
-                    Select Case lcwFormulario.Controls(m1).GetType.Name.ToUpper()
+                    Select Case lcwFormulario.Controls(m1).GetType.Name.ToUpperInvariant()
                         Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                             ' The key type is passed through unchanged. This routine does not
                             ' check that it is "N", "C" or "T".
@@ -38,7 +38,7 @@ Partial Module ModuloControl
                         ' XpanderList.
                         Case "XPANDER"
                             For m2 = 0 To lcwFormulario.Controls(m1).Controls.Count - 1
-                                Select Case lcwFormulario.Controls(m1).Controls(m2).GetType.Name.ToUpper()
+                                Select Case lcwFormulario.Controls(m1).Controls(m2).GetType.Name.ToUpperInvariant()
                                     Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                         lcResultado = SetKeyTableCtrlDetail(lcwFormulario.Controls(m1).Controls(m2), bcStrTipoKey)
                                         If Trim(lcResultado) <> "-1" Then
@@ -49,7 +49,7 @@ Partial Module ModuloControl
                                     Case "XPANDER"
                                         'Xpander dentro de xpander
                                         For m3 = 0 To lcwFormulario.Controls(m1).Controls(m2).Controls.Count - 1
-                                            Select Case lcwFormulario.Controls(m1).Controls(m2).Controls(m3).GetType.Name.ToUpper()
+                                            Select Case lcwFormulario.Controls(m1).Controls(m2).Controls(m3).GetType.Name.ToUpperInvariant()
                                                 Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                     lcResultado = SetKeyTableCtrlDetail(lcwFormulario.Controls(m1).Controls(m2).Controls(m3), bcStrTipoKey)
                                                     If Trim(lcResultado) <> "-1" Then
@@ -63,7 +63,7 @@ Partial Module ModuloControl
                                     Case "XPANDERLIST"
                                         'Xpander dentro de xpander list anidado en Xpander
                                         For m2A = 0 To lcwFormulario.Controls(m1).Controls(m2).Controls.Count - 1
-                                            Select Case lcwFormulario.Controls(m1).Controls(m2).Controls(m2A).GetType.Name.ToUpper()
+                                            Select Case lcwFormulario.Controls(m1).Controls(m2).Controls(m2A).GetType.Name.ToUpperInvariant()
                                                 Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                     lcResultado = SetKeyTableCtrlDetail(lcwFormulario.Controls(m1).Controls(m2).Controls(m2A), bcStrTipoKey)
                                                     If Trim(lcResultado) <> "-1" Then
@@ -73,7 +73,7 @@ Partial Module ModuloControl
                                                     ' Deepest Xpander path. Only its direct fields are
                                                     ' checked.
                                                     For m2B = 0 To lcwFormulario.Controls(m1).Controls(m2).Controls(m2A).Controls.Count - 1
-                                                        Select Case lcwFormulario.Controls(m1).Controls(m2).Controls(m2A).Controls(m2B).GetType.Name.ToUpper()
+                                                        Select Case lcwFormulario.Controls(m1).Controls(m2).Controls(m2A).Controls(m2B).GetType.Name.ToUpperInvariant()
                                                             Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                                 lcResultado = SetKeyTableCtrlDetail(lcwFormulario.Controls(m1).Controls(m2).Controls(m2A).Controls(m2B), bcStrTipoKey)
                                                                 If Trim(lcResultado) <> "-1" Then
@@ -89,13 +89,13 @@ Partial Module ModuloControl
                         ' is TabPage are searched.
                         Case "TABCONTROL"
                             For m2 = 0 To lcwFormulario.Controls(m1).Controls.Count - 1
-                                Select Case lcwFormulario.Controls(m1).Controls(m2).GetType.Name.ToUpper()
+                                Select Case lcwFormulario.Controls(m1).Controls(m2).GetType.Name.ToUpperInvariant()
                                     Case "TABPAGE"
                                         For m3 = 0 To lcwFormulario.Controls(m1).Controls(m2).Controls.Count - 1
                                             ' Inside a tab page, fields and GroupBoxes are
                                             ' checked. Panels and other containers on the page are
                                             ' skipped.
-                                            Select Case lcwFormulario.Controls(m1).Controls(m2).Controls(m3).GetType.Name.ToUpper()
+                                            Select Case lcwFormulario.Controls(m1).Controls(m2).Controls(m3).GetType.Name.ToUpperInvariant()
                                                 Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                     lcResultado = SetKeyTableCtrlDetail(lcwFormulario.Controls(m1).Controls(m2).Controls(m3), bcStrTipoKey)
                                                     If Trim(lcResultado) <> "-1" Then
@@ -106,7 +106,7 @@ Partial Module ModuloControl
                                                 Case "GROUPBOX"
                                                     'GROUPBOX DENTRO DE TABCONTROL
                                                     For m4 = 0 To lcwFormulario.Controls(m1).Controls(m2).Controls(m3).Controls.Count - 1
-                                                        Select Case lcwFormulario.Controls(m1).Controls(m2).Controls(m3).Controls(m4).GetType.Name.ToUpper()
+                                                        Select Case lcwFormulario.Controls(m1).Controls(m2).Controls(m3).Controls(m4).GetType.Name.ToUpperInvariant()
                                                             Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                                 lcResultado = SetKeyTableCtrlDetail(lcwFormulario.Controls(m1).Controls(m2).Controls(m3).Controls(m4), bcStrTipoKey)
                                                                 If Trim(lcResultado) <> "-1" Then
@@ -122,7 +122,7 @@ Partial Module ModuloControl
                         ' TabControl, Panel or GroupBox.
                         Case "GROUPBOX"
                             For m2A = 0 To lcwFormulario.Controls(m1).Controls.Count - 1
-                                Select Case lcwFormulario.Controls(m1).Controls(m2A).GetType.Name.ToUpper()
+                                Select Case lcwFormulario.Controls(m1).Controls(m2A).GetType.Name.ToUpperInvariant()
                                     Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                         lcResultado = SetKeyTableCtrlDetail(lcwFormulario.Controls(m1).Controls(m2A), bcStrTipoKey)
                                         If Trim(lcResultado) <> "-1" Then
@@ -133,10 +133,10 @@ Partial Module ModuloControl
                                     Case "TABCONTROL"
                                         'Tabcontrol dentro de Groupbox
                                         For m2B = 0 To lcwFormulario.Controls(m1).Controls(m2A).Controls.Count - 1
-                                            Select Case lcwFormulario.Controls(m1).Controls(m2A).Controls(m2B).GetType.Name.ToUpper()
+                                            Select Case lcwFormulario.Controls(m1).Controls(m2A).Controls(m2B).GetType.Name.ToUpperInvariant()
                                                 Case "TABPAGE"
                                                     For m2C = 0 To lcwFormulario.Controls(m1).Controls(m2A).Controls(m2B).Controls.Count - 1
-                                                        Select Case lcwFormulario.Controls(m1).Controls(m2A).Controls(m2B).Controls(m2C).GetType.Name.ToUpper()
+                                                        Select Case lcwFormulario.Controls(m1).Controls(m2A).Controls(m2B).Controls(m2C).GetType.Name.ToUpperInvariant()
                                                             Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                                 lcResultado = SetKeyTableCtrlDetail(lcwFormulario.Controls(m1).Controls(m2A).Controls(m2B).Controls(m2C), bcStrTipoKey)
                                                                 If Trim(lcResultado) <> "-1" Then
@@ -150,7 +150,7 @@ Partial Module ModuloControl
                                     Case "PANEL"
                                         'Panel dentro de Groupbox
                                         For m2B = 0 To lcwFormulario.Controls(m1).Controls(m2A).Controls.Count - 1
-                                            Select Case lcwFormulario.Controls(m1).Controls(m2A).Controls(m2B).GetType.Name.ToUpper()
+                                            Select Case lcwFormulario.Controls(m1).Controls(m2A).Controls(m2B).GetType.Name.ToUpperInvariant()
                                                 Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                     lcResultado = SetKeyTableCtrlDetail(lcwFormulario.Controls(m1).Controls(m2A).Controls(m2B), bcStrTipoKey)
                                                     If Trim(lcResultado) <> "-1" Then
@@ -163,7 +163,7 @@ Partial Module ModuloControl
                                     Case "GROUPBOX"
                                         'Groupbox dentro de Groupbox
                                         For m2B = 0 To lcwFormulario.Controls(m1).Controls(m2A).Controls.Count - 1
-                                            Select Case lcwFormulario.Controls(m1).Controls(m2A).Controls(m2B).GetType.Name.ToUpper()
+                                            Select Case lcwFormulario.Controls(m1).Controls(m2A).Controls(m2B).GetType.Name.ToUpperInvariant()
                                                 Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                     lcResultado = SetKeyTableCtrlDetail(lcwFormulario.Controls(m1).Controls(m2A).Controls(m2B), bcStrTipoKey)
                                                     If Trim(lcResultado) <> "-1" Then
@@ -177,7 +177,7 @@ Partial Module ModuloControl
                         ' TabControl, Panel or GroupBox.
                         Case "PANEL"
                             For m2 = 0 To lcwFormulario.Controls(m1).Controls.Count - 1
-                                Select Case lcwFormulario.Controls(m1).Controls(m2).GetType.Name.ToUpper()
+                                Select Case lcwFormulario.Controls(m1).Controls(m2).GetType.Name.ToUpperInvariant()
                                     Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                         lcResultado = SetKeyTableCtrlDetail(lcwFormulario.Controls(m1).Controls(m2), bcStrTipoKey)
                                         If Trim(lcResultado) <> "-1" Then
@@ -188,10 +188,10 @@ Partial Module ModuloControl
                                     Case "TABCONTROL"
                                         'TabControl dentro de Panel
                                         For m2A = 0 To lcwFormulario.Controls(m1).Controls(m2).Controls.Count - 1
-                                            Select Case lcwFormulario.Controls(m1).Controls(m2).Controls(m2A).GetType.Name.ToUpper()
+                                            Select Case lcwFormulario.Controls(m1).Controls(m2).Controls(m2A).GetType.Name.ToUpperInvariant()
                                                 Case "TABPAGE"
                                                     For m2B = 0 To lcwFormulario.Controls(m1).Controls(m2).Controls(m2A).Controls.Count - 1
-                                                        Select Case lcwFormulario.Controls(m1).Controls(m2).Controls(m2A).Controls(m2B).GetType.Name.ToUpper()
+                                                        Select Case lcwFormulario.Controls(m1).Controls(m2).Controls(m2A).Controls(m2B).GetType.Name.ToUpperInvariant()
                                                             Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                                 lcResultado = SetKeyTableCtrlDetail(lcwFormulario.Controls(m1).Controls(m2).Controls(m2A).Controls(m2B), bcStrTipoKey)
                                                                 If Trim(lcResultado) <> "-1" Then
@@ -205,7 +205,7 @@ Partial Module ModuloControl
                                     Case "PANEL"
                                         'Panel dentro de Panel
                                         For m2A = 0 To lcwFormulario.Controls(m1).Controls(m2).Controls.Count - 1
-                                            Select Case lcwFormulario.Controls(m1).Controls(m2).Controls(m2A).GetType.Name.ToUpper()
+                                            Select Case lcwFormulario.Controls(m1).Controls(m2).Controls(m2A).GetType.Name.ToUpperInvariant()
                                                 Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                     lcResultado = SetKeyTableCtrlDetail(lcwFormulario.Controls(m1).Controls(m2).Controls(m2A), bcStrTipoKey)
                                                     If Trim(lcResultado) <> "-1" Then
@@ -217,7 +217,7 @@ Partial Module ModuloControl
                                     Case "GROUPBOX"
                                         'Groupbox dentro de Panel
                                         For m2A = 0 To lcwFormulario.Controls(m1).Controls(m2).Controls.Count - 1
-                                            Select Case lcwFormulario.Controls(m1).Controls(m2).Controls(m2A).GetType.Name.ToUpper()
+                                            Select Case lcwFormulario.Controls(m1).Controls(m2).Controls(m2A).GetType.Name.ToUpperInvariant()
                                                 Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                     lcResultado = SetKeyTableCtrlDetail(lcwFormulario.Controls(m1).Controls(m2).Controls(m2A), bcStrTipoKey)
                                                     If Trim(lcResultado) <> "-1" Then

@@ -25,7 +25,7 @@ Partial Module ModuloControl
             ' Name is the runtime class name without namespace, uppercased so the match ignores
             ' case. A class derived from a listed control but with its own name matches no Case
             ' and gets "-1". VB Case blocks never fall through, so only one block runs per call.
-            Select Case skdControlSelected.GetType.Name.ToUpper
+            Select Case skdControlSelected.GetType.Name.ToUpperInvariant
                 Case "TEXTBOX"
                     Try
                         ' The length test keeps the count given to Right below at 1 or more. Mid

@@ -31,7 +31,7 @@ Module ModuloControl
 
                 ' Matching uses the exact runtime class name. A subclass of TextBox, a
                 ' DataGridView or any other differently named type matches no Case and is skipped.
-                Select Case lcwFormulario.Controls(liI_I).GetType.Name.ToUpper
+                Select Case lcwFormulario.Controls(liI_I).GetType.Name.ToUpperInvariant
 
                     ' This list of input types is repeated in every branch below. A type added to
                     ' only some copies is searched only along those paths.
@@ -53,7 +53,7 @@ Module ModuloControl
                     Case "XPANDER"
 
                         For liI_M = 0 To lcwFormulario.Controls(liI_I).Controls.Count - 1
-                            Select Case lcwFormulario.Controls(liI_I).Controls(liI_M).GetType.Name.ToUpper
+                            Select Case lcwFormulario.Controls(liI_I).Controls(liI_M).GetType.Name.ToUpperInvariant
 
                                 Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                     lcStrValorKey = SetValueKeyTableCtrlDetail(lcwFormulario.Controls(liI_I).Controls(liI_M), bcStrTipoKey)
@@ -68,7 +68,7 @@ Module ModuloControl
 
                                 Case "XPANDER"
                                     For liI_N = 0 To lcwFormulario.Controls(liI_I).Controls(liI_M).Controls.Count - 1
-                                        Select Case lcwFormulario.Controls(liI_I).Controls(liI_M).Controls(liI_N).GetType.Name.ToUpper
+                                        Select Case lcwFormulario.Controls(liI_I).Controls(liI_M).Controls(liI_N).GetType.Name.ToUpperInvariant
 
                                             Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                 lcStrValorKey = SetValueKeyTableCtrlDetail(lcwFormulario.Controls(liI_I).Controls(liI_M).Controls(liI_N), bcStrTipoKey)
@@ -85,7 +85,7 @@ Module ModuloControl
                                 ' inside a top-level Xpander.
                                 Case "XPANDERLIST"
                                     For liI_O = 0 To lcwFormulario.Controls(liI_I).Controls(liI_M).Controls.Count - 1
-                                        Select Case lcwFormulario.Controls(liI_I).Controls(liI_M).Controls(liI_O).GetType.Name.ToUpper
+                                        Select Case lcwFormulario.Controls(liI_I).Controls(liI_M).Controls(liI_O).GetType.Name.ToUpperInvariant
 
                                             Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                 lcStrValorKey = SetValueKeyTableCtrlDetail(lcwFormulario.Controls(liI_I).Controls(liI_M).Controls(liI_O), bcStrTipoKey)
@@ -100,7 +100,7 @@ Module ModuloControl
                                                 ' runs inside the liI_N loop of the Xpander branch
                                                 ' above.
                                                 For liI_N = 0 To lcwFormulario.Controls(liI_I).Controls(liI_M).Controls(liI_O).Controls.Count - 1
-                                                    Select Case lcwFormulario.Controls(liI_I).Controls(liI_M).Controls(liI_O).Controls(liI_N).GetType.Name.ToUpper
+                                                    Select Case lcwFormulario.Controls(liI_I).Controls(liI_M).Controls(liI_O).Controls(liI_N).GetType.Name.ToUpperInvariant
 
                                                         Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                             lcStrValorKey = SetValueKeyTableCtrlDetail(lcwFormulario.Controls(liI_I).Controls(liI_M).Controls(liI_O).Controls(liI_N), bcStrTipoKey)
@@ -130,9 +130,9 @@ Module ModuloControl
                     Case "TABCONTROL"
 
                         For liI_J = 0 To lcwFormulario.Controls(liI_I).Controls.Count - 1
-                            If lcwFormulario.Controls(liI_I).Controls(liI_J).GetType.Name.ToUpper = "TABPAGE" Then
+                            If lcwFormulario.Controls(liI_I).Controls(liI_J).GetType.Name.ToUpperInvariant = "TABPAGE" Then
                                 For liI_K = 0 To lcwFormulario.Controls(liI_I).Controls(liI_J).Controls.Count - 1
-                                    Select Case lcwFormulario.Controls(liI_I).Controls(liI_J).Controls(liI_K).GetType.Name.ToUpper
+                                    Select Case lcwFormulario.Controls(liI_I).Controls(liI_J).Controls(liI_K).GetType.Name.ToUpperInvariant
                                         Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                             lcStrValorKey = SetValueKeyTableCtrlDetail(lcwFormulario.Controls(liI_I).Controls(liI_J).Controls(liI_K), bcStrTipoKey)
                                             If lcStrValorKey.Trim = "-1" Then
@@ -145,7 +145,7 @@ Module ModuloControl
                                         ' only. A Panel or TabControl inside it is not entered.
                                         Case "GROUPBOX"
                                             For liI_L = 0 To lcwFormulario.Controls(liI_I).Controls(liI_J).Controls(liI_K).Controls.Count - 1
-                                                Select Case lcwFormulario.Controls(liI_I).Controls(liI_J).Controls(liI_K).Controls(liI_L).GetType.Name.ToUpper
+                                                Select Case lcwFormulario.Controls(liI_I).Controls(liI_J).Controls(liI_K).Controls(liI_L).GetType.Name.ToUpperInvariant
 
                                                     Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                         lcStrValorKey = SetValueKeyTableCtrlDetail(lcwFormulario.Controls(liI_I).Controls(liI_J).Controls(liI_K).Controls(liI_L), bcStrTipoKey)
@@ -168,7 +168,7 @@ Module ModuloControl
                     Case "GROUPBOX"
 
                         For liI_H = 0 To lcwFormulario.Controls(liI_I).Controls.Count - 1
-                            Select Case lcwFormulario.Controls(liI_I).Controls(liI_H).GetType.Name.ToUpper
+                            Select Case lcwFormulario.Controls(liI_I).Controls(liI_H).GetType.Name.ToUpperInvariant
 
                                 Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                     lcStrValorKey = SetValueKeyTableCtrlDetail(lcwFormulario.Controls(liI_I).Controls(liI_H), bcStrTipoKey)
@@ -182,9 +182,9 @@ Module ModuloControl
                                 ' use them run only in other top-level branches.
                                 Case "TABCONTROL"
                                     For liI_K = 0 To lcwFormulario.Controls(liI_I).Controls(liI_H).Controls.Count - 1
-                                        If lcwFormulario.Controls(liI_I).Controls(liI_H).Controls(liI_K).GetType.Name.ToUpper = "TABPAGE" Then
+                                        If lcwFormulario.Controls(liI_I).Controls(liI_H).Controls(liI_K).GetType.Name.ToUpperInvariant = "TABPAGE" Then
                                             For liI_L = 0 To lcwFormulario.Controls(liI_I).Controls(liI_H).Controls(liI_K).Controls.Count - 1
-                                                Select Case lcwFormulario.Controls(liI_I).Controls(liI_H).Controls(liI_K).Controls(liI_L).GetType.Name.ToUpper
+                                                Select Case lcwFormulario.Controls(liI_I).Controls(liI_H).Controls(liI_K).Controls(liI_L).GetType.Name.ToUpperInvariant
                                                     Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                         lcStrValorKey = SetValueKeyTableCtrlDetail(lcwFormulario.Controls(liI_I).Controls(liI_H).Controls(liI_K).Controls(liI_L), bcStrTipoKey)
                                                         If lcStrValorKey.Trim = "-1" Then
@@ -200,7 +200,7 @@ Module ModuloControl
 
                                 Case "PANEL"
                                     For liI_K = 0 To lcwFormulario.Controls(liI_I).Controls(liI_H).Controls.Count - 1
-                                        Select Case lcwFormulario.Controls(liI_I).Controls(liI_H).Controls(liI_K).GetType.Name.ToUpper
+                                        Select Case lcwFormulario.Controls(liI_I).Controls(liI_H).Controls(liI_K).GetType.Name.ToUpperInvariant
                                             Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                 lcStrValorKey = SetValueKeyTableCtrlDetail(lcwFormulario.Controls(liI_I).Controls(liI_H).Controls(liI_K), bcStrTipoKey)
                                                 If lcStrValorKey.Trim = "-1" Then
@@ -226,7 +226,7 @@ Module ModuloControl
 
                         For liI_H = 0 To lcwFormulario.Controls(liI_I).Controls.Count - 1
 
-                            Select Case lcwFormulario.Controls(liI_I).Controls(liI_H).GetType.Name.ToUpper
+                            Select Case lcwFormulario.Controls(liI_I).Controls(liI_H).GetType.Name.ToUpperInvariant
 
                                 Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                     lcStrValorKey = SetValueKeyTableCtrlDetail(lcwFormulario.Controls(liI_I).Controls(liI_H), bcStrTipoKey)
@@ -238,9 +238,9 @@ Module ModuloControl
 
                                 Case "TABCONTROL"
                                     For liI_K = 0 To lcwFormulario.Controls(liI_I).Controls(liI_H).Controls.Count - 1
-                                        If lcwFormulario.Controls(liI_I).Controls(liI_H).Controls(liI_K).GetType.Name.ToUpper = "TABPAGE" Then
+                                        If lcwFormulario.Controls(liI_I).Controls(liI_H).Controls(liI_K).GetType.Name.ToUpperInvariant = "TABPAGE" Then
                                             For liI_L = 0 To lcwFormulario.Controls(liI_I).Controls(liI_H).Controls(liI_K).Controls.Count - 1
-                                                Select Case lcwFormulario.Controls(liI_I).Controls(liI_H).Controls(liI_K).Controls(liI_L).GetType.Name.ToUpper
+                                                Select Case lcwFormulario.Controls(liI_I).Controls(liI_H).Controls(liI_K).Controls(liI_L).GetType.Name.ToUpperInvariant
 
                                                     Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                         lcStrValorKey = SetValueKeyTableCtrlDetail(lcwFormulario.Controls(liI_I).Controls(liI_H).Controls(liI_K).Controls(liI_L), bcStrTipoKey)
@@ -257,7 +257,7 @@ Module ModuloControl
 
                                 Case "PANEL"
                                     For liI_K = 0 To lcwFormulario.Controls(liI_I).Controls(liI_H).Controls.Count - 1
-                                        Select Case lcwFormulario.Controls(liI_I).Controls(liI_H).Controls(liI_K).GetType.Name.ToUpper
+                                        Select Case lcwFormulario.Controls(liI_I).Controls(liI_H).Controls(liI_K).GetType.Name.ToUpperInvariant
                                             Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                 lcStrValorKey = SetValueKeyTableCtrlDetail(lcwFormulario.Controls(liI_I).Controls(liI_H).Controls(liI_K), bcStrTipoKey)
                                                 If lcStrValorKey.Trim = "-1" Then
@@ -271,7 +271,7 @@ Module ModuloControl
 
                                 Case "GROUPBOX"
                                     For liI_K = 0 To lcwFormulario.Controls(liI_I).Controls(liI_H).Controls.Count - 1
-                                        Select Case lcwFormulario.Controls(liI_I).Controls(liI_H).Controls(liI_K).GetType.Name.ToUpper
+                                        Select Case lcwFormulario.Controls(liI_I).Controls(liI_H).Controls(liI_K).GetType.Name.ToUpperInvariant
                                             Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                 lcStrValorKey = SetValueKeyTableCtrlDetail(lcwFormulario.Controls(liI_I).Controls(liI_H).Controls(liI_K), bcStrTipoKey)
                                                 If lcStrValorKey.Trim = "-1" Then

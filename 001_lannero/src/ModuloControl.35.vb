@@ -17,7 +17,7 @@ Partial Module ModuloControl
                 For liCout = 0 To lcwControlSel.Controls.Count - 1
                     ' Matching is on the exact class name, so a control whose class has any other
                     ' name is searched as a container instead.
-                    Select Case lcwControlSel.Controls(liCout).GetType().Name.ToUpper.Trim
+                    Select Case lcwControlSel.Controls(liCout).GetType().Name.ToUpperInvariant.Trim
                         Case "TEXTBOX", "COMBOBOX", "MASKEDTEXTBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON", "LABEL"
                             lcrsult = CheckIfControlReadyCtrlDetail(lcwControlSel.Controls(liCout))
                             If Not lcrsult Is Nothing Then
@@ -52,7 +52,7 @@ Partial Module ModuloControl
 
             If lcwControlSel.Controls.Count > 0 Then
                 For liCout = 0 To lcwControlSel.Controls.Count - 1
-                    Select Case lcwControlSel.Controls(liCout).GetType().Name.ToUpper.Trim
+                    Select Case lcwControlSel.Controls(liCout).GetType().Name.ToUpperInvariant.Trim
                         Case "TEXTBOX", "COMBOBOX", "MASKEDTEXTBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON", "LABEL"
                             ' Color equality also compares how the color was made, so only fields
                             ' set to Color.OrangeRed itself turn white.

@@ -19,7 +19,7 @@ Module ModuloControl
             Dim txtType As String
             ' Matches the short class name only, ignoring namespace and case. A subclass with its
             ' own name matches no case and is left as is.
-            txtType = scdControlSelected.GetType.Name.ToUpper
+            txtType = scdControlSelected.GetType.Name.ToUpperInvariant
 
             Select Case txtType
                 Case "TEXTBOX"
@@ -176,7 +176,7 @@ Module ModuloControl
             If lcwControlSel.Controls.Count > 0 Then
                 For i As Integer = 0 To lcwControlSel.Controls.Count - 1
                     Dim tiposalvet As String
-                    tiposalvet = lcwControlSel.Controls(i).GetType.Name.ToUpper.Trim
+                    tiposalvet = lcwControlSel.Controls(i).GetType.Name.ToUpperInvariant.Trim
                     Select Case tiposalvet
                         ' Only these types are handed to SetearControlesCtrlDetail. It has no case
                         ' for MASKEDTEXTBOX or LABEL, so those keep their current state.

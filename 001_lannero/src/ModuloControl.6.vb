@@ -225,7 +225,7 @@ Partial Module ModuloControl
       Try
          If lcwControlSel.Controls.Count > 0 Then
             For lvCnt As Integer = 0 To lcwControlSel.Controls.Count - 1
-               Select Case lcwControlSel.Controls(lvCnt).GetType().Name.ToUpper.Trim
+               Select Case lcwControlSel.Controls(lvCnt).GetType().Name.ToUpperInvariant.Trim
                   ' Only these type names are cleared directly. LABEL matches no case in
                   ' ClearControlsCtrlDetails, so labels keep their text and are not searched for
                   ' children.

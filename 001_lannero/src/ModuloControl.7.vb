@@ -38,13 +38,13 @@ Partial Module ModuloControl
                         Case "XPANDER"
                             For idxExp = 0 To wformulario.Controls(i).Controls.Count - 1
                                 Dim nombrecontrolj As String = wformulario.Controls(i).Controls(idxExp).Name
-                                Select Case wformulario.Controls(i).Controls(idxExp).GetType.Name.ToUpper
+                                Select Case wformulario.Controls(i).Controls(idxExp).GetType.Name.ToUpperInvariant
                                     Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                         ClearControlsCtrlDetails(wformulario.Controls(i).Controls(idxExp))
                                     Case "XPANDER"
                                         For idxSub = 0 To wformulario.Controls(i).Controls(idxExp).Controls.Count - 1
                                             Dim nombrecontrolk As String = wformulario.Controls(i).Controls(idxExp).Controls(idxSub).Name
-                                            Select Case wformulario.Controls(i).Controls(idxExp).Controls(idxSub).GetType.Name.ToUpper
+                                            Select Case wformulario.Controls(i).Controls(idxExp).Controls(idxSub).GetType.Name.ToUpperInvariant
                                                 Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                     ClearControlsCtrlDetails(wformulario.Controls(i).Controls(idxExp).Controls(idxSub))
                                             End Select
@@ -54,13 +54,13 @@ Partial Module ModuloControl
                                     Case "XPANDERLIST"
                                         For idxLista = 0 To wformulario.Controls(i).Controls(idxExp).Controls.Count - 1
                                             Dim nombrecontrolk As String = wformulario.Controls(i).Controls(idxExp).Controls(idxLista).Name
-                                            Select Case wformulario.Controls(i).Controls(idxExp).Controls(idxLista).GetType.Name.ToUpper
+                                            Select Case wformulario.Controls(i).Controls(idxExp).Controls(idxLista).GetType.Name.ToUpperInvariant
                                                 Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                     ClearControlsCtrlDetails(wformulario.Controls(i).Controls(idxExp).Controls(idxLista))
                                                 Case "XPANDER"
                                                     For m = 0 To wformulario.Controls(i).Controls(idxExp).Controls(idxLista).Controls.Count - 1
                                                         Dim nombrecontrolm As String = wformulario.Controls(i).Controls(idxExp).Controls(idxLista).Controls(m).Name
-                                                        Select Case wformulario.Controls(i).Controls(idxExp).Controls(idxLista).Controls(m).GetType.Name.ToUpper
+                                                        Select Case wformulario.Controls(i).Controls(idxExp).Controls(idxLista).Controls(m).GetType.Name.ToUpperInvariant
                                                             Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                                 ClearControlsCtrlDetails(wformulario.Controls(i).Controls(idxExp).Controls(idxLista).Controls(m))
                                                         End Select
@@ -75,11 +75,11 @@ Partial Module ModuloControl
                         Case "TABCONTROL"
                             For j = 0 To wformulario.Controls(i).Controls.Count - 1
                                 Dim nombrecontrolj As String = wformulario.Controls(i).Controls(j).Name
-                                Select Case wformulario.Controls(i).Controls(j).GetType.Name.ToUpper
+                                Select Case wformulario.Controls(i).Controls(j).GetType.Name.ToUpperInvariant
                                     Case "TABPAGE"
                                         For k = 0 To wformulario.Controls(i).Controls(j).Controls.Count - 1
                                             Dim nombrecontrolk As String = wformulario.Controls(i).Controls(j).Controls(k).Name
-                                            Select Case wformulario.Controls(i).Controls(j).Controls(k).GetType.Name.ToUpper
+                                            Select Case wformulario.Controls(i).Controls(j).Controls(k).GetType.Name.ToUpperInvariant
                                                 Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                     ClearControlsCtrlDetails(wformulario.Controls(i).Controls(j).Controls(k))
                                                 ' A GroupBox on a tab page is opened one level, and
@@ -87,7 +87,7 @@ Partial Module ModuloControl
                                                 Case "GROUPBOX"
                                                     For contador = 0 To wformulario.Controls(i).Controls(j).Controls(k).Controls.Count - 1
                                                         Dim nombrecontrolcontador As String = wformulario.Controls(i).Controls(j).Controls(k).Controls(contador).Name
-                                                        Select Case wformulario.Controls(i).Controls(j).Controls(k).Controls(contador).GetType.Name.ToUpper
+                                                        Select Case wformulario.Controls(i).Controls(j).Controls(k).Controls(contador).GetType.Name.ToUpperInvariant
                                                             Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                                 ClearControlsCtrlDetails(wformulario.Controls(i).Controls(j).Controls(k).Controls(contador))
                                                         End Select
@@ -99,13 +99,13 @@ Partial Module ModuloControl
                                                 Case "XPANDER"
                                                     For m = 0 To wformulario.Controls(i).Controls(j).Controls(k).Controls.Count - 1
                                                         Dim nombrecontrolm As String = wformulario.Controls(i).Controls(j).Controls(k).Controls(m).Name
-                                                        Select Case wformulario.Controls(i).Controls(j).Controls(k).Controls(m).GetType.Name.ToUpper
+                                                        Select Case wformulario.Controls(i).Controls(j).Controls(k).Controls(m).GetType.Name.ToUpperInvariant
                                                             Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                                 ClearControlsCtrlDetails(wformulario.Controls(i).Controls(j).Controls(k).Controls(m))
                                                             Case "XPANDER"
                                                                 For idxHijo = 0 To wformulario.Controls(i).Controls(j).Controls(k).Controls(m).Controls.Count - 1
                                                                     Dim nombrecontrolhijo As String = wformulario.Controls(i).Controls(j).Controls(k).Controls(m).Controls(idxHijo).Name
-                                                                    Select Case wformulario.Controls(i).Controls(j).Controls(k).Controls(m).Controls(idxHijo).GetType.Name.ToUpper
+                                                                    Select Case wformulario.Controls(i).Controls(j).Controls(k).Controls(m).Controls(idxHijo).GetType.Name.ToUpperInvariant
                                                                         Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                                             ClearControlsCtrlDetails(wformulario.Controls(i).Controls(j).Controls(k).Controls(m).Controls(idxHijo))
                                                                     End Select
@@ -113,13 +113,13 @@ Partial Module ModuloControl
                                                             Case "XPANDERLIST"
                                                                 For idxItem = 0 To wformulario.Controls(i).Controls(j).Controls(k).Controls(m).Controls.Count - 1
                                                                     Dim nombrecontrolitem As String = wformulario.Controls(i).Controls(j).Controls(k).Controls(m).Controls(idxItem).Name
-                                                                    Select Case wformulario.Controls(i).Controls(j).Controls(k).Controls(m).Controls(idxItem).GetType.Name.ToUpper
+                                                                    Select Case wformulario.Controls(i).Controls(j).Controls(k).Controls(m).Controls(idxItem).GetType.Name.ToUpperInvariant
                                                                         Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                                             ClearControlsCtrlDetails(wformulario.Controls(i).Controls(j).Controls(k).Controls(m).Controls(idxItem))
                                                                         Case "XPANDER"
                                                                             For idxNieto = 0 To wformulario.Controls(i).Controls(j).Controls(k).Controls(m).Controls(idxItem).Controls.Count - 1
                                                                                 Dim nombrecontrolnieto As String = wformulario.Controls(i).Controls(j).Controls(k).Controls(m).Controls(idxItem).Controls(idxNieto).Name
-                                                                                Select Case wformulario.Controls(i).Controls(j).Controls(k).Controls(m).Controls(idxItem).Controls(idxNieto).GetType.Name.ToUpper
+                                                                                Select Case wformulario.Controls(i).Controls(j).Controls(k).Controls(m).Controls(idxItem).Controls(idxNieto).GetType.Name.ToUpperInvariant
                                                                                     Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                                                         ClearControlsCtrlDetails(wformulario.Controls(i).Controls(j).Controls(k).Controls(m).Controls(idxItem).Controls(idxNieto))
                                                                                 End Select
@@ -138,7 +138,7 @@ Partial Module ModuloControl
                         Case "GROUPBOX"
                             For contador = 0 To wformulario.Controls(i).Controls.Count - 1
                                 Dim nombrecontrolcontador As String = wformulario.Controls(i).Controls(contador).Name
-                                Select Case wformulario.Controls(i).Controls(contador).GetType.Name.ToUpper
+                                Select Case wformulario.Controls(i).Controls(contador).GetType.Name.ToUpperInvariant
                                     Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                         ClearControlsCtrlDetails(wformulario.Controls(i).Controls(contador))
                                     ' Tab pages reached through a GroupBox are cleared one level
@@ -146,11 +146,11 @@ Partial Module ModuloControl
                                     Case "TABCONTROL"
                                         For j = 0 To wformulario.Controls(i).Controls(contador).Controls.Count - 1
                                             Dim nombrecontrolj As String = wformulario.Controls(i).Controls(contador).Controls(j).Name
-                                            Select Case wformulario.Controls(i).Controls(contador).Controls(j).GetType.Name.ToUpper
+                                            Select Case wformulario.Controls(i).Controls(contador).Controls(j).GetType.Name.ToUpperInvariant
                                                 Case "TABPAGE"
                                                     For k = 0 To wformulario.Controls(i).Controls(contador).Controls(j).Controls.Count - 1
                                                         Dim nombrecontrolk As String = wformulario.Controls(i).Controls(contador).Controls(j).Controls(k).Name
-                                                        Select Case wformulario.Controls(i).Controls(contador).Controls(j).Controls(k).GetType.Name.ToUpper
+                                                        Select Case wformulario.Controls(i).Controls(contador).Controls(j).Controls(k).GetType.Name.ToUpperInvariant
                                                             Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                                 ClearControlsCtrlDetails(wformulario.Controls(i).Controls(contador).Controls(j).Controls(k))
 
@@ -165,17 +165,17 @@ Partial Module ModuloControl
                         Case "PANEL"
                             For contador = 0 To wformulario.Controls(i).Controls.Count - 1
                                 Dim nombrecontrolcontador As String = wformulario.Controls(i).Controls(contador).Name
-                                Select Case wformulario.Controls(i).Controls(contador).GetType.Name.ToUpper
+                                Select Case wformulario.Controls(i).Controls(contador).GetType.Name.ToUpperInvariant
                                     Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                         ClearControlsCtrlDetails(wformulario.Controls(i).Controls(contador))
                                     Case "TABCONTROL"
                                         For j = 0 To wformulario.Controls(i).Controls(contador).Controls.Count - 1
                                             Dim nombrecontrolj As String = wformulario.Controls(i).Controls(contador).Controls(j).Name
-                                            Select Case wformulario.Controls(i).Controls(contador).Controls(j).GetType.Name.ToUpper
+                                            Select Case wformulario.Controls(i).Controls(contador).Controls(j).GetType.Name.ToUpperInvariant
                                                 Case "TABPAGE"
                                                     For k = 0 To wformulario.Controls(i).Controls(contador).Controls(j).Controls.Count - 1
                                                         Dim nombrecontrolk As String = wformulario.Controls(i).Controls(contador).Controls(j).Controls(k).Name
-                                                        Select Case wformulario.Controls(i).Controls(contador).Controls(j).Controls(k).GetType.Name.ToUpper
+                                                        Select Case wformulario.Controls(i).Controls(contador).Controls(j).Controls(k).GetType.Name.ToUpperInvariant
                                                             Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                                 ClearControlsCtrlDetails(wformulario.Controls(i).Controls(contador).Controls(j).Controls(k))
                                                         End Select
@@ -187,7 +187,7 @@ Partial Module ModuloControl
                                     Case "PANEL"
                                         For j = 0 To wformulario.Controls(i).Controls(contador).Controls.Count - 1
                                             Dim nombrecontrolj As String = wformulario.Controls(i).Controls(contador).Controls(j).Name
-                                            Select Case wformulario.Controls(i).Controls(contador).Controls(j).GetType.Name.ToUpper
+                                            Select Case wformulario.Controls(i).Controls(contador).Controls(j).GetType.Name.ToUpperInvariant
                                                 Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                     ClearControlsCtrlDetails(wformulario.Controls(i).Controls(contador).Controls(j))
                                             End Select
@@ -195,7 +195,7 @@ Partial Module ModuloControl
                                     Case "GROUPBOX"
                                         For j = 0 To wformulario.Controls(i).Controls(contador).Controls.Count - 1
                                             Dim nombrecontrolj As String = wformulario.Controls(i).Controls(contador).Controls(j).Name
-                                            Select Case wformulario.Controls(i).Controls(contador).Controls(j).GetType.Name.ToUpper
+                                            Select Case wformulario.Controls(i).Controls(contador).Controls(j).GetType.Name.ToUpperInvariant
                                                 Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON"
                                                     ClearControlsCtrlDetails(wformulario.Controls(i).Controls(contador).Controls(j))
                                             End Select

@@ -17,7 +17,7 @@ Partial Module ModuloControl
         For i = 0 To lcwControlSel.Controls.Count - 1
           ' Matches on the exact runtime type name, so a subclass with another name is walked as a
           ' container instead.
-          Select Case lcwControlSel.Controls.Item(i).GetType.Name.ToUpper.Trim
+          Select Case lcwControlSel.Controls.Item(i).GetType.Name.ToUpperInvariant.Trim
             Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON", "LABEL"
               lvObjValor = FillControlsCtrlDetails(lcwControlSel.Controls.Item(i), bcStrNombreTabla, bcStrNombreCampo, bcStrValorCampo)
               If lvObjValor IsNot Nothing Then Return lvObjValor
