@@ -442,9 +442,9 @@ Partial Public Class frmLanneRo
                     End If
                 End If
 
-                If (varPDPhoneClientCallingInboundNow(vsuaoLineNo) = "" Or varPDPhoneClientCallingNow(vsuaoLineNo) = "NOPHONE") And txtPhoneClient.Text.Trim <> "" Then
+                If (varPDPhoneClientCallingInboundNow(vsuaoLineNo) = "" Or varPDPhoneClientCallingInboundNow(vsuaoLineNo) = "NOPHONE") And txtPhoneClient.Text.Trim <> "" Then
                     varPDPhoneClientCallingInboundNow(vsuaoLineNo) = txtPhoneClient.Text.Trim
-                Else
+                ElseIf varPDPhoneClientCallingInboundNow(vsuaoLineNo) = "" Then
                     varPDPhoneClientCallingInboundNow(vsuaoLineNo) = "NOPHONE"
                 End If
 

@@ -93,7 +93,7 @@ Partial Public Class frmCMS
             If LCase(Trim(varCallTypeRecordingCallNow(srcdLineNo))) = "inbound" Then
                 ' After this branch the inbound phone is the caller's number kept for the line,
                 ' else the trimmed text box value, else "NOPHONE", and strPH takes the same value.
-                If (varPDPhoneClientCallingInboundNow(srcdLineNo) = "" Or varPDPhoneClientCallingNow(srcdLineNo) = "NOPHONE") And txtPhoneClient.Text.Trim <> "" Then
+                If (varPDPhoneClientCallingInboundNow(srcdLineNo) = "" Or varPDPhoneClientCallingInboundNow(srcdLineNo) = "NOPHONE") And txtPhoneClient.Text.Trim <> "" Then
                     varPDPhoneClientCallingInboundNow(srcdLineNo) = txtPhoneClient.Text.Trim
                 ElseIf varPDPhoneClientCallingInboundNow(srcdLineNo) = "" Then
                     varPDPhoneClientCallingInboundNow(srcdLineNo) = "NOPHONE"

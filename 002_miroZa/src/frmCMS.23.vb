@@ -98,9 +98,9 @@ Partial Public Class frmCMS
 
         'Establishes variable vstrVarPDPhoneClientCallingInboundNow
         If varCallTypeRecordingCallNow(srcdLineNo).Trim.ToLower = "inbound" Then
-            If (varPDPhoneClientCallingInboundNow(srcdLineNo) = "" Or varPDPhoneClientCallingNow(srcdLineNo) = "NOPHONE") And txtPhoneClient.Text.Trim <> "" Then
+            If (varPDPhoneClientCallingInboundNow(srcdLineNo) = "" Or varPDPhoneClientCallingInboundNow(srcdLineNo) = "NOPHONE") And txtPhoneClient.Text.Trim <> "" Then
                 varPDPhoneClientCallingInboundNow(srcdLineNo) = txtPhoneClient.Text.Trim
-            Else
+            ElseIf varPDPhoneClientCallingInboundNow(srcdLineNo) = "" Then
                 varPDPhoneClientCallingInboundNow(srcdLineNo) = "NOPHONE"
             End If
             vstrVarPDPhoneClientCallingInboundNow = varPDPhoneClientCallingInboundNow(srcdLineNo).Trim
