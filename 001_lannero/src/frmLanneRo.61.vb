@@ -461,7 +461,7 @@ Partial Public Class frmLanneRo
                                     varLastRxOrderClientCallingNow = vstrCstmRxNm.Trim()
 
                                     vintCaller = 14
-                                    If cmbStores.Items.Count >= 0 And vstrCstmRxNm.Trim() <> "" Then
+                                    If cmbStores.Items.Count > 0 And vstrCstmRxNm.Trim() <> "" Then
                                         vintCaller = 15
                                         Try
                                             ' This flag is True only while the store and its
@@ -777,7 +777,7 @@ Partial Public Class frmLanneRo
                                                     Try
 
 
-                                                        vrwOpIdxFndDzf = dtIvDlzn15112DeliveryZoneList_DT.Select("dzne = '" & vstrDllZnDs.Trim() & "'")
+                                                        vrwOpIdxFndDzf = dtIvDlzn15112DeliveryZoneList_DT.Select("dzne = '" & vstrDllZnDs.Trim().Replace("'", "''") & "'")
 
 
                                                         vintCaller = 4
