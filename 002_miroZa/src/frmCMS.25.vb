@@ -219,7 +219,7 @@ Partial Public Class frmCMS
                         While DtRcrdLockTsk.Read()
                             ' Every online row counts toward the online total, including rows
                             ' later skipped by the cap or the own-user check.
-                            If (Not String.IsNullOrEmpty(DtRcrdLockTsk("oln").ToString.Trim) And DtRcrdLockTsk("oln") = True) Then
+                            If (Not String.IsNullOrEmpty(DtRcrdLockTsk("oln").ToString.Trim) AndAlso DtRcrdLockTsk("oln") = True) Then
                                 vintNmbrExtnsInUse = vintNmbrExtnsInUse + 1
                                 ActivaLaRutinaConVSP = True
                             Else
@@ -265,7 +265,7 @@ Partial Public Class frmCMS
                             ' case, the row is online, an extension is present, and the counter
                             ' has not passed the cap. Because the test is <=, the counter can
                             ' reach cap + 1.
-                            If (Not String.IsNullOrEmpty(DtRcrdLockTsk("sttus").ToString()) And DtRcrdLockTsk("sttus").ToString().Trim().ToLower() = "idle" And Not String.IsNullOrEmpty(DtRcrdLockTsk("oln").ToString()) And CBool(DtRcrdLockTsk("oln").ToString()) = True And vintAcdNumberofUservalidtologinCounter <= m_gvintAcdNumberofUservalidtologin) Then
+                            If (Not String.IsNullOrEmpty(DtRcrdLockTsk("sttus").ToString()) AndAlso DtRcrdLockTsk("sttus").ToString().Trim().ToLower() = "idle" AndAlso Not String.IsNullOrEmpty(DtRcrdLockTsk("oln").ToString()) AndAlso CBool(DtRcrdLockTsk("oln").ToString()) = True AndAlso vintAcdNumberofUservalidtologinCounter <= m_gvintAcdNumberofUservalidtologin) Then
                                 vintCntFrmScrn = 29
                                 If Not String.IsNullOrEmpty(DtRcrdLockTsk("usrExt").ToString()) Then
                                     vintCntFrmScrn = 30
@@ -496,7 +496,7 @@ Partial Public Class frmCMS
                 If DtLockStts.HasRows Then
                     vintCntFrmScrn = 9
                     While DtLockStts.Read()
-                        If (Not String.IsNullOrEmpty(DtLockStts("oln").ToString.Trim) And DtLockStts("oln") = True) Then
+                        If (Not String.IsNullOrEmpty(DtLockStts("oln").ToString.Trim) AndAlso DtLockStts("oln") = True) Then
                             vintNmbrExtnsInUse = vintNmbrExtnsInUse + 1
                             ActivaLaRutinaConVSP = True
                         Else
@@ -538,7 +538,7 @@ Partial Public Class frmCMS
                             user_hostname = ""
                         End If
 
-                        If (Not String.IsNullOrEmpty(DtLockStts("sttus").ToString()) And DtLockStts("sttus").ToString().Trim().ToLower() = "idle" And Not String.IsNullOrEmpty(DtLockStts("oln").ToString()) And CBool(DtLockStts("oln").ToString()) = True And vintAcdNumberofUservalidtologinCounter <= m_gvintAcdNumberofUservalidtologin) Then
+                        If (Not String.IsNullOrEmpty(DtLockStts("sttus").ToString()) AndAlso DtLockStts("sttus").ToString().Trim().ToLower() = "idle" AndAlso Not String.IsNullOrEmpty(DtLockStts("oln").ToString()) AndAlso CBool(DtLockStts("oln").ToString()) = True AndAlso vintAcdNumberofUservalidtologinCounter <= m_gvintAcdNumberofUservalidtologin) Then
                             vintCntFrmScrn = 29
                             If Not String.IsNullOrEmpty(DtLockStts("usrExt").ToString()) Then
                                 vintCntFrmScrn = 30

@@ -232,7 +232,7 @@ Partial Public Class frmCMS
 
                             ' Rows with a true online flag are counted. This count becomes the
                             ' online-agent total published after the loop.
-                            If Not String.IsNullOrEmpty(DtrAgentTmp("oln").ToString.Trim) And DtrAgentTmp("oln") = True Then
+                            If Not String.IsNullOrEmpty(DtrAgentTmp("oln").ToString.Trim) AndAlso DtrAgentTmp("oln") = True Then
 
                                 intNumRowsFound += 1
                                 blnAgentIsOnLine = True
@@ -278,10 +278,10 @@ Partial Public Class frmCMS
                             ' and the counter is still within the limit. The check comes before
                             ' the increment, so with the default limit of 16 the counter passes at
                             ' 0 through 16 and up to 17 agents can be counted.
-                            If Not String.IsNullOrEmpty(DtrAgentTmp("sttus").ToString()) And _
-                               DtrAgentTmp("sttus").ToString.Trim.ToLower = "idle" And _
-                               Not String.IsNullOrEmpty(DtrAgentTmp("oln").ToString()) And _
-                               DtrAgentTmp("oln").ToString() = True And vintAcdNumberofUservalidtologinCounter <= m_gvintAcdNumberofUservalidtologin Then
+                            If Not String.IsNullOrEmpty(DtrAgentTmp("sttus").ToString()) AndAlso _
+                               DtrAgentTmp("sttus").ToString.Trim.ToLower = "idle" AndAlso _
+                               Not String.IsNullOrEmpty(DtrAgentTmp("oln").ToString()) AndAlso _
+                               DtrAgentTmp("oln").ToString() = True AndAlso vintAcdNumberofUservalidtologinCounter <= m_gvintAcdNumberofUservalidtologin Then
                                 intStep = 29
                                 If Not String.IsNullOrEmpty(DtrAgentTmp("usrExt").ToString) Then
                                     intStep = 30
@@ -586,7 +586,7 @@ Partial Public Class frmCMS
                             intStep = 9
                             Do While dtr1.Read()
 
-                                If Not String.IsNullOrEmpty(dtr1("oln").ToString.Trim) And dtr1("oln") = True Then
+                                If Not String.IsNullOrEmpty(dtr1("oln").ToString.Trim) AndAlso dtr1("oln") = True Then
 
                                     intNumRowsFound += 1
                                     blnAgentIsOnLine = True
@@ -629,10 +629,10 @@ Partial Public Class frmCMS
                                     strUsrHostNm = ""
                                 End If
 
-                                If Not String.IsNullOrEmpty(dtr1("sttus").ToString()) And _
-                                   dtr1("sttus").ToString.Trim.ToLower = "idle" And _
-                                   Not String.IsNullOrEmpty(dtr1("oln").ToString()) And _
-                                   dtr1("oln").ToString() = True And vintAcdNumberofUservalidtologinCounter <= m_gvintAcdNumberofUservalidtologin Then
+                                If Not String.IsNullOrEmpty(dtr1("sttus").ToString()) AndAlso _
+                                   dtr1("sttus").ToString.Trim.ToLower = "idle" AndAlso _
+                                   Not String.IsNullOrEmpty(dtr1("oln").ToString()) AndAlso _
+                                   dtr1("oln").ToString() = True AndAlso vintAcdNumberofUservalidtologinCounter <= m_gvintAcdNumberofUservalidtologin Then
                                     intStep = 29
                                     If Not String.IsNullOrEmpty(dtr1("usrExt").ToString) Then
                                         intStep = 30
