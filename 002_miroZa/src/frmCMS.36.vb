@@ -1,5 +1,7 @@
 Partial Public Class frmCMS
     Inherits System.Windows.Forms.Form
+    Private m_toolTipLines As New ToolTip()
+
 
 #Region "Call states and constants"
 
@@ -217,8 +219,7 @@ Partial Public Class frmCMS
         Dim vPictLine As PictureBox = vPictLines(CInt(lngTotLines) - 1)
         Try
             vPictLine.Visible = True
-            Dim vToolTip As New ToolTip()
-            vToolTip.SetToolTip(vPictLine, "Line " & (lngLine + 1).ToString.Trim)
+            m_toolTipLines.SetToolTip(vPictLine, "Line " & (lngLine + 1).ToString.Trim)
             vPictLine.Tag = lngLine
             SetPictLineSlot(CInt(lngTotLines), 1, lngLine)
             fnSetPictLineHold(CInt(lngTotLines), lngLine)
