@@ -98,7 +98,7 @@ Partial Public Class frmSipServerSettings
                             ' Each src holds two signs separated by "|", opening first and closing
                             ' second. Without the "|", element 1 does not exist and the exception
                             ' ends this pattern's read in the Catch below.
-                            If Not String.IsNullOrEmpty(vdtrPar.Item("src")) And vdtrPar.Item("src").ToString.Trim <> "" Then
+                            If Not String.IsNullOrEmpty(vdtrPar.Item("src").ToString) AndAlso vdtrPar.Item("src").ToString.Trim <> "" Then
                                 varrayDialPlan = Split(vdtrPar.Item("src").ToString.Trim, "|")
                                 vstringFnShic = vdtrPar.Item("src").ToString.Trim
 

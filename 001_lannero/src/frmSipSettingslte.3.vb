@@ -85,7 +85,7 @@ Partial Public Class frmSipSettingslte
                         Do While m_RegOdbcRead.Read()
                             ' Rows with an empty src are skipped and take no part in the syntax
                             ' checks.
-                            If Not String.IsNullOrEmpty(m_RegOdbcRead("src")) And m_RegOdbcRead("src").ToString.Trim <> "" Then ' Condicion NO vacio
+                            If Not String.IsNullOrEmpty(m_RegOdbcRead("src").ToString) AndAlso m_RegOdbcRead("src").ToString.Trim <> "" Then ' Condicion NO vacio
 
                                 ' src must hold two signs separated by "|". Index 0 is the opening
                                 ' sign and index 1 the closing one. A src without "|" puts index 1
@@ -248,7 +248,7 @@ Partial Public Class frmSipSettingslte
                         Do While m_RegOdbcRead2.Read()
                             ' Only rows that the first pass marked ready for this entry are
                             ' counted, because the reset above cleared rdy before that pass.
-                            If Not String.IsNullOrEmpty(m_RegOdbcRead2("rdy")) And m_RegOdbcRead2("rdy") = True Then
+                            If Not String.IsNullOrEmpty(m_RegOdbcRead2("rdy").ToString) AndAlso m_RegOdbcRead2("rdy") = True Then
 
                                 vintListCount += 1
 
