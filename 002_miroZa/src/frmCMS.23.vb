@@ -430,12 +430,12 @@ Partial Public Class frmCMS
 
                     m_gvstrTodayDate = FormatDateInUse(varRecordingCallStartTime(srcdLineNo))
 
-                    ' The date goes into the SQL text as a literal taken from Now, so it is the
-                    ' save date, not the call start, and it has no '?' and no list entry. Every
+                    ' The date goes into the SQL text as a literal taken from the call start, as
+                    ' the SQL Server path stores, and it has no '?' and no list entry. Every
                     ' other column adds exactly one of each, which keeps the OLE DB positional
                     ' values aligned with their columns.
                     varQuery = varQuery & ",dt"
-                    varQueryData = varQueryData & ",#" & Now.ToString("MM/dd/yyyy") & "#"
+                    varQueryData = varQueryData & ",#" & varRecordingCallStartTime(srcdLineNo).ToString("MM/dd/yyyy") & "#"
 
                     vintNextRecordingID = 19 'ok
                     varQuery = varQuery & ",tm"
