@@ -536,6 +536,7 @@ Partial Public Class frmCMS
 
                     Catch ex As Exception
                         OledbConnEvviTix3.Close()
+                        Throw
                     End Try
 
                     Exit Sub
