@@ -126,8 +126,8 @@ Partial Public Class frmLanneRo
             Dim vRow As System.Windows.Forms.DataGridViewRow
 
             ' Each cart row has its own Try, so a row that throws is left out of the reference and
-            ' the loop goes on. Calling ToString on a cell whose Value is Nothing throws, so one
-            ' empty cell in columns 0 to 39 drops that whole row.
+            ' the loop goes on. A cell in columns 0 to 39 whose Value is Nothing is read as an
+            ' empty string, so it does not drop the row.
             For Each vRow In grdShoppingCar.Rows()
                 Try
                     Dim vRowClone As DataGridViewRow = New DataGridViewRow()
@@ -138,7 +138,7 @@ Partial Public Class frmLanneRo
                     ' Columns 0 and 7 to 21 are copied as trimmed strings; columns 2 to 6, 22 to
                     ' 39, 41 and 42 keep the original value and its type. Any empty value is
                     ' stored as "".
-                    If Not String.IsNullOrEmpty(vRow.Cells(0).Value.ToString()) Then
+                    If Not String.IsNullOrEmpty(Convert.ToString(vRow.Cells(0).Value)) Then
                         vRowClone.Cells(0).Value = vRow.Cells(0).Value.ToString().Trim()
                     Else
                         vRowClone.Cells(0).Value = ""
@@ -148,55 +148,55 @@ Partial Public Class frmLanneRo
                     ' and column 40 is never copied.
                     vRowClone.Cells(1).Value = ""
 
-                    If Not String.IsNullOrEmpty(vRow.Cells(2).Value.ToString()) Then
+                    If Not String.IsNullOrEmpty(Convert.ToString(vRow.Cells(2).Value)) Then
                         vRowClone.Cells(2).Value = vRow.Cells(2).Value
                     Else
                         vRowClone.Cells(2).Value = ""
                     End If
 
-                    If Not String.IsNullOrEmpty(vRow.Cells(3).Value.ToString()) Then
+                    If Not String.IsNullOrEmpty(Convert.ToString(vRow.Cells(3).Value)) Then
                         vRowClone.Cells(3).Value = vRow.Cells(3).Value
                     Else
                         vRowClone.Cells(3).Value = ""
                     End If
 
-                    If Not String.IsNullOrEmpty(vRow.Cells(4).Value.ToString()) Then
+                    If Not String.IsNullOrEmpty(Convert.ToString(vRow.Cells(4).Value)) Then
                         vRowClone.Cells(4).Value = vRow.Cells(4).Value
                     Else
                         vRowClone.Cells(4).Value = ""
                     End If
 
-                    If Not String.IsNullOrEmpty(vRow.Cells(5).Value.ToString()) Then
+                    If Not String.IsNullOrEmpty(Convert.ToString(vRow.Cells(5).Value)) Then
                         vRowClone.Cells(5).Value = vRow.Cells(5).Value
                     Else
                         vRowClone.Cells(5).Value = ""
                     End If
 
-                    If Not String.IsNullOrEmpty(vRow.Cells(6).Value.ToString()) Then
+                    If Not String.IsNullOrEmpty(Convert.ToString(vRow.Cells(6).Value)) Then
                         vRowClone.Cells(6).Value = vRow.Cells(6).Value
                     Else
                         vRowClone.Cells(6).Value = ""
                     End If
 
-                    If Not String.IsNullOrEmpty(vRow.Cells(7).Value.ToString()) Then
+                    If Not String.IsNullOrEmpty(Convert.ToString(vRow.Cells(7).Value)) Then
                         vRowClone.Cells(7).Value = vRow.Cells(7).Value.ToString().Trim()
                     Else
                         vRowClone.Cells(7).Value = ""
                     End If
 
-                    If Not String.IsNullOrEmpty(vRow.Cells(8).Value.ToString()) Then
+                    If Not String.IsNullOrEmpty(Convert.ToString(vRow.Cells(8).Value)) Then
                         vRowClone.Cells(8).Value = vRow.Cells(8).Value.ToString().Trim()
                     Else
                         vRowClone.Cells(8).Value = ""
                     End If
 
-                    If Not String.IsNullOrEmpty(vRow.Cells(9).Value.ToString()) Then
+                    If Not String.IsNullOrEmpty(Convert.ToString(vRow.Cells(9).Value)) Then
                         vRowClone.Cells(9).Value = vRow.Cells(9).Value.ToString().Trim()
                     Else
                         vRowClone.Cells(9).Value = ""
                     End If
 
-                    If Not String.IsNullOrEmpty(vRow.Cells(10).Value.ToString()) Then
+                    If Not String.IsNullOrEmpty(Convert.ToString(vRow.Cells(10).Value)) Then
                         vRowClone.Cells(10).Value = vRow.Cells(10).Value.ToString().Trim()
                     Else
                         vRowClone.Cells(10).Value = ""
@@ -204,59 +204,59 @@ Partial Public Class frmLanneRo
 
                     vRowClone.Cells(11).Value = ""
 
-                    If Not String.IsNullOrEmpty(vRow.Cells(12).Value.ToString()) Then
+                    If Not String.IsNullOrEmpty(Convert.ToString(vRow.Cells(12).Value)) Then
                         vRowClone.Cells(12).Value = vRow.Cells(12).Value.ToString().Trim()
 
                     Else
                         vRowClone.Cells(12).Value = ""
                     End If
 
-                    If Not String.IsNullOrEmpty(vRow.Cells(13).Value.ToString()) Then
+                    If Not String.IsNullOrEmpty(Convert.ToString(vRow.Cells(13).Value)) Then
                         vRowClone.Cells(13).Value = vRow.Cells(13).Value.ToString().Trim()
                     Else
                         vRowClone.Cells(13).Value = ""
                     End If
 
-                    If Not String.IsNullOrEmpty(vRow.Cells(14).Value.ToString()) Then
+                    If Not String.IsNullOrEmpty(Convert.ToString(vRow.Cells(14).Value)) Then
                         vRowClone.Cells(14).Value = vRow.Cells(14).Value.ToString().Trim()
 
                     Else
                         vRowClone.Cells(14).Value = ""
                     End If
-                    If Not String.IsNullOrEmpty(vRow.Cells(15).Value.ToString()) Then
+                    If Not String.IsNullOrEmpty(Convert.ToString(vRow.Cells(15).Value)) Then
                         vRowClone.Cells(15).Value = vRow.Cells(15).Value.ToString().Trim()
                     Else
                         vRowClone.Cells(15).Value = ""
                     End If
-                    If Not String.IsNullOrEmpty(vRow.Cells(16).Value.ToString()) Then
+                    If Not String.IsNullOrEmpty(Convert.ToString(vRow.Cells(16).Value)) Then
                         vRowClone.Cells(16).Value = vRow.Cells(16).Value.ToString().Trim()
                     Else
                         vRowClone.Cells(16).Value = ""
                     End If
-                    If Not String.IsNullOrEmpty(vRow.Cells(17).Value.ToString()) Then
+                    If Not String.IsNullOrEmpty(Convert.ToString(vRow.Cells(17).Value)) Then
                         vRowClone.Cells(17).Value = vRow.Cells(17).Value.ToString().Trim()
                     Else
                         vRowClone.Cells(17).Value = ""
                     End If
-                    If Not String.IsNullOrEmpty(vRow.Cells(18).Value.ToString()) Then
+                    If Not String.IsNullOrEmpty(Convert.ToString(vRow.Cells(18).Value)) Then
                         vRowClone.Cells(18).Value = vRow.Cells(18).Value.ToString().Trim()
                     Else
                         vRowClone.Cells(18).Value = ""
                     End If
 
-                    If Not String.IsNullOrEmpty(vRow.Cells(19).Value.ToString()) Then
+                    If Not String.IsNullOrEmpty(Convert.ToString(vRow.Cells(19).Value)) Then
                         vRowClone.Cells(19).Value = vRow.Cells(19).Value.ToString().Trim()
                     Else
                         vRowClone.Cells(19).Value = ""
                     End If
 
-                    If Not String.IsNullOrEmpty(vRow.Cells(20).Value.ToString()) Then
+                    If Not String.IsNullOrEmpty(Convert.ToString(vRow.Cells(20).Value)) Then
                         vRowClone.Cells(20).Value = vRow.Cells(20).Value.ToString().Trim()
                     Else
                         vRowClone.Cells(20).Value = ""
                     End If
 
-                    If Not String.IsNullOrEmpty(vRow.Cells(21).Value.ToString()) Then
+                    If Not String.IsNullOrEmpty(Convert.ToString(vRow.Cells(21).Value)) Then
                         vRowClone.Cells(21).Value = vRow.Cells(21).Value.ToString().Trim()
                     Else
                         vRowClone.Cells(21).Value = ""
@@ -265,105 +265,105 @@ Partial Public Class frmLanneRo
 
 
 
-                    If Not String.IsNullOrEmpty(vRow.Cells(22).Value.ToString()) Then
+                    If Not String.IsNullOrEmpty(Convert.ToString(vRow.Cells(22).Value)) Then
                         vRowClone.Cells(22).Value = vRow.Cells(22).Value
                     Else
                         vRowClone.Cells(22).Value = ""
                     End If
-                    If Not String.IsNullOrEmpty(vRow.Cells(23).Value.ToString()) Then
+                    If Not String.IsNullOrEmpty(Convert.ToString(vRow.Cells(23).Value)) Then
                         vRowClone.Cells(23).Value = vRow.Cells(23).Value
                     Else
                         vRowClone.Cells(23).Value = ""
                     End If
-                    If Not String.IsNullOrEmpty(vRow.Cells(24).Value.ToString()) Then
+                    If Not String.IsNullOrEmpty(Convert.ToString(vRow.Cells(24).Value)) Then
                         vRowClone.Cells(24).Value = vRow.Cells(24).Value
                     Else
                         vRowClone.Cells(24).Value = ""
                     End If
-                    If Not String.IsNullOrEmpty(vRow.Cells(25).Value.ToString()) Then
+                    If Not String.IsNullOrEmpty(Convert.ToString(vRow.Cells(25).Value)) Then
                         vRowClone.Cells(25).Value = vRow.Cells(25).Value
                     Else
                         vRowClone.Cells(25).Value = ""
                     End If
 
-                    If Not String.IsNullOrEmpty(vRow.Cells(26).Value.ToString()) Then
+                    If Not String.IsNullOrEmpty(Convert.ToString(vRow.Cells(26).Value)) Then
                         vRowClone.Cells(26).Value = vRow.Cells(26).Value
                     Else
                         vRowClone.Cells(26).Value = ""
                     End If
 
-                    If Not String.IsNullOrEmpty(vRow.Cells(27).Value.ToString()) Then
+                    If Not String.IsNullOrEmpty(Convert.ToString(vRow.Cells(27).Value)) Then
                         vRowClone.Cells(27).Value = vRow.Cells(27).Value
                     Else
                         vRowClone.Cells(27).Value = ""
                     End If
 
-                    If Not String.IsNullOrEmpty(vRow.Cells(28).Value.ToString()) Then
+                    If Not String.IsNullOrEmpty(Convert.ToString(vRow.Cells(28).Value)) Then
                         vRowClone.Cells(28).Value = vRow.Cells(28).Value
                     Else
                         vRowClone.Cells(28).Value = ""
                     End If
 
-                    If Not String.IsNullOrEmpty(vRow.Cells(29).Value.ToString()) Then
+                    If Not String.IsNullOrEmpty(Convert.ToString(vRow.Cells(29).Value)) Then
                         vRowClone.Cells(29).Value = vRow.Cells(29).Value
                     Else
                         vRowClone.Cells(29).Value = ""
                     End If
 
-                    If Not String.IsNullOrEmpty(vRow.Cells(30).Value.ToString()) Then
+                    If Not String.IsNullOrEmpty(Convert.ToString(vRow.Cells(30).Value)) Then
                         vRowClone.Cells(30).Value = vRow.Cells(30).Value
                     Else
                         vRowClone.Cells(30).Value = ""
                     End If
 
-                    If Not String.IsNullOrEmpty(vRow.Cells(31).Value.ToString()) Then
+                    If Not String.IsNullOrEmpty(Convert.ToString(vRow.Cells(31).Value)) Then
                         vRowClone.Cells(31).Value = vRow.Cells(31).Value
                     Else
                         vRowClone.Cells(31).Value = ""
                     End If
 
-                    If Not String.IsNullOrEmpty(vRow.Cells(32).Value.ToString()) Then
+                    If Not String.IsNullOrEmpty(Convert.ToString(vRow.Cells(32).Value)) Then
                         vRowClone.Cells(32).Value = vRow.Cells(32).Value
                     Else
                         vRowClone.Cells(32).Value = ""
                     End If
 
-                    If Not String.IsNullOrEmpty(vRow.Cells(33).Value.ToString()) Then
+                    If Not String.IsNullOrEmpty(Convert.ToString(vRow.Cells(33).Value)) Then
                         vRowClone.Cells(33).Value = vRow.Cells(33).Value
                     Else
                         vRowClone.Cells(33).Value = ""
                     End If
 
-                    If Not String.IsNullOrEmpty(vRow.Cells(34).Value.ToString()) Then
+                    If Not String.IsNullOrEmpty(Convert.ToString(vRow.Cells(34).Value)) Then
                         vRowClone.Cells(34).Value = vRow.Cells(34).Value
                     Else
                         vRowClone.Cells(34).Value = ""
                     End If
-                    If Not String.IsNullOrEmpty(vRow.Cells(35).Value.ToString()) Then
+                    If Not String.IsNullOrEmpty(Convert.ToString(vRow.Cells(35).Value)) Then
                         vRowClone.Cells(35).Value = vRow.Cells(35).Value
                     Else
                         vRowClone.Cells(35).Value = ""
                     End If
 
-                    If Not String.IsNullOrEmpty(vRow.Cells(36).Value.ToString()) Then
+                    If Not String.IsNullOrEmpty(Convert.ToString(vRow.Cells(36).Value)) Then
                         vRowClone.Cells(36).Value = vRow.Cells(36).Value
                     Else
                         vRowClone.Cells(36).Value = ""
                     End If
 
-                    If Not String.IsNullOrEmpty(vRow.Cells(37).Value.ToString()) Then
+                    If Not String.IsNullOrEmpty(Convert.ToString(vRow.Cells(37).Value)) Then
                         vRowClone.Cells(37).Value = vRow.Cells(37).Value
                     Else
                         vRowClone.Cells(37).Value = ""
                     End If
 
-                    If Not String.IsNullOrEmpty(vRow.Cells(38).Value.ToString()) Then
+                    If Not String.IsNullOrEmpty(Convert.ToString(vRow.Cells(38).Value)) Then
                         vRowClone.Cells(38).Value = vRow.Cells(38).Value
                     Else
                         vRowClone.Cells(38).Value = ""
                     End If
 
-                    If Not String.IsNullOrEmpty(vRow.Cells(39).Value.ToString()) Then
+                    If Not String.IsNullOrEmpty(Convert.ToString(vRow.Cells(39).Value)) Then
                         vRowClone.Cells(39).Value = vRow.Cells(39).Value
                     Else
                         vRowClone.Cells(39).Value = ""
