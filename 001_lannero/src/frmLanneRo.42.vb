@@ -127,6 +127,7 @@ Partial Public Class frmLanneRo
                 AddPizzaItemsNoteMicros(vstrItemCodeToPrint.Trim, aioItemName, dblItemPrice, vstrMenuItemOptSelected, vstrMenuItemNameOptSelected, vstrActiveMenuOpt, vstrSelModifierCodeID.Trim, vintValueItemModifier, vstrItemName.Trim, lngItemIdParent, vstrKeyOptParentSelected, dblQty, vstrKeyOptParentSelected1, vstrRndDoc)
             Catch ex As Exception
                 MsgBox("Error #344455, " & Err.Description & ". Please contact your system manager. " & intQueue1)
+                Exit Sub
             End Try
 
             'Add Modifier
