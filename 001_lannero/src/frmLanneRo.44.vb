@@ -46,9 +46,8 @@ Partial Public Class frmLanneRo
             Dim vintGetSelGridModifierGrpId As String = ""
             Dim vblooGroupIdPixelCombo As Boolean = False
 
-            ' Any exception below is absorbed by the empty handler closing this block. The method
-            ' then returns without a message, keeping whatever shared state it had already
-            ' changed.
+            ' Any exception below is passed on by the handler closing this block to the outer
+            ' handler, which shows a message. Shared state already changed is kept.
             Try
                 intStep = 1
 
@@ -72,7 +71,7 @@ Partial Public Class frmLanneRo
                 intStep = 5
                 If vboolRestaurantToppingOption = True Then
                     'don't allow modifiers if there are not parent item selected before
-                    If grdShoppingCar.CurrentRow.Index = -1 Then
+                    If grdShoppingCar.CurrentRow Is Nothing OrElse grdShoppingCar.CurrentRow.Index = -1 Then
                         MsgBox("You must select the Item before add Ingredient.", MsgBoxStyle.Critical)
                         Exit Sub
                     End If
@@ -927,7 +926,7 @@ Partial Public Class frmLanneRo
                 End If
 
                 ' The text is converted implicitly to Double. Non-numeric text throws, which ends
-                ' the method through the empty handler, unlike the Val reads above that give 0.
+                ' the method through the error message below, unlike the Val reads above that give 0.
                 InvQty = txtQtyPizza.Text
                 vstrActivePOS = vstrActiveModifierOpt
 
@@ -935,10 +934,10 @@ Partial Public Class frmLanneRo
                 If vboolRestaurantToppingOption = True Then
                     ' The branch order decides ties: "no" is tested first, then "extra", then
                     ' side/mitad/mtd, then "top". Example: "extra top" gives 3, "top" gives 1,
-                    ' "mitad" gives 4, and any text containing "no" as a substring gives 2. Text
+                    ' "mitad" gives 4, and text with "no" as a whole word gives 2. Text
                     ' with none of these keywords, including an empty option, gives 1. Outside
                     ' topping mode vintValueItemModifier keeps its previous value.
-                    If InStr(1, vstrActivePOS.Trim.ToLower, "no") > 0 Then
+                    If System.Text.RegularExpressions.Regex.IsMatch(vstrActivePOS.Trim.ToLower, "\bno\b") Then
                         vintValueItemModifier = 2
                     ElseIf InStr(1, vstrActivePOS.Trim.ToLower, "extra") > 0 Then
                         vintValueItemModifier = 3
@@ -946,7 +945,7 @@ Partial Public Class frmLanneRo
                         vintValueItemModifier = 4
                     ElseIf InStr(1, vstrActivePOS.Trim.ToLower, "extra") = 0 And InStr(1, vstrActivePOS.Trim.ToLower, "top") > 0 Then
                         vintValueItemModifier = 1
-                    ElseIf InStr(1, vstrActivePOS.Trim.ToLower, "extra") = 0 And InStr(1, vstrActivePOS.Trim.ToLower, "top") = 0 And InStr(1, vstrActivePOS.Trim.ToLower, "no") = 0 And InStr(1, vstrActivePOS.Trim.ToLower, "side") = 0 Then
+                    ElseIf InStr(1, vstrActivePOS.Trim.ToLower, "extra") = 0 And InStr(1, vstrActivePOS.Trim.ToLower, "top") = 0 And Not System.Text.RegularExpressions.Regex.IsMatch(vstrActivePOS.Trim.ToLower, "\bno\b") And InStr(1, vstrActivePOS.Trim.ToLower, "side") = 0 Then
                         vintValueItemModifier = 1
                     End If
                 End If
@@ -989,6 +988,7 @@ Partial Public Class frmLanneRo
                     If mvboolAutomaticCouponItemCode = True Then
                         mvboolAutomaticCouponItemCode = False
                         InvQty = 1
+                        vdbolQtyLastSelectedSelected = 1
                     End If
                     If mvboolAutomaticCouponItemCodeByOrderType = True Then
                         mvboolAutomaticCouponItemCodeByOrderType = False
@@ -1314,6 +1314,7 @@ Partial Public Class frmLanneRo
 
                 End If
             Catch ex As Exception
+                Throw
             End Try
 
         Catch ex As Exception
