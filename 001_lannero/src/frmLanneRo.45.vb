@@ -79,7 +79,7 @@ Partial Public Class frmLanneRo
                 iintPosition = 5
 
                 If vboolRestaurantToppingOption = True Then
-                    If Me.grdShoppingCar.CurrentRow.Index = -1 Then
+                    If Me.grdShoppingCar.CurrentRow Is Nothing OrElse Me.grdShoppingCar.CurrentRow.Index = -1 Then
                         MsgBox("You must select the Item before add Ingredient.", MsgBoxStyle.Critical)
                         Exit Sub
                     End If
@@ -726,7 +726,7 @@ Partial Public Class frmLanneRo
                                                                 vstrGroupCodeIdChaildArray(vintCounterItemCategoryParent, vintCounterItemCategoryChaild) = aioCodeSelected.Trim
                                                                 vboolItemAddedraro1 = True
                                                                 vboolGroupFound = True
-                                                                Exit Sub
+                                                                Exit For
                                                             End If
                                                         Next
                                                         If vboolGroupFound = True Then
@@ -862,20 +862,22 @@ Partial Public Class frmLanneRo
                     End If
                 End If
 
-                ' CDbl is stricter than Val: quantity text that is not a number raises here and
-                ' ends in the 449008 message. The quantity is then passed in the price position of
+                ' Quantity text that does not parse as a number falls back to Val, as the quantity
+                ' read above does. The quantity is then passed in the price position of
                 ' AddPizzaItemsNewPOS.
-                vdblPriceSelected = CDbl(Me.txtQtyPizza.Text)
+                If Not Double.TryParse(Me.txtQtyPizza.Text, vdblPriceSelected) Then
+                    vdblPriceSelected = Val(Me.txtQtyPizza.Text)
+                End If
                 vstrModApply2ItemR = vstrActiveModifierOpt
                 iintPosition = 32
                 ' The modifier code comes from substrings of the option text. The first match
                 ' wins: "no" gives 2, "extra" gives 3, "side", "mitad" or "mtd" gives 4, and
                 ' anything else gives 1. Example: "No Cheese" gives 2 and "Extra Cheese" gives 3.
-                ' Because "no" is tested first, any text with "no" inside a longer word also gives
-                ' 2. Outside topping mode the form-level value is not changed here.
+                ' "no" must stand as a whole word, so it is not matched inside a longer word.
+                ' Outside topping mode the form-level value is not changed here.
                 If vboolRestaurantToppingOption = True Then
                     'maybe the user wants to add a topping
-                    If InStr(1, vstrModApply2ItemR.Trim.ToLower, "no") > 0 Then
+                    If System.Text.RegularExpressions.Regex.IsMatch(vstrModApply2ItemR.Trim.ToLower, "\bno\b") Then
                         vintValueItemModifier = 2
                     ElseIf InStr(1, vstrModApply2ItemR.Trim.ToLower, "extra") > 0 Then
                         vintValueItemModifier = 3
@@ -883,7 +885,7 @@ Partial Public Class frmLanneRo
                         vintValueItemModifier = 4
                     ElseIf InStr(1, vstrModApply2ItemR.Trim.ToLower, "extra") = 0 And InStr(1, vstrModApply2ItemR.Trim.ToLower, "top") > 0 Then
                         vintValueItemModifier = 1
-                    ElseIf InStr(1, vstrModApply2ItemR.Trim.ToLower, "extra") = 0 And InStr(1, vstrModApply2ItemR.Trim.ToLower, "top") = 0 And InStr(1, vstrModApply2ItemR.Trim.ToLower, "no") = 0 And InStr(1, vstrModApply2ItemR.Trim.ToLower, "side") = 0 Then
+                    ElseIf InStr(1, vstrModApply2ItemR.Trim.ToLower, "extra") = 0 And InStr(1, vstrModApply2ItemR.Trim.ToLower, "top") = 0 And Not System.Text.RegularExpressions.Regex.IsMatch(vstrModApply2ItemR.Trim.ToLower, "\bno\b") And InStr(1, vstrModApply2ItemR.Trim.ToLower, "side") = 0 Then
                         vintValueItemModifier = 1
                     End If
                 End If
