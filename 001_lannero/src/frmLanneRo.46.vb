@@ -166,7 +166,7 @@ Partial Public Class frmLanneRo
                 If vboolRestaurantToppingOption Then
                     ' Topping mode needs a selected cart row, because the parent and its flags are
                     ' read from that row below.
-                    If grdShoppingCar.CurrentRow.Index = -1 Then
+                    If grdShoppingCar.CurrentRow Is Nothing OrElse grdShoppingCar.CurrentRow.Index = -1 Then
                         MsgBox("You must select the Item before add Ingredient.", MsgBoxStyle.Critical)
                         Exit Sub
                     End If
@@ -970,12 +970,12 @@ Partial Public Class frmLanneRo
                 'Validate if the product is parent or Child modifier
                 If vboolRestaurantToppingOption Then
                     ' The option name is matched by substring after lowercasing, because
-                    ' CompareMethod.Binary is case-sensitive. The order of the tests settles
-                    ' overlapping names: "No Extra" gives 2 because "no" is tested before "extra",
-                    ' and "Extra Top" gives 3. Every name lands in one branch, so in topping mode
-                    ' the value is always set here; outside topping mode the form-level value
-                    ' stays as it was.
-                    If InStr(1, vstrModifiersMenuOptSelecte.Trim.ToLower, "no", CompareMethod.Binary) > 0 Then
+                    ' CompareMethod.Binary is case-sensitive; "no" only as a whole word. The order
+                    ' of the tests settles overlapping names: "No Extra" gives 2 because "no" is
+                    ' tested before "extra", and "Extra Top" gives 3. Every name lands in one
+                    ' branch, so in topping mode the value is always set here; outside topping mode
+                    ' the form-level value stays as it was.
+                    If System.Text.RegularExpressions.Regex.IsMatch(vstrModifiersMenuOptSelecte.Trim.ToLower, "\bno\b") Then
                         vintValueItemModifier = 2
                     ElseIf InStr(1, vstrModifiersMenuOptSelecte.Trim.ToLower, "extra", CompareMethod.Binary) > 0 Then
                         vintValueItemModifier = 3
@@ -983,7 +983,7 @@ Partial Public Class frmLanneRo
                         vintValueItemModifier = 4
                     ElseIf InStr(1, vstrModifiersMenuOptSelecte.Trim.ToLower, "extra", CompareMethod.Binary) = 0 And InStr(1, vstrModifiersMenuOptSelecte.Trim.ToLower, "top", CompareMethod.Binary) > 0 Then
                         vintValueItemModifier = 1
-                    ElseIf InStr(1, vstrModifiersMenuOptSelecte.Trim.ToLower, "extra", CompareMethod.Binary) = 0 And InStr(1, vstrModifiersMenuOptSelecte.Trim.ToLower, "top", CompareMethod.Binary) = 0 And InStr(1, vstrModifiersMenuOptSelecte.Trim.ToLower, "no", CompareMethod.Binary) = 0 And InStr(1, vstrModifiersMenuOptSelecte.Trim.ToLower, "side", CompareMethod.Binary) = 0 Then
+                    ElseIf InStr(1, vstrModifiersMenuOptSelecte.Trim.ToLower, "extra", CompareMethod.Binary) = 0 And InStr(1, vstrModifiersMenuOptSelecte.Trim.ToLower, "top", CompareMethod.Binary) = 0 And Not System.Text.RegularExpressions.Regex.IsMatch(vstrModifiersMenuOptSelecte.Trim.ToLower, "\bno\b") And InStr(1, vstrModifiersMenuOptSelecte.Trim.ToLower, "side", CompareMethod.Binary) = 0 Then
                         vintValueItemModifier = 1
                     End If
                 End If
