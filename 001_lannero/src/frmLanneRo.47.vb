@@ -117,7 +117,7 @@ Partial Public Class frmLanneRo
             ' In topping mode the picked item attaches to the selected cart row, so a current row
             ' is required before anything is read from it.
             If vboolRestaurantToppingOption = True Then
-                If grdShoppingCar.CurrentRow.Index = -1 Then
+                If grdShoppingCar.CurrentRow Is Nothing OrElse grdShoppingCar.CurrentRow.Index = -1 Then
                     MsgBox("You must select the Item before add Ingredient.", MsgBoxStyle.Critical)
                     Exit Sub
                 End If
@@ -1123,7 +1123,7 @@ Partial Public Class frmLanneRo
                                                                             vstrGroupCodeIdChaildArray(i11, j) = tmpItemCode.Trim
                                                                             vboolItemNoRequirement = True
                                                                             vboolTmpRowParentMatchFounded = True
-                                                                            Exit Sub
+                                                                            Exit For
                                                                         End If
 
                                                                     End If
@@ -1357,10 +1357,9 @@ Partial Public Class frmLanneRo
 
                 ' The keywords are tested in order on the lower-case option text, and the first
                 ' hit wins: "no" gives 2, "extra" or "top" gives 3, and "side", "mitad" or "mtd"
-                ' give 4. The test is on substrings, so any text containing "no" gets 2 before the
-                ' other keywords are checked. When no keyword matches, vintValueItemModifier keeps
-                ' the value it had before this call.
-                If InStr(1, vstrRowItemKeyGrpId.Trim.ToLower, "no", CompareMethod.Binary) > 0 Then
+                ' give 4. "no" must stand as a whole word; the other keywords are tested as
+                ' substrings. When no keyword matches, vintValueItemModifier is set to 1.
+                If System.Text.RegularExpressions.Regex.IsMatch(vstrRowItemKeyGrpId.Trim.ToLower, "\bno\b") Then
                     vintValueItemModifier = 2
                 ElseIf InStr(1, vstrRowItemKeyGrpId.Trim.ToLower, "extra", CompareMethod.Binary) > 0 Then
                     vintValueItemModifier = 3
@@ -1368,9 +1367,9 @@ Partial Public Class frmLanneRo
                     vintValueItemModifier = 3
                 ElseIf InStr(1, vstrRowItemKeyGrpId.Trim.ToLower, "side", CompareMethod.Binary) > 0 Or InStr(1, vstrRowItemKeyGrpId.Trim.ToLower, "mitad", CompareMethod.Binary) > 0 Or InStr(1, vstrRowItemKeyGrpId.Trim.ToLower, "mtd", CompareMethod.Binary) > 0 Then
                     vintValueItemModifier = 4
-                ElseIf InStr(1, vstrRowItemKeyGrpId.Trim.ToLower, "extra", CompareMethod.Binary) < 0 And InStr(1, vstrRowItemKeyGrpId.Trim.ToLower, "top", CompareMethod.Binary) > 0 Then
+                ElseIf InStr(1, vstrRowItemKeyGrpId.Trim.ToLower, "extra", CompareMethod.Binary) = 0 And InStr(1, vstrRowItemKeyGrpId.Trim.ToLower, "top", CompareMethod.Binary) > 0 Then
                     vintValueItemModifier = 1
-                ElseIf InStr(1, vstrRowItemKeyGrpId.Trim.ToLower, "extra", CompareMethod.Binary) < 0 And InStr(1, vstrRowItemKeyGrpId.Trim.ToLower, "top", CompareMethod.Binary) < 0 And InStr(1, vstrRowItemKeyGrpId.Trim.ToLower, "no", CompareMethod.Binary) < 0 And InStr(1, vstrRowItemKeyGrpId.Trim.ToLower, "side", CompareMethod.Binary) < 0 Then
+                ElseIf InStr(1, vstrRowItemKeyGrpId.Trim.ToLower, "extra", CompareMethod.Binary) = 0 And InStr(1, vstrRowItemKeyGrpId.Trim.ToLower, "top", CompareMethod.Binary) = 0 And Not System.Text.RegularExpressions.Regex.IsMatch(vstrRowItemKeyGrpId.Trim.ToLower, "\bno\b") And InStr(1, vstrRowItemKeyGrpId.Trim.ToLower, "side", CompareMethod.Binary) = 0 Then
                     vintValueItemModifier = 1
                 End If
 
