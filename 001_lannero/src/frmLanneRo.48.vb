@@ -56,7 +56,7 @@ Partial Public Class frmLanneRo
             ' required before anything else is read from the grid.
             If vboolRestaurantToppingOption Then
                 'check if the index is greather than 0 wich means an item has been selected
-                If grdShoppingCar.CurrentRow.Index = -1 Then
+                If grdShoppingCar.CurrentRow Is Nothing OrElse grdShoppingCar.CurrentRow.Index = -1 Then
 
                     'no row found
                     MsgBox("Please select a valid item prior to add Ingredient.", MsgBoxStyle.Critical)
@@ -500,11 +500,10 @@ Partial Public Class frmLanneRo
                                                             vstrGroupCodeIdChaildArray(lngGroupCodeIdArrayParentCountLoop, lngGroupCodeIdArrayChildCountLoop) = strRequiredItemId.Trim
                                                             boolAllowedMinimumAddedTopping = True
                                                             boolLeaveLoop = True
-                                                            ' Unlike the first two passes, claiming a slot here
-                                                            ' leaves the whole method at once. In that case the
-                                                            ' item is not added to the cart, no modifier menu is
-                                                            ' shown and the toolbars are not refreshed.
-                                                            Exit Sub
+                                                            ' As in the first two passes, claiming a slot here
+                                                            ' only leaves the group search; the item is still
+                                                            ' added to the cart below.
+                                                            Exit For
                                                         End If
                                                     End If
                                                 Next lngGroupCodeIdArrayChildCountLoop
@@ -617,7 +616,7 @@ Partial Public Class frmLanneRo
             If vboolRestaurantToppingOption Then
                 'This selects is value for ingridient action
                 'properties of the item and execute the task
-                If InStr(1, strSelectedModifierMyBased.Trim.ToLower, "no", CompareMethod.Binary) > 0 Then
+                If System.Text.RegularExpressions.Regex.IsMatch(strSelectedModifierMyBased.Trim.ToLower, "\bno\b") Then
                     vintValueItemModifier = 2
                 ElseIf InStr(1, strSelectedModifierMyBased.Trim.ToLower, "extra", CompareMethod.Binary) > 0 Then
                     vintValueItemModifier = 3
@@ -625,10 +624,10 @@ Partial Public Class frmLanneRo
                     vintValueItemModifier = 3
                 ElseIf InStr(1, strSelectedModifierMyBased.Trim.ToLower, "side", CompareMethod.Binary) > 0 Or InStr(1, strSelectedModifierMyBased.Trim.ToLower, "mitad", CompareMethod.Binary) > 0 Or InStr(1, strSelectedModifierMyBased.Trim.ToLower, "mtd", CompareMethod.Binary) > 0 Then
                     vintValueItemModifier = 4
-                ElseIf InStr(1, strSelectedModifierMyBased.Trim.ToLower, "extra", CompareMethod.Binary) < 0 And InStr(1, strSelectedModifierMyBased.Trim.ToLower, "top", CompareMethod.Binary) > 0 Then
+                ElseIf InStr(1, strSelectedModifierMyBased.Trim.ToLower, "extra", CompareMethod.Binary) = 0 And InStr(1, strSelectedModifierMyBased.Trim.ToLower, "top", CompareMethod.Binary) > 0 Then
                     vintValueItemModifier = 1
-                ElseIf InStr(1, strSelectedModifierMyBased.Trim.ToLower, "extra", CompareMethod.Binary) < 0 And InStr(1, strSelectedModifierMyBased.Trim.ToLower, "top", CompareMethod.Binary) < 0 _
-                    And InStr(1, strSelectedModifierMyBased.Trim.ToLower, "no", CompareMethod.Binary) < 0 And InStr(1, strSelectedModifierMyBased.Trim.ToLower, "side", CompareMethod.Binary) < 0 Then
+                ElseIf InStr(1, strSelectedModifierMyBased.Trim.ToLower, "extra", CompareMethod.Binary) = 0 And InStr(1, strSelectedModifierMyBased.Trim.ToLower, "top", CompareMethod.Binary) = 0 _
+                    And Not System.Text.RegularExpressions.Regex.IsMatch(strSelectedModifierMyBased.Trim.ToLower, "\bno\b") And InStr(1, strSelectedModifierMyBased.Trim.ToLower, "side", CompareMethod.Binary) = 0 Then
                     vintValueItemModifier = 1
                 End If
             End If
