@@ -322,11 +322,10 @@ Partial Public Class frmLanneRo
             ' fixed price stays 0.
             vdblPriceModePixelSelected = 1 'Esta linea obliga a que se asigne el primer precio encontrado.
 
-            ' This is a form-level field, so clearing it also skips the station default lookup in
-            ' AddNewItemForcedQuestion, AddNewItemPixelCombo and AddNewItemPixelFeatureCode on
-            ' every later call.
-            _vintEnabledStationDefaultPrice = 0
-            If _vintEnabledStationDefaultPrice = 1 Then 'Search for the Item Price Method by StationNo. 
+            ' This is a local value, so clearing it skips the station default lookup on this
+            ' path only and leaves the form-level setting for the other add methods.
+            Dim vintEnabledStationDefaultPrice As Integer = 0
+            If vintEnabledStationDefaultPrice = 1 Then 'Search for the Item Price Method by StationNo. 
                 'Nota: if the enabling setting is turn off or if the record is missing the default setup, then the price methood by Item is used in the phone order
                 Dim vintPriceMethodByStationNo As Integer = 0
                 If m_vboolEnabledCompanyID = True Then
