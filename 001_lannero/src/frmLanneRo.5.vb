@@ -253,7 +253,7 @@ Partial Public Class frmLanneRo
     Private Function OpenLines(ByVal MyIP As String, ByVal TotalNoOfLine As Short) As Boolean
 
         Dim I As Integer = 0
-        Dim port As Short
+        Dim port As Integer
         Dim status As Boolean
         Dim bPort As Integer = 0
         status = False
@@ -263,7 +263,7 @@ Partial Public Class frmLanneRo
         If vintAppSIPRptPortVoipSelected = 0 Then
             port = 7000
         Else
-            port = CShort(vintAppSIPRptPortVoipSelected)
+            port = CInt(vintAppSIPRptPortVoipSelected)
         End If
         bPort = 0
         ' A failure with error 11 (port busy) retries the same line on the next port pair. Any
