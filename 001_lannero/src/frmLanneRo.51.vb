@@ -64,7 +64,7 @@ Partial Public Class frmLanneRo
             ElseIf (txtPhoneClient.Text.Trim = "") Then
                 MsgBox("Please select a valid patron prior to add items.", MsgBoxStyle.Critical)
                 Exit Sub
-            ElseIf (vboolRestaurantToppingOption) AndAlso (grdShoppingCar.CurrentRow.Index = -1) Then
+            ElseIf (vboolRestaurantToppingOption) AndAlso (grdShoppingCar.CurrentRow Is Nothing OrElse grdShoppingCar.CurrentRow.Index = -1) Then
                 MsgBox("Please select a valid item prior to add Ingredients.", MsgBoxStyle.Critical)
                 Exit Sub
             End If
@@ -809,7 +809,7 @@ Partial Public Class frmLanneRo
 
                                                                 'WE HAVE THAT VALUE NOW AT
                                                                 'vstrGroupCodeIdChaildArray(vlngITMModCountRowMax, vlngITMModCountColMax)
-                                                                Exit Sub
+                                                                Exit For
                                                             End If
                                                         Next
                                                         If vblnGroupCodeFound1Min = True Then
@@ -972,10 +972,10 @@ Partial Public Class frmLanneRo
             If (vboolRestaurantToppingOption) Then
                 ' The checks run in this order and the first hit wins: "no" gives 2, "extra" or
                 ' "top" gives 3, and "side", "mitad" or "mtd" gives 4. The text is lowercased
-                ' first, so "No Extra Cheese" gives 2. Matching is by substring, so any text
-                ' containing "no" gives 2. When no keyword matches, vintValueItemModifier keeps
-                ' the value it already had.
-                If (InStr(1, vstrActiveModifierCodeIDMax.Trim.ToLower, "no", vbBinaryCompare) > 0) Then
+                ' first, so "No Extra Cheese" gives 2. "no" must stand as a whole word; the other
+                ' keywords match as substrings. When no keyword matches, vintValueItemModifier is
+                ' set to 1.
+                If (System.Text.RegularExpressions.Regex.IsMatch(vstrActiveModifierCodeIDMax.Trim.ToLower, "\bno\b")) Then
                     vintValueItemModifier = 2
                 ElseIf (InStr(1, vstrActiveModifierCodeIDMax.Trim.ToLower, "extra", vbBinaryCompare) > 0) Then
                     vintValueItemModifier = 3
@@ -987,8 +987,8 @@ Partial Public Class frmLanneRo
                     vintValueItemModifier = 4
                 ElseIf (InStr(1, vstrActiveModifierCodeIDMax.Trim.ToLower, "extra", vbBinaryCompare) < 0) And (InStr(1, vstrActiveModifierCodeIDMax.Trim.ToLower, "top", vbBinaryCompare) > 0) Then
                     vintValueItemModifier = 1
-                ElseIf (InStr(1, vstrActiveModifierCodeIDMax.Trim.ToLower, "extra", vbBinaryCompare) < 0) And (InStr(1, vstrActiveModifierCodeIDMax.Trim.ToLower, "top", vbBinaryCompare) < 0) _
-                    And (InStr(1, vstrActiveModifierCodeIDMax.Trim.ToLower, "no", vbBinaryCompare) < 0) And (InStr(1, vstrActiveModifierCodeIDMax.Trim.ToLower, "side", vbBinaryCompare) < 0) Then
+                ElseIf (InStr(1, vstrActiveModifierCodeIDMax.Trim.ToLower, "extra", vbBinaryCompare) = 0) And (InStr(1, vstrActiveModifierCodeIDMax.Trim.ToLower, "top", vbBinaryCompare) = 0) _
+                    And (Not System.Text.RegularExpressions.Regex.IsMatch(vstrActiveModifierCodeIDMax.Trim.ToLower, "\bno\b")) And (InStr(1, vstrActiveModifierCodeIDMax.Trim.ToLower, "side", vbBinaryCompare) = 0) Then
                     vintValueItemModifier = 1
                 End If
             End If
