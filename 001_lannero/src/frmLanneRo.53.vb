@@ -170,7 +170,7 @@ Partial Public Class frmLanneRo
                     'en caso de error
                     MsgBox("Error 9023202, " + Err.Description + ". Please contact your system manager. " & intCurrentRowidStatus, MsgBoxStyle.OkOnly)
                     sqlConnParam1.Close()
-                    Exit Try
+                    Return ""
                 End Try
             Else
                 intCurrentRowidStatus = 6
@@ -226,16 +226,13 @@ Partial Public Class frmLanneRo
                 Catch ex As Exception
                     OledbConnEvviTix5.Close()
                     MsgBox("Error 9023204, " + Err.Description + ". Please contact your system manager. " & intCurrentRowidStatus, MsgBoxStyle.OkOnly)
-                    Exit Try
+                    Return ""
                 End Try
             End If
 
         Catch ex As Exception
-            ' If any lookup step fails, IsNewNoFoundAddress stays False and strOrderCodeIDClient
-            ' stays empty. No new address id is then generated, and later steps treat the address
-            ' as an existing one with an empty id.
             MsgBox("Error 9023205, " + Err.Description + ". Please contact your system manager. " & intCurrentRowidStatus, MsgBoxStyle.OkOnly)
-            Exit Try
+            Return ""
         End Try
 
 
@@ -349,7 +346,7 @@ Partial Public Class frmLanneRo
                     'en caso de error
                     MsgBox("Error 9023208, " + Err.Description + ". Please contact your system manager. " & intCurrentRowidStatus, MsgBoxStyle.OkOnly)
                     sqlConnParam1.Close()
-                    Exit Try
+                    Return ""
                 End Try
 
             Else
@@ -389,7 +386,7 @@ Partial Public Class frmLanneRo
                 Catch ex As Exception
                     OledbConnEvviTix5.Close()
                     MsgBox("Error 9023211, " + Err.Description + ". Please contact your system manager. " & intCurrentRowidStatus, MsgBoxStyle.OkOnly)
-                    Exit Try
+                    Return ""
                 End Try
             End If
 
@@ -702,7 +699,7 @@ Partial Public Class frmLanneRo
                             End If
                         End If
 
-                        ' A failed update shows no message, and the address step still runs.
+                        ' A failed update shows a message, and the address step still runs.
                         Try
                             sqlConnParam2.Open()
                             cmdReadUser2.ExecuteNonQuery()
@@ -710,6 +707,7 @@ Partial Public Class frmLanneRo
                         Catch ex As Exception
                             'en caso de error
                             sqlConnParam2.Close()
+                            MsgBox("Error 9023212, " + Err.Description + ". Please contact your system manager. " & intCurrentRowidStatus, MsgBoxStyle.OkOnly)
                         End Try
 
                     Else  'Inserting the new clients on the back office.
@@ -1120,10 +1118,11 @@ Partial Public Class frmLanneRo
         End Try
 
         Try
-            ' This call runs whatever happened above, and its exceptions are discarded. It
+            ' This call runs whatever happened above, and its exceptions are reported. It
             ' receives vstrOrderIdClient, which may be a fresh id created in this call.
             SaveCustomerOrderName(vstrOrderIdClient, pCodeIDCusmrName, sqlConnParam1, sqlConnParam3)
         Catch ex As Exception
+            MsgBox("Error 9023231, " + Err.Description + ". Please contact your system manager. " & intCurrentRowidStatus, MsgBoxStyle.OkOnly)
         End Try
 
         ' This is the address id: newly generated for a new address, as found for an existing one,
