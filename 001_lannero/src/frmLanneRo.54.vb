@@ -47,8 +47,6 @@ Partial Public Class frmLanneRo
 
         Dim pGrillaFilaPedidos As DataGridViewRow
 
-        ' Failures in this lookup are only reported and do not stop the method. Saving continues
-        ' with whatever strFindIdAddress and vAdressIdNotFound hold at that point.
         Try
             'Find Customer Address ID
             If pIDAddress.Trim = "" Then
@@ -106,6 +104,7 @@ Partial Public Class frmLanneRo
                     Catch ex As Exception
                         MsgBox("Error 9021202, " & Err.Description & ". Please contact your system manager. " & intNumberClient)
                         sqlConnParam1.Close()
+                        Exit Sub
                     End Try
                 End If
 
@@ -150,12 +149,14 @@ Partial Public Class frmLanneRo
                     Catch ex As Exception
                         MsgBox("Error 9021202, " & Err.Description & ". Please contact your system manager. " & intNumberClient)
                         sqlConnParam1.Close()
+                        Exit Sub
                     End Try
                 End If
             End If
 
         Catch ex As Exception
             MsgBox("Error 9021205, " & Err.Description & ". Please contact your system manager. " & intNumberClient)
+            Exit Sub
         End Try
         intNumberClient = 14
 
@@ -251,6 +252,7 @@ Partial Public Class frmLanneRo
                 Catch ex As Exception
                     MsgBox("Error 9021208, " & Err.Description & ". Please contact your system manager. " & intNumberClient)
                     sqlConnParam1.Close()
+                    Exit Sub
                 End Try
             End If
 
@@ -629,10 +631,10 @@ Partial Public Class frmLanneRo
         Try
 
             ' This runs after every path that did not Exit Sub, even when earlier steps reported
-            ' errors. Any exception it raises is discarded with no message.
+            ' errors.
             SaveCustomerOrderName(vstrOrderIdClient, pCodeID, sqlConnParam1, sqlConnParam3)
         Catch ex As Exception
-
+            MsgBox("Error 9021236, " & Err.Description & ". Please contact your system manager. " & intNumberClient)
         End Try
 
     End Sub
