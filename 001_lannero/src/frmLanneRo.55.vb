@@ -364,10 +364,10 @@ Partial Public Class frmLanneRo
                     ' These indexes are positions in the Add order above, with 3 and 4 being @dt
                     ' and @tm. Scale 7 gives the seven fractional-second digits of a datetime2
                     ' value. Adding or moving a parameter shifts which ones get it. If fewer than
-                    ' 37 parameters were added, Parameters(36) throws into the outer handler.
+                    ' 32 parameters were added, Parameters(31) throws into the outer handler.
                     sqlSaveOrderCmd.Parameters(3).Scale = 7
                     sqlSaveOrderCmd.Parameters(4).Scale = 7
-                    sqlSaveOrderCmd.Parameters(36).Scale = 7
+                    sqlSaveOrderCmd.Parameters(31).Scale = 7
                 End If
 
                 Try
@@ -492,7 +492,7 @@ Partial Public Class frmLanneRo
                     If m_vboolEnabledSQLAzureDbCloud = True Or m_vboolEnabledSQLAzureDbLocal = True Then
                         sqlCommand.Parameters(3).Scale = 7
                         sqlCommand.Parameters(4).Scale = 7
-                        sqlCommand.Parameters(36).Scale = 7
+                        sqlCommand.Parameters(31).Scale = 7
                     End If
 
                     Try
@@ -719,6 +719,7 @@ Partial Public Class frmLanneRo
                     ModuloConexion.OledbConnEvviTix7.Close()
                     logSaveReportOK = True
                 Catch ex As Exception
+                    MsgBox("Error 706009, " & Err.Description & ". Please contact your system manager.")
                     ModuloConexion.OledbConnEvviTix7.Close()
                 End Try
             End If
