@@ -447,6 +447,7 @@ Partial Public Class frmLanneRo
                                     ModuloConexion.OledbConnEvviTix2.Close()
                                 Catch ex As Exception
                                     ModuloConexion.OledbConnEvviTix2.Close()
+                                    MsgBox("Error 4555202, " & Err.Description & ". Please contact your system manager. " & introu)
                                 End Try
 
 
