@@ -89,7 +89,9 @@ Partial Public Class frmLanneRo
                 End If
             End If
         Catch ex As Exception
-
+            MsgBox("Error 708002, " & Err.Description & _
+                ". Please contact your system manager. " & i)
+            Exit Sub
         End Try
 
         Try
@@ -110,12 +112,12 @@ Partial Public Class frmLanneRo
                     i = 40
                     Try
                         If (rowDG.Cells(16).Value = 1) Then  'A Sale is Active
-                            If ((rowDG.Cells(0).Value.ToString.Trim = "") Or (rowDG.Cells(0).Value = 0)) Then
+                            If ((rowDG.Cells(0).Value.ToString.Trim = "") OrElse (rowDG.Cells(0).Value = 0)) Then
                                 rowDG.Cells(0).Value = 1
                             End If
                             dblItmQty = rowDG.Cells(0).Value
                         ElseIf (rowDG.Cells(16).Value = 2) Then   'A Void is Active
-                            If ((rowDG.Cells(21).Value.ToString.Trim = "") Or (rowDG.Cells(21).Value = 0)) Then
+                            If ((rowDG.Cells(21).Value.ToString.Trim = "") OrElse (rowDG.Cells(21).Value = 0)) Then
                                 rowDG.Cells(21).Value = 0
                             End If
                             dblItmQty = rowDG.Cells(21).Value
@@ -125,14 +127,14 @@ Partial Public Class frmLanneRo
                     End Try
 
                     i = 41
-                    If ((rowDG.Cells(3).Value.ToString.Trim = "") Or (rowDG.Cells(3).Value = 0)) Then
+                    If ((rowDG.Cells(3).Value.ToString.Trim = "") OrElse (rowDG.Cells(3).Value = 0)) Then
                         rowDG.Cells(3).Value = 0
                     End If
                     dblItmPrc = rowDG.Cells(3).Value
 
 
                     i = 42
-                    If ((rowDG.Cells(4).Value.ToString.Trim = "") Or (rowDG.Cells(4).Value = 0)) Then
+                    If ((rowDG.Cells(4).Value.ToString.Trim = "") OrElse (rowDG.Cells(4).Value = 0)) Then
                         rowDG.Cells(4).Value = 0
                     End If
                     dblItmTt = rowDG.Cells(4).Value
@@ -485,6 +487,8 @@ Partial Public Class frmLanneRo
                             i = 84
                             ModuloConexion.sqlConnEvviTixOdbcUpdate16.Close()
                         Catch ex As Exception
+                            MsgBox("Error 7080103, " & Err.Description & _
+                            ". Please contact your system manager. " & i)
                             ModuloConexion.sqlConnEvviTixOdbcUpdate16.Close()
                         End Try
 
@@ -797,12 +801,12 @@ Partial Public Class frmLanneRo
 
                         stringFields = stringFields & ",cvv"
                         stringValues = stringValues & ",?"
-                        lstInsertValues.Add(txtCvvCode.Text.Trim)
+                        lstInsertValues.Add("")
 
                         dblItmProductPriceCmb = Nothing
                         dblItmProductPriceCmb = dblItmQty
                         stringFields = stringFields & ",qty"
-                        stringValues = stringValues & "," & dblItmProductPriceCmb
+                        stringValues = stringValues & "," & Convert.ToString(dblItmProductPriceCmb, System.Globalization.CultureInfo.InvariantCulture)
 
 
                         If rowDG.Cells(7).Value.ToString.Trim <> "" Then
@@ -837,12 +841,12 @@ Partial Public Class frmLanneRo
                         dblItmProductPriceCmb = Nothing
                         dblItmProductPriceCmb = dblItmPrc
                         stringFields = stringFields & ",prc"
-                        stringValues = stringValues & "," & dblItmProductPriceCmb
+                        stringValues = stringValues & "," & Convert.ToString(dblItmProductPriceCmb, System.Globalization.CultureInfo.InvariantCulture)
 
                         dblItmProductPriceCmb = Nothing
                         dblItmProductPriceCmb = dblItmTt
                         stringFields = stringFields & ",tt"
-                        stringValues = stringValues & "," & dblItmProductPriceCmb
+                        stringValues = stringValues & "," & Convert.ToString(dblItmProductPriceCmb, System.Globalization.CultureInfo.InvariantCulture)
 
 
                         'TaxChrg
@@ -854,7 +858,7 @@ Partial Public Class frmLanneRo
                         End If
 
                         stringFields = stringFields & ",txMto"
-                        stringValues = stringValues & "," & dblItmProductTaxChargedCmb
+                        stringValues = stringValues & "," & Convert.ToString(dblItmProductTaxChargedCmb, System.Globalization.CultureInfo.InvariantCulture)
 
                         stringFields = stringFields & ",RxCd"
                         stringValues = stringValues & ",?"
@@ -871,7 +875,7 @@ Partial Public Class frmLanneRo
                             dblCstBk = 0
                         End If
                         stringFields = stringFields & ",cst"
-                        stringValues = stringValues & "," & dblCstBk
+                        stringValues = stringValues & "," & Convert.ToString(dblCstBk, System.Globalization.CultureInfo.InvariantCulture)
                         stringFields = stringFields & ",Nte"
                         stringValues = stringValues & ",?"
                         lstInsertValues.Add(vstrSOPOrderNote.Trim)
@@ -940,7 +944,7 @@ Partial Public Class frmLanneRo
                         stringValues = stringValues & "," & OnmtoeChk
 
                         stringFields = stringFields & ",mtoChrgeBy"
-                        stringValues = stringValues & "," & vdblAmountChargedBy
+                        stringValues = stringValues & "," & Convert.ToString(vdblAmountChargedBy, System.Globalization.CultureInfo.InvariantCulture)
                         Try
                             If (InStr(1, rowDG.Cells(15).Value.ToString, "%", CompareMethod.Text) > 0) Then
                                 vintAmountChargedTp = 9
@@ -1003,6 +1007,8 @@ Partial Public Class frmLanneRo
                             i = 4
                             ModuloConexion.OledbConnEvviTix1.Close()
                         Catch ex As Exception
+                            MsgBox("Error 7080104, " & Err.Description & _
+                            ". Please contact your system manager. " & i)
                             ModuloConexion.OledbConnEvviTix1.Close()
                         End Try
                     End If
