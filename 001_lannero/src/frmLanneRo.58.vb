@@ -105,13 +105,13 @@ Partial Public Class frmLanneRo
                     lobjError = 40
                     ' Blank or zero cells are written back to the grid as 0, so CDbl below never
                     ' sees an empty string.
-                    If selectedRow.Cells(3).Value.ToString.Trim = "" Or selectedRow.Cells(3).Value = 0 Then
+                    If selectedRow.Cells(3).Value.ToString.Trim = "" OrElse selectedRow.Cells(3).Value = 0 Then
                         selectedRow.Cells(3).Value = 0
                     End If
                     Dim ldblFoodOrdQty As Double = CDbl(selectedRow.Cells(3).Value)
 
                     lobjError = 42
-                    If selectedRow.Cells(4).Value.ToString.Trim = "" Or selectedRow.Cells(4).Value = 0 Then
+                    If selectedRow.Cells(4).Value.ToString.Trim = "" OrElse selectedRow.Cells(4).Value = 0 Then
                         selectedRow.Cells(4).Value = 0
                     End If
                     Dim ldblFoodvalue As Double = CDbl(selectedRow.Cells(4).Value)
@@ -120,7 +120,7 @@ Partial Public Class frmLanneRo
                     ' Column 16 marks the row kind: 1 is a food item and 2 is a modifier. An item
                     ' quantity that is blank or zero is written back to the grid as 1.
                     If selectedRow.Cells(16).Value = 1 Then
-                        If selectedRow.Cells(0).Value.ToString.Trim = "" Or selectedRow.Cells(0).Value = 0 Then
+                        If selectedRow.Cells(0).Value.ToString.Trim = "" OrElse selectedRow.Cells(0).Value = 0 Then
                             selectedRow.Cells(0).Value = 1
                         End If
                         ldbl_QTY_Ordered = CDbl(selectedRow.Cells(0).Value)
@@ -130,7 +130,7 @@ Partial Public Class frmLanneRo
                         LobjWebPrnItems.Quantity = CStr(ldbl_QTY_Ordered)
                         LobjWebPrnItems.Amount = CStr(ldblFoodvalue)
                     ElseIf selectedRow.Cells(16).Value = 2 Then  'Modifiers
-                        If selectedRow.Cells(21).Value.ToString.Trim = "" Or selectedRow.Cells(21).Value = 0 Then
+                        If selectedRow.Cells(21).Value.ToString.Trim = "" OrElse selectedRow.Cells(21).Value = 0 Then
                             selectedRow.Cells(21).Value = 0
                         End If
                         Dim ldblModifierQTY As Double = CDbl(selectedRow.Cells(21).Value)
@@ -296,12 +296,12 @@ Partial Public Class frmLanneRo
                 If selectedRow.Cells(2).Value <> "" Then
                     Dim LobjWebPrnItems As New WebPrnItems()
                     lobjError = 40
-                    If selectedRow.Cells(3).Value.ToString.Trim = "" Or selectedRow.Cells(3).Value = 0 Then
+                    If selectedRow.Cells(3).Value.ToString.Trim = "" OrElse selectedRow.Cells(3).Value = 0 Then
                         selectedRow.Cells(3).Value = 0
                     End If
                     ldblModifierQTY = CDbl(selectedRow.Cells(3).Value)
                     lobjError = 42
-                    If selectedRow.Cells(4).Value.ToString.Trim = "" Or selectedRow.Cells(4).Value = 0 Then
+                    If selectedRow.Cells(4).Value.ToString.Trim = "" OrElse selectedRow.Cells(4).Value = 0 Then
                         selectedRow.Cells(4).Value = 0
                     End If
                     ldblModifierPrice = CDbl(selectedRow.Cells(4).Value)
@@ -322,7 +322,7 @@ Partial Public Class frmLanneRo
                             lobjError = 47
                             Dim newOption As _Option = New _Option()
                             lobjError = 48
-                            If selectedRow.Cells(21).Value.ToString.Trim = "" Or selectedRow.Cells(21).Value = 0 Then
+                            If selectedRow.Cells(21).Value.ToString.Trim = "" OrElse selectedRow.Cells(21).Value = 0 Then
                                 selectedRow.Cells(21).Value = 0
                             End If
                             lobjError = 49
