@@ -172,10 +172,9 @@ Partial Public Class frmLanneRo
 
             AppStUpdMember.email = txtSelectedEmail.Text.Trim
             AppStUpdMember.phone_code = 1
-            ' CInt fails on non-digits or on values above 2,147,483,647. The error is caught
-            ' below, the gift and loyalty card fields stay unassigned, and the JSON is still
-            ' produced.
-            AppStUpdMember.phone = CInt(txtPhoneClient.Text.Trim)
+            ' Non-digit characters such as dashes or spaces are dropped, and the number is read
+            ' as a Long. An empty phone still raises an error, which is caught below.
+            AppStUpdMember.phone = CLng(System.Text.RegularExpressions.Regex.Replace(txtPhoneClient.Text.Trim, "\D", ""))
             AppStUpdMember.gift_card_number = ""
             AppStUpdMember.loyalty_cards_numbers = ""
 
