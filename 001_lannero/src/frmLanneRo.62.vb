@@ -527,6 +527,8 @@ Partial Public Class frmLanneRo
                                     txtDriverDuration.Text = sTmElap
                                 End If
                             Else
+                                txtOrderDriverID.Text = ""
+                                txtOrderDriverGeoCode.Text = ""
                                 txtDriverName.Text = ""
                                 txtDriverDuration.Text = ""
                             End If
@@ -1136,6 +1138,7 @@ Partial Public Class frmLanneRo
 
                     MsgBox("Error 445105, " & Err.Description & ". Please contact your system manager. " & CStr(nTimrasp))
                     sqlConnEvviTixOdbcSrc.Close()
+                    sqlConncnConEvviTixSubdtl1.Close()
                 End Try
 
                 nTimrasp = 450
@@ -1228,19 +1231,19 @@ Partial Public Class frmLanneRo
                                     txtCPInfo45LOFOrderAddress.Text = ""
                                 End If
                                 If Not String.IsNullOrEmpty(OleDBReaderex2.Item("addr").ToString) Then
-                                    txtCPInfo45LOFOrderAddress.Text = OleDBReaderex2.Item("addr").ToString.Trim
+                                    txtCPInfo45LOFOrderAddress.Text = (txtCPInfo45LOFOrderAddress.Text.Trim & " " & OleDBReaderex2.Item("addr").ToString.Trim).Trim
                                 Else
-                                    txtCPInfo45LOFOrderAddress.Text = ""
+                                    txtCPInfo45LOFOrderAddress.Text = txtCPInfo45LOFOrderAddress.Text.Trim
                                 End If
                                 If Not String.IsNullOrEmpty(OleDBReaderex2.Item("cty").ToString) Then
-                                    txtCPInfo45LOFOrderAddress.Text = OleDBReaderex2.Item("cty").ToString.Trim
+                                    txtCPInfo45LOFOrderAddress.Text = (txtCPInfo45LOFOrderAddress.Text.Trim & " " & OleDBReaderex2.Item("cty").ToString.Trim).Trim
                                 Else
-                                    txtCPInfo45LOFOrderAddress.Text = ""
+                                    txtCPInfo45LOFOrderAddress.Text = txtCPInfo45LOFOrderAddress.Text.Trim
                                 End If
                                 If Not String.IsNullOrEmpty(OleDBReaderex2.Item("st").ToString) Then
-                                    txtCPInfo45LOFOrderAddress.Text = OleDBReaderex2.Item("st").ToString.Trim
+                                    txtCPInfo45LOFOrderAddress.Text = (txtCPInfo45LOFOrderAddress.Text.Trim & " " & OleDBReaderex2.Item("st").ToString.Trim).Trim
                                 Else
-                                    txtCPInfo45LOFOrderAddress.Text = ""
+                                    txtCPInfo45LOFOrderAddress.Text = txtCPInfo45LOFOrderAddress.Text.Trim
                                 End If
                                 txtCPInfo53LOFPaymentType.Text = ""
                                 ' This branch keeps the payment type but leaves the payment box
@@ -1850,7 +1853,7 @@ Partial Public Class frmLanneRo
                         Try
 
                             sqlCmdODBCEx2.Parameters.Add("@sopnmbr", Odbc.OdbcType.NVarChar, 20).Value = eoOrderId.Trim
-                            If pTypeMultiCpny = 1 Then
+                            If pTypeMultiCpny = 1 AndAlso m_gvboolEnabledStoreFilterByCompany = True Then
                                 sqlCmdODBCEx2.Parameters.Add("@CpnyID", Odbc.OdbcType.Int).Value = pCpnyID
                             End If
                         Catch ex As Exception
