@@ -130,11 +130,11 @@ Partial Public Class frmLanneRo
                                             ' date.
                                             Me.txtCPInfo49LOFOrderTime.Text = CDate(vReader1("fdt").ToString().Trim()).ToString("MM/dd/yyyy") + " " + CDate(vReader1("ftm").ToString().Trim()).ToString("HH:mm:ss")
                                             vDataBaseErrNBR = 13
-                                            ' The text just built is parsed again with CDate,
-                                            ' which follows the current culture. If that parse
-                                            ' fails, the empty Catch swallows it and the
-                                            ' ready-time box keeps whatever it held before.
-                                            vLongDate1 = CDate(Me.txtCPInfo49LOFOrderTime.Text)
+                                            ' The order time is taken from the two parsed values,
+                                            ' not from the text just built. If a parse fails, the
+                                            ' empty Catch swallows it and the ready-time box keeps
+                                            ' whatever it held before.
+                                            vLongDate1 = CDate(vReader1("fdt").ToString().Trim()).Date.Add(CDate(vReader1("ftm").ToString().Trim()).TimeOfDay)
                                             vDataBaseErrNBR = 14
                                             ' DateAdd with "n" adds minutes. Only the time of day
                                             ' is shown, so a ready time past midnight, such as
@@ -547,6 +547,7 @@ Partial Public Class frmLanneRo
                                                 vDataGridViewRow1.Dispose()
                                             Catch ex As Exception
                                                 MsgBox("Error 442503," & Err.Description & ". Please contact your system manager. " & vDataBaseErrNBR)
+                                                vModID = ""
                                             End Try
 
 
@@ -1224,9 +1225,9 @@ Partial Public Class frmLanneRo
                                                                     vCutModifier = p1Reader5("MODGRPID").ToString().Trim()
                                                                 End If
                                                                 ' A non-numeric group prefix throws here and lands
-                                                                ' in the Catch below, which shows no message. The
+                                                                ' in the Catch below, which shows a message. The
                                                                 ' remaining sub-modifiers of this modifier are then
-                                                                ' skipped without any notice.
+                                                                ' skipped.
                                                                 vModGroupId = CInt(vCutModifier)
                                                                 vModSelectionLimit = FindModifierUseMinMaxSold(vModGroupId, vItmCode.Trim, eoOrderId.Trim)
                                                                 vDataGridViewRow5.Cells(19).Value = vModSelectionLimit.Trim
@@ -1321,10 +1322,11 @@ Partial Public Class frmLanneRo
                                                     p1Reader5.Close()
 
                                                 Catch ex As Exception
-                                                    ' A failure while reading sub-modifiers is only
-                                                    ' closed out, with no message. The modifier loop
+                                                    ' A failure while reading sub-modifiers is closed
+                                                    ' out and reported. The modifier loop
                                                     ' continues with the next modifier.
                                                     OledbConnEvviTix5.Close()
+                                                    MsgBox("Error 446003, " & Err.Description & ". Please contact your system manager. " & vDataBaseErrNBR)
                                                 End Try
 
                                             End If
