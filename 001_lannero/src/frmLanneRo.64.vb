@@ -290,8 +290,9 @@ Partial Public Class frmLanneRo
 
                         Modifiers.Close()
                     Catch ex As Exception
-                        ' Errors in this branch show no message, and rows added before the failure
+                        ' Errors in this branch are shown, and rows added before the failure
                         ' stay in the grid.
+                        MsgBox("Error 2002042, " + Err.Description + ". Please contact your system manager. " + intCounterId.ToString())
                         OledbConnEvviTix1.Close()
                     End Try
                 End If
@@ -375,8 +376,9 @@ Partial Public Class frmLanneRo
                     End If
                     sqlConncnConEvviTix2.Close()
                 Catch ex As Exception
-                    ' On error the connection is only closed; the return value is whatever was
-                    ' read before the failure.
+                    ' On error the message is shown and the connection closed; the return value is
+                    ' whatever was read before the failure.
+                    MsgBox("finding modfier " + Err.Description)
                     sqlConncnConEvviTix2.Close()
                 End Try
 
