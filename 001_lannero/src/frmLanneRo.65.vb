@@ -509,9 +509,11 @@ Partial Public Class frmLanneRo
 
                     If (Not vDataRowVar_Itm Is Nothing) Then
 
-                        ' Because Select never returns Nothing, this flag becomes True even when
-                        ' no cached row matches.
-                        vboolItemHasPixelCombo = True
+                        ' Select never returns Nothing, so the flag is set only when at least one
+                        ' cached row matches.
+                        If vDataRowVar_Itm.Length() > 0 Then
+                            vboolItemHasPixelCombo = True
+                        End If
                         Try
                             For vintCntr_Itm = 0 To (vDataRowVar_Itm.Length() - 1)
                                 vintSrcPixelCombo = 7
@@ -617,7 +619,7 @@ Partial Public Class frmLanneRo
 
                     Catch ex As Exception
                         WriteLogFilesACD("logsec.log", "Error 3001, Creating parameter verify licensed. Please Contact your system manager." & ex.Message.ToString)
-                        sqlConncnConEvviTix2.Close()
+                        sqlConncnConEvviTix3.Close()
 
                         ' A parameter failure is only logged, and the method leaves before the
                         ' selection step runs.
@@ -720,9 +722,9 @@ Partial Public Class frmLanneRo
 
                 ''-------------------Find Combo of Item id ---------------------------
 
-                If vintPixelComboQty > vintItemHasPixelCombo Then
+                If vintPixelComboQty >= vintItemHasPixelCombo Then
 
-                    vintPixelComboQty = vintItemHasPixelCombo
+                    vintPixelComboQty = vintItemHasPixelCombo - 1
                 End If
 
                 ''The pixel combo is taken from the list of pixel
@@ -769,6 +771,8 @@ Partial Public Class frmLanneRo
             End If
 
         Catch ex As Exception
+
+            MsgBox("Error, " & Err.Description & ". Please contact your system manager. " & vintSrcPixelCombo)
 
         End Try
 
