@@ -123,9 +123,9 @@ Partial Public Class frmLanneRo
             End If
 
             If vboolItemHastoAddMore = True And vCounter > 0 Then
-                ' The position is capped at the number of entries queued, which is at most 1 here.
-                If vintForceQuestionQty > vCounter Then
-                    vintForceQuestionQty = vCounter
+                ' The position is capped at the last index queued, which is 0 here.
+                If vintForceQuestionQty > vCounter - 1 Then
+                    vintForceQuestionQty = vCounter - 1
                 End If
 
                 ' The panel opens only when the slot at the current position holds a question ID.
@@ -240,8 +240,8 @@ Partial Public Class frmLanneRo
                     vstrReturnMsgBoxFromSource = 4
 
                     ' DataTable.Select returns an empty array rather than Nothing when no row
-                    ' matches; the loop then does nothing.
-                    If vdataRows42151 Is Nothing Then
+                    ' matches; the flag then stays False.
+                    If vdataRows42151 Is Nothing OrElse vdataRows42151.Length = 0 Then
                     Else
                         vboolItemHasPixelFeatureCode = True
                         Try
@@ -377,7 +377,7 @@ Partial Public Class frmLanneRo
                         End If
                     Catch ex As Exception
                         Call WriteLogFilesACD("logsec.log", "Error 3001, Creating parameter verify licensed. Please Contact your system manager." & ex.Message.ToString())
-                        ModuloConexion.sqlConncnConEvviTix2.Close()
+                        ModuloConexion.sqlConncnConEvviTix3.Close()
                         Exit Sub
                     End Try
 
@@ -657,7 +657,7 @@ Partial Public Class frmLanneRo
                         End If
                     Catch ex As Exception
                         Call WriteLogFilesACD("logsec.log", "Error 3001, Creating parameter verify licensed. Please Contact your system manager." & ex.Message.ToString())
-                        ModuloConexion.sqlConncnConEvviTix2.Close()
+                        ModuloConexion.sqlConncnConEvviTix3.Close()
                         Exit Function
                     End Try
 
