@@ -52,8 +52,8 @@ Partial Public Class frmLanneRo
         Dim myStrTempValue As String
 
 
-        ' An exception that reaches the outer catch is discarded with no message. The arrays keep
-        ' whatever state they had reached, and the panel is not opened.
+        ' An exception that reaches the outer catch is reported with the progress marker. The
+        ' arrays keep whatever state they had reached, and the panel is not opened.
         Try
 
             ' 1 takes the cached-table path with ODBC stored procedures as fallback. Any other
@@ -342,20 +342,18 @@ Partial Public Class frmLanneRo
                                 ReDim vSTRArrayItemChIDForceQuestion_TEMP_Ini(0)
                                 ReDim vLngArrayUniqIDForceQuestion_TEMP_Ini(0)
 
-                                ' Because the ReDim below has no Preserve, the entries just copied
-                                ' into the head are not carried over. The arrays are replaced by
-                                ' empty ones one slot longer than the head, and only that length
-                                ' decides where the new questions are written. Example: current
-                                ' index 1 gives a two-entry head (UBound 1), so the arrays become
-                                ' slots 0 to 2, all empty.
+                                ' The ReDim Preserve below keeps the entries just copied into the
+                                ' head and adds one empty slot after them, where the new questions
+                                ' are written. Example: current index 1 gives a two-entry head
+                                ' (UBound 1), so the arrays become slots 0 to 2 with slot 2 empty.
                                 tmpVintCounterIndex = UBound(vLngArrayUniqIDForceQuestion)
                                 tmpVintCounterIndex = tmpVintCounterIndex + 1
 
-                                ReDim vSTRArrayItemIDForceQuestion(tmpVintCounterIndex)
-                                ReDim vdblArrayPriceModeForceQuestion(tmpVintCounterIndex)
-                                ReDim vSTRArrayParentIDForceQuestion(tmpVintCounterIndex)
-                                ReDim vSTRArrayItemChIDForceQuestion(tmpVintCounterIndex)
-                                ReDim vLngArrayUniqIDForceQuestion(tmpVintCounterIndex)
+                                ReDim Preserve vSTRArrayItemIDForceQuestion(tmpVintCounterIndex)
+                                ReDim Preserve vdblArrayPriceModeForceQuestion(tmpVintCounterIndex)
+                                ReDim Preserve vSTRArrayParentIDForceQuestion(tmpVintCounterIndex)
+                                ReDim Preserve vSTRArrayItemChIDForceQuestion(tmpVintCounterIndex)
+                                ReDim Preserve vLngArrayUniqIDForceQuestion(tmpVintCounterIndex)
 
                             Catch ex As Exception
 
@@ -388,18 +386,19 @@ Partial Public Class frmLanneRo
 
                 Else
                     tintsqlCodeLineNumberPOS = 60
+                    tmpVintCounterIndex = 0
                     If vintForceQuestionCount > 0 Then
 
-                        ' With an existing queue, the arrays are resized to Count+1 slots whatever
-                        ' their earlier size, and Preserve keeps the entries that still fit.
-                        ' Writing below restarts at index 0 and overwrites from there, while
+                        ' With an existing queue, the arrays grow by Count slots and Preserve keeps
+                        ' every entry. Writing below starts at the old spare last slot, while
                         ' m_vintForceQtyForceQuestion adds Count to its earlier total.
                         If UBound(vSTRArrayItemIDForceQuestion) > 0 Then
-                            ReDim Preserve vSTRArrayItemIDForceQuestion(vintForceQuestionCount)
-                            ReDim Preserve vdblArrayPriceModeForceQuestion(vintForceQuestionCount)
-                            ReDim Preserve vSTRArrayParentIDForceQuestion(vintForceQuestionCount)
-                            ReDim Preserve vSTRArrayItemChIDForceQuestion(vintForceQuestionCount)
-                            ReDim Preserve vLngArrayUniqIDForceQuestion(vintForceQuestionCount)
+                            tmpVintCounterIndex = UBound(vSTRArrayItemIDForceQuestion)
+                            ReDim Preserve vSTRArrayItemIDForceQuestion(tmpVintCounterIndex + vintForceQuestionCount)
+                            ReDim Preserve vdblArrayPriceModeForceQuestion(tmpVintCounterIndex + vintForceQuestionCount)
+                            ReDim Preserve vSTRArrayParentIDForceQuestion(tmpVintCounterIndex + vintForceQuestionCount)
+                            ReDim Preserve vSTRArrayItemChIDForceQuestion(tmpVintCounterIndex + vintForceQuestionCount)
+                            ReDim Preserve vLngArrayUniqIDForceQuestion(tmpVintCounterIndex + vintForceQuestionCount)
 
                             m_vintForceQtyForceQuestion = m_vintForceQtyForceQuestion + vintForceQuestionCount
                         Else
@@ -414,8 +413,6 @@ Partial Public Class frmLanneRo
 
                         End If
                     End If
-
-                    tmpVintCounterIndex = 0
 
                 End If
 
@@ -446,6 +443,7 @@ Partial Public Class frmLanneRo
 
             End If
             tintsqlCodeLineNumberPOS = 72
+            Dim vintFirstNewForceQuestion As Integer = tmpVintCounterIndex
 
             If m_gvintWorkingDatabaseType_SQLServer_Access = 1 Then
                 Dim rowsItems5() As DataRow
@@ -464,7 +462,7 @@ Partial Public Class frmLanneRo
                     End If
 
                     tintsqlCodeLineNumberPOS = 74
-                    If rowsItems5 IsNot Nothing Then
+                    If rowsItems5 IsNot Nothing AndAlso rowsItems5.Length > 0 Then
                         vboolItemHasForceQuestion = True
                         'with return data, we start temporary variables
 
@@ -496,12 +494,9 @@ Partial Public Class frmLanneRo
 
                                         tintsqlCodeLineNumberPOS = 80
 
-                                        ' The arrays are not grown while loading. When the write
-                                        ' index reaches the upper bound it steps back one to stay
-                                        ' in range, so a following row writes into that same slot.
-                                        If tmpVintCounterIndex = UBound(vSTRArrayItemIDForceQuestion) Then
-                                            tmpVintCounterIndex = tmpVintCounterIndex - 1
-                                        End If
+                                        ' The arrays grow when the write index passes the upper
+                                        ' bound, so each accepted row gets its own slot.
+                                        GrowForceQuestionArrays(tmpVintCounterIndex)
 
 
                                         ' A blank or "0" question id is skipped even after it
@@ -580,7 +575,7 @@ Partial Public Class frmLanneRo
                     Catch ex As Exception
                         Call MsgBox("Error 3001, Creating parameter verify licensed. Please Contact your system manager." & ex.Message.ToString)
                         Call WriteLogFilesACD("logsec.log", "Error 3001, Creating parameter verify licensed. Please Contact your system manager." & ex.Message.ToString)
-                        sqlConncnConEvviTix2.Close()
+                        sqlConncnConEvviTix3.Close()
 
                         ' Leaving here skips the tail merge and the panel below. After a split,
                         ' the pending tail stays in the _TEMP_End arrays and is not merged back in
@@ -613,6 +608,7 @@ Partial Public Class frmLanneRo
                                         _vboolFindItemHasFoundForceQuestion = True
 
                                         tintsqlCodeLineNumberPOS = 100
+                                        GrowForceQuestionArrays(tmpVintCounterIndex)
                                         vSTRArrayItemIDForceQuestion(tmpVintCounterIndex) = sqlReader3.Item("QstnId").ToString.Trim
                                         tempForceQuestionId = sqlReader3.Item("QstnId").ToString.Trim
                                         vLngArrayUniqIDForceQuestion(tmpVintCounterIndex) = 0
@@ -692,6 +688,7 @@ Partial Public Class frmLanneRo
                                 If Not String.IsNullOrEmpty(sqlReader2.Item("QstnId").ToString) And sqlReader2.Item("QstnId").ToString.Trim <> "0" Then
 
                                     _vboolFindItemHasFoundForceQuestion = True
+                                    GrowForceQuestionArrays(tmpVintCounterIndex)
                                     vSTRArrayItemIDForceQuestion(tmpVintCounterIndex) = sqlReader2.Item("QstnId").ToString.Trim
                                     tempForceQuestionId = sqlReader2.Item("QstnId").ToString.Trim
                                     vLngArrayUniqIDForceQuestion(tmpVintCounterIndex) = 0
@@ -789,12 +786,9 @@ Partial Public Class frmLanneRo
             If vboolSaveFoundForceQuestion And tmpVintCounterIndex > 0 Then
                 tintsqlCodeLineNumberPOS = 154
 
-                ' Keeps the shown index within the entries written so far. Example: entries
-                ' written at 0 and 1 leave the index at 2, so a stored vintForceQuestionQty of 5
-                ' becomes 2.
-                If vintForceQuestionQty > tmpVintCounterIndex Then
-                    vintForceQuestionQty = tmpVintCounterIndex
-                End If
+                ' The panel shows the first question written by this call, after those queued
+                ' before it.
+                vintForceQuestionQty = vintFirstNewForceQuestion
 
                 ' A blank question id at that index shows nothing and leaves the panel closed.
                 If vSTRArrayItemIDForceQuestion(vintForceQuestionQty).Trim = "" Then
@@ -839,10 +833,23 @@ Partial Public Class frmLanneRo
 
 
         Catch ex As Exception
-
+            Call MsgBox(Err.Description() & ". Please contact your system manager. " & tintsqlCodeLineNumberPOS)
 
         End Try
 
+    End Sub
+
+    ''' <summary>
+    ''' Grows the five queue arrays together so that pIndex is a valid slot.
+    ''' </summary>
+    Private Sub GrowForceQuestionArrays(ByVal pIndex As Integer)
+        If pIndex > UBound(vSTRArrayItemIDForceQuestion) Then
+            ReDim Preserve vSTRArrayItemIDForceQuestion(pIndex)
+            ReDim Preserve vdblArrayPriceModeForceQuestion(pIndex)
+            ReDim Preserve vSTRArrayParentIDForceQuestion(pIndex)
+            ReDim Preserve vSTRArrayItemChIDForceQuestion(pIndex)
+            ReDim Preserve vLngArrayUniqIDForceQuestion(pIndex)
+        End If
     End Sub
 
 #End Region
