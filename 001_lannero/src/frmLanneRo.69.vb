@@ -346,13 +346,9 @@ Partial Public Class frmLanneRo
 
                 End If
             Else
-                ' Because of that offset, the more button is enabled once there are 30 or more
-                ' matches, whatever the number of buttons. This method never sets it back to
-                ' False.
-                If intNameProdCount > 30 Then
-                    btnMoreProd.Enabled = True
-
-                End If
+                ' The more button is enabled only when there are more matches than the 30
+                ' buttons of the first panel; btnPrd31 on sit on the hidden PanelButon2.
+                btnMoreProd.Enabled = (intProductCount > 30)
             End If
 
 
