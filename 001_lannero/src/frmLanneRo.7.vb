@@ -56,7 +56,7 @@ Partial Public Class frmLanneRo
 
         Dim i As Integer
         Dim vStrState As String = ""
-        Dim vAcumValue As Boolean = False
+        Static vAcumValue As Boolean = False
         Dim vAcumValueBusy As Boolean = False
 
         Dim vSubItem As ListViewItem.ListViewSubItem
@@ -263,9 +263,8 @@ Partial Public Class frmLanneRo
                      vbNewLine & "Are you sure you want to exit without saving ? " & vbNewLine & vbNewLine,
                      MsgBoxStyle.YesNo + MsgBoxStyle.Question,
                      "Validating exit without saving") = MsgBoxResult.No Then
-                        ' Choosing No keeps the form open and clears the flag, so the next exit
-                        ' attempt closes without asking about the payment again.
-                        m_vboolBluePayPaymentProccessInitialized = False
+                        ' Choosing No keeps the form open and leaves the flag set, so the next exit
+                        ' attempt asks about the payment again.
                         e.Cancel = True
                         Exit Sub
                     Else
@@ -446,6 +445,7 @@ Partial Public Class frmLanneRo
 
         End Try
 
+        VarSndDevice = intI
         Return VarSndDevice
 
     End Function
