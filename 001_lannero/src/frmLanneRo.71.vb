@@ -73,6 +73,8 @@ Partial Public Class frmLanneRo
         Errsec = 6
         If m_gvintPOSOnlineInterfaceInUse = 1 Then
             strSQLGrpOrder = " order by grp,ItmDs"
+        ElseIf m_gvintPOSOnlineInterfaceInUse = 2 Then
+            strSQLGrpOrder = " order by grp,ItmDscht"
         Else
             strSQLGrpOrder = " order by grp,ItmDsSH"
         End If
@@ -82,10 +84,9 @@ Partial Public Class frmLanneRo
         Errsec = 7
         Try
 
-            ' The cached-table pass starts writing at slot 1, so slot 0 is never written
-            ' there. The stored-procedure and local-database passes reset this to 0 and fill
-            ' slots 0 to rowCount-1 instead.
-            vintJump = 1
+            ' The cached-table pass starts writing at slot 0. The stored-procedure and
+            ' local-database passes also reset this to 0 and fill slots 0 to rowCount-1.
+            vintJump = 0
             If m_gvintWorkingDatabaseType_SQLServer_Access = 1 Then
                 Errsec = 7
                 Dim booFound As Boolean = False
@@ -105,15 +106,15 @@ Partial Public Class frmLanneRo
                     ' multi-company mode.
                     If pTypeMultiCpny = 1 Then
                         If Not (dlvGroupSizeCategory.Trim = "") And m_gvintPOSOnlineInterfaceInUse = 1 Then
-                            strDefidtRtLitm75101IQRFiltered = "grp = '" & dlbMenuGroup.Trim & "' and KeyOpt = '" & dlvGroupOptions.Trim & "' and ( sze = '" & dlvGroupSizeCategory.Trim & "' or sze = 'All Levels' ) and shincld = 1  and CpnyID = " & pCpnyID
+                            strDefidtRtLitm75101IQRFiltered = "grp = '" & dlbMenuGroup.Trim.Replace("'", "''") & "' and KeyOpt = '" & dlvGroupOptions.Trim.Replace("'", "''") & "' and ( sze = '" & dlvGroupSizeCategory.Trim.Replace("'", "''") & "' or sze = 'All Levels' ) and shincld = 1  and CpnyID = " & pCpnyID
                         Else
-                            strDefidtRtLitm75101IQRFiltered = "grp = '" & dlbMenuGroup.Trim & "' and KeyOpt = '" & dlvGroupOptions.Trim & "' and shincld = 1  and CpnyID = " & pCpnyID
+                            strDefidtRtLitm75101IQRFiltered = "grp = '" & dlbMenuGroup.Trim.Replace("'", "''") & "' and KeyOpt = '" & dlvGroupOptions.Trim.Replace("'", "''") & "' and shincld = 1  and CpnyID = " & pCpnyID
                         End If
                     Else
                         If Not (dlvGroupSizeCategory.Trim = "") And m_gvintPOSOnlineInterfaceInUse = 1 Then
-                            strDefidtRtLitm75101IQRFiltered = "grp = '" & dlbMenuGroup.Trim & "' and KeyOpt = '" & dlvGroupOptions.Trim & "' and ( sze = '" & dlvGroupSizeCategory.Trim & "' or sze = 'All Levels' ) and shincld = 1 "
+                            strDefidtRtLitm75101IQRFiltered = "grp = '" & dlbMenuGroup.Trim.Replace("'", "''") & "' and KeyOpt = '" & dlvGroupOptions.Trim.Replace("'", "''") & "' and ( sze = '" & dlvGroupSizeCategory.Trim.Replace("'", "''") & "' or sze = 'All Levels' ) and shincld = 1 "
                         Else
-                            strDefidtRtLitm75101IQRFiltered = "grp = '" & dlbMenuGroup.Trim & "' and KeyOpt = '" & dlvGroupOptions.Trim & "' and shincld = 1 "
+                            strDefidtRtLitm75101IQRFiltered = "grp = '" & dlbMenuGroup.Trim.Replace("'", "''") & "' and KeyOpt = '" & dlvGroupOptions.Trim.Replace("'", "''") & "' and shincld = 1 "
                         End If
                     End If
 
@@ -251,15 +252,15 @@ Partial Public Class frmLanneRo
                 Try
                     If pTypeMultiCpny = 1 Then
                         If Not (dlvGroupSizeCategory.Trim = "") And m_gvintPOSOnlineInterfaceInUse = 1 Then
-                            strDefidtRtLitm75101IQRFiltered = "grp = '" & dlbMenuGroup.Trim & "' and KeyOpt = '" & dlvGroupOptions.Trim & "' and ( sze = '" & dlvGroupSizeCategory.Trim & "' or sze = 'All Levels' ) and shincld = 1  and CpnyID = " & pCpnyID
+                            strDefidtRtLitm75101IQRFiltered = "grp = '" & dlbMenuGroup.Trim.Replace("'", "''") & "' and KeyOpt = '" & dlvGroupOptions.Trim.Replace("'", "''") & "' and ( sze = '" & dlvGroupSizeCategory.Trim.Replace("'", "''") & "' or sze = 'All Levels' ) and shincld = 1  and CpnyID = " & pCpnyID
                         Else
-                            strDefidtRtLitm75101IQRFiltered = "grp = '" & dlbMenuGroup.Trim & "' and KeyOpt = '" & dlvGroupOptions.Trim & "' and shincld = 1  and CpnyID = " & pCpnyID
+                            strDefidtRtLitm75101IQRFiltered = "grp = '" & dlbMenuGroup.Trim.Replace("'", "''") & "' and KeyOpt = '" & dlvGroupOptions.Trim.Replace("'", "''") & "' and shincld = 1  and CpnyID = " & pCpnyID
                         End If
                     Else
                         If Not (dlvGroupSizeCategory.Trim = "") And m_gvintPOSOnlineInterfaceInUse = 1 Then
-                            strDefidtRtLitm75101IQRFiltered = "grp = '" & dlbMenuGroup.Trim & "' and KeyOpt = '" & dlvGroupOptions.Trim & "' and ( sze = '" & dlvGroupSizeCategory.Trim & "' or sze = 'All Levels' ) and shincld = 1 "
+                            strDefidtRtLitm75101IQRFiltered = "grp = '" & dlbMenuGroup.Trim.Replace("'", "''") & "' and KeyOpt = '" & dlvGroupOptions.Trim.Replace("'", "''") & "' and ( sze = '" & dlvGroupSizeCategory.Trim.Replace("'", "''") & "' or sze = 'All Levels' ) and shincld = 1 "
                         Else
-                            strDefidtRtLitm75101IQRFiltered = "grp = '" & dlbMenuGroup.Trim & "' and KeyOpt = '" & dlvGroupOptions.Trim & "' and shincld = 1 "
+                            strDefidtRtLitm75101IQRFiltered = "grp = '" & dlbMenuGroup.Trim.Replace("'", "''") & "' and KeyOpt = '" & dlvGroupOptions.Trim.Replace("'", "''") & "' and shincld = 1 "
                         End If
                     End If
 
@@ -324,8 +325,8 @@ Partial Public Class frmLanneRo
                                         End If
                                         ' Rows beyond the counted total are still counted in
                                         ' NumfRecordsIN but are not stored. For example, with
-                                        ' rowCount 3 and a start at 1, slots 1, 2 and 3 are
-                                        ' filled and a fourth matching row is dropped.
+                                        ' rowCount 3 and a start at 0, slots 0 to 3 are
+                                        ' filled and a fifth matching row is dropped.
                                         If vintJump <= rowCount Then
                                             vstrNextOffersProductIDToShow(vintJump) = vstrItemCode.Trim
                                             vstrNextOffersProductDescToShow(vintJump) = vstrItemDescription.Trim
@@ -374,7 +375,7 @@ Partial Public Class frmLanneRo
 
                     Dim sqlcmd As New OdbcCommand(strSQL, sqlConncnConEvviTix)
                     sqlcmd.CommandType = CommandType.StoredProcedure
-                    ' The stored-procedure fill starts at slot 0, unlike the cached-table
+                    ' The stored-procedure fill starts at slot 0, like the cached-table
                     ' fill.
                     vintJump = 0
                     Try
