@@ -406,12 +406,10 @@ Partial Public Class frmLanneRo
 
             End Try
 
-            ' The threshold is a fixed 30 and does not follow vintTotalProductButtonList. Thirty
-            ' or more matches give vintPagesFound > 30 and enable the button. It is never disabled
-            ' in this method, so an earlier enable stays.
-            If vintPagesFound > 30 Then
-                btnMoreProd.Enabled = True
-            End If
+            ' vintPagesFound is one above the match count. The button is enabled only when there
+            ' are more matches than the 30 buttons of the first panel (btnPrd31 on sit on the
+            ' hidden PanelButon2); otherwise it is disabled, so an earlier enable does not stay.
+            btnMoreProd.Enabled = (vintPagesFound - 1 > 30)
             ' This runs for every button number after all filling is done. Per-button errors are
             ' ignored so a missing button does not stop the loop.
             For intProductsFoundCounter = 1 To vintTotalProductButtonList
