@@ -394,7 +394,13 @@ Partial Public Class frmLanneRo
                     vintCountThrough = 450
                 Else
                     ' Each call creates a new OLE DB connection from gStrConnectionStringDB1.
-                    vstrSQLComplete = vstrCommand
+                    If pTypeMultiCpny = 1 Then
+                        vstrSQLComplete = vstrStoreProcedureMenuItems1stPart & _
+                                        vstrStoreProcedureMenuItemsWhereValues & " and CpnyID = ? " & _
+                                        vstrStoreProcedureMenuItemsOther
+                    Else
+                        vstrSQLComplete = vstrCommand
+                    End If
                     Try
                         OledbConnEvviTix1 = New OleDb.OleDbConnection(gStrConnectionStringDB1)
                     Catch ex As Exception
@@ -412,6 +418,9 @@ Partial Public Class frmLanneRo
                             m_gvintPOSOnlineInterfaceInUse = 3 Or _
                             m_gvintPOSOnlineInterfaceInUse = 4) And dlvGroupSizeCategory.Trim <> "" Then
                         cmdProductGroup.Parameters.AddWithValue("@sze", dlvGroupSizeCategory.Trim)
+                    End If
+                    If pTypeMultiCpny = 1 Then
+                        cmdProductGroup.Parameters.AddWithValue("@CpnyID", pCpnyID)
                     End If
                     Try
                         OledbConnEvviTix1.Open()
@@ -478,11 +487,9 @@ Partial Public Class frmLanneRo
                 End If
             Catch ex As Exception
             End Try
-            ' vintjk starts at 1 and grows once per matching row, so this holds only when at least
-            ' 30 rows matched. This step only enables the button; it never disables it.
-            If vintjk > 30 Then
-                btnMoreProd.Enabled = True
-            End If
+            ' vintjk starts at 1 and grows once per matching row. The button is enabled only when
+            ' more than the 30 buttons of the first panel are filled.
+            btnMoreProd.Enabled = (vintjk - 1 > 30)
             vintCountStoreInvtSQL = 1
             ' After filling, the clearing helper is called for every button from 1 to
             ' vintTotalProductButtonList, given only the control name.
