@@ -97,6 +97,9 @@ Partial Public Class frmLanneRo
             Else
                 strWhere = " Where cbogrp = ?"
             End If
+            If pTypeMultiCpny = 1 Then
+                strWhere = strWhere & " and CpnyID = ?"
+            End If
 
             sqllstrOrderBy = " order by cbogrp,Itmcd"
             OlesqlstrSelect = sSQL & strWhere & sqllstrOrderBy
@@ -218,7 +221,7 @@ Partial Public Class frmLanneRo
                         Catch ex As Exception
                             MsgBox("Error #412131 " & Err.Description & ". Please contact your system manager. " & (sqlerror))
                         End Try
-                        rowIteration = 0
+                        rowIteration = 1
                         Try
                             ' The module-level ODBC connection is closed on both the success and
                             ' error paths, so the next call can open it again.
@@ -297,10 +300,13 @@ Partial Public Class frmLanneRo
                     OledbCommandSel = New OleDbCommand(sqlstrSelect, ModuloConexion.OledbConnEvviTix1)
                     OledbCommandSel.CommandType = CommandType.Text
                     ' OleDb binds parameters by position, so "@cbogrp" is only a label. This value
-                    ' fills the single "?" in strWhere, and any added parameter must follow the
+                    ' fills the first "?" in strWhere, and any added parameter must follow the
                     ' order of the placeholders.
                     OledbCommandSel.Parameters.AddWithValue("@cbogrp", dlbMenuGroup.Trim)
-                    rowIteration = 0
+                    If pTypeMultiCpny = 1 Then
+                        OledbCommandSel.Parameters.AddWithValue("@cpnyID", pCpnyID)
+                    End If
+                    rowIteration = 1
                     Try
                         ModuloConexion.OledbConnEvviTix1.Open()
                         Oledbdr = OledbCommandSel.ExecuteReader
@@ -360,11 +366,9 @@ Partial Public Class frmLanneRo
                 MsgBox("Error 17198055, " & Err.Description & ". Please contact your system manager. " & (sqlerror))
             End Try
 
-            ' The "more products" button is only ever enabled here, never disabled. When 30 or
-            ' fewer rows are found, it keeps whatever state it already had.
-            If rowIteration > 30 Then
-                btnMoreProd.Enabled = True
-            End If
+            ' rowIteration is one above the rows shown. The "more products" button is enabled
+            ' only when more than the 30 buttons of the first panel are filled.
+            btnMoreProd.Enabled = (rowIteration - 1 > 30)
 
 
             ' This pass must run after the fill, so the clearing routine sees each button's final
@@ -380,10 +384,10 @@ Partial Public Class frmLanneRo
             Next
 
 
-            ' These fields are set only when blndefault is True, and blndefault holds the dflt
-            ' value of the last row processed. Otherwise the values from an earlier call are left
+            ' These fields are set only when a default-flagged row was found, using the item code
+            ' of the last such row. Otherwise the values from an earlier call are left
             ' unchanged.
-            If blndefault Then
+            If vstrComboProductItemIdDefaultFound.Trim <> "" Then
                 mvboolComboProductDefaultSelect = True
                 mvstrComboProductItemIdDefaultSelect = vstrComboProductItemIdDefaultFound.Trim
             End If
