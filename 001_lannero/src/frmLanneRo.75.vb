@@ -99,28 +99,28 @@ vintErrLocation = 3
                     Try
                         If m_gvintPOSOnlineInterfaceInUse = 0 Then
                             If dlvGroupSizeCategory.Trim <> "" Then
-                                vstrQualifierProduct = "KeyOpt = '" & dlvGroupOptions.Trim & "' and ( sze = '" & dlvGroupSizeCategory.Trim & "' or sze = 'All Levels') and shincld = 1"
+                                vstrQualifierProduct = "KeyOpt = '" & dlvGroupOptions.Trim.Replace("'", "''") & "' and ( sze = '" & dlvGroupSizeCategory.Trim.Replace("'", "''") & "' or sze = 'All Levels') and shincld = 1"
                                 vstrOrderByProduct = "grp,ItmDsSH "
                             Else
-                                vstrQualifierProduct = "KeyOpt = '" & dlvGroupOptions.Trim & "' and shincld = 1"
+                                vstrQualifierProduct = "KeyOpt = '" & dlvGroupOptions.Trim.Replace("'", "''") & "' and shincld = 1"
                                 vstrOrderByProduct = "grp,ItmDsSH "
                             End If
                         ElseIf m_gvintPOSOnlineInterfaceInUse = 1 Then
                             ' This interface always applies the size test. With a blank size, only
                             ' rows sized 'All Levels' match.
-                            vstrQualifierProduct = "KeyOpt = '" & dlvGroupOptions.Trim & "' and ( sze = '" & dlvGroupSizeCategory.Trim & "' or sze = 'All Levels') and shincld = 1"
+                            vstrQualifierProduct = "KeyOpt = '" & dlvGroupOptions.Trim.Replace("'", "''") & "' and ( sze = '" & dlvGroupSizeCategory.Trim.Replace("'", "''") & "' or sze = 'All Levels') and shincld = 1"
                             vstrOrderByProduct = "grp,ItmDs "
                         ElseIf m_gvintPOSOnlineInterfaceInUse = 2 Then
-                            vstrQualifierProduct = "KeyOpt = '" & dlvGroupOptions.Trim & "' and shincld = 1"
+                            vstrQualifierProduct = "KeyOpt = '" & dlvGroupOptions.Trim.Replace("'", "''") & "' and shincld = 1"
                             ' This interface ignores size in the cached filter and sorts by idord
                             ' before the short description.
                             vstrOrderByProduct = "idord,ItmDsSH "
                         Else
                             If dlvGroupSizeCategory.Trim <> "" Then
-                                vstrQualifierProduct = "KeyOpt = '" & dlvGroupOptions.Trim & "' and ( sze = '" & dlvGroupSizeCategory.Trim & "' or sze = 'All Levels') and shincld = 1"
+                                vstrQualifierProduct = "KeyOpt = '" & dlvGroupOptions.Trim.Replace("'", "''") & "' and ( sze = '" & dlvGroupSizeCategory.Trim.Replace("'", "''") & "' or sze = 'All Levels') and shincld = 1"
                                 vstrOrderByProduct = "grp,ItmDsSH "
                             Else
-                                vstrQualifierProduct = "KeyOpt = '" & dlvGroupOptions.Trim & "' and shincld = 1"
+                                vstrQualifierProduct = "KeyOpt = '" & dlvGroupOptions.Trim.Replace("'", "''") & "' and shincld = 1"
                                 vstrOrderByProduct = "grp,ItmDsSH "
                             End If
                         End If
@@ -160,6 +160,14 @@ vintErrLocation = 7
                                             ' is the fallback, both cut to 40 characters.
                                             If Not String.IsNullOrEmpty(arrDtProductFound(vintdtProductFound)("ItmDscht").ToString) And arrDtProductFound(vintdtProductFound)("ItmDscht").ToString.Trim <> "" Then
                                                 vstrProductName = Microsoft.VisualBasic.Left(arrDtProductFound(vintdtProductFound)("ItmDscht").ToString.Trim, 40)
+                                            ElseIf Not String.IsNullOrEmpty(arrDtProductFound(vintdtProductFound)("ItmDs").ToString) Then
+                                                vstrProductName = Microsoft.VisualBasic.Left(arrDtProductFound(vintdtProductFound)("ItmDs").ToString.Trim, 40)
+                                            Else
+                                                vstrProductName = ""
+                                            End If
+                                        Else
+                                            If Not String.IsNullOrEmpty(arrDtProductFound(vintdtProductFound)("ItmDsSH").ToString) And arrDtProductFound(vintdtProductFound)("ItmDsSH").ToString.Trim <> "" Then
+                                                vstrProductName = Microsoft.VisualBasic.Left(arrDtProductFound(vintdtProductFound)("ItmDsSH").ToString.Trim, 40)
                                             ElseIf Not String.IsNullOrEmpty(arrDtProductFound(vintdtProductFound)("ItmDs").ToString) Then
                                                 vstrProductName = Microsoft.VisualBasic.Left(arrDtProductFound(vintdtProductFound)("ItmDs").ToString.Trim, 40)
                                             Else
@@ -273,6 +281,14 @@ vintErrLocation = 7
                                             Else
                                                 vstrProductName = ""
                                             End If
+                                        Else
+                                            If Not String.IsNullOrEmpty(sqldtr("ItmDsSH").ToString) And sqldtr("ItmDsSH").ToString.Trim <> "" Then
+                                                vstrProductName = Microsoft.VisualBasic.Left(sqldtr("ItmDsSH").ToString.Trim, 40)
+                                            ElseIf Not String.IsNullOrEmpty(sqldtr("ItmDs").ToString) Then
+                                                vstrProductName = Microsoft.VisualBasic.Left(sqldtr("ItmDs").ToString.Trim, 40)
+                                            Else
+                                                vstrProductName = ""
+                                            End If
                                         End If
                                         If Not String.IsNullOrEmpty(sqldtr("ItmCd").ToString) Then
                                             vstrProductID = sqldtr("ItmCd").ToString.Trim
@@ -342,6 +358,14 @@ vintErrLocation = 7
                                         Else
                                             vstrProductName = ""
                                         End If
+                                    Else
+                                        If Not String.IsNullOrEmpty(sqldtrOLE("ItmDsSH").ToString) And sqldtrOLE("ItmDsSH").ToString.Trim <> "" Then
+                                            vstrProductName = Microsoft.VisualBasic.Left(sqldtrOLE("ItmDsSH").ToString.Trim, 40)
+                                        ElseIf Not String.IsNullOrEmpty(sqldtrOLE("ItmDs").ToString) Then
+                                            vstrProductName = Microsoft.VisualBasic.Left(sqldtrOLE("ItmDs").ToString.Trim, 40)
+                                        Else
+                                            vstrProductName = ""
+                                        End If
                                     End If
                                     If Not String.IsNullOrEmpty(sqldtrOLE("ItmCd").ToString) Then
                                         vstrProductID = sqldtrOLE("ItmCd").ToString.Trim
@@ -375,8 +399,10 @@ vintErrLocation = 7
                 MsgBox("Error #3337205 " & Err.Description & ". Please contact your system manager." & vintErrLocation)
             End Try
             ' 20180105
-            If (vintTotalProductFound > 30) Then
+            If (vintTotalProductFound - 1 > 30) Then
                 btnMoreProd.Enabled = True
+            Else
+                btnMoreProd.Enabled = False
             End If
 
             ' This runs after every data path, even when a lookup failed and showed an error,
