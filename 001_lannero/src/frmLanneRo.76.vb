@@ -121,15 +121,19 @@ Partial Public Class frmLanneRo
             vstrQueryselect = ""
             vstrSQLSelect = ""
             ' The OLE DB query binds its ? markers by position, not by name, so the parameters in
-            ' the OLE DB branch must be added in the order grp, KeyOpt, sze. The sze marker is
-            ' present only when a size category is given.
+            ' the OLE DB branch must be added in the order grp, KeyOpt, sze, CpnyID. The sze marker is
+            ' present only when a size category is given, and the CpnyID marker only when
+            ' pTypeMultiCpny is 1.
             vstrSQLSelect = "select * from dtRtLitm75101 "
             If dlvGroupSizeCategory.Trim <> "" Then
-                vstrQueryselect = " Where grp = ? and KeyOpt = ? and ( sze = ? or sze = '" & "All Levels" & "' ) order by grp"
+                vstrQueryselect = " Where grp = ? and KeyOpt = ? and ( sze = ? or sze = '" & "All Levels" & "' ) and shincld = 1"
             Else
-                vstrQueryselect = " Where grp = ? and KeyOpt = ? order by grp"
+                vstrQueryselect = " Where grp = ? and KeyOpt = ? and shincld = 1"
             End If
-            vstrQuerySqlInsert = vstrSQLSelect & vstrQueryselect
+            If pTypeMultiCpny = 1 Then
+                vstrQueryselect = vstrQueryselect & " and CpnyID = ?"
+            End If
+            vstrQuerySqlInsert = vstrSQLSelect & vstrQueryselect & " order by grp"
 
             Dim vblnDataReadered As Boolean
             Dim drrowsProductosL As DataRow()
@@ -160,13 +164,13 @@ Partial Public Class frmLanneRo
 
                             If dlvGroupSizeCategory.Trim <> "" Then
                                 vstrSQLQuery = _
-                                "grp = '" & dlbMenuGroup.Trim & "' and " & "KeyOpt = '" & dlvGroupOptions.Trim & "' and " & _
-                                "( sze = '" & dlvGroupSizeCategory.Trim & "' or sze = '" & "All Levels" & "')" & _
+                                "grp = '" & dlbMenuGroup.Trim.Replace("'", "''") & "' and " & "KeyOpt = '" & dlvGroupOptions.Trim.Replace("'", "''") & "' and " & _
+                                "( sze = '" & dlvGroupSizeCategory.Trim.Replace("'", "''") & "' or sze = '" & "All Levels" & "')" & _
                                 " and shincld = 1"
 
                                 vstrProductID2D = "idord "
                             Else
-                                vstrSQLQuery = "grp = '" & dlbMenuGroup.Trim & "' and " & "KeyOpt = '" & dlvGroupOptions.Trim & "'" & _
+                                vstrSQLQuery = "grp = '" & dlbMenuGroup.Trim.Replace("'", "''") & "' and " & "KeyOpt = '" & dlvGroupOptions.Trim.Replace("'", "''") & "'" & _
                                 " and shincld = 1"
                                 vstrProductID2D = "idord "
                             End If
@@ -176,14 +180,14 @@ Partial Public Class frmLanneRo
 
                             If dlvGroupSizeCategory.Trim <> "" Then
                                 vstrSQLQuery = _
-                                "grp = '" & dlbMenuGroup.Trim & "' and " & "KeyOpt = '" & dlvGroupOptions.Trim & "' and " & _
-                                "( sze = '" & dlvGroupSizeCategory.Trim & "' or sze = '" & "All Levels" & "')" & _
+                                "grp = '" & dlbMenuGroup.Trim.Replace("'", "''") & "' and " & "KeyOpt = '" & dlvGroupOptions.Trim.Replace("'", "''") & "' and " & _
+                                "( sze = '" & dlvGroupSizeCategory.Trim.Replace("'", "''") & "' or sze = '" & "All Levels" & "')" & _
                                 " and shincld = 1"
 
                                 vstrProductID2D = "grp,ItmDs "
                             Else
                                 vstrSQLQuery = _
-                                "grp = '" & dlbMenuGroup.Trim & "' and " & "KeyOpt = '" & dlvGroupOptions.Trim & "'" & _
+                                "grp = '" & dlbMenuGroup.Trim.Replace("'", "''") & "' and " & "KeyOpt = '" & dlvGroupOptions.Trim.Replace("'", "''") & "'" & _
                                 " and shincld = 1"
 
                                 vstrProductID2D = "grp,ItmDs "
@@ -194,7 +198,7 @@ Partial Public Class frmLanneRo
                             ' Interface 2 ignores the size category, so its rows are not narrowed
                             ' by size.
                             vstrSQLQuery = _
-                            "grp = '" & dlbMenuGroup.Trim & "' and " & "KeyOpt = '" & dlvGroupOptions.Trim & "'" & _
+                            "grp = '" & dlbMenuGroup.Trim.Replace("'", "''") & "' and " & "KeyOpt = '" & dlvGroupOptions.Trim.Replace("'", "''") & "'" & _
                             " and shincld = 1"
                             vstrProductID2D = "idord,ItmDsSH "
 
@@ -202,12 +206,12 @@ Partial Public Class frmLanneRo
 
                             If dlvGroupSizeCategory.Trim <> "" Then
                                 vstrSQLQuery = _
-                                "grp = '" & dlbMenuGroup.Trim & "' and " & "KeyOpt = '" & dlvGroupOptions.Trim & "' and " & _
-                                "( sze = '" & dlvGroupSizeCategory.Trim & "' or sze = '" & "All Levels" & "')" & _
+                                "grp = '" & dlbMenuGroup.Trim.Replace("'", "''") & "' and " & "KeyOpt = '" & dlvGroupOptions.Trim.Replace("'", "''") & "' and " & _
+                                "( sze = '" & dlvGroupSizeCategory.Trim.Replace("'", "''") & "' or sze = '" & "All Levels" & "')" & _
                                 " and shincld = 1"
                                 vstrProductID2D = "idord "
                             Else
-                                vstrSQLQuery = "grp = '" & dlbMenuGroup.Trim & "' and " & "KeyOpt = '" & dlvGroupOptions.Trim & "'" & _
+                                vstrSQLQuery = "grp = '" & dlbMenuGroup.Trim.Replace("'", "''") & "' and " & "KeyOpt = '" & dlvGroupOptions.Trim.Replace("'", "''") & "'" & _
                                 " and shincld = 1"
                                 vstrProductID2D = "idord "
                             End If
@@ -241,8 +245,8 @@ Partial Public Class frmLanneRo
 
                                         ' The name source depends on the interface. Interface 1
                                         ' tries ItmDs, then ItmDsSH; interface 2 tries ItmDscht,
-                                        ' ItmDsSH, then ItmDs. Any other value sets no name here,
-                                        ' so the name stays empty.
+                                        ' ItmDsSH, then ItmDs; any other value tries ItmDsSH, then
+                                        ' ItmDs.
                                         If m_gvintPOSOnlineInterfaceInUse = 1 Then
 
                                             If (Not String.IsNullOrEmpty(drrowsProductosL(intmaxrecord)("ItmDs").ToString) = True And drrowsProductosL(intmaxrecord)("ItmDs").ToString.Trim <> "") Then
@@ -272,6 +276,14 @@ Partial Public Class frmLanneRo
                                                 vstrProductName = ""
                                             End If
 
+                                        Else
+                                            If (Not String.IsNullOrEmpty(drrowsProductosL(intmaxrecord)("ItmDsSH").ToString) = True And drrowsProductosL(intmaxrecord)("ItmDsSH").ToString.Trim <> "") Then
+                                                vstrProductName = Strings.Left(drrowsProductosL(intmaxrecord)("ItmDsSH").ToString.Trim, 40)
+                                            ElseIf Not String.IsNullOrEmpty(drrowsProductosL(intmaxrecord)("ItmDs").ToString) = True Then
+                                                vstrProductName = Strings.Left(drrowsProductosL(intmaxrecord)("ItmDs").ToString.Trim, 40)
+                                            Else
+                                                vstrProductName = ""
+                                            End If
                                         End If
 
                                         ' A row without an item code is sent to its button with
@@ -426,6 +438,14 @@ Partial Public Class frmLanneRo
                                             Else
                                                 vstrProductName = ""
                                             End If
+                                        Else
+                                            If (Not String.IsNullOrEmpty(odbccommndReadr.Item("ItmDsSH").ToString) = True And odbccommndReadr.Item("ItmDsSH").ToString.Trim <> "") Then
+                                                vstrProductName = Strings.Left(odbccommndReadr.Item("ItmDsSH").ToString.Trim, 40)
+                                            ElseIf Not String.IsNullOrEmpty(odbccommndReadr.Item("ItmDs").ToString) = True Then
+                                                vstrProductName = Strings.Left(odbccommndReadr.Item("ItmDs").ToString.Trim, 40)
+                                            Else
+                                                vstrProductName = ""
+                                            End If
                                         End If
 
                                         If Not String.IsNullOrEmpty(odbccommndReadr.Item("ItmCd").ToString) = True Then
@@ -488,8 +508,8 @@ Partial Public Class frmLanneRo
 
                 Else
 
-                    ' This query filters only on group, option and size; the shincld and company
-                    ' conditions of the cached filter are not part of it.
+                    ' This query filters on group, option and size, and also applies the shincld
+                    ' and company conditions of the cached filter.
                     vstrQuerySQLSharePoint = vstrQuerySqlInsert
 
                     Try
@@ -510,6 +530,9 @@ Partial Public Class frmLanneRo
                     ' the marker, or the marker without it, shifts the positional binding.
                     If dlvGroupSizeCategory.Trim <> "" Then
                         oledbComandoGroup.Parameters.Add("@sze", OleDbType.VarWChar, 20).Value = dlvGroupSizeCategory.Trim
+                    End If
+                    If pTypeMultiCpny = 1 Then
+                        oledbComandoGroup.Parameters.Add("@CpnyID", OleDbType.Integer).Value = pCpnyID
                     End If
 
                     Try
@@ -548,6 +571,14 @@ Partial Public Class frmLanneRo
                                             vstrProductName = Strings.Left(oledbReaderGroup.Item("ItmDsSH").ToString.Trim, 40)
                                         ElseIf Not String.IsNullOrEmpty(oledbReaderGroup.Item("ItmDs").ToString) = True Then
 
+                                            vstrProductName = Strings.Left(oledbReaderGroup.Item("ItmDs").ToString.Trim, 40)
+                                        Else
+                                            vstrProductName = ""
+                                        End If
+                                    Else
+                                        If (Not String.IsNullOrEmpty(oledbReaderGroup.Item("ItmDsSH").ToString) = True And oledbReaderGroup.Item("ItmDsSH").ToString.Trim <> "") Then
+                                            vstrProductName = Strings.Left(oledbReaderGroup.Item("ItmDsSH").ToString.Trim, 40)
+                                        ElseIf Not String.IsNullOrEmpty(oledbReaderGroup.Item("ItmDs").ToString) = True Then
                                             vstrProductName = Strings.Left(oledbReaderGroup.Item("ItmDs").ToString.Trim, 40)
                                         Else
                                             vstrProductName = ""
@@ -616,12 +647,13 @@ Partial Public Class frmLanneRo
             End Try
 
             ' The counter starts at 1 and rises once per matching row, even past the last button,
-            ' so it ends one above the match count. 30 matches give 31 and enable the button; 29
-            ' give 30 and do not. The button is never disabled here, so an earlier enable stays in
-            ' force.
-            If intproductcounterlastgt > 30 Then
+            ' so it ends one above the match count. More than 30 matches enable the button; 30 or
+            ' fewer disable it.
+            If intproductcounterlastgt - 1 > 30 Then
 
                 btnMoreProd.Enabled = True
+            Else
+                btnMoreProd.Enabled = False
             End If
 
             ''  Se llama esta rutina para limpiar y que los btnsPrd no queden con key o info diferente '''
