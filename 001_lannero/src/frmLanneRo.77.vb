@@ -21,7 +21,7 @@ Partial Public Class frmLanneRo
 
     ''' <summary>
     ''' Fills the btnPrdNN buttons with the items of one modifier group, in source order, and
-    ''' enables More when there are 30 items or more. pTypeMultiCpny = 1 adds a company filter on
+    ''' enables More when there are more than 30 items. pTypeMultiCpny = 1 adds a company filter on
     ''' the cached-table and stored-procedure paths.
     ''' </summary>
     Sub DisplayProductGroupModifiersMics(ByVal dblGroupID As String, ByVal pTypeMultiCpny As Integer, ByVal pCpnyID As Integer)
@@ -187,10 +187,10 @@ Partial Public Class frmLanneRo
                                                 dblProductName = ""
                                             End If
                                         End If
-                                        ' This path has no check for SIN, EXTRA, MUCHO, POCO or
-                                        ' SOLO. Unlike the two query paths, it puts those rows on
-                                        ' buttons too.
+                                        ' As on the two query paths, rows named SIN, EXTRA, MUCHO,
+                                        ' POCO or SOLO are skipped and take no button.
                                         NumVal = 22
+                                        If dblProductName.Trim.ToUpper <> "SIN" And dblProductName.Trim.ToUpper <> "EXTRA" And dblProductName.Trim.ToUpper <> "MUCHO" And dblProductName.Trim.ToUpper <> "POCO" And dblProductName.Trim.ToUpper <> "SOLO" Then
                                         itbl = itbl + 1
 
 
@@ -219,6 +219,7 @@ Partial Public Class frmLanneRo
                                             End Try
                                         End If
                                         z = z + 1
+                                        End If '(ignore SIN, etc)
                                         bolRecExist = True
                                     End If
                                 Next iTmp
@@ -405,10 +406,10 @@ Partial Public Class frmLanneRo
 
             'Checking if I shouldn't show the More button.
 
-            If z > 30 Then
-                ' This method only ever enables More. When fewer items are found, the button keeps
-                ' whatever state it already had.
+            If z - 1 > 30 Then
                 btnMoreProd.Enabled = True
+            Else
+                btnMoreProd.Enabled = False
             End If
 
 
