@@ -98,8 +98,9 @@ Partial Public Class frmLanneRo
             ' This flag is reset on every call. It becomes True only when the stored procedure
             ' path returns rows.
             vboolRestaurantToppingOptionCondiment = False
-            ' The "?" placeholder is positional and is used only by the Access query below.
+            ' The "?" placeholders are positional and are used only by the Access query below.
             strSQLRstrnts = " Where MdId = ? order by id"
+            If pTypeMultiCpny = 1 Then strSQLRstrnts = " Where MdId = ? and CpnyID = ? order by id"
 
             vintpos = 7
             Dim mstrSQLs As String = "select * from dtRtModf75105 "
@@ -123,9 +124,9 @@ Partial Public Class frmLanneRo
                         If pTypeMultiCpny = 1 Then
                             ' The group id is trimmed here, the same way it is trimmed in the row
                             ' comparison below.
-                            rowsModDesc2 = dtRtModf75105ModProdList_DT.Select("MdId = '" & pbmShiftOrdrPgeMod.Trim & "' and CpnyID = " & pCpnyID, "id")
+                            rowsModDesc2 = dtRtModf75105ModProdList_DT.Select("MdId = '" & pbmShiftOrdrPgeMod.Trim.Replace("'", "''") & "' and CpnyID = " & pCpnyID, "id")
                         Else
-                            rowsModDesc2 = dtRtModf75105ModProdList_DT.Select("MdId = '" & pbmShiftOrdrPgeMod.Trim & "'", "id")
+                            rowsModDesc2 = dtRtModf75105ModProdList_DT.Select("MdId = '" & pbmShiftOrdrPgeMod.Trim.Replace("'", "''") & "'", "id")
                         End If
 
                         vintpos = 4
@@ -180,7 +181,7 @@ Partial Public Class frmLanneRo
                                             If vstrItemLngnm.Trim <> "" Then
                                                 vstrButtonControlName = "btnPrdFC" & Modgrl.PADL(intQty.ToString.Trim, "0", 2)
                                                 Try
-                                                    mclsClassDataControles.fnDisplayControlsInfoRecursive(Me, vstrButtonControlName, vstrItemLngnm.Trim, strItmId, vstrItemLngnm.Trim, ctrlToolTipPrdFC, vNewMenuOptionsButtonBackColor, vNewMenuOptionsButtonForeColor)
+                                                    mclsClassDataControles.fnDisplayControlsInfoRecursive(Me, vstrButtonControlName, vstrItemLngnm.Trim, strItmId, vstrItemLngnm.Trim, ctrlToolTipPrd, vNewMenuOptionsButtonBackColor, vNewMenuOptionsButtonForeColor)
                                                 Catch ex As Exception
                                                 End Try
                                             End If
@@ -300,8 +301,8 @@ Partial Public Class frmLanneRo
                     vintpos = 450
 
                 Else
-                    ' Access path: a plain text query against the table, with no company filter
-                    ' applied.
+                    ' Access path: a plain text query against the table, filtered by company
+                    ' when pTypeMultiCpny is 1.
                     strSQL = strSQLRstrnts
 
                     Try
@@ -314,9 +315,10 @@ Partial Public Class frmLanneRo
 
                     Dim sqlComm3 As New Data.OleDb.OleDbCommand(strSQL, ModuloConexion.OledbConnEvviTix1)
                     sqlComm3.CommandType = CommandType.Text
-                    ' OLE DB ignores the parameter name. The value binds to the single "?" in the
+                    ' OLE DB ignores the parameter name. The values bind to the "?" marks in the
                     ' query by position.
                     sqlComm3.Parameters.AddWithValue("@MdId", pbmShiftOrdrPgeMod.Trim)
+                    If pTypeMultiCpny = 1 Then sqlComm3.Parameters.AddWithValue("@CpnyID", pCpnyID)
 
 
                     Dim sqlrecordRecentTrans3 As Data.OleDb.OleDbDataReader
@@ -396,11 +398,9 @@ Partial Public Class frmLanneRo
                 MsgBox("Error #596950 " & Err.Description & ". Please contact your system manager. " & CStr(vintpos))
             End Try
 
-            ' intQty starts at 1 and is one past the number of matching items. For example, 30
-            ' items give 31, which enables the button; 29 items give 30, which does not.
-            If intQty > 30 Then
-                Me.btnMoreProd.Enabled = True
-            End If
+            ' intQty starts at 1 and is one past the number of matching items. The button is
+            ' enabled only when there are more than 30 items.
+            Me.btnMoreProd.Enabled = (intQty - 1 > 30)
 
             ' This runs after labelling, so it sees the final text of every position, including
             ' positions skipped for empty names or left beyond the item count.
