@@ -338,11 +338,10 @@ Partial Public Class frmLanneRo
                             intStart = 9
                             Do While oleDRItem.Read()
 
-                                ' Access rows are matched on cbogrp, while the query filters
-                                ' on PrdLnkNo. A row shows only when both equal the link
-                                ' number.
-                                If Not String.IsNullOrEmpty(oleDRItem.Item("cbogrp").ToString) And _
-                   (oleDRItem.Item("cbogrp").ToString.Trim.ToUpper = dblProdLnkNo.Trim.ToUpper) Then
+                                ' Access rows are matched on PrdLnkNo, the same column the
+                                ' query filters on, as in the other two paths.
+                                If Not String.IsNullOrEmpty(oleDRItem.Item("PrdLnkNo").ToString) And _
+                   (oleDRItem.Item("PrdLnkNo").ToString.Trim.ToUpper = dblProdLnkNo.Trim.ToUpper) Then
                                     intPos = intPos + 1
                                     intStart = 7
 
@@ -399,11 +398,12 @@ Partial Public Class frmLanneRo
 
             End Try
 
-            ' intCount starts at 1, so this is true from 30 matching rows (30 rows give 31).
-            ' The test does not depend on vintTotalProductButtonList. This method only ever
-            ' enables the button and leaves any earlier state otherwise.
-            If intCount > 30 Then
+            ' intCount starts at 1, so this is true from 31 matching rows (31 rows give 32).
+            ' The test does not depend on vintTotalProductButtonList.
+            If intCount - 1 > 30 Then
                 btnMoreProd.Enabled = True
+            Else
+                btnMoreProd.Enabled = False
             End If
 
             ' This pass must follow the filling, so that buttons left without an item after
