@@ -136,12 +136,8 @@ Partial Public Class frmLanneRo
                                             itmcd = "0"
                                         End If
 
-                                        If Not String.IsNullOrEmpty(ComboModifierCurrArrayRecords(i_cb_ctr).Item("dflt").ToString) Then
-                                            blnExistComboModifiersDefault = CBool(ComboModifierCurrArrayRecords(i_cb_ctr).Item("dflt"))
-                                        Else
-                                            blnExistComboModifiersDefault = False
-                                        End If
-                                        If blnExistComboModifiersDefault = True Then
+                                        If Not String.IsNullOrEmpty(ComboModifierCurrArrayRecords(i_cb_ctr).Item("dflt").ToString) AndAlso CBool(ComboModifierCurrArrayRecords(i_cb_ctr).Item("dflt")) Then
+                                            blnExistComboModifiersDefault = True
                                             strComboModifiersItemIdDefault = itmcd
                                         End If
 
@@ -218,12 +214,8 @@ Partial Public Class frmLanneRo
                                             itmcd = "0"
                                         End If
 
-                                        If Not String.IsNullOrEmpty(OleDrComBtnSp("dflt").ToString) Then
-                                            blnExistComboModifiersDefault = CBool(OleDrComBtnSp("dflt").ToString.Trim)
-                                        Else
-                                            blnExistComboModifiersDefault = False
-                                        End If
-                                        If blnExistComboModifiersDefault = True Then
+                                        If Not String.IsNullOrEmpty(OleDrComBtnSp("dflt").ToString) AndAlso CBool(OleDrComBtnSp("dflt").ToString.Trim) Then
+                                            blnExistComboModifiersDefault = True
                                             strComboModifiersItemIdDefault = itmcd
                                         End If
 
@@ -291,12 +283,8 @@ Partial Public Class frmLanneRo
                                         itmcd = "0"
                                     End If
 
-                                    If Not String.IsNullOrEmpty(OleDrComLcGn("dflt").ToString) Then
-                                        blnExistComboModifiersDefault = CBool(OleDrComLcGn("dflt").ToString.Trim)
-                                    Else
-                                        blnExistComboModifiersDefault = False
-                                    End If
-                                    If blnExistComboModifiersDefault = True Then
+                                    If Not String.IsNullOrEmpty(OleDrComLcGn("dflt").ToString) AndAlso CBool(OleDrComLcGn("dflt").ToString.Trim) Then
+                                        blnExistComboModifiersDefault = True
                                         strComboModifiersItemIdDefault = itmcd
                                     End If
 
@@ -328,11 +316,12 @@ Partial Public Class frmLanneRo
             Catch ex3 As Exception
                 MsgBox("Error #595950 " & Err.Description & ". Please contact your system manager. " & intLevelSqlError, MsgBoxStyle.OkOnly)
             End Try
-            ' After the loops intCtr is the match count plus one. So 30 matches give 31, and the
-            ' More button is enabled from 30 matching rows upward. It is only ever enabled here,
-            ' never disabled.
-            If intCtr > 30 Then
+            ' After the loops intCtr is the match count plus one. So 31 matches give 32, and the
+            ' More button is enabled from 31 matching rows upward, and disabled otherwise.
+            If intCtr - 1 > 30 Then
                 btnMoreProd.Enabled = True
+            Else
+                btnMoreProd.Enabled = False
             End If
             ' Runs after every data path, including after errors, so the buttons are cleared even
             ' when loading failed part way.
@@ -344,8 +333,7 @@ Partial Public Class frmLanneRo
                     MsgBox("Error #595951 " & Err.Description & ". Please contact your system manager. " & intLevelSqlError, MsgBoxStyle.OkOnly)
                 End Try
             Next
-            ' The flag holds only the dflt value of the last matching row. The default is
-            ' therefore stored only when that last row is flagged, and
+            ' The flag is set when any matching row is flagged as default, and
             ' strComboModifiersItemIdDefault then holds the last flagged item code.
             If blnExistComboModifiersDefault = True Then
                 mvboolComboProductDefaultSelect = True
