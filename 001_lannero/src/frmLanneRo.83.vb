@@ -129,10 +129,10 @@ Partial Public Class frmLanneRo
                     Try
 
 
-                        ' Or evaluates both sides. With no current row, or a cell 2 value of
-                        ' Nothing, an error is raised instead of the message. The Catch swallows
-                        ' it and the panel is still hidden at the end.
-                        If grdShoppingCar.CurrentRow.Index = -1 Or grdShoppingCar.Rows(grdShoppingCar.CurrentRow.Index).Cells(2).Value.ToString.Trim = "" Then '
+                        ' With no current row the message is shown. A cell 2 value of Nothing
+                        ' raises an error instead of the message. The Catch swallows it and the
+                        ' panel is still hidden at the end.
+                        If grdShoppingCar.CurrentRow Is Nothing OrElse grdShoppingCar.CurrentRow.Index = -1 OrElse grdShoppingCar.Rows(grdShoppingCar.CurrentRow.Index).Cells(2).Value.ToString.Trim = "" Then '
                             MsgBox("Please, select the item prior to add the note.", vbInformation)
                             tlpPanelNotes.Visible = False
                             Exit Sub
