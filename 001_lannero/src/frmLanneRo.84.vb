@@ -152,7 +152,7 @@ Partial Public Class frmLanneRo
             End If
 
         Catch ex As Exception
-
+            MsgBox("Error " & Err.Description & ". Please contact your system manager. " & xMenuID)
         End Try
     End Sub
     Public Sub ClickAllowedMenuModifiers(ByVal nItem As Integer)
