@@ -101,7 +101,7 @@ Partial Public Class frmLanneRo
                 ' UBound throws while the back arrays have never been dimensioned. Error 9
                 ' restarts the count at 1; any other error bumps the previous count by one, so the
                 ' resize below still gets a bound.
-                vlngMenuKeyOptCountGoBack = UBound(vstrLastKeyOptSelectedGoBack)
+                vlngMenuKeyOptCountGoBack = UBound(vstrLastKeyOptSelectedGoBack) + 1
             Catch exc As Exception
                 If Err.Number = 9 Then
                     vlngMenuKeyOptCountGoBack = 1
@@ -224,7 +224,7 @@ Partial Public Class frmLanneRo
             vintErrorHandler = 12 'Added 20151111
             Try
                 vintErrorHandler = 13 'Added 20151111
-                vlngMenuKeyOptCountGoBack = UBound(vstrLastKeyOptSelectedGoBack)
+                vlngMenuKeyOptCountGoBack = UBound(vstrLastKeyOptSelectedGoBack) + 1
             Catch exc As Exception
                 vintErrorHandler = 14 'Added 20151111
                 If Err.Number = 9 Then
@@ -418,7 +418,10 @@ Partial Public Class frmLanneRo
 
             'Begin Added 20191002
             Try
-                vlngMenuKeyOptCountGoBack = UBound(vstrLastKeyOptSelectedGoBack)
+                vlngMenuKeyOptCountGoBack = UBound(vstrLastKeyOptSelectedGoBack) + 1
+                ' A modifier step is added after a menu option, and takes the place of a modifier
+                ' step.
+                If vstrLastKeyOptTypeSelectedGoBack(vlngMenuKeyOptCountGoBack - 2) = "2" Then vlngMenuKeyOptCountGoBack = vlngMenuKeyOptCountGoBack - 1
             Catch exc As Exception
                 If Err.Number = 9 Then
                     vlngMenuKeyOptCountGoBack = 1
@@ -505,14 +508,15 @@ Partial Public Class frmLanneRo
             Try
                 vintAllowedCondSelected = vbutToolBarGral6Selected.Tag
             Catch ex As Exception
-                ' An unreadable Tag ends the click silently. Any later error is also swallowed by
-                ' the outer Try.
+                ' An unreadable Tag ends the click silently. Any later error is reported by the
+                ' outer Try.
                 Return
             End Try
 
             AllowedMenuOptionAditionalButtons(vintAllowedCondSelected)
 
         Catch exc As Exception
+            MsgBox("Error " & Err.Description & ". Please contact your system manager.")
         End Try
     End Sub
 
