@@ -51,9 +51,15 @@ Partial Public Class frmLanneRo
         If Me.vTextBoxASMemberID.Text.Trim = "" Then
             Me.vTextBoxASMemberID.Text = "0"
         End If
-        ' The member ID text must be numeric. It is converted implicitly here, outside any Try, so
-        ' non-numeric text throws to the caller.
-        Dim vintASMemberID As Integer = Me.vTextBoxASMemberID.Text.Trim
+        ' The member ID text must be numeric. It is converted implicitly here, and non-numeric
+        ' text is rejected with a message.
+        Dim vintASMemberID As Integer = 0
+        Try
+            vintASMemberID = Me.vTextBoxASMemberID.Text.Trim
+        Catch ex As Exception
+            MsgBox("Invalid member ID, please complete the information and try again.")
+            Exit Sub
+        End Try
 
         Dim vintLinkID As Integer = 0
         Dim vstrOrderTmpNo As String = fSearchRandom4(2)
@@ -108,9 +114,14 @@ Partial Public Class frmLanneRo
         If Me.txtPaymentAmount.Text.Trim = "" Then
             Me.txtPaymentAmount.Text = "0"
         End If
-        ' Implicit conversion using the current culture. Non-numeric text throws here, before any
-        ' Try block.
-        vstrAMOUNT = Me.txtPaymentAmount.Text
+        ' Implicit conversion using the current culture. Non-numeric text is rejected here with a
+        ' message.
+        Try
+            vstrAMOUNT = Me.txtPaymentAmount.Text
+        Catch ex As Exception
+            MsgBox("Invalid amount, please complete the information and try again.")
+            Exit Sub
+        End Try
         vstrBluePay_AMOUNT = vstrAMOUNT
         vstrBluePay_TIP = Me.txtPropinaVoluntaria.Text
         '-------------------------------------------------------------------------------------------
