@@ -153,6 +153,9 @@ Partial Public Class frmLanneRo
 
             Catch ex As Exception
                 MsgBox("Error #443565 " & Err.Description & ". Please contact your system manager. " & mintLine, MsgBoxStyle.OkOnly)
+
+                'Odbc Connection Change #441747
+                apiOdbcConnection.Close()
             End Try
 
         Catch ex As Exception
@@ -448,12 +451,12 @@ Partial Public Class frmLanneRo
         '</CRDREQUEST>
 
 
+        Dim client As New TcpClient()
         Try
 
             ' The request goes out as UTF-8, while the reply is decoded as ASCII below.
             byteForValidate = StringToUTF8ByteArray(vstrNodeList)
 
-            Dim client As New TcpClient()
             ' Connect blocks until it connects or fails. A refused connection lands in the 441323
             ' handler, which asks for the gateway interface to be run.
             client.Connect(mvstrInterfaceTCPIPServerCreditCard, mvintInterfaceTCPIPPortCreditCard)
@@ -472,22 +475,35 @@ Partial Public Class frmLanneRo
 
                 ' Buffer to store the response bytes.  
                 Dim serverbuffer(CInt(client.ReceiveBufferSize())) As Byte
-                ' Only one Read is made. A reply that arrives in more than one batch is cut short,
-                ' fails to parse as XML, and is then silently ignored. A closed connection returns
-                ' 0 bytes, which also fails to parse.
+                ' Reads continue until the reply parses as XML or the server closes the connection.
+                ' A reply that never parses is reported in the progress list.
                 Dim vintBytesRead As Integer = networkStream.Read(serverbuffer, 0, CInt(client.ReceiveBufferSize()))
 
                 ' Read the data from the steam.
                 ' Read the first batch of the TcpServer response bytes.  
                 Dim vstrResultToValidate As String = System.Text.Encoding.ASCII.GetString(serverbuffer, 0, vintBytesRead)
 
-                Try
-                    vxmlAPPDate.LoadXml(vstrResultToValidate)
-                    vboolIsXml = True
+                Do
+                    Try
+                        vxmlAPPDate.LoadXml(vstrResultToValidate)
+                        vboolIsXml = True
 
-                Catch ex As Exception
-                    vboolIsXml = False
-                End Try
+                    Catch ex As Exception
+                        vboolIsXml = False
+                    End Try
+
+                    If vboolIsXml OrElse vintBytesRead = 0 Then
+                        Exit Do
+                    End If
+
+                    vintBytesRead = networkStream.Read(serverbuffer, 0, CInt(client.ReceiveBufferSize()))
+                    vstrResultToValidate = vstrResultToValidate & System.Text.Encoding.ASCII.GetString(serverbuffer, 0, vintBytesRead)
+                Loop
+
+                If Not vboolIsXml Then
+                    lstPaymentProgress.Items.Add("Invalid or empty response from the payment gateway")
+                    lstPaymentProgress.Refresh()
+                End If
 
             Else
 
@@ -569,6 +585,7 @@ Partial Public Class frmLanneRo
                     mintLine, MsgBoxStyle.OkOnly)
 
             lstPaymentProgress.Items.Add(Err.Description)
+            client.Close()
         End Try
 
 
