@@ -23,8 +23,8 @@ Partial Public Class frmLanneRo
         Dim varnumPaymentAmount As Double
         Dim varnumPaymentTipAmount As Double
 
-        ' Empty fields become "0" before the implicit String-to-Double conversion, because an
-        ' empty string would throw there. Other non-numeric text still throws.
+        ' Empty fields become "0" before the String-to-Double conversion. Other non-numeric
+        ' text is read as 0.
         If txtPaymentAmount.Text.Trim = "" Then
             txtPaymentAmount.Text = "0"
         End If
@@ -32,8 +32,8 @@ Partial Public Class frmLanneRo
             txtPropinaVoluntaria.Text = "0"
         End If
 
-        varnumPaymentAmount = txtPaymentAmount.Text
-        varnumPaymentTipAmount = txtPropinaVoluntaria.Text
+        Double.TryParse(txtPaymentAmount.Text, varnumPaymentAmount)
+        Double.TryParse(txtPropinaVoluntaria.Text, varnumPaymentTipAmount)
 
         ' The counter counts ticks, not seconds. Wall time is the timeout times the timer
         ' Interval, e.g. 60 ticks at 1000 ms is one minute.
@@ -109,9 +109,9 @@ Partial Public Class frmLanneRo
                             Dim CardnoElemList As XmlNodeList = myXmlDocument.GetElementsByTagName("Cardno")
                             Dim MessagesElemList As XmlNodeList = myXmlDocument.GetElementsByTagName("Messages")
                             ' Only the first Result, ApprovalNo, Cardno and Messages elements are
-                            ' read. If any tag is absent, the throw skips the delete and lands in
-                            ' the outer Catch. vboolIsXmlOk is already True by then, so the timer
-                            ' still stops.
+                            ' read. If any tag is absent, the throw skips the delete here and lands in
+                            ' the outer Catch, which lists the error and deletes the file.
+                            ' vboolIsXmlOk is already True by then, so the timer still stops.
                             strStatusResult = ResultElemList.Item(0).InnerText.ToString.Trim
                             strApprovalNo = ApprovalNoElemList.Item(0).InnerText.ToString.Trim
                             strCreditCardNumberCard = CardnoElemList.Item(0).InnerText.ToString.Trim
@@ -150,6 +150,12 @@ Partial Public Class frmLanneRo
                         Exit For
                     End If
                 Catch ex As Exception
+                    lstPaymentProgress.Items.Add(ex.Message)
+                    lstPaymentProgress.Refresh()
+                    Try
+                        file.Delete()
+                    Catch ex2 As Exception
+                    End Try
                 End Try
             Next
 
@@ -359,8 +365,8 @@ Partial Public Class frmLanneRo
             ' is only realigned to the stored ID, and the sub returns.
             If Not cmbStores.SelectedIndex = cmbStoresId.SelectedIndex Then
                 cmbStores.SelectedIndex = cmbStoresId.SelectedIndex
-                Exit Sub
             End If
+            Exit Sub
         End If
         Dim vstrStoreCde As String
         Dim vlonStoreIndex As Integer
@@ -408,7 +414,7 @@ Partial Public Class frmLanneRo
                                                     vlonStoreIndex = -1
                                                 End If
 
-                                                If vlonStoreIndex >= 0 Then
+                                                If vlonStoreIndex >= 0 And vlonStoreIndex <= cmbStores.Items.Count - 1 Then
                                                     vboolIndexFound = True
                                                 End If
                                             End If
