@@ -102,7 +102,6 @@ Partial Public Class frmLanneRo
         vardtResultsetArray(11) = EvviTixVariables.dtRtModC75116ModifierCombo_DT
         QueryStringArray(11) = "spGetSQLSpdtRtModC75116srcLst"
         vardtResultsetArray(12) = New DataTable
-        vardtResultsetArray(12) = EvviTixVariables.dtAgScty25100AgentInfo_DT
         QueryStringArray(12) = "spGetSQLSpdtRtModC75116srcLst"
         vardtResultsetArray(13) = New DataTable
         vardtResultsetArray(13) = EvviTixVariables.dtAgScty25100AgentInfo_DT
@@ -817,6 +816,7 @@ Partial Public Class frmLanneRo
             Dim srcGiftType As String = Directory.GetCurrentDirectory & "\photo\25455.jpg"
             Dim originalImg As Bitmap = CType(Image.FromFile(srcGiftType), Bitmap)
             Dim newImg As New Bitmap(originalImg, New Size(30, 30))
+            originalImg.Dispose()
             btnPrd15.Image = newImg
             btnPrd15.ImageAlign = ContentAlignment.TopRight
             btnPrd15.TextImageRelation = TextImageRelation.ImageBeforeText
@@ -825,6 +825,7 @@ Partial Public Class frmLanneRo
             Dim srcGiftType1 As String = Directory.GetCurrentDirectory & "\photo\25473.jpg"
             Dim originalImg1 As Bitmap = CType(Image.FromFile(srcGiftType1), Bitmap)
             Dim newImg1 As New Bitmap(originalImg1, New Size(30, 30))
+            originalImg1.Dispose()
             btnPrd16.Image = newImg1
             btnPrd16.ImageAlign = ContentAlignment.MiddleRight
             btnPrd16.TextImageRelation = TextImageRelation.ImageBeforeText
@@ -833,6 +834,7 @@ Partial Public Class frmLanneRo
             Dim srcGiftType2 As String = Directory.GetCurrentDirectory & "\photo\25485.jpg"
             Dim originalImg2 As Bitmap = CType(Image.FromFile(srcGiftType2), Bitmap)
             Dim newImg2 As New Bitmap(originalImg2, New Size(30, 30))
+            originalImg2.Dispose()
             btnPrd17.Image = newImg2
             btnPrd17.ImageAlign = ContentAlignment.MiddleRight
             btnPrd17.TextImageRelation = TextImageRelation.ImageBeforeText
@@ -841,6 +843,7 @@ Partial Public Class frmLanneRo
             Dim srcGiftType3 As String = Directory.GetCurrentDirectory & "\photo\13036.jpg"
             Dim originalImg3 As Bitmap = CType(Image.FromFile(srcGiftType3), Bitmap)
             Dim newImg3 As New Bitmap(originalImg3, New Size(30, 30))
+            originalImg3.Dispose()
             btnPrd19.Image = newImg3
             btnPrd19.ImageAlign = ContentAlignment.MiddleRight
             btnPrd19.TextImageRelation = TextImageRelation.ImageBeforeText
