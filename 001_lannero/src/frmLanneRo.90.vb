@@ -48,10 +48,9 @@ Partial Public Class frmLanneRo
                         ' while reading database rows.
                         pIntPhase = 3
                         Try
-                            ' The campaign name is placed inside quotes in the filter text. A name
-                            ' containing an apostrophe makes the expression invalid and ends in
-                            ' the 515270 message.
-                            pRowsToSearch = dtLQstts70115QueueStatusList_DT.Select("cmpng = '" & gvarDialerCampaignSelected.Trim & "'", "id")
+                            ' The campaign name is placed inside quotes in the filter text, with
+                            ' any apostrophe doubled so the expression stays valid.
+                            pRowsToSearch = dtLQstts70115QueueStatusList_DT.Select("cmpng = '" & gvarDialerCampaignSelected.Trim.Replace("'", "''") & "'", "id")
                             pIntPhase = 4
                             ' DataTable.Select returns an empty array, not Nothing, when nothing
                             ' matches. With 0 rows the loop runs 0 To -1, so it never executes,
@@ -125,9 +124,9 @@ Partial Public Class frmLanneRo
 
                                     pIntPhase = 9
                                     While sqldrConEvviTix.Read
-                                        If Not String.IsNullOrEmpty(sqldrConEvviTix("sttus")) Then
+                                        If Not String.IsNullOrEmpty(sqldrConEvviTix("sttus").ToString) Then
                                             pStrStatus = sqldrConEvviTix("sttus").ToString().Trim()
-                                            If Not String.IsNullOrEmpty(sqldrConEvviTix("id")) Then
+                                            If Not String.IsNullOrEmpty(sqldrConEvviTix("id").ToString) Then
                                                 pLngPos = CLng(sqldrConEvviTix("id"))
                                                 'CreateStatusList
                                                 Call UpdateLogFileText(pLngPos.ToString().Trim(), pStrStatus.Trim(), pStrFileQListName)
@@ -168,9 +167,9 @@ Partial Public Class frmLanneRo
                             If dtrConEvviTix1.HasRows Then
                                 pIntPhase = 9
                                 While dtrConEvviTix1.Read
-                                    If Not String.IsNullOrEmpty(dtrConEvviTix1("sttus")) Then
+                                    If Not String.IsNullOrEmpty(dtrConEvviTix1("sttus").ToString) Then
                                         pStrStatus = dtrConEvviTix1("sttus").ToString().Trim()
-                                        If Not String.IsNullOrEmpty(dtrConEvviTix1("id")) Then
+                                        If Not String.IsNullOrEmpty(dtrConEvviTix1("id").ToString) Then
                                             pLngPos = CLng(dtrConEvviTix1("id"))
                                             'CreateStatusList
                                             Call UpdateLogFileText(pLngPos.ToString().Trim(), pStrStatus.Trim(), pStrFileQListName)
@@ -291,7 +290,7 @@ Partial Public Class frmLanneRo
 
                                         Case "REJECTED"
                                             vlngSttusIDCALLREJECTED = CLng(pStrStatusID)
-                                            vstrSttusCALLACCEPTED = pStrStatus.Trim
+                                            vstrSttusCALLREJECTED = pStrStatus.Trim
 
                                         Case "BUSY"
                                             vlngSttusIDEXTBUSY = CLng(pStrStatusID)
@@ -395,7 +394,7 @@ Partial Public Class frmLanneRo
 
                                     Case "REJECTED"
                                         vlngSttusIDCALLREJECTED = CLng(pStrStatusID)
-                                        vstrSttusCALLACCEPTED = pStrStatus.Trim
+                                        vstrSttusCALLREJECTED = pStrStatus.Trim
 
                                     Case "BUSY"
                                         vlngSttusIDEXTBUSY = CLng(pStrStatusID)
@@ -422,7 +421,7 @@ Partial Public Class frmLanneRo
 
     ''' <summary>
     ''' Sets enbld to 0 for the rows whose hstnm equals the trimmed host name. A host with no row
-    ''' changes nothing and raises no error. Failures are swallowed, so the caller gets no signal
+    ''' changes nothing and raises no error. Failures are logged, so the caller gets no signal
     ''' either way.
     ''' </summary>
     Private Sub UpdateAgentCoaching(pHostname As String)
@@ -442,11 +441,11 @@ Partial Public Class frmLanneRo
 
                     Try
                         ' If pHostname is Nothing, Trim throws here. The command is disposed and
-                        ' the sub exits without touching the database.
+                        ' the error is logged without touching the database.
                         p_SQLcmdConEvviTix.Parameters.Add("@hstnm", Odbc.OdbcType.NVarChar, 80).Value = pHostname.Trim
                     Catch ex As Exception
                         p_SQLcmdConEvviTix.Dispose()
-                        Exit Sub
+                        Throw
                     End Try
 
                     Try
@@ -458,6 +457,7 @@ Partial Public Class frmLanneRo
                         sqlConncnConEvviTix.Close()
                     Catch ex As Exception
                         sqlConncnConEvviTix.Close()
+                        Throw
                     End Try
 
                 Else
@@ -474,8 +474,8 @@ Partial Public Class frmLanneRo
 
                     dtrConEvviTix1 = New OleDb.OleDbCommand(pStrSQL1, OledbConnEvviTix1)
                     dtrConEvviTix1.CommandType = CommandType.Text
-                    ' If pHostname is Nothing, Trim throws outside the inner Try. The empty catch
-                    ' below absorbs it, so nothing is logged.
+                    ' If pHostname is Nothing, Trim throws outside the inner Try. The catch
+                    ' below passes it on to the outer catch, which logs it.
                     dtrConEvviTix1.Parameters.AddWithValue("@hstnm", pHostname.Trim)
                     Try
                         OledbConnEvviTix1.Open()
@@ -485,12 +485,12 @@ Partial Public Class frmLanneRo
 
                     Catch ex As Exception
                         OledbConnEvviTix1.Close()
-
+                        Throw
                     End Try
                 End If
 
             Catch ex As Exception
-
+                Throw
             End Try
 
         Catch ex As Exception
