@@ -73,6 +73,8 @@ Partial Public Class frmLanneRo
                     GetInfoCheckifAgenthasCoachingOLE.Close()
                 Catch pOLEException As System.Exception
                     OledbConnEvviTix1.Close()
+                    vboolCheckifAgenthascoacing = False
+                    Return
                 End Try
                 GoTo endCmdCheckifAgenthasCoaching
 SQLServerCmdCheckifAgenthasCoaching:
@@ -87,6 +89,7 @@ SQLServerCmdCheckifAgenthasCoaching:
 
                 Catch pSQLException As System.Exception
                     CmdSQLCheckifAgenthasCoaching.Dispose()
+                    vboolCheckifAgenthascoacing = False
                     Return
                 End Try
                 Try
@@ -117,6 +120,8 @@ SQLServerCmdCheckifAgenthasCoaching:
                     sqlConncnConEvviTix.Close()
                 Catch pODBCException As System.Exception
                     sqlConncnConEvviTix.Close()
+                    vboolCheckifAgenthascoacing = False
+                    Return
                 End Try
 EndCmdCheckifAgenthasCoaching:
             Catch ex As Exception
@@ -249,7 +254,7 @@ EndCmdCheckifAgenthasCoaching:
     Private Sub tlpFN6LastOrderInfo_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles tlpFN6LastOrderInfo.MouseDown
         ' A non-null Tag marks a drag in progress and holds the start positions used to compute
         ' each new location.
-        tlpFN6LastOrderInfo.Tag = New ClassDragCtrlInf(MousePosition, Panel1.Location)
+        tlpFN6LastOrderInfo.Tag = New ClassDragCtrlInf(MousePosition, tlpFN6LastOrderInfo.Location)
     End Sub
 
     Private Sub tlpFN6LastOrderInfo_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles tlpFN6LastOrderInfo.MouseMove
@@ -490,7 +495,7 @@ EndCmdCheckifAgenthasCoaching:
                             ' Err.Number 9 (subscript out of range) starts the go-back history at
                             ' one entry; any other failure grows the count by one instead of
                             ' reading the bound.
-                            vlngModMenuKeyOptCountGoBack = UBound(vstrLastModMenuGrpIDSelectedGoBack)
+                            vlngModMenuKeyOptCountGoBack = UBound(vstrLastModMenuGrpIDSelectedGoBack) + 1
                         Catch
                             If Err.Number = 9 Then
                                 vlngModMenuKeyOptCountGoBack = 1
@@ -564,7 +569,7 @@ EndCmdCheckifAgenthasCoaching:
                     If vboolModifiersItemDisplayed Then
                         vboolModifiersItemDisplayed = False
                         Try
-                            vlngModMenuKeyOptCountGoBack = UBound(vstrLastModMenuGrpIDSelectedGoBack)
+                            vlngModMenuKeyOptCountGoBack = UBound(vstrLastModMenuGrpIDSelectedGoBack) + 1
                         Catch
                             If Err.Number = 9 Then
                                 vlngModMenuKeyOptCountGoBack = 1
