@@ -93,7 +93,7 @@ Partial Public Class frmLanneRo
         Dim lvintStrtpPrg As Integer
         Dim lvboolEnbldCndAsItm As Boolean
         Dim lvdocID As String
-        Dim lvintIdAppmnt As Integer
+        Dim lvintIdAppmnt As Long
         Dim lvintMxLenAddr1, lvintMxLenAddr2, lvintMxLenAddr3, lvintMxLenSt, lvintMxLenCty, lvintMxLenZpcd, lvintMxLenDlvryNte, lvintMxLenOrdrNte, lvintMxLenTxId As Integer
         Dim lvGgApiKey As String
         ' These start at the current time so they hold a value even before a row sets them. The
@@ -315,11 +315,10 @@ Partial Public Class frmLanneRo
                             lvdocID = ""
                         End If
 
-                        ' CInt throws OverflowException for values outside the Int32 range, even
-                        ' though the value is later sent as BigInt. That exception ends the loop
-                        ' in the catch below, and the row is never written.
+                        ' CLng reads the value across the full Int64 range, which matches the
+                        ' BigInt parameter it is later sent as.
                         If Not String.IsNullOrEmpty(results("IdAppmnt").ToString()) Then
-                            lvintIdAppmnt = CInt(results("IdAppmnt").ToString().Trim())
+                            lvintIdAppmnt = CLng(results("IdAppmnt").ToString().Trim())
                         Else
                             lvintIdAppmnt = 0
                         End If
@@ -474,7 +473,7 @@ Partial Public Class frmLanneRo
                                        , ByVal pScrptId As String, ByVal pPrdID As String, ByVal pSttnNo As Integer, ByVal pmnuGrp As String, ByVal pIdOrd As String, ByVal pIdOrdTmp As String _
                                        , ByVal pDsnNm As String, ByVal pDsnUsr As String, ByVal pDsnPwd As String, ByVal pWlcmMsg As String, ByVal pEnbldGrpNo As Boolean, ByVal pEnbldAzScaleCld As Boolean, ByVal pEnbldAzScaleLoc As Boolean _
                                        , ByVal pEnbldTxExcptn As Boolean, ByVal pTxExcptnTp As String, ByVal pdfltPrc As Integer, ByVal pCmpgn As String, ByVal pStrtpPrg As Integer _
-                                       , ByVal pEnbldCndAsItm As Boolean, ByVal pdocID As String, ByVal pIdAppmnt As Integer, ByVal pMxLenAddr1 As Integer, ByVal pMxLenAddr2 As Integer, ByVal pMxLenAddr3 As Integer, ByVal pMxLenSt As Integer, ByVal pMxLenCty As Integer _
+                                       , ByVal pEnbldCndAsItm As Boolean, ByVal pdocID As String, ByVal pIdAppmnt As Long, ByVal pMxLenAddr1 As Integer, ByVal pMxLenAddr2 As Integer, ByVal pMxLenAddr3 As Integer, ByVal pMxLenSt As Integer, ByVal pMxLenCty As Integer _
                                        , ByVal pMxLenZpcd As Integer, ByVal pMxLenDlvryNte As Integer, ByVal pMxLenOrdrNte As Integer, ByVal pMxLenTxId As Integer, ByVal pGgApiKey As String, ByVal pDateBactch As Date, ByVal pTimeCloseBatch As Date, ByVal pAutoCloseDateBatch As Boolean, ByVal pAutoEndOfDay As Boolean _
                                        , ByVal psqlConncnCon1 As OdbcConnection)
 
