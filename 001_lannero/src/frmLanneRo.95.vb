@@ -138,6 +138,7 @@ Partial Public Class frmLanneRo
                     vOdbccmdInsertHeader.Parameters.Add("@CpnyID", Odbc.OdbcType.Int).Value = pCpnyID
                 End If
             Catch ex As Exception
+                Return False
             End Try
 
             If m_vboolEnabledSQLAzureDbLocal Then
@@ -178,8 +179,8 @@ Partial Public Class frmLanneRo
                     vOdbccmdInsertHeader.Parameters.Add("@IdAddr", Odbc.OdbcType.NVarChar, 6).Value = ptxtAddressID.Trim()
                     vOdbccmdInsertHeader.Parameters.Add("@CrdHlder", Odbc.OdbcType.NVarChar, 140).Value = Strings.Left(ptxtCreditCardName.Trim(), 140)
                     vOdbccmdInsertHeader.Parameters.Add("@crdTp", Odbc.OdbcType.NVarChar, 120).Value = Strings.Left(ptxtPymCreditCardType.Trim(), 120)
-                    vOdbccmdInsertHeader.Parameters.Add("@Exprtion", Odbc.OdbcType.NVarChar, 120).Value = Strings.Left(txtExpirationDate.Text.Trim(), 120) 'ExpDate
-                    vOdbccmdInsertHeader.Parameters.Add("@cvv", Odbc.OdbcType.NVarChar, 20).Value = Strings.Left(txtCvvCode.Text.Trim(), 20) 'cvv
+                    vOdbccmdInsertHeader.Parameters.Add("@Exprtion", Odbc.OdbcType.NVarChar, 120).Value = "" 'ExpDate
+                    vOdbccmdInsertHeader.Parameters.Add("@cvv", Odbc.OdbcType.NVarChar, 20).Value = "" 'cvv
                     vOdbccmdInsertHeader.Parameters.Add("@GSt", Odbc.OdbcType.Double).Value = pdbltxtOrderGranSubTotal
                     vOdbccmdInsertHeader.Parameters.Add("@Gtt", Odbc.OdbcType.Double).Value = pdbltxtOrderGranTotal
                     vOdbccmdInsertHeader.Parameters.Add("@Gtx", Odbc.OdbcType.Double).Value = pdbltxtOrderGranTotalTax
@@ -204,7 +205,7 @@ Partial Public Class frmLanneRo
                     vOdbccmdInsertHeader.Parameters.Add("@geoDstnce", Odbc.OdbcType.Double).Value = CDbl(ptxtAddressGeoDistance.Trim())
                     vOdbccmdInsertHeader.Parameters.Add("@geoDur", Odbc.OdbcType.NVarChar, 30).Value = ptxtAddressGeoDur.Trim()
                     vOdbccmdInsertHeader.Parameters.Add("@TxId", Odbc.OdbcType.NVarChar, 30).Value = ptxtCustomerCmpnyRnc.Trim
-                    vOdbccmdInsertHeader.Parameters.Add("@txDcTp", Odbc.OdbcType.NVarChar, 5).Value = ptxtCustomerCmpnyRnc.Trim
+                    vOdbccmdInsertHeader.Parameters.Add("@txDcTp", Odbc.OdbcType.NVarChar, 5).Value = ""
                     vOdbccmdInsertHeader.Parameters.Add("@txCpnyNm", Odbc.OdbcType.NVarChar, 60).Value = ptxtTaxIDCompanyName.Trim
                     vOdbccmdInsertHeader.Parameters.Add("@nwclt", Odbc.OdbcType.Bit).Value = pvboolNewCustomer
                     If pTypeMultiCpny = 1 Then
