@@ -388,7 +388,7 @@ Partial Public Class frmLanneRo
             tlpFN14LastOrderRef.Left = 180
             tlpFN14LastOrderRef.Visible = True
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
     End Sub
 
@@ -489,7 +489,7 @@ Partial Public Class frmLanneRo
                 txtCustomAmountValue.Focus()
             End If
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
     End Sub
 
@@ -502,7 +502,7 @@ Partial Public Class frmLanneRo
             'Agregar Comentario Al Item
             If m_vintPolicyEnabledRequestTypeCustomAmount2 = 0 Then
                 ' Both sides of And are evaluated. A Tag of Nothing throws and the click ends
-                ' silently in the Catch.
+                ' in the Catch.
                 If btnCustomComments2.Tag.ToString.Trim <> "" And btnCustomComments2.Text.Trim <> "" Then
                     ProccessFixedComments(btnCustomComments2.Tag.ToString.Trim, btnCustomComments2.Text.Trim)
                 End If
@@ -524,7 +524,7 @@ Partial Public Class frmLanneRo
                 txtCustomAmountValue.Focus()
             End If
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
     End Sub
 
@@ -558,7 +558,7 @@ Partial Public Class frmLanneRo
                 txtCustomAmountValue.Focus()
             End If
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
     End Sub
 
@@ -592,7 +592,7 @@ Partial Public Class frmLanneRo
                 txtCustomAmountValue.Focus()
             End If
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
     End Sub
 
