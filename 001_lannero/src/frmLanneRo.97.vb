@@ -16,7 +16,7 @@ Partial Public Class frmLanneRo
     ''' </summary>
     Private Sub btnClosePixelCustomNote_Click(sender As System.Object, e As System.EventArgs) Handles btnClosePixelCustomNote.Click
 
-        ' Any exception ends the handler with no message to the user.
+        ' Any exception ends the handler after showing its message to the user.
         Try
 
             ' 0 means no note type has been picked yet. The kitchen, bar, pizza and hot buttons
@@ -56,7 +56,7 @@ Partial Public Class frmLanneRo
                             ' height of 768 and a panel height of 200 give 384 - 100 = 284, which
                             ' centres the panel vertically.
                             Me.tlpFixedProductPrice.Top = (Me.Height / 2) - (Me.tlpFixedProductPrice.Height / 2)
-                            Me.tlpFixedProductPrice.Left = (Me.Width / 2) - (Me.tlpFixedProductPrice.Height / 2)
+                            Me.tlpFixedProductPrice.Left = (Me.Width / 2) - (Me.tlpFixedProductPrice.Width / 2)
                             Me.tlpFixedProductPrice.Visible = True
 
                             Me.txtCustomAmountValue.Focus()
@@ -122,7 +122,7 @@ Partial Public Class frmLanneRo
 
                             Me.tlpFixedProductPrice.BringToFront()
                             Me.tlpFixedProductPrice.Top = (Me.Height / 2) - (Me.tlpFixedProductPrice.Height / 2)
-                            Me.tlpFixedProductPrice.Left = (Me.Width / 2) - (Me.tlpFixedProductPrice.Height / 2)
+                            Me.tlpFixedProductPrice.Left = (Me.Width / 2) - (Me.tlpFixedProductPrice.Width / 2)
                             Me.tlpFixedProductPrice.Visible = True
 
                             Me.txtCustomAmountValue.Focus()
@@ -174,7 +174,7 @@ Partial Public Class frmLanneRo
 
                             Me.tlpFixedProductPrice.BringToFront()
                             Me.tlpFixedProductPrice.Top = (Me.Height / 2) - (Me.tlpFixedProductPrice.Height / 2)
-                            Me.tlpFixedProductPrice.Left = (Me.Width / 2) - (Me.tlpFixedProductPrice.Height / 2)
+                            Me.tlpFixedProductPrice.Left = (Me.Width / 2) - (Me.tlpFixedProductPrice.Width / 2)
                             Me.tlpFixedProductPrice.Visible = True
 
                             Me.txtCustomAmountValue.Focus()
@@ -227,7 +227,7 @@ Partial Public Class frmLanneRo
 
                             Me.tlpFixedProductPrice.BringToFront()
                             Me.tlpFixedProductPrice.Top = (Me.Height / 2) - (Me.tlpFixedProductPrice.Height / 2)
-                            Me.tlpFixedProductPrice.Left = (Me.Width / 2) - (Me.tlpFixedProductPrice.Height / 2)
+                            Me.tlpFixedProductPrice.Left = (Me.Width / 2) - (Me.tlpFixedProductPrice.Width / 2)
                             Me.tlpFixedProductPrice.Visible = True
 
                             Me.txtCustomAmountValue.Focus()
@@ -283,7 +283,7 @@ Partial Public Class frmLanneRo
 
                             Me.tlpFixedProductPrice.BringToFront()
                             Me.tlpFixedProductPrice.Top = (Me.Height / 2) - (Me.tlpFixedProductPrice.Height / 2)
-                            Me.tlpFixedProductPrice.Left = (Me.Width / 2) - (Me.tlpFixedProductPrice.Height / 2)
+                            Me.tlpFixedProductPrice.Left = (Me.Width / 2) - (Me.tlpFixedProductPrice.Width / 2)
                             Me.tlpFixedProductPrice.Visible = True
 
                             Me.txtCustomAmountValue.Focus()
@@ -336,7 +336,7 @@ Partial Public Class frmLanneRo
 
                             Me.tlpFixedProductPrice.BringToFront()
                             Me.tlpFixedProductPrice.Top = (Me.Height / 2) - (Me.tlpFixedProductPrice.Height / 2)
-                            Me.tlpFixedProductPrice.Left = (Me.Width / 2) - (Me.tlpFixedProductPrice.Height / 2)
+                            Me.tlpFixedProductPrice.Left = (Me.Width / 2) - (Me.tlpFixedProductPrice.Width / 2)
                             Me.tlpFixedProductPrice.Visible = True
 
                             Me.txtCustomAmountValue.Focus()
@@ -390,7 +390,7 @@ Partial Public Class frmLanneRo
 
                             Me.tlpFixedProductPrice.BringToFront()
                             Me.tlpFixedProductPrice.Top = (Me.Height / 2) - (Me.tlpFixedProductPrice.Height / 2)
-                            Me.tlpFixedProductPrice.Left = (Me.Width / 2) - (Me.tlpFixedProductPrice.Height / 2)
+                            Me.tlpFixedProductPrice.Left = (Me.Width / 2) - (Me.tlpFixedProductPrice.Width / 2)
                             Me.tlpFixedProductPrice.Visible = True
 
                             Me.txtCustomAmountValue.Focus()
@@ -445,7 +445,7 @@ Partial Public Class frmLanneRo
 
                             Me.tlpFixedProductPrice.BringToFront()
                             Me.tlpFixedProductPrice.Top = (Me.Height / 2) - (Me.tlpFixedProductPrice.Height / 2)
-                            Me.tlpFixedProductPrice.Left = (Me.Width / 2) - (Me.tlpFixedProductPrice.Height / 2)
+                            Me.tlpFixedProductPrice.Left = (Me.Width / 2) - (Me.tlpFixedProductPrice.Width / 2)
                             Me.tlpFixedProductPrice.Visible = True
 
                             Me.txtCustomAmountValue.Focus()
@@ -479,7 +479,7 @@ Partial Public Class frmLanneRo
             End Select
 
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
 
     End Sub
@@ -609,7 +609,7 @@ Partial Public Class frmLanneRo
             End If
 
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
 
     End Sub
@@ -661,7 +661,7 @@ Partial Public Class frmLanneRo
 
 
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
 
     End Sub
@@ -713,7 +713,7 @@ Partial Public Class frmLanneRo
             End If
 
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
 
     End Sub
@@ -764,7 +764,7 @@ Partial Public Class frmLanneRo
             End If
 
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
 
     End Sub
