@@ -72,10 +72,7 @@ Partial Public Class frmLanneRo
                 End If
                 intStep = 5
                 If vboolRestaurantToppingOption = True Then
-                    ' When the grid has no current row, CurrentRow is Nothing. The property access
-                    ' then throws, and the outer handler shows the error message instead of this
-                    ' prompt.
-                    If grdShoppingCar.CurrentRow.Index = -1 Then
+                    If grdShoppingCar.CurrentRow Is Nothing OrElse grdShoppingCar.CurrentRow.Index = -1 Then
                         MsgBox("You must select the Item before add Ingredient.", MsgBoxStyle.Critical)
                         Exit Sub
                     End If
@@ -720,7 +717,7 @@ exitTopMayor:
                                                                             vstrGroupCodeIdChaildArray(lngLoopB, lngLoopC) = strItemIdOrder.Trim
                                                                             blModifierAddedIChildren = True
                                                                             blFoundChildrenGrpCode = True
-                                                                            Exit Sub
+                                                                            Exit For
                                                                         End If
                                                                     End If
                                                                 Next
@@ -873,11 +870,11 @@ exitTopMayor:
                 dblQtyPrdOrder = CDbl(txtQtyPizza.Text)
                 strModifierGroupCodeSelected = vstrActiveModifierOpt
                 intStep = 32
-                ' The modifier value is chosen by substring tests on the active option name, and
-                ' the first matching test wins. A name holding both "no" and "extra" maps to 2. In
-                ' topping mode one branch always applies.
+                ' The modifier value is chosen by substring tests on the active option name ("no"
+                ' only as a whole word), and the first matching test wins. A name holding both "no"
+                ' and "extra" maps to 2. In topping mode one branch always applies.
                 If vboolRestaurantToppingOption Then
-                    If InStr(1, strModifierGroupCodeSelected.Trim.ToLower, "no") > 0 Then
+                    If System.Text.RegularExpressions.Regex.IsMatch(strModifierGroupCodeSelected.Trim.ToLower, "\bno\b") Then
                         vintValueItemModifier = 2
                     ElseIf InStr(1, strModifierGroupCodeSelected.Trim.ToLower, "extra") > 0 Then
                         vintValueItemModifier = 3
@@ -885,7 +882,7 @@ exitTopMayor:
                         vintValueItemModifier = 4
                     ElseIf ((InStr(1, strModifierGroupCodeSelected.Trim.ToLower, "extra") < 1) And (InStr(1, strModifierGroupCodeSelected.Trim.ToLower, "top") > 0)) Then
                         vintValueItemModifier = 1
-                    ElseIf (InStr(1, strModifierGroupCodeSelected.Trim.ToLower, "extra") < 1 And InStr(1, strModifierGroupCodeSelected.Trim.ToLower, "top") < 1 And InStr(1, strModifierGroupCodeSelected.Trim.ToLower, "no") < 1 And InStr(1, strModifierGroupCodeSelected.Trim.ToLower, "side") < 1) Then   'These are for new cases
+                    ElseIf (InStr(1, strModifierGroupCodeSelected.Trim.ToLower, "extra") < 1 And InStr(1, strModifierGroupCodeSelected.Trim.ToLower, "top") < 1 And Not System.Text.RegularExpressions.Regex.IsMatch(strModifierGroupCodeSelected.Trim.ToLower, "\bno\b") And InStr(1, strModifierGroupCodeSelected.Trim.ToLower, "side") < 1) Then   'These are for new cases
                         vintValueItemModifier = 1
                     End If
                 End If
