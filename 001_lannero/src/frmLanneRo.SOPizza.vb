@@ -221,7 +221,7 @@ Partial Public Class frmLanneRo
                     intError = 26
                     sqlCmm.Parameters.Add("@crdTp", OdbcType.NVarChar, 120).Value = Strings.Left(cmbPymCreditCardType.Text.Trim(), 120)
                     sqlCmm.Parameters.Add("@Exprtion", OdbcType.NVarChar, 120).Value = Strings.Left(txtExpirationDate.Text.Trim(), 120)
-                    sqlCmm.Parameters.Add("@cvv", OdbcType.NVarChar, 20).Value = Strings.Left(txtCvvCode.Text.Trim(), 20)
+                    sqlCmm.Parameters.Add("@cvv", OdbcType.NVarChar, 20).Value = ""
                     intError = 30
                     sqlCmm.Parameters.Add("@GSt", OdbcType.[Double]).Value = dblGranSubTotal
                     sqlCmm.Parameters.Add("@Gtt", OdbcType.[Double]).Value = dblGranTotal
@@ -269,6 +269,7 @@ Partial Public Class frmLanneRo
                     End If
                 Catch ex As Exception
                     MsgBox("Error 706003, " + Err.Description + ". Please contact your system manager." & intError)
+                    Exit Function
                 End Try
                 If EvviTixVariables.m_vboolEnabledSQLAzureDbLocal = True Then
                     sqlCmm.Parameters(3).Scale = 7
@@ -331,7 +332,7 @@ Partial Public Class frmLanneRo
                         intError = 26
                         sqlCmmv.Parameters.Add("@crdTp", OdbcType.NVarChar, 120).Value = Strings.Left(cmbPymCreditCardType.Text.Trim(), 120)
                         sqlCmmv.Parameters.Add("@Exprtion", OdbcType.NVarChar, 120).Value = Strings.Left(txtExpirationDate.Text.Trim(), 120)
-                        sqlCmmv.Parameters.Add("@cvv", OdbcType.NVarChar, 20).Value = Strings.Left(txtCvvCode.Text.Trim(), 20)
+                        sqlCmmv.Parameters.Add("@cvv", OdbcType.NVarChar, 20).Value = ""
                         intError = 30
                         sqlCmmv.Parameters.Add("@GSt", OdbcType.[Double]).Value = dblGranSubTotal
                         sqlCmmv.Parameters.Add("@Gtt", OdbcType.[Double]).Value = dblGranTotal
