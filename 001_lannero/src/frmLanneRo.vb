@@ -121,8 +121,8 @@ Partial Public Class frmLanneRo
     Dim m_vstrDeliveryRDCreateUserCltPostUrl As String = "http://test.deliveryrd.com.do/api/v1/create_user/"
     Dim m_vstrDeliveryRDPostDomainURL As String = "deliveryrd.do"
     Dim m_vstrDeliveryRDPostDomainQueryURL As String = "deliveryrd.com.do"
-    Dim m_vstrDeiveryRDPostCredentialUser As String = "orders.user@mail.example"
-    Dim m_vstrDeiveryRDPostCredentialPwd As String = "<password>"
+    Dim m_vstrDeiveryRDPostCredentialUser As String = ""
+    Dim m_vstrDeiveryRDPostCredentialPwd As String = ""
 
     Dim m_vstrLastordertobecopied As String = ""
 
@@ -133,7 +133,7 @@ Partial Public Class frmLanneRo
 
     Dim m_vstrWebPrinterURL As String = "http://203.0.113.10:81/"
     Dim m_vstrWebPrinterUserID As String = "printeruser"
-    Dim m_vstrWebPrinterUserPWD As String = "<printer-password>"
+    Dim m_vstrWebPrinterUserPWD As String = ""
     ''' <summary>
     ''' This repeats the port already written into m_vstrWebPrinterURL. If the port changes, both
     ''' values need the new number.
@@ -141,7 +141,7 @@ Partial Public Class frmLanneRo
     Dim m_vstrWebPrinterPort As String = "81"
 
     Dim m_vstrWebOrderIntegrationURL As String = "http://devext.ordersapi.example/api/c2k/"
-    Dim m_vstrWebOrderIntegrationUserToken As String = "<api-token>"
+    Dim m_vstrWebOrderIntegrationUserToken As String = ""
     Dim m_vstrWebOrderIntegrationUserID As String = ""
     Dim m_vstrWebOrderIntegrationUserPWD As String = ""
     Dim m_vstrWebOrderIntegrationPort As String = "81"
@@ -1717,13 +1717,13 @@ Partial Public Class frmLanneRo
 
     'Define Transfer Call Type New Number 1 to be Transfered and Forward and Second Number to Drop 2 to be Dropcall
 
-    Dim vstrVoIpSipLoginUserId As String = "<sip-user-id>"
+    Dim vstrVoIpSipLoginUserId As String = ""
 
     Dim vstrVoIpSipExtHostName As String = ""
 
-    Dim vstrVoIpSipPassword As String = "<sip-password>"
+    Dim vstrVoIpSipPassword As String = ""
 
-    Dim vstrVoIpSipAuthorizedUserId As String = "<sip-auth-user-id>"
+    Dim vstrVoIpSipAuthorizedUserId As String = ""
 
     Dim vstrVoIpSIPProxyServer As String = "sip01.us.overvoip.net"
 
