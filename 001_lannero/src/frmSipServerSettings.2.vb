@@ -71,9 +71,14 @@ Partial Public Class frmSipServerSettings
                 arrFields(0) = "AccNm"
                 arrValues(0) = vstrSipServerAccountSelectedDefault.Trim
 
-                ' This check always goes through the stored procedure and sqlConncnConEvviTix; any
-                ' exception leaves the default as read.
-                If objDataControles.FindIfExistFieldDataTableSp(arrFields, arrValues, "spGetCSQLTablesdtSpSrvr92101", sqlConncnConEvviTix) = False Then
+                ' This check goes through the stored procedure and sqlConncnConEvviTix, or on Access
+                ' through OledbConnEvviTix3; an exception on the stored procedure path leaves the
+                ' default as read.
+                If m_gvintWorkingDatabaseType_SQLServer_Access = 1 Then
+                    If objDataControles.FindIfExistFieldDataTableSp(arrFields, arrValues, "spGetCSQLTablesdtSpSrvr92101", sqlConncnConEvviTix) = False Then
+                        vstrSipServerAccountSelectedDefault = ""
+                    End If
+                ElseIf objDataControles.FindIfExistFieldDataTableSpOledb(arrFields, arrValues, "dtSpSrvr92101", "*", OledbConnEvviTix3) = False Then
                     vstrSipServerAccountSelectedDefault = ""
                 End If
             Catch ex As Exception
