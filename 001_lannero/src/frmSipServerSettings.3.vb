@@ -58,9 +58,11 @@ Partial Public Class frmSipServerSettings
         varrayOriginalDialPlan = Split(txtDialPlan.Text, "|")
         varrayDialPlanResults = Split(txtDialPlan.Text, "|")
         Try
-            ' This runs once, before any pattern is checked, so it runs even when the method later
-            ' returns False.
-            Call DeleteDialPlan(txtSipAccount.Text.Trim)
+            ' When saving, this runs once, before any pattern is checked, so it runs even when the
+            ' method later returns False.
+            If pdpboolUpdateDialPlan = True Then
+                Call DeleteDialPlan(txtSipAccount.Text.Trim)
+            End If
 
             For vintIndexDialPlan = 0 To UBound(varrayOriginalDialPlan)
 
@@ -79,6 +81,7 @@ Partial Public Class frmSipServerSettings
                     sqlConnEvviTixOdbc.Close()
                 Catch ex As Exception
                     sqlConnEvviTixOdbc.Close()
+                    Throw
                 End Try
 
                 vstringDialPlan = varrayOriginalDialPlan(vintIndexDialPlan)
@@ -112,6 +115,8 @@ Partial Public Class frmSipServerSettings
                                     If FindRepeatedCharDialPlan(vstringDialPlan.Trim, varrayDialPlan(0).Trim) = True Then
                                         MsgBox("Syntax error, the sign " & varrayDialPlan(0).Trim & " is reapeated")
                                         vblDialPlan = False
+                                        vbooleanFoundStruct = False
+                                        varrayDialPlanResults(vintIndexDialPlan) = "NO"
                                         ' Jumps past every remaining pattern straight to the final
                                         ' verdict. The outcome then rests on vbooleanFoundStruct
                                         ' as it stands.
@@ -124,6 +129,8 @@ Partial Public Class frmSipServerSettings
                                     If FindRepeatedCharDialPlan(vstringDialPlan.Trim, varrayDialPlan(1).Trim) = True Then
                                         MsgBox("Syntax error, the sign " & varrayDialPlan(1).Trim & " is repeated")
                                         vblDialPlan = False
+                                        vbooleanFoundStruct = False
+                                        varrayDialPlanResults(vintIndexDialPlan) = "NO"
                                         GoTo VermasNo
                                     End If
                                 End If
@@ -193,6 +200,8 @@ Partial Public Class frmSipServerSettings
                                         sqlConncnConCallCenterDEx.Close()
                                     Catch ex As Exception
                                         sqlConncnConCallCenterDEx.Close()
+                                        varrayDialPlanResults(vintIndexDialPlan) = "NO"
+                                        GoTo VermasNo
                                     End Try
                                     ' Each updated row adds 340 ms, and each pattern adds another
                                     ' 500 ms below.
@@ -246,7 +255,7 @@ Partial Public Class frmSipServerSettings
                 ' Each ready row uses up to three slots: its source field name, result field name
                 ' and length field name. The next row starts three slots later. Three full rows
                 ' fill slots 0 to 8. A fourth writes past slot 9, and the exception ends the read.
-                varrayTmpDialPlan = New String(9) {}
+                varrayTmpDialPlan = New String(9) {"", "", "", "", "", "", "", "", "", ""}
                 Dim varrayValueTmpDialPlan(9) As Object
                 Dim vintArrIndex As Integer = 0
                 Dim strTmpVal As String = ""
@@ -339,9 +348,9 @@ Partial Public Class frmSipServerSettings
                             End If
                         End If
 
-                        ' This is set before the save, so a failed save still counts the pattern
-                        ' as valid.
+                        ' This is set before the save, and a failed save sets it back to "NO".
                         varrayDialPlanResults(vintIndexDialPlan) = "YES"
+                        vbooleanFoundStruct = True
                         If pdpboolUpdateDialPlan = True Then
                             If veboolRecordFound = True Then
                                 ' ODBC parameters are bound by position. The 14 markers take dpln,
@@ -362,8 +371,8 @@ Partial Public Class frmSipServerSettings
                                 vodbcSqlCmdDPrefixResults.Parameters.Add("@AccNm", OdbcType.NVarChar, 60).Value = txtSipAccount.Text.Trim
                                 strTmpVal = "strpre"
                                 ' The lookups scan slots 0 to 8 only, so a value in slot 9 is
-                                ' never found. Trim is called on each scanned slot, so an unfilled
-                                ' slot throws into the Catch below.
+                                ' never found. Unfilled slots hold empty text, so they never
+                                ' match.
                                 For vintIndexDialPlan12 As Integer = 0 To UBound(varrayTmpDialPlan) - 1
                                     If varrayTmpDialPlan(vintIndexDialPlan12).Trim.ToLower = strTmpVal.Trim.ToLower Then
 
@@ -473,6 +482,7 @@ Partial Public Class frmSipServerSettings
                                 ' parameters could not be added.
                                 '
                                 vodbcSqlCmdDPrefixResults.Dispose()
+                                GoTo FinDialPlan
                             End Try
                             Try
                                 ModuloConexion.sqlConncnConEvviTix6.Open()
@@ -480,6 +490,7 @@ Partial Public Class frmSipServerSettings
                                 ModuloConexion.sqlConncnConEvviTix6.Close()
                             Catch ex As Exception
                                 ModuloConexion.sqlConncnConEvviTix6.Close()
+                                varrayDialPlanResults(vintIndexDialPlan) = "NO"
                             End Try
                         End If
                     Else
@@ -490,9 +501,11 @@ Partial Public Class frmSipServerSettings
             Next
 
 VermasNo:
+            sqlConnEvviTixOdbc.Close()
 
-            ' vbooleanFoundStruct holds whatever the last delimiter row processed set. When it is
-            ' False, the result is False whatever the per-pattern entries say.
+            ' vbooleanFoundStruct holds whatever the last delimiter row processed set, or True once
+            ' the last pattern passed the structure check. When it is False, the result is False
+            ' whatever the per-pattern entries say.
             If vbooleanFoundStruct = True Then
                 vbooleanReturn = True
                 For vintIndexFoundDialPlan = 0 To UBound(varrayDialPlanResults)
