@@ -166,8 +166,8 @@ Partial Public Class frmSipServerSettings
         TimerRefresh.Enabled = True
         Dim vstrSipAccount As String
         vstrSipAccount = ""
-        If Not String.IsNullOrEmpty(dgrdSipUsers.Item(dgrdSipUsers.CurrentRowIndex, 0)) Then
-            vstrSipAccount = dgrdSipUsers.Item(dgrdSipUsers.CurrentRowIndex, 0)
+        If dgrdSipUsers.CurrentRowIndex >= 0 AndAlso Not String.IsNullOrEmpty(Convert.ToString(dgrdSipUsers.Item(dgrdSipUsers.CurrentRowIndex, 0))) Then
+            vstrSipAccount = Convert.ToString(dgrdSipUsers.Item(dgrdSipUsers.CurrentRowIndex, 0))
         Else
             vstrSipAccount = ""
         End If
@@ -199,9 +199,10 @@ Partial Public Class frmSipServerSettings
     End Sub
 
     ''' <summary>
-    ''' Enter, Up and Down move focus to the next tab stop. Me.Controls.Count And (...) works
-    ''' bitwise under Option Strict Off, with True as -1. With 12 controls and a matching key, 12
-    ''' And -1 = 12, which is nonzero and counts as True. With no match, 12 And 0 = 0.
+    ''' Enter and Down move focus to the next tab stop, Up to the previous one. Me.Controls.Count
+    ''' And (...) works bitwise under Option Strict Off, with True as -1. With 12 controls and a
+    ''' matching key, 12 And -1 = 12, which is nonzero and counts as True. With no match,
+    ''' 12 And 0 = 0.
     ''' </summary>
     Private Sub txtEditSIPProxy_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtEditSIPProxy.KeyDown
         'Si pulsamos ENTER, FLECHA ARRIBA o FLECHA ABAJO
@@ -210,10 +211,8 @@ Partial Public Class frmSipServerSettings
             Dim vctrControl As Control = Me.ActiveControl
             '¿Pulsaron flecha hacia abajo?
             Dim vboolSentido As Boolean = e.KeyCode = Keys.Down
-            '¿Pulsaron ENTER o flecha hacia arriba?
-            If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Up Then
-                ' All three keys end with forward set to True, so Up moves to the next control in
-                ' tab order, the same as Down and Enter.
+            '¿Pulsaron ENTER?
+            If e.KeyCode = Keys.Enter Then
                 vboolSentido = True
             End If
             'Buscar el siguiente un control que acepte el foco
@@ -251,8 +250,8 @@ Partial Public Class frmSipServerSettings
             Dim vctrControl As Control = Me.ActiveControl
             '¿Pulsaron flecha hacia abajo?
             Dim vboolSentido As Boolean = e.KeyCode = Keys.Down
-            '¿Pulsaron ENTER o flecha hacia arriba?
-            If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Up Then
+            '¿Pulsaron ENTER?
+            If e.KeyCode = Keys.Enter Then
                 vboolSentido = True
             End If
             'Buscar el siguiente un control que acepte el foco
@@ -280,8 +279,8 @@ Partial Public Class frmSipServerSettings
             Dim vctrControl As Control = Me.ActiveControl
             '¿Pulsaron flecha hacia abajo?
             Dim vboolSentido As Boolean = e.KeyCode = Keys.Down
-            '¿Pulsaron ENTER o flecha hacia arriba?
-            If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Up Then
+            '¿Pulsaron ENTER?
+            If e.KeyCode = Keys.Enter Then
                 vboolSentido = True
             End If
             'Buscar el siguiente un control que acepte el foco
@@ -309,8 +308,8 @@ Partial Public Class frmSipServerSettings
             Dim vctrControl As Control = Me.ActiveControl
             '¿Pulsaron flecha hacia abajo?
             Dim vboolSentido As Boolean = e.KeyCode = Keys.Down
-            '¿Pulsaron ENTER o flecha hacia arriba?
-            If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Up Then
+            '¿Pulsaron ENTER?
+            If e.KeyCode = Keys.Enter Then
                 vboolSentido = True
             End If
             'Buscar el siguiente un control que acepte el foco
@@ -334,8 +333,8 @@ Partial Public Class frmSipServerSettings
             Dim vctrControl As Control = Me.ActiveControl
             '¿Pulsaron flecha hacia abajo?
             Dim vboolSentido As Boolean = e.KeyCode = Keys.Down
-            '¿Pulsaron ENTER o flecha hacia arriba?
-            If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Up Then
+            '¿Pulsaron ENTER?
+            If e.KeyCode = Keys.Enter Then
                 vboolSentido = True
             End If
             'Buscar el siguiente un control que acepte el foco
@@ -356,8 +355,8 @@ Partial Public Class frmSipServerSettings
             Dim vctrControl As Control = Me.ActiveControl
             '¿Pulsaron flecha hacia abajo?
             Dim vboolSentido As Boolean = e.KeyCode = Keys.Down
-            '¿Pulsaron ENTER o flecha hacia arriba?
-            If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Up Then
+            '¿Pulsaron ENTER?
+            If e.KeyCode = Keys.Enter Then
                 vboolSentido = True
             End If
             'Buscar el siguiente un control que acepte el foco
@@ -391,8 +390,8 @@ Partial Public Class frmSipServerSettings
             Dim vctrControl As Control = Me.ActiveControl
             '¿Pulsaron flecha hacia abajo?
             Dim vboolSentido As Boolean = e.KeyCode = Keys.Down
-            '¿Pulsaron ENTER o flecha hacia arriba?
-            If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Up Then
+            '¿Pulsaron ENTER?
+            If e.KeyCode = Keys.Enter Then
                 vboolSentido = True
             End If
             'Buscar el siguiente un control que acepte el foco
@@ -431,8 +430,8 @@ Partial Public Class frmSipServerSettings
             Dim vctrControl As Control = Me.ActiveControl
             '¿Pulsaron flecha hacia abajo?
             Dim vboolSentido As Boolean = e.KeyCode = Keys.Down
-            '¿Pulsaron ENTER o flecha hacia arriba?
-            If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Up Then
+            '¿Pulsaron ENTER?
+            If e.KeyCode = Keys.Enter Then
                 vboolSentido = True
             End If
             'Buscar el siguiente un control que acepte el foco
@@ -456,8 +455,8 @@ Partial Public Class frmSipServerSettings
             Dim vctrControl As Control = Me.ActiveControl
             '¿Pulsaron flecha hacia abajo?
             Dim vboolSentido As Boolean = e.KeyCode = Keys.Down
-            '¿Pulsaron ENTER o flecha hacia arriba?
-            If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Up Then
+            '¿Pulsaron ENTER?
+            If e.KeyCode = Keys.Enter Then
                 vboolSentido = True
             End If
             'Buscar el siguiente un control que acepte el foco
@@ -478,8 +477,8 @@ Partial Public Class frmSipServerSettings
             Dim vctrControl As Control = Me.ActiveControl
             '¿Pulsaron flecha hacia abajo?
             Dim vboolSentido As Boolean = e.KeyCode = Keys.Down
-            '¿Pulsaron ENTER o flecha hacia arriba?
-            If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Up Then
+            '¿Pulsaron ENTER?
+            If e.KeyCode = Keys.Enter Then
                 vboolSentido = True
             End If
             'Buscar el siguiente un control que acepte el foco
@@ -514,8 +513,8 @@ Partial Public Class frmSipServerSettings
             Dim vctrControl As Control = Me.ActiveControl
             '¿Pulsaron flecha hacia abajo?
             Dim vboolSentido As Boolean = e.KeyCode = Keys.Down
-            '¿Pulsaron ENTER o flecha hacia arriba?
-            If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Up Then
+            '¿Pulsaron ENTER?
+            If e.KeyCode = Keys.Enter Then
                 vboolSentido = True
             End If
             'Buscar el siguiente un control que acepte el foco
@@ -540,8 +539,8 @@ Partial Public Class frmSipServerSettings
             Dim vctrControl As Control = Me.ActiveControl
             '¿Pulsaron flecha hacia abajo?
             Dim vboolSentido As Boolean = e.KeyCode = Keys.Down
-            '¿Pulsaron ENTER o flecha hacia arriba?
-            If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Up Then
+            '¿Pulsaron ENTER?
+            If e.KeyCode = Keys.Enter Then
                 vboolSentido = True
             End If
             'Buscar el siguiente un control que acepte el foco
@@ -591,8 +590,8 @@ Partial Public Class frmSipServerSettings
             Dim vctrControl As Control = Me.ActiveControl
             '¿Pulsaron flecha hacia abajo?
             Dim vboolSentido As Boolean = e.KeyCode = Keys.Down
-            '¿Pulsaron ENTER o flecha hacia arriba?
-            If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Up Then
+            '¿Pulsaron ENTER?
+            If e.KeyCode = Keys.Enter Then
                 vboolSentido = True
             End If
             'Buscar el siguiente un control que acepte el foco
@@ -617,8 +616,8 @@ Partial Public Class frmSipServerSettings
             Dim vctrControl As Control = Me.ActiveControl
             '¿Pulsaron flecha hacia abajo?
             Dim vboolSentido As Boolean = e.KeyCode = Keys.Down
-            '¿Pulsaron ENTER o flecha hacia arriba?
-            If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Up Then
+            '¿Pulsaron ENTER?
+            If e.KeyCode = Keys.Enter Then
                 vboolSentido = True
             End If
             'Buscar el siguiente un control que acepte el foco
@@ -643,8 +642,8 @@ Partial Public Class frmSipServerSettings
             Dim vctrControl As Control = Me.ActiveControl
             '¿Pulsaron flecha hacia abajo?
             Dim vboolSentido As Boolean = e.KeyCode = Keys.Down
-            '¿Pulsaron ENTER o flecha hacia arriba?
-            If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Up Then
+            '¿Pulsaron ENTER?
+            If e.KeyCode = Keys.Enter Then
                 vboolSentido = True
             End If
             'Buscar el siguiente un control que acepte el foco
@@ -669,8 +668,8 @@ Partial Public Class frmSipServerSettings
             Dim vctrControl As Control = Me.ActiveControl
             '¿Pulsaron flecha hacia abajo?
             Dim vboolSentido As Boolean = e.KeyCode = Keys.Down
-            '¿Pulsaron ENTER o flecha hacia arriba?
-            If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Up Then
+            '¿Pulsaron ENTER?
+            If e.KeyCode = Keys.Enter Then
                 vboolSentido = True
             End If
             'Buscar el siguiente un control que acepte el foco
@@ -699,8 +698,8 @@ Partial Public Class frmSipServerSettings
             Dim vctrControl As Control = Me.ActiveControl
             '¿Pulsaron flecha hacia abajo?
             Dim vboolSentido As Boolean = e.KeyCode = Keys.Down
-            '¿Pulsaron ENTER o flecha hacia arriba?
-            If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Up Then
+            '¿Pulsaron ENTER?
+            If e.KeyCode = Keys.Enter Then
                 vboolSentido = True
             End If
             'Buscar el siguiente un control que acepte el foco
@@ -725,8 +724,8 @@ Partial Public Class frmSipServerSettings
             Dim vctrControl As Control = Me.ActiveControl
             '¿Pulsaron flecha hacia abajo?
             Dim vboolSentido As Boolean = e.KeyCode = Keys.Down
-            '¿Pulsaron ENTER o flecha hacia arriba?
-            If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Up Then
+            '¿Pulsaron ENTER?
+            If e.KeyCode = Keys.Enter Then
                 vboolSentido = True
             End If
             'Buscar el siguiente un control que acepte el foco
@@ -747,8 +746,8 @@ Partial Public Class frmSipServerSettings
             Dim vctrControl As Control = Me.ActiveControl
             '¿Pulsaron flecha hacia abajo?
             Dim vboolSentido As Boolean = e.KeyCode = Keys.Down
-            '¿Pulsaron ENTER o flecha hacia arriba?
-            If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Up Then
+            '¿Pulsaron ENTER?
+            If e.KeyCode = Keys.Enter Then
                 vboolSentido = True
             End If
             'Buscar el siguiente un control que acepte el foco
@@ -773,8 +772,8 @@ Partial Public Class frmSipServerSettings
             Dim vctrControl As Control = Me.ActiveControl
             '¿Pulsaron flecha hacia abajo?
             Dim vboolSentido As Boolean = e.KeyCode = Keys.Down
-            '¿Pulsaron ENTER o flecha hacia arriba?
-            If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Up Then
+            '¿Pulsaron ENTER?
+            If e.KeyCode = Keys.Enter Then
                 vboolSentido = True
             End If
             'Buscar el siguiente un control que acepte el foco
@@ -798,8 +797,8 @@ Partial Public Class frmSipServerSettings
             Dim vctrControl As Control = Me.ActiveControl
             '¿Pulsaron flecha hacia abajo?
             Dim vboolSentido As Boolean = e.KeyCode = Keys.Down
-            '¿Pulsaron ENTER o flecha hacia arriba?
-            If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Up Then
+            '¿Pulsaron ENTER?
+            If e.KeyCode = Keys.Enter Then
                 vboolSentido = True
             End If
             'Buscar el siguiente un control que acepte el foco
@@ -824,8 +823,8 @@ Partial Public Class frmSipServerSettings
             Dim vctrControl As Control = Me.ActiveControl
             '¿Pulsaron flecha hacia abajo?
             Dim vboolSentido As Boolean = e.KeyCode = Keys.Down
-            '¿Pulsaron ENTER o flecha hacia arriba?
-            If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Up Then
+            '¿Pulsaron ENTER?
+            If e.KeyCode = Keys.Enter Then
                 vboolSentido = True
             End If
             'Buscar el siguiente un control que acepte el foco
@@ -850,8 +849,8 @@ Partial Public Class frmSipServerSettings
             Dim vctrControl As Control = Me.ActiveControl
             '¿Pulsaron flecha hacia abajo?
             Dim vboolSentido As Boolean = e.KeyCode = Keys.Down
-            '¿Pulsaron ENTER o flecha hacia arriba?
-            If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Up Then
+            '¿Pulsaron ENTER?
+            If e.KeyCode = Keys.Enter Then
                 vboolSentido = True
             End If
             'Buscar el siguiente un control que acepte el foco
@@ -876,8 +875,8 @@ Partial Public Class frmSipServerSettings
             Dim vctrControl As Control = Me.ActiveControl
             '¿Pulsaron flecha hacia abajo?
             Dim vboolSentido As Boolean = e.KeyCode = Keys.Down
-            '¿Pulsaron ENTER o flecha hacia arriba?
-            If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Up Then
+            '¿Pulsaron ENTER?
+            If e.KeyCode = Keys.Enter Then
                 vboolSentido = True
             End If
             'Buscar el siguiente un control que acepte el foco
@@ -902,8 +901,8 @@ Partial Public Class frmSipServerSettings
             Dim vctrControl As Control = Me.ActiveControl
             '¿Pulsaron flecha hacia abajo?
             Dim vboolSentido As Boolean = e.KeyCode = Keys.Down
-            '¿Pulsaron ENTER o flecha hacia arriba?
-            If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Up Then
+            '¿Pulsaron ENTER?
+            If e.KeyCode = Keys.Enter Then
                 vboolSentido = True
             End If
             'Buscar el siguiente un control que acepte el foco
