@@ -19,7 +19,7 @@ Partial Public Class frmSipServerSettings
                 Dim forward As Boolean = e.KeyCode = Keys.Down
 
                 ' Enter advances focus the same way Down does.
-                If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Up Then
+                If e.KeyCode = Keys.Enter Then
 
                     forward = True
 
@@ -56,7 +56,7 @@ Partial Public Class frmSipServerSettings
 
                 Dim forward As Boolean = e.KeyCode = Keys.Down
 
-                If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Up Then
+                If e.KeyCode = Keys.Enter Then
 
                     forward = True
 
@@ -85,7 +85,7 @@ Partial Public Class frmSipServerSettings
 
                 Dim forward As Boolean = e.KeyCode = Keys.Down
 
-                If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Up Then
+                If e.KeyCode = Keys.Enter Then
 
                     forward = True
 
@@ -114,7 +114,7 @@ Partial Public Class frmSipServerSettings
 
                 Dim forward As Boolean = e.KeyCode = Keys.Down
 
-                If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Up Then
+                If e.KeyCode = Keys.Enter Then
 
                     forward = True
 
@@ -145,7 +145,7 @@ Partial Public Class frmSipServerSettings
 
                 Dim forward As Boolean = e.KeyCode = Keys.Down
 
-                If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Up Then
+                If e.KeyCode = Keys.Enter Then
 
                     forward = True
 
@@ -174,7 +174,7 @@ Partial Public Class frmSipServerSettings
 
                 Dim forward As Boolean = e.KeyCode = Keys.Down
 
-                If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Up Then
+                If e.KeyCode = Keys.Enter Then
 
                     forward = True
 
@@ -204,7 +204,7 @@ Partial Public Class frmSipServerSettings
 
                 Dim forward As Boolean = e.KeyCode = Keys.Down
 
-                If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Up Then
+                If e.KeyCode = Keys.Enter Then
 
                     forward = True
 
@@ -236,7 +236,7 @@ Partial Public Class frmSipServerSettings
 
                 Dim forward As Boolean = e.KeyCode = Keys.Down
 
-                If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Up Then
+                If e.KeyCode = Keys.Enter Then
 
                     forward = True
 
@@ -263,7 +263,7 @@ Partial Public Class frmSipServerSettings
 
                 Dim forward As Boolean = e.KeyCode = Keys.Down
 
-                If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Up Then
+                If e.KeyCode = Keys.Enter Then
 
                     forward = True
 
@@ -292,7 +292,7 @@ Partial Public Class frmSipServerSettings
 
                 Dim forward As Boolean = e.KeyCode = Keys.Down
 
-                If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Up Then
+                If e.KeyCode = Keys.Enter Then
 
                     forward = True
 
@@ -323,7 +323,7 @@ Partial Public Class frmSipServerSettings
 
                 Dim forward As Boolean = e.KeyCode = Keys.Down
 
-                If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Up Then
+                If e.KeyCode = Keys.Enter Then
 
                     forward = True
 
@@ -352,7 +352,7 @@ Partial Public Class frmSipServerSettings
 
                 Dim forward As Boolean = e.KeyCode = Keys.Down
 
-                If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Up Then
+                If e.KeyCode = Keys.Enter Then
 
                     forward = True
 
@@ -382,7 +382,7 @@ Partial Public Class frmSipServerSettings
 
                 Dim forward As Boolean = e.KeyCode = Keys.Down
 
-                If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Up Then
+                If e.KeyCode = Keys.Enter Then
 
                     forward = True
 
@@ -411,7 +411,7 @@ Partial Public Class frmSipServerSettings
 
                 Dim forward As Boolean = e.KeyCode = Keys.Down
 
-                If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Up Then
+                If e.KeyCode = Keys.Enter Then
 
                     forward = True
 
@@ -440,7 +440,7 @@ Partial Public Class frmSipServerSettings
 
                 Dim forward As Boolean = e.KeyCode = Keys.Down
 
-                If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Up Then
+                If e.KeyCode = Keys.Enter Then
 
                     forward = True
 
@@ -469,7 +469,7 @@ Partial Public Class frmSipServerSettings
 
                 Dim forward As Boolean = e.KeyCode = Keys.Down
 
-                If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Up Then
+                If e.KeyCode = Keys.Enter Then
 
                     forward = True
 
@@ -498,7 +498,7 @@ Partial Public Class frmSipServerSettings
 
                 Dim forward As Boolean = e.KeyCode = Keys.Down
 
-                If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Up Then
+                If e.KeyCode = Keys.Enter Then
 
                     forward = True
 
@@ -527,7 +527,7 @@ Partial Public Class frmSipServerSettings
 
                 Dim forward As Boolean = e.KeyCode = Keys.Down
 
-                If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Up Then
+                If e.KeyCode = Keys.Enter Then
 
                     forward = True
 
@@ -557,7 +557,7 @@ Partial Public Class frmSipServerSettings
 
                 Dim forward As Boolean = e.KeyCode = Keys.Down
 
-                If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Up Then
+                If e.KeyCode = Keys.Enter Then
 
                     forward = True
 
@@ -588,7 +588,7 @@ Partial Public Class frmSipServerSettings
 
                 Dim forward As Boolean = e.KeyCode = Keys.Down
 
-                If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Up Then
+                If e.KeyCode = Keys.Enter Then
 
                     forward = True
 
@@ -618,7 +618,7 @@ Partial Public Class frmSipServerSettings
 
                 Dim forward As Boolean = e.KeyCode = Keys.Down
 
-                If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Up Then
+                If e.KeyCode = Keys.Enter Then
 
                     forward = True
 
@@ -645,7 +645,7 @@ Partial Public Class frmSipServerSettings
 
                 Dim forward As Boolean = e.KeyCode = Keys.Down
 
-                If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Up Then
+                If e.KeyCode = Keys.Enter Then
 
                     forward = True
 
@@ -677,7 +677,7 @@ Partial Public Class frmSipServerSettings
 
                 Dim forward As Boolean = e.KeyCode = Keys.Down
 
-                If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Up Then
+                If e.KeyCode = Keys.Enter Then
 
                     forward = True
 
