@@ -99,6 +99,7 @@ Partial Public Class frmSipSettingslte
 
             End If
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
         End Try
     End Sub
 
