@@ -53,7 +53,9 @@ Partial Public Class frmSipSettingslte
         Try
 
             ' clearing table from previous settings
-            DeleteDialPlan(txtSipAccount.Text.Trim)
+            If pdpboolUpdateDialPlan Then
+                DeleteDialPlan(txtSipAccount.Text.Trim)
+            End If
 
             For i = 0 To UBound(vstrDurringListArray)
 
@@ -70,6 +72,7 @@ Partial Public Class frmSipSettingslte
                 Catch ex As Exception
 
                     ModuloConexion.sqlConnEvviTixOdbc.Close()
+                    Throw
                 End Try
 
                 vstrSwapTransfer = vstrDurringListArray(i)
@@ -104,9 +107,9 @@ Partial Public Class frmSipSettingslte
                                     If FindRepeatedCharDialPlan(vstrSwapTransfer.Trim, vstrSignArray(0).Trim) Then
                                         MsgBox("Syntax error, the sign " + vstrSignArray(0).Trim + " is reapeated")
                                         vblnGoodSyntaxFlag = False
+                                        vstrDurringListArrayResult(i) = "NO"
                                         ' The jump leaves both loops. Later delimiter rows and
-                                        ' entries are not checked, this entry is not marked "NO",
-                                        ' and the verdict below uses the flags as they stand.
+                                        ' entries are not checked, and this entry is marked "NO".
                                         GoTo NotGoodSyntaxDialPlan
                                     End If
                                 End If
@@ -117,6 +120,7 @@ Partial Public Class frmSipSettingslte
                                     If FindRepeatedCharDialPlan(vstrSwapTransfer.Trim, vstrSignArray(1).Trim) Then
                                         MsgBox("Syntax error, the sign " + vstrSignArray(1).Trim + " is repeated")
                                         vblnGoodSyntaxFlag = False
+                                        vstrDurringListArrayResult(i) = "NO"
                                         GoTo NotGoodSyntaxDialPlan
                                     End If
                                 End If
@@ -187,6 +191,8 @@ Partial Public Class frmSipSettingslte
                                         ModuloConexion.sqlConncnConCallCenterDEx.Close()
                                     Catch ex As Exception
                                         ModuloConexion.sqlConncnConCallCenterDEx.Close()
+                                        vstrDurringListArrayResult(i) = "NO"
+                                        GoTo NotGoodSyntaxDialPlan
                                     End Try
                                     ' These pauses add up. With three delimiter rows written per
                                     ' entry and two entries, the wait is 2 × (3 × 340 + 500) =
@@ -510,6 +516,8 @@ Partial Public Class frmSipSettingslte
                             Catch ex As Exception
 
                                 cmdtSpDSrc92002Write.Dispose()
+                                vstrDurringListArrayResult(i) = "NO"
+                                Continue For
 
                             End Try
                             Try
@@ -518,6 +526,7 @@ Partial Public Class frmSipSettingslte
                                 ModuloConexion.sqlConncnConEvviTix6.Close()
                             Catch ex As Exception
                                 ModuloConexion.sqlConncnConEvviTix6.Close()
+                                vstrDurringListArrayResult(i) = "NO"
                             End Try
 
                         End If
@@ -532,8 +541,9 @@ Partial Public Class frmSipSettingslte
 
             Next
 
-' This is reached both after the last entry and through the GoTo jumps on a syntax error.
+' This is reached both after the last entry and through the GoTo jumps on a syntax error or a failed write.
 NotGoodSyntaxDialPlan:
+            ModuloConexion.sqlConnEvviTixOdbc.Close()
 
             ' vbooGoodDialPlanFlag reflects the delimiter rows checked last. The loop below still
             ' turns the result False if any entry was marked "NO". For example, an entry rejected
