@@ -43,8 +43,7 @@ Partial Module Modgrl
                     ''''''''''''''''''''''''''''''''''''''''''''
                     Try
                         ' The connection must be closed on entry. If Open or the query throws,
-                        ' boolIsNew keeps False and the update procedure runs instead of the
-                        ' insert.
+                        ' the save is abandoned, since it is unknown whether the row exists.
                         sqlConnParam1.Open()
                         If command1.ExecuteReader().HasRows Then
                             boolIsNew = False
@@ -54,6 +53,7 @@ Partial Module Modgrl
                         sqlConnParam1.Close()
                     Catch excpSqlConnA1 As Exception
                         sqlConnParam1.Close()
+                        Exit Sub
                     End Try
                 Catch excpdtrA1 As Exception
                 End Try
