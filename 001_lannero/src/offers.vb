@@ -8,7 +8,7 @@ Public Class offers
             Return _offers
         End Get
         Set(ByVal value As Integer)
-            _offers = 0
+            _offers = value
         End Set
     End Property
 End Class
