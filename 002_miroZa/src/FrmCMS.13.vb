@@ -164,6 +164,11 @@ Partial Public Class frmCMS
                 ' matched against the global incoming-call lists.
                 lCallIdSelected = Me.dgrdGrdIncomingCall.Rows(0).Cells(2).Value
 
+                lSelectedCallerId = Me.dgrdGrdIncomingCall.Rows(0).Cells(0).Value
+                lSelectedNameCompanyId = Me.dgrdGrdIncomingCall.Rows(0).Cells(1).Value
+                vstrCallerIdAnswerOnIncomingCall = lSelectedCallerId
+                vstrCallerNameAnswerOnIncomingCall = lSelectedNameCompanyId
+
                 varCallIdTimeStarted = FindCallIdTimeStarted(lCallIdSelected)
 
                 If vboolPDDialerRunningOnPBx = True Then
@@ -267,7 +272,7 @@ Partial Public Class frmCMS
                             gArrayCallerNameIncomingCallList(intListIdx) = ""
 
                             gArrayRingingIncomingCallList(intListIdx) = ""
-                            Exit For
+                            Continue For
                         Else
                             ReDim Preserve gArrayCallIdIncomingCallListBackup(intArrayCounter)
                             ReDim Preserve gArrayCallerIdIncomingCallListBackup(intArrayCounter)
