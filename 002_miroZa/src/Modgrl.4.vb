@@ -125,7 +125,6 @@ Partial Module Modgrl
             Catch ex As Exception
                 OledbConnEvviTix1.Close()
             End Try
-        Catch excepcion As Exception
         Catch oException As Exception
             UpdateLog("Error 650002 " & oException.Message, CurDir().Trim & "\Logfile.txt")
         End Try
@@ -256,7 +255,6 @@ Found_It_Now:
             Catch ex As Exception
                 OledbConnEvviTix1.Close()
             End Try
-        Catch excepcion As Exception
         Catch oException As Exception
             UpdateLog("Error 650002 " & oException.Message, CurDir().Trim & "\Logfile.txt")
         End Try
