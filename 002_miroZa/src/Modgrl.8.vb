@@ -205,7 +205,7 @@ GetVal:
     ''' Writes one suggestion row. The SQL Server path depends only on the database-type flag, not
     ''' on the stored-procedure flag. pLocId is stored in the itmcd column and pOrderId in the sze
     ''' column. Errors on the SQL Server path are shown with the intId stage reached. Insert errors
-    ''' on the Access path produce no message.
+    ''' on the Access path are shown by the outer handler.
     ''' </summary>
     Public Sub AddCustomerSuggestions(ByVal pCustPhone As String, _
                                       ByVal pCustName As String, _
@@ -316,6 +316,7 @@ GetVal:
                     OledbConnEvviTix3.Close()
                 Catch ex As Exception
                     OledbConnEvviTix3.Close()
+                    Throw
                 End Try
             End If
 
@@ -457,7 +458,7 @@ GetVal:
                 cmd.CommandType = CommandType.StoredProcedure
 
                 Try
-                    Dim objParameter As Odbc.OdbcParameter = cmd.Parameters.Add("@slsmid", Odbc.OdbcType.NVarChar, 6)
+                    Dim objParameter As Odbc.OdbcParameter = cmd.Parameters.Add("@slsmid", Odbc.OdbcType.NVarChar, 60)
                     objParameter.Value = apiBranchId.Trim
                 Catch ex As Exception
                     ' The numbers 4456302 to 4456306 are also used by FindBranchLocationID, so the
