@@ -79,6 +79,7 @@ Partial Module Modgrl
                 Catch objException1 As Exception
                     sqlConncnConEvviTix6.Close()
                     MsgBox("Error 4456303, " & Err.Description & ". Please contact your system manager. " & rowIdx)
+                    updateHeader = -1
                 End Try
                 rowIdx = 450
 
@@ -123,14 +124,17 @@ Partial Module Modgrl
                 Catch objException1 As Exception
                     OledbConnEvviTix6.Close()
                     MsgBox("Error 4456305, " & Err.Description & ". Please contact your system manager. " & rowIdx)
+                    updateHeader = -1
                 End Try
             End If
         Catch objException As Exception
             MsgBox("Error 4456306, " & Err.Description & ". Please contact your system manager. " & rowIdx)
+            updateHeader = -1
         End Try
         ' Status codes: 0 or an empty ordy gives PROCESSED, 1 gives PENDING and 2 gives VOIDED.
         ' Any other value leaves statusComment empty, so the function returns "". If no row
-        ' matched, or an error was caught, updateHeader is still 0 and the result is PROCESSED.
+        ' matched, updateHeader is still 0 and the result is PROCESSED. A query error sets it
+        ' to -1, so the result is "".
         Select Case updateHeader
             Case 0
                 statusComment = "PROCESSED"
@@ -263,7 +267,6 @@ Partial Module Modgrl
         ''1) server part
         ''
         Try
-            MsgBox(fuiCallID)
             If m_gvintWorkingDatabaseType_SQLServer_Access = 1 Then
                 rowIdx = 2
                 strSQLCmd = "{call spGetCallIDdtLmSkll55118ExistsCpny (?,?)}"
@@ -288,7 +291,6 @@ Partial Module Modgrl
                     ''' If the reader has rows, then read the rows and extract necessary data
                     If m_dataReader.HasRows Then
                         rowIdx = 9
-                        MsgBox("Record found ")
                         While m_dataReader.Read()
                             Try
                                 If Not String.IsNullOrEmpty(m_dataReader("skst").ToString) Then
@@ -298,7 +300,6 @@ Partial Module Modgrl
                                     NewSkillID = ""
                                     m_vstrSkillSetNameDialedOnIVR = ""
                                 End If
-                                MsgBox("Skill found : " & NewSkillID)
                             Catch objException1 As Exception
                                 MsgBox("Error #440087" & Err.Description & ". Please contact your system manager.")
                             End Try
