@@ -638,4 +638,22 @@ Public Class TelephonyTests
         End Using
     End Sub
 
+    ' L11: a dial plan entry that repeats a sign, after an earlier sign pair passed, is refused and
+    ' the account is not saved.
+    <Fact>
+    Public Sub SavingTheSipAccountRefusesADialPlanThatRepeatsASign()
+        Using frm As frmLanneRo = CreateOnlineForm()
+            frm.tstbtnServerPROXY.PerformClick()
+            Using frmSip As frmSipSettingslte = Application.OpenForms.OfType(Of frmSipSettingslte)().Single()
+                Application.DoEvents()
+                TaggedControl(frmSip, "dtSpSrvr92101@DplyNm").Text = "Agent 101 Desk"
+                frmSip.txtDialPlan.Text = "<1>(xxxx)(xxxx){9}"
+                MessageBoxes.Shown.Clear()
+                frmSip.tstbSave.PerformClick()
+            End Using
+            Assert.Contains(MessageBoxes.Shown.ToList(), Function(m) m.Contains("Dial plan syntax error"))
+            Assert.Equal("Agent 101", Rows("SELECT DplyNm FROM dtSpSrvr92101 WHERE AccNm = 'TelAccount'").Rows(0)(0).ToString)
+        End Using
+    End Sub
+
 End Class
