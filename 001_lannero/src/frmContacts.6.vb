@@ -2,7 +2,7 @@ Partial Class frmContacts
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Enter, Up and Down move focus to the next control that can take focus and is a tab stop.
+    ''' Enter and Down move focus to the next control that can take focus and is a tab stop.
     ''' Other keys are not touched here. The search starts from the form's ActiveControl rather than
     ''' from sender; the two are the same while this field has focus.
     ''' </summary>
@@ -20,11 +20,10 @@ Partial Class frmContacts
         Else
             If (e.KeyCode = Keys.Up) Or (e.KeyCode = Keys.Down) Or (e.KeyCode = Keys.Enter) Then
                 Dim c As Control = Me.ActiveControl
-                ' b is the forward flag for GetNextControl. Down sets it here, and Enter or Up set
-                ' it just below. Every key that reaches this point therefore searches forward in
-                ' tab order, so Up lands on the same control as Enter and Down.
+                ' b is the forward flag for GetNextControl. Down sets it here, and Enter sets it
+                ' just below, so Up searches back in tab order.
                 Dim b As Boolean = e.KeyCode = Keys.Down
-                If (e.KeyCode = Keys.Enter) Or (e.KeyCode = Keys.Up) Then
+                If (e.KeyCode = Keys.Enter) Then
                     b = True
                 End If
                 ' The loop ends only when a control with CanFocus and TabStop is found. After the
@@ -64,7 +63,7 @@ Partial Class frmContacts
     End Sub
 
     ''' <summary>
-    ''' Enter, Up or Down move forward to the next tab stop, wrapping past the last, the same way as
+    ''' Enter or Down move forward to the next tab stop, wrapping past the last, the same way as
     ''' txtSupervisorClient_KeyDown.
     ''' </summary>
     Private Sub txtAssistantClient_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
@@ -74,7 +73,7 @@ Partial Class frmContacts
             If (e.KeyCode = Keys.Up) Or (e.KeyCode = Keys.Down) Or (e.KeyCode = Keys.Enter) Then
                 Dim c As Control = Me.ActiveControl
                 Dim b As Boolean = e.KeyCode = Keys.Down
-                If (e.KeyCode = Keys.Enter) Or (e.KeyCode = Keys.Up) Then
+                If (e.KeyCode = Keys.Enter) Then
                     b = True
                 End If
                 Do
@@ -95,7 +94,7 @@ Partial Class frmContacts
     End Sub
 
     ''' <summary>
-    ''' Same forward navigation for Enter, Up and Down as the other text fields. The loop runs until
+    ''' Same forward navigation for Enter and Down as the other text fields. The loop runs until
     ''' a focusable tab stop is found.
     ''' </summary>
     Private Sub txtSalesPerson_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
@@ -105,7 +104,7 @@ Partial Class frmContacts
             If (e.KeyCode = Keys.Up) Or (e.KeyCode = Keys.Down) Or (e.KeyCode = Keys.Enter) Then
                 Dim c As Control = Me.ActiveControl
                 Dim b As Boolean = e.KeyCode = Keys.Down
-                If (e.KeyCode = Keys.Enter) Or (e.KeyCode = Keys.Up) Then
+                If (e.KeyCode = Keys.Enter) Then
                     b = True
                 End If
                 Do
@@ -139,7 +138,7 @@ Partial Class frmContacts
                 ' Only Enter reaches this point, so b always ends up True and the search runs
                 ' forward in tab order.
                 Dim b As Boolean = e.KeyCode = Keys.Down
-                If (e.KeyCode = Keys.Enter) Or (e.KeyCode = Keys.Up) Then
+                If (e.KeyCode = Keys.Enter) Then
                     b = True
                 End If
                 ' The loop stops at the first control that can take focus and is a tab stop. After
@@ -172,7 +171,7 @@ Partial Class frmContacts
             If (e.KeyCode = Keys.Enter) Then
                 Dim c As Control = Me.ActiveControl
                 Dim b As Boolean = e.KeyCode = Keys.Down
-                If (e.KeyCode = Keys.Enter) Or (e.KeyCode = Keys.Up) Then
+                If (e.KeyCode = Keys.Enter) Then
                     b = True
                 End If
                 Do
@@ -193,7 +192,7 @@ Partial Class frmContacts
     End Sub
 
     ''' <summary>
-    ''' Enter, Up and Down all move focus forward from the customer ID to the next tab stop.
+    ''' Enter and Down move focus forward from the customer ID to the next tab stop.
     ''' </summary>
     Private Sub txtCustomerID_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
         If (Me.Controls.Count = 0) Then
@@ -202,7 +201,7 @@ Partial Class frmContacts
             If (e.KeyCode = Keys.Up) Or (e.KeyCode = Keys.Down) Or (e.KeyCode = Keys.Enter) Then
                 Dim c As Control = Me.ActiveControl
                 Dim b As Boolean = e.KeyCode = Keys.Down
-                If (e.KeyCode = Keys.Enter) Or (e.KeyCode = Keys.Up) Then
+                If (e.KeyCode = Keys.Enter) Then
                     b = True
                 End If
                 Do
@@ -233,7 +232,7 @@ Partial Class frmContacts
             If (e.KeyCode = Keys.Up) Or (e.KeyCode = Keys.Down) Or (e.KeyCode = Keys.Enter) Then
                 Dim c As Control = Me.ActiveControl
                 Dim b As Boolean = e.KeyCode = Keys.Down
-                If (e.KeyCode = Keys.Enter) Or (e.KeyCode = Keys.Up) Then
+                If (e.KeyCode = Keys.Enter) Then
                     b = True
                 End If
                 Do
@@ -254,7 +253,7 @@ Partial Class frmContacts
     End Sub
 
     ''' <summary>
-    ''' Enter, Up or Down move forward to the next tab stop, wrapping after the last control.
+    ''' Enter or Down move forward to the next tab stop, wrapping after the last control.
     ''' </summary>
     Private Sub txtContractNo_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
         If (Me.Controls.Count = 0) Then
@@ -263,7 +262,7 @@ Partial Class frmContacts
             If (e.KeyCode = Keys.Up) Or (e.KeyCode = Keys.Down) Or (e.KeyCode = Keys.Enter) Then
                 Dim c As Control = Me.ActiveControl
                 Dim b As Boolean = e.KeyCode = Keys.Down
-                If (e.KeyCode = Keys.Enter) Or (e.KeyCode = Keys.Up) Then
+                If (e.KeyCode = Keys.Enter) Then
                     b = True
                 End If
                 Do
@@ -293,7 +292,7 @@ Partial Class frmContacts
             If (e.KeyCode = Keys.Enter) Then
                 Dim c As Control = Me.ActiveControl
                 Dim b As Boolean = e.KeyCode = Keys.Down
-                If (e.KeyCode = Keys.Enter) Or (e.KeyCode = Keys.Up) Then
+                If (e.KeyCode = Keys.Enter) Then
                     b = True
                 End If
                 Do
@@ -324,7 +323,7 @@ Partial Class frmContacts
             If (e.KeyCode = Keys.Enter) Then
                 Dim c As Control = Me.ActiveControl
                 Dim b As Boolean = e.KeyCode = Keys.Down
-                If (e.KeyCode = Keys.Enter) Or (e.KeyCode = Keys.Up) Then
+                If (e.KeyCode = Keys.Enter) Then
                     b = True
                 End If
                 Do
@@ -355,7 +354,7 @@ Partial Class frmContacts
             If (e.KeyCode = Keys.Enter) Then
                 Dim c As Control = Me.ActiveControl
                 Dim b As Boolean = e.KeyCode = Keys.Down
-                If (e.KeyCode = Keys.Enter) Or (e.KeyCode = Keys.Up) Then
+                If (e.KeyCode = Keys.Enter) Then
                     b = True
                 End If
                 Do
@@ -376,7 +375,7 @@ Partial Class frmContacts
     End Sub
 
     ''' <summary>
-    ''' Enter, Up and Down all move forward to the next tab stop from this amount field.
+    ''' Enter and Down move forward to the next tab stop from this amount field.
     ''' </summary>
     Private Sub txtCurrentAmt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
         If (Me.Controls.Count = 0) Then
@@ -385,7 +384,7 @@ Partial Class frmContacts
             If (e.KeyCode = Keys.Up) Or (e.KeyCode = Keys.Down) Or (e.KeyCode = Keys.Enter) Then
                 Dim c As Control = Me.ActiveControl
                 Dim b As Boolean = e.KeyCode = Keys.Down
-                If (e.KeyCode = Keys.Enter) Or (e.KeyCode = Keys.Up) Then
+                If (e.KeyCode = Keys.Enter) Then
                     b = True
                 End If
                 Do
@@ -421,7 +420,7 @@ Partial Class frmContacts
     End Sub
 
     ''' <summary>
-    ''' Enter, Up or Down move forward to the next tab stop, the same as in the other amount fields.
+    ''' Enter or Down move forward to the next tab stop, the same as in the other amount fields.
     ''' </summary>
     Private Sub txt30daysAmt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
         If (Me.Controls.Count = 0) Then
@@ -430,7 +429,7 @@ Partial Class frmContacts
             If (e.KeyCode = Keys.Up) Or (e.KeyCode = Keys.Down) Or (e.KeyCode = Keys.Enter) Then
                 Dim c As Control = Me.ActiveControl
                 Dim b As Boolean = e.KeyCode = Keys.Down
-                If (e.KeyCode = Keys.Enter) Or (e.KeyCode = Keys.Up) Then
+                If (e.KeyCode = Keys.Enter) Then
                     b = True
                 End If
                 Do
@@ -461,7 +460,7 @@ Partial Class frmContacts
     End Sub
 
     ''' <summary>
-    ''' Same forward navigation on Enter, Up and Down as the other amount fields.
+    ''' Same forward navigation on Enter and Down as the other amount fields.
     ''' </summary>
     Private Sub txt60daysAmt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
         If (Me.Controls.Count = 0) Then
@@ -470,7 +469,7 @@ Partial Class frmContacts
             If (e.KeyCode = Keys.Up) Or (e.KeyCode = Keys.Down) Or (e.KeyCode = Keys.Enter) Then
                 Dim c As Control = Me.ActiveControl
                 Dim b As Boolean = e.KeyCode = Keys.Down
-                If (e.KeyCode = Keys.Enter) Or (e.KeyCode = Keys.Up) Then
+                If (e.KeyCode = Keys.Enter) Then
                     b = True
                 End If
                 Do
@@ -501,7 +500,7 @@ Partial Class frmContacts
     End Sub
 
     ''' <summary>
-    ''' Enter, Up and Down move focus forward, wrapping past the last tab stop.
+    ''' Enter and Down move focus forward, wrapping past the last tab stop.
     ''' </summary>
     Private Sub txt90daysAmt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
         If (Me.Controls.Count = 0) Then
@@ -510,7 +509,7 @@ Partial Class frmContacts
             If (e.KeyCode = Keys.Up) Or (e.KeyCode = Keys.Down) Or (e.KeyCode = Keys.Enter) Then
                 Dim c As Control = Me.ActiveControl
                 Dim b As Boolean = e.KeyCode = Keys.Down
-                If (e.KeyCode = Keys.Enter) Or (e.KeyCode = Keys.Up) Then
+                If (e.KeyCode = Keys.Enter) Then
                     b = True
                 End If
                 Do
@@ -541,7 +540,7 @@ Partial Class frmContacts
     End Sub
 
     ''' <summary>
-    ''' Enter, Up or Down move forward to the next focusable tab stop.
+    ''' Enter or Down move forward to the next focusable tab stop.
     ''' </summary>
     Private Sub txt120daysamt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
         If (Me.Controls.Count = 0) Then
@@ -550,7 +549,7 @@ Partial Class frmContacts
             If (e.KeyCode = Keys.Up) Or (e.KeyCode = Keys.Down) Or (e.KeyCode = Keys.Enter) Then
                 Dim c As Control = Me.ActiveControl
                 Dim b As Boolean = e.KeyCode = Keys.Down
-                If (e.KeyCode = Keys.Enter) Or (e.KeyCode = Keys.Up) Then
+                If (e.KeyCode = Keys.Enter) Then
                     b = True
                 End If
                 Do
@@ -581,7 +580,7 @@ Partial Class frmContacts
     End Sub
 
     ''' <summary>
-    ''' Same forward navigation on Enter, Up and Down as the other amount fields.
+    ''' Same forward navigation on Enter and Down as the other amount fields.
     ''' </summary>
     Private Sub txtplus120daysamt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
         If (Me.Controls.Count = 0) Then
@@ -590,7 +589,7 @@ Partial Class frmContacts
             If (e.KeyCode = Keys.Up) Or (e.KeyCode = Keys.Down) Or (e.KeyCode = Keys.Enter) Then
                 Dim c As Control = Me.ActiveControl
                 Dim b As Boolean = e.KeyCode = Keys.Down
-                If (e.KeyCode = Keys.Enter) Or (e.KeyCode = Keys.Up) Then
+                If (e.KeyCode = Keys.Enter) Then
                     b = True
                 End If
                 Do
@@ -620,7 +619,7 @@ Partial Class frmContacts
     End Sub
 
     ''' <summary>
-    ''' Enter, Up and Down move focus forward from the total amount to the next tab stop.
+    ''' Enter and Down move focus forward from the total amount to the next tab stop.
     ''' </summary>
     Private Sub txtTotalAmt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
         If (Me.Controls.Count = 0) Then
@@ -629,7 +628,7 @@ Partial Class frmContacts
             If (e.KeyCode = Keys.Up) Or (e.KeyCode = Keys.Down) Or (e.KeyCode = Keys.Enter) Then
                 Dim c As Control = Me.ActiveControl
                 Dim b As Boolean = e.KeyCode = Keys.Down
-                If (e.KeyCode = Keys.Enter) Or (e.KeyCode = Keys.Up) Then
+                If (e.KeyCode = Keys.Enter) Then
                     b = True
                 End If
                 Do
@@ -660,7 +659,7 @@ Partial Class frmContacts
     End Sub
 
     ''' <summary>
-    ''' Enter, Up or Down move forward to the next tab stop. This field has no character filter.
+    ''' Enter or Down move forward to the next tab stop. This field has no character filter.
     ''' </summary>
     Private Sub txtUserDefined1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
         If (Me.Controls.Count = 0) Then
@@ -669,7 +668,7 @@ Partial Class frmContacts
             If (e.KeyCode = Keys.Up) Or (e.KeyCode = Keys.Down) Or (e.KeyCode = Keys.Enter) Then
                 Dim c As Control = Me.ActiveControl
                 Dim b As Boolean = e.KeyCode = Keys.Down
-                If (e.KeyCode = Keys.Enter) Or (e.KeyCode = Keys.Up) Then
+                If (e.KeyCode = Keys.Enter) Then
                     b = True
                 End If
                 Do
@@ -699,7 +698,7 @@ Partial Class frmContacts
             If (e.KeyCode = Keys.Up) Or (e.KeyCode = Keys.Down) Or (e.KeyCode = Keys.Enter) Then
                 Dim c As Control = Me.ActiveControl
                 Dim b As Boolean = e.KeyCode = Keys.Down
-                If (e.KeyCode = Keys.Enter) Or (e.KeyCode = Keys.Up) Then
+                If (e.KeyCode = Keys.Enter) Then
                     b = True
                 End If
                 Do
@@ -720,7 +719,7 @@ Partial Class frmContacts
     End Sub
 
     ''' <summary>
-    ''' Enter, Up and Down move forward to the next control that can take focus and is a tab stop.
+    ''' Enter and Down move forward to the next control that can take focus and is a tab stop.
     ''' </summary>
     Private Sub txtUserDefined3_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
         If (Me.Controls.Count = 0) Then
@@ -729,7 +728,7 @@ Partial Class frmContacts
             If (e.KeyCode = Keys.Up) Or (e.KeyCode = Keys.Down) Or (e.KeyCode = Keys.Enter) Then
                 Dim c As Control = Me.ActiveControl
                 Dim b As Boolean = e.KeyCode = Keys.Down
-                If (e.KeyCode = Keys.Enter) Or (e.KeyCode = Keys.Up) Then
+                If (e.KeyCode = Keys.Enter) Then
                     b = True
                 End If
                 Do
@@ -750,7 +749,7 @@ Partial Class frmContacts
     End Sub
 
     ''' <summary>
-    ''' Enter, Up or Down move forward to the next tab stop, wrapping after the last control.
+    ''' Enter or Down move forward to the next tab stop, wrapping after the last control.
     ''' </summary>
     Private Sub txtUserDefined7_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
         If (Me.Controls.Count = 0) Then
@@ -759,7 +758,7 @@ Partial Class frmContacts
             If (e.KeyCode = Keys.Up) Or (e.KeyCode = Keys.Down) Or (e.KeyCode = Keys.Enter) Then
                 Dim c As Control = Me.ActiveControl
                 Dim b As Boolean = e.KeyCode = Keys.Down
-                If (e.KeyCode = Keys.Enter) Or (e.KeyCode = Keys.Up) Then
+                If (e.KeyCode = Keys.Enter) Then
                     b = True
                 End If
                 Do
@@ -790,7 +789,7 @@ Partial Class frmContacts
     End Sub
 
     ''' <summary>
-    ''' Same forward navigation on Enter, Up and Down as the other fields.
+    ''' Same forward navigation on Enter and Down as the other fields.
     ''' </summary>
     Private Sub txtUserDefined8_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
         If (Me.Controls.Count = 0) Then
@@ -799,7 +798,7 @@ Partial Class frmContacts
             If (e.KeyCode = Keys.Up) Or (e.KeyCode = Keys.Down) Or (e.KeyCode = Keys.Enter) Then
                 Dim c As Control = Me.ActiveControl
                 Dim b As Boolean = e.KeyCode = Keys.Down
-                If (e.KeyCode = Keys.Enter) Or (e.KeyCode = Keys.Up) Then
+                If (e.KeyCode = Keys.Enter) Then
                     b = True
                 End If
                 Do
@@ -830,7 +829,7 @@ Partial Class frmContacts
     End Sub
 
     ''' <summary>
-    ''' Enter, Up and Down move focus forward to the next tab stop.
+    ''' Enter and Down move focus forward to the next tab stop.
     ''' </summary>
     Private Sub txtUserDefined9_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
         If (Me.Controls.Count = 0) Then
@@ -839,7 +838,7 @@ Partial Class frmContacts
             If (e.KeyCode = Keys.Up) Or (e.KeyCode = Keys.Down) Or (e.KeyCode = Keys.Enter) Then
                 Dim c As Control = Me.ActiveControl
                 Dim b As Boolean = e.KeyCode = Keys.Down
-                If (e.KeyCode = Keys.Enter) Or (e.KeyCode = Keys.Up) Then
+                If (e.KeyCode = Keys.Enter) Then
                     b = True
                 End If
                 Do
@@ -869,7 +868,7 @@ Partial Class frmContacts
     End Sub
 
     ''' <summary>
-    ''' Enter, Up or Down move forward to the next tab stop. Free-text field with no key filter.
+    ''' Enter or Down move forward to the next tab stop. Free-text field with no key filter.
     ''' </summary>
     Private Sub txtUserDefined4_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
         If (Me.Controls.Count = 0) Then
@@ -878,7 +877,7 @@ Partial Class frmContacts
             If (e.KeyCode = Keys.Up) Or (e.KeyCode = Keys.Down) Or (e.KeyCode = Keys.Enter) Then
                 Dim c As Control = Me.ActiveControl
                 Dim b As Boolean = e.KeyCode = Keys.Down
-                If (e.KeyCode = Keys.Enter) Or (e.KeyCode = Keys.Up) Then
+                If (e.KeyCode = Keys.Enter) Then
                     b = True
                 End If
                 Do
@@ -908,7 +907,7 @@ Partial Class frmContacts
             If (e.KeyCode = Keys.Up) Or (e.KeyCode = Keys.Down) Or (e.KeyCode = Keys.Enter) Then
                 Dim c As Control = Me.ActiveControl
                 Dim b As Boolean = e.KeyCode = Keys.Down
-                If (e.KeyCode = Keys.Enter) Or (e.KeyCode = Keys.Up) Then
+                If (e.KeyCode = Keys.Enter) Then
                     b = True
                 End If
                 Do
@@ -929,7 +928,7 @@ Partial Class frmContacts
     End Sub
 
     ''' <summary>
-    ''' Enter, Up and Down move forward, skipping controls that cannot take focus or are not tab
+    ''' Enter and Down move forward, skipping controls that cannot take focus or are not tab
     ''' stops.
     ''' </summary>
     Private Sub txtUserDefined6_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
@@ -939,7 +938,7 @@ Partial Class frmContacts
             If (e.KeyCode = Keys.Up) Or (e.KeyCode = Keys.Down) Or (e.KeyCode = Keys.Enter) Then
                 Dim c As Control = Me.ActiveControl
                 Dim b As Boolean = e.KeyCode = Keys.Down
-                If (e.KeyCode = Keys.Enter) Or (e.KeyCode = Keys.Up) Then
+                If (e.KeyCode = Keys.Enter) Then
                     b = True
                 End If
                 Do
@@ -960,7 +959,7 @@ Partial Class frmContacts
     End Sub
 
     ''' <summary>
-    ''' Enter, Up or Down move forward to the next tab stop, wrapping past the last control.
+    ''' Enter or Down move forward to the next tab stop, wrapping past the last control.
     ''' </summary>
     Private Sub txtUserDefined10_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
         If (Me.Controls.Count = 0) Then
@@ -969,7 +968,7 @@ Partial Class frmContacts
             If (e.KeyCode = Keys.Up) Or (e.KeyCode = Keys.Down) Or (e.KeyCode = Keys.Enter) Then
                 Dim c As Control = Me.ActiveControl
                 Dim b As Boolean = e.KeyCode = Keys.Down
-                If (e.KeyCode = Keys.Enter) Or (e.KeyCode = Keys.Up) Then
+                If (e.KeyCode = Keys.Enter) Then
                     b = True
                 End If
                 Do
@@ -1000,7 +999,7 @@ Partial Class frmContacts
     End Sub
 
     ''' <summary>
-    ''' Enter, Up and Down move focus forward to the next tab stop, the same as the other
+    ''' Enter and Down move focus forward to the next tab stop, the same as the other
     ''' user-defined fields.
     ''' </summary>
     Private Sub txtUserDefined11_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
@@ -1010,7 +1009,7 @@ Partial Class frmContacts
             If (e.KeyCode = Keys.Up) Or (e.KeyCode = Keys.Down) Or (e.KeyCode = Keys.Enter) Then
                 Dim c As Control = Me.ActiveControl
                 Dim b As Boolean = e.KeyCode = Keys.Down
-                If (e.KeyCode = Keys.Enter) Or (e.KeyCode = Keys.Up) Then
+                If (e.KeyCode = Keys.Enter) Then
                     b = True
                 End If
                 Do

@@ -27,7 +27,7 @@ Partial Public Class frmContacts
             Dim actual As Control = Me.ActiveControl
             Dim forward As Boolean = False
             If e.KeyCode = Keys.Down Then forward = True
-            If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Up Then forward = True
+            If e.KeyCode = Keys.Enter Then forward = True
             Do
                 ' GetNextControl follows the tab order. Controls that cannot take focus or are not
                 ' tab stops are skipped until one can be focused.
@@ -85,7 +85,7 @@ Partial Public Class frmContacts
             Dim actual As Control = Me.ActiveControl
             Dim forward As Boolean = False
             If e.KeyCode = Keys.Down Then forward = True
-            If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Up Then forward = True
+            If e.KeyCode = Keys.Enter Then forward = True
             Do
                 actual = Me.GetNextControl(actual, forward)
 
@@ -114,7 +114,7 @@ Partial Public Class frmContacts
             Dim actual As Control = Me.ActiveControl
             Dim forward As Boolean = False
             If e.KeyCode = Keys.Down Then forward = True
-            If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Up Then forward = True
+            If e.KeyCode = Keys.Enter Then forward = True
             Do
                 actual = Me.GetNextControl(actual, forward)
 
@@ -143,7 +143,7 @@ Partial Public Class frmContacts
             Dim actual As Control = Me.ActiveControl
             Dim forward As Boolean = False
             If e.KeyCode = Keys.Down Then forward = True
-            If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Up Then forward = True
+            If e.KeyCode = Keys.Enter Then forward = True
             Do
                 actual = Me.GetNextControl(actual, forward)
 
@@ -172,7 +172,7 @@ Partial Public Class frmContacts
             Dim actual As Control = Me.ActiveControl
             Dim forward As Boolean = False
             If e.KeyCode = Keys.Down Then forward = True
-            If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Up Then forward = True
+            If e.KeyCode = Keys.Enter Then forward = True
             Do
                 actual = Me.GetNextControl(actual, forward)
 
@@ -201,7 +201,7 @@ Partial Public Class frmContacts
             Dim actual As Control = Me.ActiveControl
             Dim forward As Boolean = False
             If e.KeyCode = Keys.Down Then forward = True
-            If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Up Then forward = True
+            If e.KeyCode = Keys.Enter Then forward = True
             Do
                 actual = Me.GetNextControl(actual, forward)
 

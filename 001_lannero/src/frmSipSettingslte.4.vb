@@ -16,7 +16,7 @@ Partial Public Class frmSipSettingslte
             ' The search starts from the form's focused control, not from the sender.
             Dim ctrl As Control = Me.ActiveControl
             Dim goDown As Boolean = e.KeyCode = Keys.Down
-            If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Up Then goDown = True
+            If e.KeyCode = Keys.Enter Then goDown = True
             Do
                 ' When the last control is passed, GetNextControl returns Nothing. Passing Nothing
                 ' back starts again from the first control, so focus wraps around.
@@ -43,7 +43,7 @@ Partial Public Class frmSipSettingslte
         If Not Me.Controls.Count = 0 AndAlso (e.KeyCode = Keys.Up Or e.KeyCode = Keys.Down Or e.KeyCode = Keys.Enter) Then
             Dim ctrl As Control = Me.ActiveControl
             Dim goDown As Boolean = e.KeyCode = Keys.Down
-            If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Up Then goDown = True
+            If e.KeyCode = Keys.Enter Then goDown = True
             Do
                 ctrl = Me.GetNextControl(ctrl, goDown)
             Loop While ctrl Is Nothing OrElse Not ctrl.CanFocus OrElse Not ctrl.TabStop
@@ -60,7 +60,7 @@ Partial Public Class frmSipSettingslte
         If Not Me.Controls.Count = 0 AndAlso (e.KeyCode = Keys.Up Or e.KeyCode = Keys.Down Or e.KeyCode = Keys.Enter) Then
             Dim ctrl As Control = Me.ActiveControl
             Dim goDown As Boolean = e.KeyCode = Keys.Down
-            If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Up Then goDown = True
+            If e.KeyCode = Keys.Enter Then goDown = True
             Do
                 ctrl = Me.GetNextControl(ctrl, goDown)
             Loop While ctrl Is Nothing OrElse Not ctrl.CanFocus OrElse Not ctrl.TabStop
@@ -77,7 +77,7 @@ Partial Public Class frmSipSettingslte
         If Not Me.Controls.Count = 0 AndAlso (e.KeyCode = Keys.Up Or e.KeyCode = Keys.Down Or e.KeyCode = Keys.Enter) Then
             Dim ctrl As Control = Me.ActiveControl
             Dim goDown As Boolean = e.KeyCode = Keys.Down
-            If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Up Then goDown = True
+            If e.KeyCode = Keys.Enter Then goDown = True
             Do
                 ctrl = Me.GetNextControl(ctrl, goDown)
             Loop While ctrl Is Nothing OrElse Not ctrl.CanFocus OrElse Not ctrl.TabStop
@@ -94,7 +94,7 @@ Partial Public Class frmSipSettingslte
         If Not Me.Controls.Count = 0 AndAlso (e.KeyCode = Keys.Up Or e.KeyCode = Keys.Down Or e.KeyCode = Keys.Enter) Then
             Dim ctrl As Control = Me.ActiveControl
             Dim goDown As Boolean = e.KeyCode = Keys.Down
-            If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Up Then goDown = True
+            If e.KeyCode = Keys.Enter Then goDown = True
             Do
                 ctrl = Me.GetNextControl(ctrl, goDown)
             Loop While ctrl Is Nothing OrElse Not ctrl.CanFocus OrElse Not ctrl.TabStop
@@ -111,7 +111,7 @@ Partial Public Class frmSipSettingslte
         If Not Me.Controls.Count = 0 AndAlso (e.KeyCode = Keys.Up Or e.KeyCode = Keys.Down Or e.KeyCode = Keys.Enter) Then
             Dim ctrl As Control = Me.ActiveControl
             Dim goDown As Boolean = e.KeyCode = Keys.Down
-            If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Up Then goDown = True
+            If e.KeyCode = Keys.Enter Then goDown = True
             Do
                 ctrl = Me.GetNextControl(ctrl, goDown)
             Loop While ctrl Is Nothing OrElse Not ctrl.CanFocus OrElse Not ctrl.TabStop
@@ -128,7 +128,7 @@ Partial Public Class frmSipSettingslte
         If Not Me.Controls.Count = 0 AndAlso (e.KeyCode = Keys.Up Or e.KeyCode = Keys.Down Or e.KeyCode = Keys.Enter) Then
             Dim ctrl As Control = Me.ActiveControl
             Dim goDown As Boolean = e.KeyCode = Keys.Down
-            If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Up Then goDown = True
+            If e.KeyCode = Keys.Enter Then goDown = True
             Do
                 ctrl = Me.GetNextControl(ctrl, goDown)
             Loop While ctrl Is Nothing OrElse Not ctrl.CanFocus OrElse Not ctrl.TabStop
@@ -145,7 +145,7 @@ Partial Public Class frmSipSettingslte
         If Not Me.Controls.Count = 0 AndAlso (e.KeyCode = Keys.Up Or e.KeyCode = Keys.Down Or e.KeyCode = Keys.Enter) Then
             Dim ctrl As Control = Me.ActiveControl
             Dim goDown As Boolean = e.KeyCode = Keys.Down
-            If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Up Then goDown = True
+            If e.KeyCode = Keys.Enter Then goDown = True
             Do
                 ctrl = Me.GetNextControl(ctrl, goDown)
             Loop While ctrl Is Nothing OrElse Not ctrl.CanFocus OrElse Not ctrl.TabStop
@@ -162,7 +162,7 @@ Partial Public Class frmSipSettingslte
         If Not Me.Controls.Count = 0 AndAlso (e.KeyCode = Keys.Up Or e.KeyCode = Keys.Down Or e.KeyCode = Keys.Enter) Then
             Dim ctrl As Control = Me.ActiveControl
             Dim goDown As Boolean = e.KeyCode = Keys.Down
-            If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Up Then goDown = True
+            If e.KeyCode = Keys.Enter Then goDown = True
             Do
                 ctrl = Me.GetNextControl(ctrl, goDown)
             Loop While ctrl Is Nothing OrElse Not ctrl.CanFocus OrElse Not ctrl.TabStop
@@ -179,7 +179,7 @@ Partial Public Class frmSipSettingslte
         If Not Me.Controls.Count = 0 AndAlso (e.KeyCode = Keys.Up Or e.KeyCode = Keys.Down Or e.KeyCode = Keys.Enter) Then
             Dim ctrl As Control = Me.ActiveControl
             Dim goDown As Boolean = e.KeyCode = Keys.Down
-            If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Up Then goDown = True
+            If e.KeyCode = Keys.Enter Then goDown = True
             Do
                 ctrl = Me.GetNextControl(ctrl, goDown)
             Loop While ctrl Is Nothing OrElse Not ctrl.CanFocus OrElse Not ctrl.TabStop
@@ -196,7 +196,7 @@ Partial Public Class frmSipSettingslte
         If Not Me.Controls.Count = 0 AndAlso (e.KeyCode = Keys.Up Or e.KeyCode = Keys.Down Or e.KeyCode = Keys.Enter) Then
             Dim ctrl As Control = Me.ActiveControl
             Dim goDown As Boolean = e.KeyCode = Keys.Down
-            If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Up Then goDown = True
+            If e.KeyCode = Keys.Enter Then goDown = True
             Do
                 ctrl = Me.GetNextControl(ctrl, goDown)
             Loop While ctrl Is Nothing OrElse Not ctrl.CanFocus OrElse Not ctrl.TabStop
@@ -209,7 +209,7 @@ Partial Public Class frmSipSettingslte
         If Not Me.Controls.Count = 0 AndAlso (e.KeyCode = Keys.Up Or e.KeyCode = Keys.Down Or e.KeyCode = Keys.Enter) Then
             Dim ctrl As Control = Me.ActiveControl
             Dim goDown As Boolean = e.KeyCode = Keys.Down
-            If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Up Then goDown = True
+            If e.KeyCode = Keys.Enter Then goDown = True
             Do
                 ctrl = Me.GetNextControl(ctrl, goDown)
             Loop While ctrl Is Nothing OrElse Not ctrl.CanFocus OrElse Not ctrl.TabStop
@@ -230,7 +230,7 @@ Partial Public Class frmSipSettingslte
         If Not Me.Controls.Count = 0 AndAlso (e.KeyCode = Keys.Up Or e.KeyCode = Keys.Down Or e.KeyCode = Keys.Enter) Then
             Dim ctrl As Control = Me.ActiveControl
             Dim goDown As Boolean = e.KeyCode = Keys.Down
-            If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Up Then goDown = True
+            If e.KeyCode = Keys.Enter Then goDown = True
             Do
                 ctrl = Me.GetNextControl(ctrl, goDown)
             Loop While ctrl Is Nothing OrElse Not ctrl.CanFocus OrElse Not ctrl.TabStop

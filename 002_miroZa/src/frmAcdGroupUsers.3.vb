@@ -190,9 +190,8 @@ Partial Public Class frmAcdGroupUsers
         If Not (e.KeyCode = Keys.Up Or e.KeyCode = Keys.Down Or e.KeyCode = Keys.Enter) Then Return
         Dim vobjCtrl As Control = Me.ActiveControl
         Dim blnDirect As Boolean = (e.KeyCode = Keys.Down)
-        ' Up, Down and Enter all leave blnDirect True, so every one of them moves forward in tab
-        ' order.
-        If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Up Then blnDirect = True
+        ' Down and Enter leave blnDirect True and move forward in tab order; Up moves back.
+        If e.KeyCode = Keys.Enter Then blnDirect = True
         ' The loop exits only on a control that can take focus and is a tab stop. GetNextControl
         ' returns Nothing past the last control, and passing Nothing starts again from the first.
         Do
@@ -214,7 +213,7 @@ Partial Public Class frmAcdGroupUsers
         If Not (e.KeyCode = Keys.Up Or e.KeyCode = Keys.Down Or e.KeyCode = Keys.Enter) Then Return
         Dim vobjCtrl As Control = Me.ActiveControl
         Dim blnDirect As Boolean = (e.KeyCode = Keys.Down)
-        If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Up Then blnDirect = True
+        If e.KeyCode = Keys.Enter Then blnDirect = True
         Do
             vobjCtrl = Me.GetNextControl(vobjCtrl, blnDirect)
             If vobjCtrl IsNot Nothing AndAlso vobjCtrl.CanFocus AndAlso vobjCtrl.TabStop Then
@@ -241,7 +240,7 @@ Partial Public Class frmAcdGroupUsers
         If Not (e.KeyCode = Keys.Up Or e.KeyCode = Keys.Down Or e.KeyCode = Keys.Enter) Then Return
         Dim vobjCtrl As Control = Me.ActiveControl
         Dim blnDirect As Boolean = (e.KeyCode = Keys.Down)
-        If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Up Then blnDirect = True
+        If e.KeyCode = Keys.Enter Then blnDirect = True
         Do
             vobjCtrl = Me.GetNextControl(vobjCtrl, blnDirect)
             If vobjCtrl IsNot Nothing AndAlso vobjCtrl.CanFocus AndAlso vobjCtrl.TabStop Then
@@ -260,7 +259,7 @@ Partial Public Class frmAcdGroupUsers
         If Not (e.KeyCode = Keys.Up Or e.KeyCode = Keys.Down Or e.KeyCode = Keys.Enter) Then Return
         Dim vobjCtrl As Control = Me.ActiveControl
         Dim blnDirect As Boolean = (e.KeyCode = Keys.Down)
-        If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Up Then blnDirect = True
+        If e.KeyCode = Keys.Enter Then blnDirect = True
         Do
             vobjCtrl = Me.GetNextControl(vobjCtrl, blnDirect)
             If vobjCtrl IsNot Nothing AndAlso vobjCtrl.CanFocus AndAlso vobjCtrl.TabStop Then
@@ -279,7 +278,7 @@ Partial Public Class frmAcdGroupUsers
         If Not (e.KeyCode = Keys.Up Or e.KeyCode = Keys.Down Or e.KeyCode = Keys.Enter) Then Return
         Dim vobjCtrl As Control = Me.ActiveControl
         Dim blnDirect As Boolean = (e.KeyCode = Keys.Down)
-        If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Up Then blnDirect = True
+        If e.KeyCode = Keys.Enter Then blnDirect = True
         Do
             vobjCtrl = Me.GetNextControl(vobjCtrl, blnDirect)
             If vobjCtrl IsNot Nothing AndAlso vobjCtrl.CanFocus AndAlso vobjCtrl.TabStop Then
