@@ -145,7 +145,7 @@ Partial Public Class frmSipSettingslte
     ''' against every sign pair of dtSpDSrc92002 (src "&lt;|&gt;" with its FldSrc, FldRes and
     ''' FldLng field names). An entry passes when it holds more than one pair, among them the
     ''' strsb and strtrk ones; with pdpboolUpdateDialPlan it is then stored in dtSpDpln92001. The
-    ''' account's stored entries are removed first. Returns False on any syntax error.
+    ''' account's stored entries are removed first when storing. Returns False on any syntax error.
     ''' </summary>
     Public Function ProcessDialPlanOleDb(ByVal pdpboolUpdateDialPlan As Boolean) As Boolean
         Dim vstrDurringListArray() As String = Split(txtDialPlan.Text, "|")
@@ -160,7 +160,9 @@ Partial Public Class frmSipSettingslte
             vdaSigns.Fill(dtSigns)
 
             ' clearing table from previous settings
-            DeleteDialPlan(txtSipAccount.Text.Trim)
+            If pdpboolUpdateDialPlan Then
+                DeleteDialPlan(txtSipAccount.Text.Trim)
+            End If
 
             For Each vstrEntryText As String In vstrDurringListArray
                 Dim vstrEntry As String = vstrEntryText.Trim
