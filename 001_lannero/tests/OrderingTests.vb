@@ -607,4 +607,29 @@ Public Class OrderingTests
 
 #End Region
 
+    <Fact>
+    Public Sub TheQuestionOfAnAnswerComesNextAndTheItemsOwnNextQuestionAfterIt()
+        EvviTixVariables.m_gvintPOSOnlineInterfaceInUse = 2
+        ' The pasta asks for its sauce, then for cheese; the cream sauce asks for cheese too.
+        Sql("INSERT INTO dtRtItCh75207 (itmcd, ItmDs, QstnId, PrcMd, CpnyID) VALUES ('P300', 'Pasta', 'Q2', 1, 1), ('S2', 'Cream sauce', 'Q2', 1, 1)")
+        Try
+            Using frm As frmLanneRo = NewOrder()
+                Category(frm, "PIZZAS")
+                Product(frm, "P300")
+                RaiseClick(frm.btnPrdFC02)
+                Assert.Equal("Cheese", frm.lblHInfo18ForceQuestion.Text)
+                RaiseClick(frm.btnPrdFC01)
+                Assert.True(VisibleSet(frm.grpCtFrame24FC))
+                Assert.Equal("Cheese", frm.lblHInfo18ForceQuestion.Text)
+                RaiseClick(frm.btnPrdFC01)
+                Assert.Equal({"Pasta", "Cream sauce", "Extra cheese", "Extra cheese"}, Lines(frm))
+                Assert.False(VisibleSet(frm.grpCtFrame24FC))
+                Assert.Empty(Told())
+            End Using
+        Finally
+            Sql("DELETE FROM dtRtItCh75207 WHERE QstnId = 'Q2' AND itmcd IN ('P300', 'S2')")
+            EvviTixVariables.m_gvintPOSOnlineInterfaceInUse = 0
+        End Try
+    End Sub
+
 End Class
