@@ -622,4 +622,15 @@ Public Class OrderSaveTests
 
 #End Region
 
+    <Fact>
+    Public Sub AnAmountTypedWithItsCurrencySignIsRejectedWithAMessage()
+        Using bx As New AnsweredBoxes, frm As frmLanneRo = OrderScreen()
+            OpenPayment(frm, "8095553201")
+            frm.txtPaymentAmount.Text = "RD$11.00"
+            RaiseClick(frm.btnProccessPayment)
+            Assert.Contains(bx.Texts, Function(s) s.StartsWith("Invalid amount"))
+            Assert.False(frm.TimerEcri.Enabled)
+        End Using
+    End Sub
+
 End Class
