@@ -633,4 +633,35 @@ Public Class OrderSaveTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub AGatewayReplyInTwoPiecesStillApprovesThePayment()
+        Dim lsnGateway As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        lsnGateway.Start()
+        Dim thrGateway As New Threading.Thread(Sub()
+                                                    Using cliPos As Net.Sockets.TcpClient = lsnGateway.AcceptTcpClient()
+                                                        Dim vbytRequest(4095) As Byte
+                                                        cliPos.GetStream.Read(vbytRequest, 0, vbytRequest.Length)
+                                                        Dim vbytAnswer() As Byte = Text.Encoding.ASCII.GetBytes("<CRDRESPONSE><Result>APPROVED</Result><ApprovalNo>765432</ApprovalNo><Cardno>XXXXXXXXXXXX3333</Cardno><Messages>OK</Messages></CRDRESPONSE>")
+                                                        cliPos.GetStream.Write(vbytAnswer, 0, 40)
+                                                        Threading.Thread.Sleep(500)
+                                                        cliPos.GetStream.Write(vbytAnswer, 40, vbytAnswer.Length - 40)
+                                                    End Using
+                                                End Sub)
+        thrGateway.Start()
+        Try
+            Using bx As New AnsweredBoxes, frm As frmLanneRo = OrderScreen()
+                ' What Load reads from cardnet.ini.
+                For Each vSetting As Object() In {New Object() {"mvboolInterfaceTCPIPCreditCardEnabled", True}, New Object() {"mvstrInterfaceTCPIPServerCreditCard", "127.0.0.1"}, New Object() {"mvintInterfaceTCPIPPortCreditCard", CType(lsnGateway.LocalEndpoint, Net.IPEndPoint).Port}}
+                    GetType(frmLanneRo).GetField(CStr(vSetting(0)), Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).SetValue(frm, vSetting(1))
+                Next
+                OpenPayment(frm, "8095553202")
+                RaiseClick(frm.btnProccessPayment)
+                thrGateway.Join(5000)
+                Assert.Equal("765432", frm.txtApprovalNo.Text)
+            End Using
+        Finally
+            lsnGateway.Stop()
+        End Try
+    End Sub
+
 End Class
