@@ -664,4 +664,17 @@ Public Class OrderSaveTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub TheCardSecurityCodeIsNotSavedWithTheOrder()
+        Using bx As New AnsweredBoxes, frm As frmLanneRo = OrderScreen()
+            TakeOrder(frm, "8095553203")
+            frm.tsbCreditCard.PerformClick()
+            frm.txtCvvCode.Text = "737"
+            frm.tstbtnSend.PerformClick()
+            Dim dtOrder As DataTable = OrderOf("8095553203")
+            Assert.Equal(1, dtOrder.Rows.Count)
+            Assert.Equal("", dtOrder.Rows(0)("cvv").ToString)
+        End Using
+    End Sub
+
 End Class
