@@ -169,7 +169,7 @@ Partial Public Class frmLanneRo
                 ' Rows whose title cell is empty or unset are skipped entirely.
                 If dgvrowtoPrint.Cells(2).Value <> "" Then
                     secId = 40
-                    If dgvrowtoPrint.Cells(3).Value.ToString.Trim = "" Or dgvrowtoPrint.Cells(3).Value = 0 Then
+                    If dgvrowtoPrint.Cells(3).Value.ToString.Trim = "" OrElse dgvrowtoPrint.Cells(3).Value = 0 Then
                         dgvrowtoPrint.Cells(3).Value = 0
                     End If
 
@@ -177,7 +177,7 @@ Partial Public Class frmLanneRo
 
                     secId = 42
 
-                    If dgvrowtoPrint.Cells(4).Value.ToString.Trim = "" Or dgvrowtoPrint.Cells(4).Value = 0 Then
+                    If dgvrowtoPrint.Cells(4).Value.ToString.Trim = "" OrElse dgvrowtoPrint.Cells(4).Value = 0 Then
                         dgvrowtoPrint.Cells(4).Value = 0
                     End If
 
@@ -195,7 +195,7 @@ Partial Public Class frmLanneRo
                         lstSOPItem.Clear()
 
                         ' A zero quantity is written back to the grid as 1 before it is read.
-                        If dgvrowtoPrint.Cells(0).Value.ToString.Trim = "" Or dgvrowtoPrint.Cells(0).Value = 0 Then
+                        If dgvrowtoPrint.Cells(0).Value.ToString.Trim = "" OrElse dgvrowtoPrint.Cells(0).Value = 0 Then
                             dgvrowtoPrint.Cells(0).Value = 1
                         End If
                         vdblcount = CType(dgvrowtoPrint.Cells(0).Value, Double)
@@ -456,7 +456,7 @@ Partial Public Class frmLanneRo
             For Each dgvrowtoPrint As DataGridViewRow In grdShoppingCar.Rows
                 If dgvrowtoPrint.Cells(2).Value <> "" Then
                     secId = 40
-                    If dgvrowtoPrint.Cells(3).Value.ToString.Trim = "" Or dgvrowtoPrint.Cells(3).Value = 0 Then
+                    If dgvrowtoPrint.Cells(3).Value.ToString.Trim = "" OrElse dgvrowtoPrint.Cells(3).Value = 0 Then
                         dgvrowtoPrint.Cells(3).Value = 0
                     End If
 
@@ -464,7 +464,7 @@ Partial Public Class frmLanneRo
 
                     secId = 42
 
-                    If dgvrowtoPrint.Cells(4).Value.ToString.Trim = "" Or dgvrowtoPrint.Cells(4).Value = 0 Then
+                    If dgvrowtoPrint.Cells(4).Value.ToString.Trim = "" OrElse dgvrowtoPrint.Cells(4).Value = 0 Then
                         dgvrowtoPrint.Cells(4).Value = 0
                     End If
 
@@ -478,7 +478,7 @@ Partial Public Class frmLanneRo
                         vItemAddon = New Addon
                         lstSOPItem.Clear()
 
-                        If dgvrowtoPrint.Cells(0).Value.ToString.Trim = "" Or dgvrowtoPrint.Cells(0).Value = 0 Then
+                        If dgvrowtoPrint.Cells(0).Value.ToString.Trim = "" OrElse dgvrowtoPrint.Cells(0).Value = 0 Then
                             dgvrowtoPrint.Cells(0).Value = 1
                         End If
                         vdblcount = CType(dgvrowtoPrint.Cells(0).Value, Double)
