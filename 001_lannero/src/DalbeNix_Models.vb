@@ -18,10 +18,10 @@ Public Class DalbeNix_UpdateMember
     Private _email As String = ""
     Private _phone_code As Integer = 0
     ''' <summary>
-    ''' phone is an Integer here, while DalbeNix_NewMembers keeps phone as a String. A value
+    ''' phone is a Long here, while DalbeNix_NewMembers keeps phone as a String. A value
     ''' moved between the two classes needs a conversion.
     ''' </summary>
-    Private _phone As Integer = 0
+    Private _phone As Long = 0
     Private _gift_card_number As String = ""
     ''' <summary>
     ''' This is one String, and nothing in this class splits or checks it, however many card
@@ -101,11 +101,11 @@ Public Class DalbeNix_UpdateMember
         End Set
     End Property
 
-    Public Property phone() As Integer
+    Public Property phone() As Long
         Get
             Return _phone
         End Get
-        Set(ByVal value As Integer)
+        Set(ByVal value As Long)
             _phone = value
         End Set
     End Property
