@@ -632,4 +632,14 @@ Public Class OrderingTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub AProductNoteWithNoItemInTheOrderAsksForTheItem()
+        Using frm As frmLanneRo = NewOrder()
+            frm.tsbtnProductNote.PerformClick()
+            frm.txtOrderNote0Products.Text = "No onions"
+            RaiseClick(frm.btnMenu6ProductNote)
+            Assert.Contains(Told(), Function(t) t.Contains("Please, select the item prior to add the note."))
+        End Using
+    End Sub
+
 End Class
