@@ -642,4 +642,17 @@ Public Class OrderingTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub GoBackFromTheMeatsOfAPizzaChosenAgainReturnsToTheCategoryBefore()
+        Using frm As frmLanneRo = NewOrder()
+            PizzaWithPepperoni(frm)
+            Category(frm, "DRINKS")
+            SelectLine(frm, 0)
+            GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm.grdShoppingCar, {EventArgs.Empty})
+            frm.ctToolBarModifiers.Items(0).PerformClick()
+            RaiseClick(frm.btnMenu16GoBack)
+            Assert.Equal("Soda", frm.btnPrd01.Text)
+        End Using
+    End Sub
+
 End Class
