@@ -284,12 +284,9 @@ Partial Public Class frmLanneRo
                 MsgBox("Error #1032206 " & Err.Description & ". Please contact your system manager." & vcalcLinePrintOr)
             End Try
 
-            ' qLen starts at 1 and grows once per matching row, so it ends at matches + 1. For
-            ' example, 30 matching rows leave qLen at 31 and enable paging. This method only ever
-            ' sets the button to True.
-            If (qLen > 30) Then
-                btnMoreProd.Enabled = True
-            End If
+            ' qLen starts at 1 and grows once per matching row, so it ends at matches + 1. Paging
+            ' is enabled only for more matches than the 30 buttons of the first panel.
+            btnMoreProd.Enabled = (qLen - 1 > 30)
 
             ' Runs on every button only after the fill, so it sees each button in its final state.
             For llenoNext = 1 To vintTotalProductButtonList

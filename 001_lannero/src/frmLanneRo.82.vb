@@ -357,12 +357,9 @@ Partial Public Class frmLanneRo
                 MsgBox("Error #1027204 " & Err.Description & ". Please contact your system manager." & i)
             End Try
 
-            ' With v2 starting at 1, this holds once 30 or more rows matched. For example, 30
-            ' matches give v2 = 31. The threshold is fixed at 30 and does not follow
-            ' vintTotalProductButtonList.
-            If v2 > 30 Then
-                btnMoreProd.Enabled = True
-            End If
+            ' With v2 starting at 1, this holds only for more matches than the 30 buttons of
+            ' the first panel.
+            btnMoreProd.Enabled = (v2 - 1 > 30)
 
             ' clear the items left(empty items)
             For ii = 1 To vintTotalProductButtonList
