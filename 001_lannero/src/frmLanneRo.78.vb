@@ -107,9 +107,9 @@ Partial Public Class frmLanneRo
                         ' MdId is compared as quoted text and CpnyID as a number. The company
                         ' condition is added only in multi-company mode.
                         If pTypeMultiCpny = 1 Then
-                            strQueryWhereSQLCC = "MdId = '" & dblGroupID.Trim & "' and CpnyID = " & pCpnyID
+                            strQueryWhereSQLCC = "MdId = '" & dblGroupID.Trim.Replace("'", "''") & "' and CpnyID = " & pCpnyID
                         Else
-                            strQueryWhereSQLCC = "MdId = '" & dblGroupID.Trim & "'"
+                            strQueryWhereSQLCC = "MdId = '" & dblGroupID.Trim.Replace("'", "''") & "'"
                         End If
                         ' The page condition is added only when both settings are on. It narrows
                         ' the cached rows to the current modifier page.
@@ -373,12 +373,9 @@ Partial Public Class frmLanneRo
             End Try
 
             vintErrParaLocation = 29
-            ' Since the counter ends one above the number of matched items, 30 or more matches
-            ' enable the button. For example, 30 items leave the counter at 31. This method only
-            ' ever sets the button to enabled.
-            If vintCounterOfControlsProcessed > 30 Then
-                btnMoreProd.Enabled = True
-            End If
+            ' Since the counter ends one above the number of matched items, the button is
+            ' enabled only for more matches than the 30 buttons of the first panel.
+            btnMoreProd.Enabled = (vintCounterOfControlsProcessed - 1 > 30)
             vintErrParaLocation = 30
             ' This runs after all rows have been placed, so it sees each button's final content.
             For idx = 1 To vintTotalProductButtonList
