@@ -126,18 +126,18 @@ Partial Public Class frmLanneRo
                         ' Company filtering exists only on the cached and stored-procedure paths.
                         ' The text query never uses pCpnyID.
                         If pTypeMultiCpny = 1 Then
-                            strFilter = "grp = '" & dlbMenuGroup.Trim & "' and KeyOpt = '" & dlvGroupOptions.Trim & "'"
+                            strFilter = "grp = '" & dlbMenuGroup.Trim.Replace("'", "''") & "' and KeyOpt = '" & dlvGroupOptions.Trim.Replace("'", "''") & "'"
                             ' The cached filter uses the size only for interface 1. That differs
                             ' from the text query, which also uses it for values other than 2, 3
                             ' and 4.
                             If dlvGroupSizeCategory.Trim <> "" And m_gvintPOSOnlineInterfaceInUse = 1 Then
-                                strFilter = strFilter & " and sze = '" & dlvGroupSizeCategory.Trim & "'"
+                                strFilter = strFilter & " and sze = '" & dlvGroupSizeCategory.Trim.Replace("'", "''") & "'"
                             End If
                             strFilter = strFilter & " and CpnyID = " & pCpnyID & " and shincld = 1 "
                         Else
-                            strFilter = "grp = '" & dlbMenuGroup.Trim & "' and KeyOpt = '" & dlvGroupOptions.Trim & "' and shincld = 1 "
+                            strFilter = "grp = '" & dlbMenuGroup.Trim.Replace("'", "''") & "' and KeyOpt = '" & dlvGroupOptions.Trim.Replace("'", "''") & "' and shincld = 1 "
                             If dlvGroupSizeCategory.Trim <> "" And m_gvintPOSOnlineInterfaceInUse = 1 Then
-                                strFilter = strFilter & " and sze = '" & dlvGroupSizeCategory.Trim & "'"
+                                strFilter = strFilter & " and sze = '" & dlvGroupSizeCategory.Trim.Replace("'", "''") & "'"
                             End If
                         End If
                         i = 5
