@@ -292,10 +292,9 @@ Partial Public Class frmLanneRo
                                         If m_gvintPOSOnlineInterfaceInUse = 1 Then
                                             ' Interface 1 prefers ItmDs and falls back to
                                             ' ItmDsSH. Interface 2 prefers ItmDscht and falls
-                                            ' back to ItmDs. For any other interface, the
-                                            ' description is not reassigned and keeps the
-                                            ' previous row's value, or empty on the first row.
-                                            ' Descriptions are cut to 40 characters.
+                                            ' back to ItmDs. Any other interface prefers
+                                            ' ItmDsSH and falls back to ItmDs. Descriptions are
+                                            ' cut to 40 characters.
                                             If Not String.IsNullOrEmpty(dtRtLitm75101DVRowsFiltered(intdtRtLitm75101)("ItmDs").ToString) And Not dtRtLitm75101DVRowsFiltered(intdtRtLitm75101)("ItmDs").ToString.Trim = "" Then
                                                 vstrItemDescription = Microsoft.VisualBasic.Left(dtRtLitm75101DVRowsFiltered(intdtRtLitm75101)("ItmDs").ToString.Trim, 40)
                                             ElseIf Not String.IsNullOrEmpty(dtRtLitm75101DVRowsFiltered(intdtRtLitm75101)("ItmDsSH").ToString) Then
@@ -306,6 +305,14 @@ Partial Public Class frmLanneRo
                                         ElseIf m_gvintPOSOnlineInterfaceInUse = 2 Then
                                             If Not String.IsNullOrEmpty(dtRtLitm75101DVRowsFiltered(intdtRtLitm75101)("ItmDscht").ToString) And Not dtRtLitm75101DVRowsFiltered(intdtRtLitm75101)("ItmDscht").ToString.Trim = "" Then
                                                 vstrItemDescription = Microsoft.VisualBasic.Left(dtRtLitm75101DVRowsFiltered(intdtRtLitm75101)("ItmDscht").ToString.Trim, 40)
+                                            ElseIf Not String.IsNullOrEmpty(dtRtLitm75101DVRowsFiltered(intdtRtLitm75101)("ItmDs").ToString) Then
+                                                vstrItemDescription = Microsoft.VisualBasic.Left(dtRtLitm75101DVRowsFiltered(intdtRtLitm75101)("ItmDs").ToString.Trim, 40)
+                                            Else
+                                                vstrItemDescription = ""
+                                            End If
+                                        Else
+                                            If Not String.IsNullOrEmpty(dtRtLitm75101DVRowsFiltered(intdtRtLitm75101)("ItmDsSH").ToString) And dtRtLitm75101DVRowsFiltered(intdtRtLitm75101)("ItmDsSH").ToString.Trim <> "" Then
+                                                vstrItemDescription = Microsoft.VisualBasic.Left(dtRtLitm75101DVRowsFiltered(intdtRtLitm75101)("ItmDsSH").ToString.Trim, 40)
                                             ElseIf Not String.IsNullOrEmpty(dtRtLitm75101DVRowsFiltered(intdtRtLitm75101)("ItmDs").ToString) Then
                                                 vstrItemDescription = Microsoft.VisualBasic.Left(dtRtLitm75101DVRowsFiltered(intdtRtLitm75101)("ItmDs").ToString.Trim, 40)
                                             Else
@@ -434,6 +441,14 @@ Partial Public Class frmLanneRo
                                     ElseIf m_gvintPOSOnlineInterfaceInUse = 2 Then
                                         If Not String.IsNullOrEmpty(dbReader("ItmDscht").ToString) And Not dbReader("ItmDscht").ToString.Trim = "" Then
                                             vstrItemDescription = Microsoft.VisualBasic.Left(dbReader("ItmDscht").ToString.Trim, 40)
+                                        ElseIf Not String.IsNullOrEmpty(dbReader("ItmDs").ToString) Then
+                                            vstrItemDescription = Microsoft.VisualBasic.Left(dbReader("ItmDs").ToString.Trim, 40)
+                                        Else
+                                            vstrItemDescription = ""
+                                        End If
+                                    Else
+                                        If Not String.IsNullOrEmpty(dbReader("ItmDsSH").ToString) And dbReader("ItmDsSH").ToString.Trim <> "" Then
+                                            vstrItemDescription = Microsoft.VisualBasic.Left(dbReader("ItmDsSH").ToString.Trim, 40)
                                         ElseIf Not String.IsNullOrEmpty(dbReader("ItmDs").ToString) Then
                                             vstrItemDescription = Microsoft.VisualBasic.Left(dbReader("ItmDs").ToString.Trim, 40)
                                         Else
