@@ -241,11 +241,11 @@ Partial Public Class frmLanneRo
     End Sub
     Private Sub txtPhoneClient_KeyDown1(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles txtPhoneClient.KeyDown
         If Me.Controls.Count <> 0 Then
-            ' Up, Down and Enter all move focus forward in tab order.
+            ' Down and Enter move focus forward in tab order, Up back.
             If e.KeyCode = Keys.Up Or e.KeyCode = Keys.Down Or e.KeyCode = Keys.Enter Then
                 Dim ctl As Control = Me.ActiveControl
                 Dim fwd As Boolean = (e.KeyCode = Keys.Down)
-                If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Up Then fwd = True
+                If e.KeyCode = Keys.Enter Then fwd = True
                 ' GetNextControl is called repeatedly, stepping past Nothing and over any control
                 ' that cannot take focus or is not a tab stop.
                 Do
