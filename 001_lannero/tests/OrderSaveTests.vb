@@ -677,4 +677,27 @@ Public Class OrderSaveTests
         End Using
     End Sub
 
+    ' L32: No to leaving a started web payment unsaved keeps the form open; the next exit asks
+    ' again and, answered Yes, saves the order as a draft.
+    <Fact>
+    Public Sub ExitRefusedWithAWebPaymentStartedAsksAgainAndSavesTheDraft()
+        Using web As New WebService, bx As New AnsweredBoxes, frm As frmLanneRo = OrderScreen(), tmrAnswer As New Timer With {.Interval = 10}
+            ' Yes to exit and No to the payment the first time; Yes to both the second time.
+            AddHandler tmrAnswer.Tick, Sub() bx.Answer = If(bx.Texts.Where(Function(s) s.StartsWith("Are you sure you want to exit?")).Count = 1 And Not bx.Texts.Any(Function(s) s.StartsWith("Payment Proccess Initialized.")), DialogResult.No, DialogResult.Yes)
+            UseWebOrdering(frm, web.Url)
+            Try
+                WebMemberCalls(frm)
+                TakeOrder(frm, "8095550120")
+                GetType(frmLanneRo).GetField("m_vboolBluePayPaymentProccessInitialized", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).SetValue(frm, True)
+                tmrAnswer.Start()
+                Assert.True(Closing(frm).Cancel)
+                Assert.False(Closing(frm).Cancel)
+            Finally
+                UseWebOrdering(frm, "")
+            End Try
+            Assert.Equal(2, bx.Texts.Where(Function(s) s.StartsWith("Payment Proccess Initialized.")).Count)
+            Assert.Equal("DRAFT", OrderOf("8095550120").Rows(0)("sttus").ToString)
+        End Using
+    End Sub
+
 End Class
