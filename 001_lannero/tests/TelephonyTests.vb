@@ -656,4 +656,18 @@ Public Class TelephonyTests
         End Using
     End Sub
 
+    ' L2: an account whose RTP ports start above 32767 opens its lines when the phone takes up the
+    ' account saved in the SIP settings.
+    <Fact>
+    Public Sub AccountWithAHighRtpPortOpensItsLines()
+        Using frm As frmLanneRo = CreateOnlineForm()
+            Sql("UPDATE dtSpSrvr92101 SET PhLen = 40000 WHERE AccNm = 'TelAccount'")
+            ' What the SIP settings leave for the phone when they are closed after a save.
+            ModuloVariables.vboolExecutingChangeInSIPAccount = True
+            RaiseTick(frm.TimerQuery)
+            Assert.True(frm.vsuao.IsLineOpen(0))
+            Assert.True(frm.vsuao.IsLineOpen(1))
+        End Using
+    End Sub
+
 End Class
