@@ -328,7 +328,7 @@ Partial Public Class frmLanneRo
                     sqlSaveOrderCmd.Parameters.Add("@geoDur", Odbc.OdbcType.NVarChar, 30).Value = txtAddressGeoDur.Text.Trim
 
                     sqlSaveOrderCmd.Parameters.Add("@TxId", Odbc.OdbcType.NVarChar, 30).Value = txtCustomerProfileInf57CmpnyRnc.Text.Trim
-                    sqlSaveOrderCmd.Parameters.Add("@txDcTp", Odbc.OdbcType.NVarChar, 5).Value = txtCustomerProfileInf57CmpnyRnc.Text.Trim
+                    sqlSaveOrderCmd.Parameters.Add("@txDcTp", Odbc.OdbcType.NVarChar, 5).Value = ""
                     sqlSaveOrderCmd.Parameters.Add("@txCpnyNm", Odbc.OdbcType.NVarChar, 60).Value = txtTaxIDCompanyName.Text.Trim
 
                     sqlSaveOrderCmd.Parameters.Add("@nwclt", Odbc.OdbcType.Bit).Value = m_vboolNewCustomerOrdering
@@ -460,7 +460,7 @@ Partial Public Class frmLanneRo
                         sqlCommand.Parameters.Add("@geoDur", Odbc.OdbcType.NVarChar, 30).Value = txtAddressGeoDur.Text.Trim
 
                         sqlCommand.Parameters.Add("@TxId", Odbc.OdbcType.NVarChar, 30).Value = txtCustomerProfileInf57CmpnyRnc.Text.Trim
-                        sqlCommand.Parameters.Add("@txDcTp", Odbc.OdbcType.NVarChar, 5).Value = txtCustomerProfileInf57CmpnyRnc.Text.Trim
+                        sqlCommand.Parameters.Add("@txDcTp", Odbc.OdbcType.NVarChar, 5).Value = ""
                         sqlCommand.Parameters.Add("@txCpnyNm", Odbc.OdbcType.NVarChar, 60).Value = txtTaxIDCompanyName.Text.Trim
 
                         sqlCommand.Parameters.Add("@nwclt", Odbc.OdbcType.Bit).Value = m_vboolNewCustomerOrdering

@@ -220,7 +220,7 @@ Partial Public Class frmLanneRo
                     sqlCmm.Parameters.Add("@CrdHlder", OdbcType.NVarChar, 140).Value = Strings.Left(txtCreditCardName.Text.Trim(), 140)
                     intError = 26
                     sqlCmm.Parameters.Add("@crdTp", OdbcType.NVarChar, 120).Value = Strings.Left(cmbPymCreditCardType.Text.Trim(), 120)
-                    sqlCmm.Parameters.Add("@Exprtion", OdbcType.NVarChar, 120).Value = Strings.Left(txtExpirationDate.Text.Trim(), 120)
+                    sqlCmm.Parameters.Add("@Exprtion", OdbcType.NVarChar, 120).Value = ""
                     sqlCmm.Parameters.Add("@cvv", OdbcType.NVarChar, 20).Value = ""
                     intError = 30
                     sqlCmm.Parameters.Add("@GSt", OdbcType.[Double]).Value = dblGranSubTotal
@@ -249,7 +249,7 @@ Partial Public Class frmLanneRo
                     sqlCmm.Parameters.Add("@geoDstnce", OdbcType.[Double]).Value = CDbl(txtAddressGeoDistance.Text.Trim())
                     sqlCmm.Parameters.Add("@geoDur", OdbcType.NVarChar, 30).Value = txtAddressGeoDur.Text.Trim()
                     sqlCmm.Parameters.Add("@TxId", OdbcType.NVarChar, 30).Value = txtCustomerProfileInf57CmpnyRnc.Text.Trim()
-                    sqlCmm.Parameters.Add("@txDcTp", OdbcType.NVarChar, 5).Value = txtCustomerProfileInf57CmpnyRnc.Text.Trim()
+                    sqlCmm.Parameters.Add("@txDcTp", OdbcType.NVarChar, 5).Value = ""
                     sqlCmm.Parameters.Add("@txCpnyNm", OdbcType.NVarChar, 60).Value = txtTaxIDCompanyName.Text.Trim()
                     sqlCmm.Parameters.Add("@nwclt", OdbcType.Bit).Value = m_vboolNewCustomerOrdering
                     sqlCmm.Parameters.Add("@dtftrd", OdbcType.DateTime).Value = Modgrl.fnProccessDateFormatCulture(dtpFutureOrderDate.Value)
@@ -331,7 +331,7 @@ Partial Public Class frmLanneRo
                         sqlCmmv.Parameters.Add("@CrdHlder", OdbcType.NVarChar, 140).Value = Strings.Left(txtCreditCardName.Text.Trim(), 140)
                         intError = 26
                         sqlCmmv.Parameters.Add("@crdTp", OdbcType.NVarChar, 120).Value = Strings.Left(cmbPymCreditCardType.Text.Trim(), 120)
-                        sqlCmmv.Parameters.Add("@Exprtion", OdbcType.NVarChar, 120).Value = Strings.Left(txtExpirationDate.Text.Trim(), 120)
+                        sqlCmmv.Parameters.Add("@Exprtion", OdbcType.NVarChar, 120).Value = ""
                         sqlCmmv.Parameters.Add("@cvv", OdbcType.NVarChar, 20).Value = ""
                         intError = 30
                         sqlCmmv.Parameters.Add("@GSt", OdbcType.[Double]).Value = dblGranSubTotal
@@ -360,7 +360,7 @@ Partial Public Class frmLanneRo
                         sqlCmmv.Parameters.Add("@geoDstnce", OdbcType.[Double]).Value = CDbl(txtAddressGeoDistance.Text.Trim())
                         sqlCmmv.Parameters.Add("@geoDur", OdbcType.NVarChar, 30).Value = txtAddressGeoDur.Text.Trim()
                         sqlCmmv.Parameters.Add("@TxId", OdbcType.NVarChar, 30).Value = txtCustomerProfileInf57CmpnyRnc.Text.Trim()
-                        sqlCmmv.Parameters.Add("@txDcTp", OdbcType.NVarChar, 5).Value = txtCustomerProfileInf57CmpnyRnc.Text.Trim()
+                        sqlCmmv.Parameters.Add("@txDcTp", OdbcType.NVarChar, 5).Value = ""
                         sqlCmmv.Parameters.Add("@txCpnyNm", OdbcType.NVarChar, 60).Value = txtTaxIDCompanyName.Text.Trim()
                         sqlCmmv.Parameters.Add("@nwclt", OdbcType.Bit).Value = m_vboolNewCustomerOrdering
                         sqlCmmv.Parameters.Add("@dtftrd", OdbcType.DateTime).Value = Modgrl.fnProccessDateFormatCulture(dtpFutureOrderDate.Value)
