@@ -140,9 +140,9 @@ Partial Public Class frmLanneRo
                                     vlngStepProsess = 9
                                     vlintArrayCount = 0
                                     Do While vlodbcR.Read
-                                        If Not String.IsNullOrEmpty(vlodbcR("sttus")) Then
+                                        If Not String.IsNullOrEmpty(vlodbcR("sttus").ToString) Then
                                             myStreamWriter.Write(vlodbcR("sttus").ToString().Trim)
-                                            If Not String.IsNullOrEmpty(vlodbcR("sttusClor")) Then
+                                            If Not String.IsNullOrEmpty(vlodbcR("sttusClor").ToString) Then
                                                 ReDim Preserve vlstStatusColorArray(vlintArrayCount)
                                                 vlstStatusColorArray(vlintArrayCount) = Val(vlodbcR("sttusClor"))
                                                 vlintArrayCount += 1
@@ -180,11 +180,11 @@ Partial Public Class frmLanneRo
                             If vlOledbcR.HasRows() Then
                                 vlngStepProsess = 9
                                 While vlOledbcR.Read()
-                                    If Not String.IsNullOrEmpty(vlOledbcR("sttus")) Then
+                                    If Not String.IsNullOrEmpty(vlOledbcR("sttus").ToString) Then
 
                                         myStreamWriter.Write(vlOledbcR("sttus").ToString().Trim)
 
-                                        If Not String.IsNullOrEmpty(vlOledbcR("sttusClor")) Then
+                                        If Not String.IsNullOrEmpty(vlOledbcR("sttusClor").ToString) Then
                                             ReDim Preserve vlstStatusColorArray(vlintArrayCount)
                                             vlstStatusColorArray(vlintArrayCount) = Val(vlOledbcR("sttusClor"))
                                             vlintArrayCount += 1
@@ -297,7 +297,7 @@ Partial Public Class frmLanneRo
                                             vstrSttusCALLACCEPTED = vlstrStatus.Trim
                                         Case "REJECTED"
                                             vlngSttusIDCALLREJECTED = vlstrLQstts70115id
-                                            vstrSttusCALLACCEPTED = vlstrStatus.Trim
+                                            vstrSttusCALLREJECTED = vlstrStatus.Trim
                                         Case "BUSY"
                                             vlngSttusIDEXTBUSY = vlstrLQstts70115id
                                             vstrSttusEXTBUSY = vlstrStatus.Trim
@@ -390,7 +390,7 @@ Partial Public Class frmLanneRo
                                         vstrSttusCALLACCEPTED = vlstrStatus.Trim
                                     Case "REJECTED"
                                         vlngSttusIDCALLREJECTED = vlstrLQstts70115id
-                                        vstrSttusCALLACCEPTED = vlstrStatus.Trim
+                                        vstrSttusCALLREJECTED = vlstrStatus.Trim
                                     Case "BUSY"
                                         vlngSttusIDEXTBUSY = vlstrLQstts70115id
                                         vstrSttusEXTBUSY = vlstrStatus.Trim
