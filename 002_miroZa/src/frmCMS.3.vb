@@ -236,7 +236,7 @@ Partial Public Class frmCMS
     Private Function OpenLines(ByVal MyIP As String, ByVal TotalNoOfLine As Short) As Boolean
         Dim iCounter As Integer
         Dim iTempCount As Integer
-        Dim iRptPort As Short
+        Dim iRptPort As Integer
         Dim boolOpenLine As Boolean
 
         iCounter = 0
