@@ -655,4 +655,23 @@ Public Class OrderingTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub AMeatOfAGroupWhoseNameHoldsNoInsideAWordIsAddedAndCharged()
+        EvviTixVariables.m_gvintPOSOnlineInterfaceInUse = 4
+        Rows("UPDATE dtRtModL75106 SET mdshnm = 'Meats and jalapenos' WHERE MdId = 'M1'")
+        Try
+            Using frm As frmLanneRo = NewOrder()
+                Category(frm, "PIZZAS")
+                Product(frm, "P100")
+                frm.ctToolBarModifiers.Items(0).PerformClick()
+                Product(frm, "T10")
+                Assert.Equal({"Cheese Pizza", "Pepperoni"}, Lines(frm))
+                Assert.Equal("12.65", frm.txtOrderGranTotal.Text)
+            End Using
+        Finally
+            Rows("UPDATE dtRtModL75106 SET mdshnm = 'Meats' WHERE MdId = 'M1'")
+            EvviTixVariables.m_gvintPOSOnlineInterfaceInUse = 0
+        End Try
+    End Sub
+
 End Class
