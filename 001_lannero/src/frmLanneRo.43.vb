@@ -79,7 +79,7 @@ Partial Public Class frmLanneRo
         If vboolRestaurantToppingOption = True Then
             ' Topping mode reads all of its values from the selected cart row, so a row must be
             ' selected.
-            If grdShoppingCar.CurrentRow.Index = -1 Then
+            If grdShoppingCar.CurrentRow Is Nothing OrElse grdShoppingCar.CurrentRow.Index = -1 Then
                 MsgBox("Please select a valid item prior to add Ingredient.", MsgBoxStyle.Critical)
                 Exit Sub
             End If
@@ -417,7 +417,7 @@ Partial Public Class frmLanneRo
                                                     vstrGroupCodeIdChaildArray(lngRowsGrpCodeFomd, intColumn) = vstrItemThisClickid.Trim
                                                     boolAddNewItemModifier = True
                                                     vboolTrueItemGroupModifier = True
-                                                    Exit Sub
+                                                    Exit For
                                                 End If
                                             Next intColumn
                                             If vboolTrueItemGroupModifier Then
@@ -516,7 +516,7 @@ Partial Public Class frmLanneRo
 
             If vboolRestaurantToppingOption Then
                 'Changing object type
-                If InStr(1, strNewLine.Trim.ToLower, "no") > 0 Then
+                If System.Text.RegularExpressions.Regex.IsMatch(strNewLine.Trim.ToLower, "\bno\b") Then
                     vintValueItemModifier = 2
                 ElseIf InStr(1, strNewLine.Trim.ToLower, "extra") > 0 Then
                     vintValueItemModifier = 3
@@ -526,7 +526,7 @@ Partial Public Class frmLanneRo
                     vintValueItemModifier = 4
                 ElseIf InStr(1, strNewLine.Trim.ToLower, "extra") = 0 And InStr(1, strNewLine.Trim.ToLower, "top") > 0 Then
                     vintValueItemModifier = 1
-                ElseIf InStr(1, strNewLine.Trim.ToLower, "extra") = 0 And InStr(1, strNewLine.Trim.ToLower, "top") = 0 And InStr(1, strNewLine.Trim.ToLower, "no") = 0 And InStr(1, strNewLine.Trim.ToLower, "side") = 0 Then
+                ElseIf InStr(1, strNewLine.Trim.ToLower, "extra") = 0 And InStr(1, strNewLine.Trim.ToLower, "top") = 0 And Not System.Text.RegularExpressions.Regex.IsMatch(strNewLine.Trim.ToLower, "\bno\b") And InStr(1, strNewLine.Trim.ToLower, "side") = 0 Then
                     vintValueItemModifier = 1
                 End If
             End If
