@@ -23,8 +23,8 @@ Partial Public Class frmLanneRo
         ' parallel ForceQuestion arrays, then opens the question panel for the entry at
         ' vintForceQuestionQty. Index i in every array describes the same pending question, so the
         ' five arrays must always be resized together. Most errors are shown or logged and then
-        ' swallowed. The outer Catch is empty, so any other failure ends the call silently with
-        ' the arrays partly updated.
+        ' swallowed. Any other failure is shown by the outer Catch and ends the call with the
+        ' arrays partly updated.
         Dim strSQLString As String = ""
         Dim strSQLString_SQLServer As String = "" 'SQL Server format for tables
         Dim strSQLCmd As String = ""
@@ -403,17 +403,18 @@ Partial Public Class frmLanneRo
                     intFinalCaseNumber = 58
 
                 Else
-                    'Get arrays from index 0
+                    vintCounterItemObtained = 0 'Return new index for new array
                     If vintForceQuestionCount > 0 Then
                         'Add new items at existing index
                         If UBound(vSTRArrayItemIDForceQuestion) > 0 Then
-                            ' Preserve keeps entries up to index vintForceQuestionCount and drops
-                            ' any beyond it.
-                            ReDim Preserve vSTRArrayItemIDForceQuestion(vintForceQuestionCount)
-                            ReDim Preserve vdblArrayPriceModeForceQuestion(vintForceQuestionCount)
-                            ReDim Preserve vSTRArrayParentIDForceQuestion(vintForceQuestionCount)
-                            ReDim Preserve vSTRArrayItemChIDForceQuestion(vintForceQuestionCount)
-                            ReDim Preserve vLngArrayUniqIDForceQuestion(vintForceQuestionCount)
+                            ' Preserve keeps every entry and the arrays grow by Count slots.
+                            ' Writing starts at the old spare last slot.
+                            vintCounterItemObtained = UBound(vSTRArrayItemIDForceQuestion)
+                            ReDim Preserve vSTRArrayItemIDForceQuestion(vintCounterItemObtained + vintForceQuestionCount)
+                            ReDim Preserve vdblArrayPriceModeForceQuestion(vintCounterItemObtained + vintForceQuestionCount)
+                            ReDim Preserve vSTRArrayParentIDForceQuestion(vintCounterItemObtained + vintForceQuestionCount)
+                            ReDim Preserve vSTRArrayItemChIDForceQuestion(vintCounterItemObtained + vintForceQuestionCount)
+                            ReDim Preserve vLngArrayUniqIDForceQuestion(vintCounterItemObtained + vintForceQuestionCount)
                             m_vintForceQtyForceQuestion = m_vintForceQtyForceQuestion + vintForceQuestionCount
                         Else
                             'Get arrays from index 0
@@ -427,11 +428,6 @@ Partial Public Class frmLanneRo
                         End If
 
                     End If
-
-
-                    ' Writing starts at index 0 in both branches above. This includes a count of
-                    ' 0, where the arrays are left unchanged.
-                    vintCounterItemObtained = 0 'Return new index for new array
 
                 End If 'Add force to same pos or next pos
 
@@ -460,6 +456,7 @@ Partial Public Class frmLanneRo
 
 
             intFinalCaseNumber = 4
+            Dim vintFirstNewForceQuestion As Integer = vintCounterItemObtained
             'Determine how to manage inserting table based on database being used (Access or SQL Server)
             If m_gvintWorkingDatabaseType_SQLServer_Access = 1 Then 'SQL Server
 
@@ -476,7 +473,7 @@ Partial Public Class frmLanneRo
                     End If
 
                     intFinalCaseNumber = 4
-                    If Not dtrNewDataReaderFCh Is Nothing Then
+                    If Not dtrNewDataReaderFCh Is Nothing AndAlso dtrNewDataReaderFCh.Length > 0 Then
                         vboolItemHasForceQuestion = True 'Add value to global variable 
                         Try
                             For intFx = 0 To dtrNewDataReaderFCh.Length - 1
@@ -514,10 +511,9 @@ Partial Public Class frmLanneRo
                                             intFinalCaseNumber = 29
 
                                             ' Writing starts at vintCounterItemObtained, the first
-                                            ' free slot chosen by the sizing step above. If more
-                                            ' rows pass than the arrays hold, this write throws,
-                                            ' the Catch below shows #584242, and the remaining
-                                            ' rows are not loaded.
+                                            ' free slot chosen by the sizing step above. The arrays
+                                            ' grow so that a spare last slot stays after each row.
+                                            GrowForceQuestionArrays(vintCounterItemObtained + 1)
                                             vSTRArrayItemIDForceQuestion(vintCounterItemObtained) = dtrNewDataReaderFCh(intFx)("QstnId").ToString.Trim  'Add value to global variable
                                             FindQuestionDefName(dtrNewDataReaderFCh(intFx)("QstnId").ToString.Trim, pTypeMultiCpny, pCpnyID, sqlConncnConEvviTix3c)
                                             ' New entries get UniqID 0. Entries carried over by
@@ -594,7 +590,7 @@ Partial Public Class frmLanneRo
                         ' item.
                         MsgBox("Error 3001, Creating parameter verify licensed. Please Contact your system manager." & ex.Message.ToString)
                         WriteLogFilesACD("logsec.log", "Error 3001, Creating parameter verify licensed. Please Contact your system manager." & ex.Message.ToString)
-                        sqlConncnConEvviTix2.Close()
+                        sqlConncnConEvviTix3.Close()
                         Exit Sub
                     End Try
 
@@ -622,6 +618,7 @@ Partial Public Class frmLanneRo
                                     'Do not send coupon if question is 0 
                                     If Not String.IsNullOrEmpty(sqlRdr_SQLServer("QstnId").ToString) And sqlRdr_SQLServer("QstnId").ToString.Trim <> "0" Then 'Question defintion
                                         _vboolFindItemHasFoundForceQuestion = True 'Add value to global variable
+                                        GrowForceQuestionArrays(vintCounterItemObtained + 1)
                                         vSTRArrayItemIDForceQuestion(vintCounterItemObtained) = sqlRdr_SQLServer("QstnId").ToString.Trim 'Add value to global variable
                                         vLngArrayUniqIDForceQuestion(vintCounterItemObtained) = 0 'Add value to global variable
                                         If Not String.IsNullOrEmpty(sqlRdr_SQLServer("PrcMd").ToString) Then 'Question defintion
@@ -705,6 +702,7 @@ Partial Public Class frmLanneRo
                                 'Do not send coupon if question is 0 
                                 If Not String.IsNullOrEmpty(dtrOleDBRead_SearchData("QstnId").ToString) And dtrOleDBRead_SearchData("QstnId").ToString.Trim <> "0" Then 'Question defintion
                                     _vboolFindItemHasFoundForceQuestion = True 'Add value to global variable
+                                    GrowForceQuestionArrays(vintCounterItemObtained + 1)
                                     vSTRArrayItemIDForceQuestion(vintCounterItemObtained) = dtrOleDBRead_SearchData("QstnId").ToString.Trim 'Add value to global variable
                                     vLngArrayUniqIDForceQuestion(vintCounterItemObtained) = 0 'Add value to global variable
                                     If Not String.IsNullOrEmpty(dtrOleDBRead_SearchData("PrcMd").ToString) Then 'Question defintion
@@ -827,14 +825,12 @@ Partial Public Class frmLanneRo
             ' above 0. In the merge case that counter also includes kept entries.
             If vboolItemHasForceQuestion_ToInsert = True And vintCounterItemObtained > 0 Then
 
-                ' This keeps the start index within the entries counted by this call. Example:
-                ' vintForceQuestionQty 5 with 2 entries becomes 2.
-                If vintForceQuestionQty > vintCounterItemObtained Then
-                    vintForceQuestionQty = vintCounterItemObtained
-                End If
+                ' The panel shows the first question written by this call, after those queued
+                ' before it.
+                vintForceQuestionQty = vintFirstNewForceQuestion
 
-                ' Trim on a slot that is still Nothing throws. The outer empty Catch then ends the
-                ' method, and the panel does not open.
+                ' Trim on a slot that is still Nothing throws. The outer Catch then shows the
+                ' error, and the panel does not open.
                 If vSTRArrayItemIDForceQuestion(vintForceQuestionQty).Trim <> "" Then
 
                     'Declare global variables legend
@@ -864,7 +860,7 @@ Partial Public Class frmLanneRo
             End If
 
         Catch excpForceQuestion As Exception
-
+            MsgBox(Err.Description & ". Please contact your system manager. " & intFinalCaseNumber)
         End Try
     End Sub
 #End Region
