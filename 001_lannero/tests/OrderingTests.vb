@@ -674,4 +674,29 @@ Public Class OrderingTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub OnTheNewPOSTheQuestionOfAnAnswerComesNext()
+        ' The product buttons are filled as for Pixel; the item and its answer go in through the
+        ' NewPOS entry.
+        EvviTixVariables.m_gvintPOSOnlineInterfaceInUse = 2
+        ' The pasta asks for its sauce, then for cheese; the cream sauce asks for cheese too.
+        Sql("INSERT INTO dtRtItCh75207 (itmcd, ItmDs, QstnId, PrcMd, CpnyID) VALUES ('P300', 'Pasta', 'Q2', 1, 1), ('S2', 'Cream sauce', 'Q2', 1, 1)")
+        Try
+            Using frm As frmLanneRo = NewOrder()
+                Category(frm, "PIZZAS")
+                EvviTixVariables.m_gvintPOSOnlineInterfaceInUse = 3
+                Product(frm, "P300")
+                Assert.Equal("Sauce", frm.lblHInfo18ForceQuestion.Text)
+                RaiseClick(frm.btnPrdFC02)
+                Assert.Equal({"Pasta", "Cream sauce"}, Lines(frm))
+                Assert.True(VisibleSet(frm.grpCtFrame24FC))
+                Assert.Equal("Cheese", frm.lblHInfo18ForceQuestion.Text)
+                Assert.Empty(Told())
+            End Using
+        Finally
+            Sql("DELETE FROM dtRtItCh75207 WHERE QstnId = 'Q2' AND itmcd IN ('P300', 'S2')")
+            EvviTixVariables.m_gvintPOSOnlineInterfaceInUse = 0
+        End Try
+    End Sub
+
 End Class
