@@ -699,4 +699,18 @@ Public Class OrderingTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub AMeatOfAGroupWhoseNameHoldsNoInsideAWordIsChargedOnTheDefaultInterface()
+        Rows("UPDATE dtRtModL75106 SET mdshnm = 'Meats and jalapenos' WHERE MdId = 'M1'")
+        Try
+            Using frm As frmLanneRo = NewOrder()
+                PizzaWithPepperoni(frm)
+                Assert.Equal({"Cheese Pizza", "Pepperoni"}, Lines(frm))
+                Assert.Equal("12.65", frm.txtOrderGranTotal.Text)
+            End Using
+        Finally
+            Rows("UPDATE dtRtModL75106 SET mdshnm = 'Meats' WHERE MdId = 'M1'")
+        End Try
+    End Sub
+
 End Class
