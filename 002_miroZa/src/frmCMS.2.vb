@@ -371,10 +371,10 @@ Partial Public Class frmCMS
 
     Public m_nTotalLine As Integer = 0
 
-    Public vstrVoIpSipLoginUserId As String = "YOUR_SIP_USER_ID"
+    Public vstrVoIpSipLoginUserId As String = ""
     Public vstrVoIpSipExtHostName As String = ""
-    Public vstrVoIpSipPassword As String = "YOUR_SIP_PASSWORD"
-    Public vstrVoIpSipAuthorizedUserId As String = "YOUR_SIP_AUTH_USER_ID"
+    Public vstrVoIpSipPassword As String = ""
+    Public vstrVoIpSipAuthorizedUserId As String = ""
 
     ''' <summary>
     ''' Proxy and domain start with the same server. The outbound proxy starts empty.
