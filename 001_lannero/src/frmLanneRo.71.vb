@@ -311,13 +311,7 @@ Partial Public Class frmLanneRo
                                                 vstrItemDescription = ""
                                             End If
                                         Else
-                                            If Not String.IsNullOrEmpty(dtRtLitm75101DVRowsFiltered(intdtRtLitm75101)("ItmDsSH").ToString) And dtRtLitm75101DVRowsFiltered(intdtRtLitm75101)("ItmDsSH").ToString.Trim <> "" Then
-                                                vstrItemDescription = Microsoft.VisualBasic.Left(dtRtLitm75101DVRowsFiltered(intdtRtLitm75101)("ItmDsSH").ToString.Trim, 40)
-                                            ElseIf Not String.IsNullOrEmpty(dtRtLitm75101DVRowsFiltered(intdtRtLitm75101)("ItmDs").ToString) Then
-                                                vstrItemDescription = Microsoft.VisualBasic.Left(dtRtLitm75101DVRowsFiltered(intdtRtLitm75101)("ItmDs").ToString.Trim, 40)
-                                            Else
-                                                vstrItemDescription = ""
-                                            End If
+                                            vstrItemDescription = ShortOrFullItemName(dtRtLitm75101DVRowsFiltered(intdtRtLitm75101)("ItmDsSH"), dtRtLitm75101DVRowsFiltered(intdtRtLitm75101)("ItmDs"))
                                         End If
                                         ' A missing item code is stored as "0", so the image
                                         ' path then ends in "\0".
@@ -447,13 +441,7 @@ Partial Public Class frmLanneRo
                                             vstrItemDescription = ""
                                         End If
                                     Else
-                                        If Not String.IsNullOrEmpty(dbReader("ItmDsSH").ToString) And dbReader("ItmDsSH").ToString.Trim <> "" Then
-                                            vstrItemDescription = Microsoft.VisualBasic.Left(dbReader("ItmDsSH").ToString.Trim, 40)
-                                        ElseIf Not String.IsNullOrEmpty(dbReader("ItmDs").ToString) Then
-                                            vstrItemDescription = Microsoft.VisualBasic.Left(dbReader("ItmDs").ToString.Trim, 40)
-                                        Else
-                                            vstrItemDescription = ""
-                                        End If
+                                        vstrItemDescription = ShortOrFullItemName(dbReader("ItmDsSH"), dbReader("ItmDs"))
                                     End If
                                     If (Not String.IsNullOrEmpty(dbReader("ItmCd").ToString)) Then
                                         vstrItemCode = dbReader("ItmCd").ToString.Trim

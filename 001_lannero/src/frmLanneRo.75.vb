@@ -166,13 +166,7 @@ vintErrLocation = 7
                                                 vstrProductName = ""
                                             End If
                                         Else
-                                            If Not String.IsNullOrEmpty(arrDtProductFound(vintdtProductFound)("ItmDsSH").ToString) And arrDtProductFound(vintdtProductFound)("ItmDsSH").ToString.Trim <> "" Then
-                                                vstrProductName = Microsoft.VisualBasic.Left(arrDtProductFound(vintdtProductFound)("ItmDsSH").ToString.Trim, 40)
-                                            ElseIf Not String.IsNullOrEmpty(arrDtProductFound(vintdtProductFound)("ItmDs").ToString) Then
-                                                vstrProductName = Microsoft.VisualBasic.Left(arrDtProductFound(vintdtProductFound)("ItmDs").ToString.Trim, 40)
-                                            Else
-                                                vstrProductName = ""
-                                            End If
+                                            vstrProductName = ShortOrFullItemName(arrDtProductFound(vintdtProductFound)("ItmDsSH"), arrDtProductFound(vintdtProductFound)("ItmDs"))
                                         End If
                                         If Not String.IsNullOrEmpty(arrDtProductFound(vintdtProductFound)("ItmCd").ToString) Then
                                             vstrProductID = arrDtProductFound(vintdtProductFound)("ItmCd").ToString.Trim
@@ -282,13 +276,7 @@ vintErrLocation = 7
                                                 vstrProductName = ""
                                             End If
                                         Else
-                                            If Not String.IsNullOrEmpty(sqldtr("ItmDsSH").ToString) And sqldtr("ItmDsSH").ToString.Trim <> "" Then
-                                                vstrProductName = Microsoft.VisualBasic.Left(sqldtr("ItmDsSH").ToString.Trim, 40)
-                                            ElseIf Not String.IsNullOrEmpty(sqldtr("ItmDs").ToString) Then
-                                                vstrProductName = Microsoft.VisualBasic.Left(sqldtr("ItmDs").ToString.Trim, 40)
-                                            Else
-                                                vstrProductName = ""
-                                            End If
+                                            vstrProductName = ShortOrFullItemName(sqldtr("ItmDsSH"), sqldtr("ItmDs"))
                                         End If
                                         If Not String.IsNullOrEmpty(sqldtr("ItmCd").ToString) Then
                                             vstrProductID = sqldtr("ItmCd").ToString.Trim
@@ -359,13 +347,7 @@ vintErrLocation = 7
                                             vstrProductName = ""
                                         End If
                                     Else
-                                        If Not String.IsNullOrEmpty(sqldtrOLE("ItmDsSH").ToString) And sqldtrOLE("ItmDsSH").ToString.Trim <> "" Then
-                                            vstrProductName = Microsoft.VisualBasic.Left(sqldtrOLE("ItmDsSH").ToString.Trim, 40)
-                                        ElseIf Not String.IsNullOrEmpty(sqldtrOLE("ItmDs").ToString) Then
-                                            vstrProductName = Microsoft.VisualBasic.Left(sqldtrOLE("ItmDs").ToString.Trim, 40)
-                                        Else
-                                            vstrProductName = ""
-                                        End If
+                                        vstrProductName = ShortOrFullItemName(sqldtrOLE("ItmDsSH"), sqldtrOLE("ItmDs"))
                                     End If
                                     If Not String.IsNullOrEmpty(sqldtrOLE("ItmCd").ToString) Then
                                         vstrProductID = sqldtrOLE("ItmCd").ToString.Trim
@@ -422,4 +404,14 @@ vintErrLocation = 7
             MsgBox("Error #3337206 " & Err.Description & ". Please contact your system manager." & vintErrLocation)
         End Try
     End Sub
+
+    ''' <summary>
+    ''' The name on a product or offer button when the interface is neither 1 nor 2: the short
+    ''' description (ItmDsSH), else the full one (ItmDs), trimmed and cut to 40 characters.
+    ''' </summary>
+    Private Function ShortOrFullItemName(ByVal pShortName As Object, ByVal pFullName As Object) As String
+        Dim vstrName As String = pShortName.ToString.Trim
+        If vstrName = "" Then vstrName = pFullName.ToString.Trim
+        Return Microsoft.VisualBasic.Left(vstrName, 40)
+    End Function
 End Class

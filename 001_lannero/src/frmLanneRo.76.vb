@@ -277,13 +277,7 @@ Partial Public Class frmLanneRo
                                             End If
 
                                         Else
-                                            If (Not String.IsNullOrEmpty(drrowsProductosL(intmaxrecord)("ItmDsSH").ToString) = True And drrowsProductosL(intmaxrecord)("ItmDsSH").ToString.Trim <> "") Then
-                                                vstrProductName = Strings.Left(drrowsProductosL(intmaxrecord)("ItmDsSH").ToString.Trim, 40)
-                                            ElseIf Not String.IsNullOrEmpty(drrowsProductosL(intmaxrecord)("ItmDs").ToString) = True Then
-                                                vstrProductName = Strings.Left(drrowsProductosL(intmaxrecord)("ItmDs").ToString.Trim, 40)
-                                            Else
-                                                vstrProductName = ""
-                                            End If
+                                            vstrProductName = ShortOrFullItemName(drrowsProductosL(intmaxrecord)("ItmDsSH"), drrowsProductosL(intmaxrecord)("ItmDs"))
                                         End If
 
                                         ' A row without an item code is sent to its button with
@@ -439,13 +433,7 @@ Partial Public Class frmLanneRo
                                                 vstrProductName = ""
                                             End If
                                         Else
-                                            If (Not String.IsNullOrEmpty(odbccommndReadr.Item("ItmDsSH").ToString) = True And odbccommndReadr.Item("ItmDsSH").ToString.Trim <> "") Then
-                                                vstrProductName = Strings.Left(odbccommndReadr.Item("ItmDsSH").ToString.Trim, 40)
-                                            ElseIf Not String.IsNullOrEmpty(odbccommndReadr.Item("ItmDs").ToString) = True Then
-                                                vstrProductName = Strings.Left(odbccommndReadr.Item("ItmDs").ToString.Trim, 40)
-                                            Else
-                                                vstrProductName = ""
-                                            End If
+                                            vstrProductName = ShortOrFullItemName(odbccommndReadr.Item("ItmDsSH"), odbccommndReadr.Item("ItmDs"))
                                         End If
 
                                         If Not String.IsNullOrEmpty(odbccommndReadr.Item("ItmCd").ToString) = True Then
@@ -576,13 +564,7 @@ Partial Public Class frmLanneRo
                                             vstrProductName = ""
                                         End If
                                     Else
-                                        If (Not String.IsNullOrEmpty(oledbReaderGroup.Item("ItmDsSH").ToString) = True And oledbReaderGroup.Item("ItmDsSH").ToString.Trim <> "") Then
-                                            vstrProductName = Strings.Left(oledbReaderGroup.Item("ItmDsSH").ToString.Trim, 40)
-                                        ElseIf Not String.IsNullOrEmpty(oledbReaderGroup.Item("ItmDs").ToString) = True Then
-                                            vstrProductName = Strings.Left(oledbReaderGroup.Item("ItmDs").ToString.Trim, 40)
-                                        Else
-                                            vstrProductName = ""
-                                        End If
+                                        vstrProductName = ShortOrFullItemName(oledbReaderGroup.Item("ItmDsSH"), oledbReaderGroup.Item("ItmDs"))
                                     End If
 
                                     If Not String.IsNullOrEmpty(oledbReaderGroup.Item("ItmCd").ToString) = True Then
