@@ -394,11 +394,7 @@ Partial Public Class frmLanneRo
                         ' m_vintForceQtyForceQuestion adds Count to its earlier total.
                         If UBound(vSTRArrayItemIDForceQuestion) > 0 Then
                             tmpVintCounterIndex = UBound(vSTRArrayItemIDForceQuestion)
-                            ReDim Preserve vSTRArrayItemIDForceQuestion(tmpVintCounterIndex + vintForceQuestionCount)
-                            ReDim Preserve vdblArrayPriceModeForceQuestion(tmpVintCounterIndex + vintForceQuestionCount)
-                            ReDim Preserve vSTRArrayParentIDForceQuestion(tmpVintCounterIndex + vintForceQuestionCount)
-                            ReDim Preserve vSTRArrayItemChIDForceQuestion(tmpVintCounterIndex + vintForceQuestionCount)
-                            ReDim Preserve vLngArrayUniqIDForceQuestion(tmpVintCounterIndex + vintForceQuestionCount)
+                            GrowForceQuestionArrays(tmpVintCounterIndex + vintForceQuestionCount)
 
                             m_vintForceQtyForceQuestion = m_vintForceQtyForceQuestion + vintForceQuestionCount
                         Else

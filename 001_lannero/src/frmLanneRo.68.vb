@@ -410,11 +410,7 @@ Partial Public Class frmLanneRo
                             ' Preserve keeps every entry and the arrays grow by Count slots.
                             ' Writing starts at the old spare last slot.
                             vintCounterItemObtained = UBound(vSTRArrayItemIDForceQuestion)
-                            ReDim Preserve vSTRArrayItemIDForceQuestion(vintCounterItemObtained + vintForceQuestionCount)
-                            ReDim Preserve vdblArrayPriceModeForceQuestion(vintCounterItemObtained + vintForceQuestionCount)
-                            ReDim Preserve vSTRArrayParentIDForceQuestion(vintCounterItemObtained + vintForceQuestionCount)
-                            ReDim Preserve vSTRArrayItemChIDForceQuestion(vintCounterItemObtained + vintForceQuestionCount)
-                            ReDim Preserve vLngArrayUniqIDForceQuestion(vintCounterItemObtained + vintForceQuestionCount)
+                            GrowForceQuestionArrays(vintCounterItemObtained + vintForceQuestionCount)
                             m_vintForceQtyForceQuestion = m_vintForceQtyForceQuestion + vintForceQuestionCount
                         Else
                             'Get arrays from index 0
