@@ -218,9 +218,10 @@ Partial Module Modgrl
                     selectCommand.ExecuteNonQuery()
                     sqlConncnConCallCenterDEx.Close()
                 Catch viewEx_2 As Exception
-                    ' Execution errors are swallowed after the connection is closed, so the caller
-                    ' gets no sign that the update failed.
+                    ' Execution errors are logged after the connection is closed; the caller
+                    ' gets no other sign that the update failed.
                     sqlConncnConCallCenterDEx.Close()
+                    UpdateLog("Error 640001 " & viewEx_2.Message, CurDir().Trim & "\Logfile.txt")
                 Finally
                 End Try
 
@@ -248,6 +249,7 @@ Partial Module Modgrl
                     OledbConnEvviTix3.Close()
                 Catch ex_4 As Exception
                     OledbConnEvviTix3.Close()
+                    UpdateLog("Error 640001 " & ex_4.Message, CurDir().Trim & "\Logfile.txt")
                 Finally
                 End Try
             End If
@@ -460,9 +462,8 @@ Partial Module Modgrl
                     If ldrCls.HasRows Then
                         vRecordNumber = 9
                         Do While (ldrCls.Read = True)
-                            ' A value that is empty or only blanks yields 1 without setting
-                            ' vFieldHasvalue, so nothing is written back and later calls keep
-                            ' returning 1 until the column is filled.
+                            ' A value that is empty or only blanks yields 1 and sets
+                            ' vFieldHasvalue, so 1 is written back and later calls go on from it.
                             If Not String.IsNullOrEmpty(ldrCls(bpnCampo).ToString) And ldrCls(bpnCampo).ToString.Trim <> "" Then
                                 ' The column value is converted to Long here; a value that is not
                                 ' a number throws, the inner Catch takes it, and no update
@@ -472,6 +473,7 @@ Partial Module Modgrl
                                 vFieldHasvalue = True
                             Else
                                 vRecordValue = 1
+                                vFieldHasvalue = True
                             End If
                         Loop
                     End If
@@ -481,8 +483,8 @@ Partial Module Modgrl
                     sqlConncnConEvviTix.Close()
                 Finally
                 End Try
-                ' The new value is written back only when a stored value was found and
-                ' incremented; the read and the write are separate calls on different connections.
+                ' The new value is written back only when a row was read and a value was
+                ' set; the read and the write are separate calls on different connections.
                 If vFieldHasvalue = True Then
                     StrSql2 = "{call spUpdateSQLTablesWith0fldParams (?,?,?)}"
                     Dim selectCommand2 As OdbcCommand = New OdbcCommand(StrSql2, sqlConncnConCallCenterDEx)
@@ -510,6 +512,8 @@ Partial Module Modgrl
                         sqlConncnConCallCenterDEx.Close()
                     Catch viewEx_2 As Exception
                         sqlConncnConCallCenterDEx.Close()
+                        UpdateLog("Error 640001 " & viewEx_2.Message, CurDir().Trim & "\Logfile.txt")
+                        Return ""
                     Finally
                     End Try
                 End If
@@ -541,6 +545,7 @@ Partial Module Modgrl
                                 vFieldHasvalue = True
                             Else
                                 vRecordValue = 1
+                                vFieldHasvalue = True
                             End If
                         Loop
                     End If
@@ -572,6 +577,8 @@ Partial Module Modgrl
 
                     Catch ex_42 As Exception
                         OledbConnEvviTix3.Close()
+                        UpdateLog("Error 640001 " & ex_42.Message, CurDir().Trim & "\Logfile.txt")
+                        Return ""
 
                     Finally
                     End Try
