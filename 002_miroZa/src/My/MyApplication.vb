@@ -49,9 +49,11 @@ Namespace My
                 ' A missing resource yields no stream, so reading Length throws and the catch
                 ' below reports the name.
                 ResourceStream = System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream(AssemblyName)
-                ReDim Assembly(CInt(ResourceStream.Length))
-                ResourceStream.Read(Assembly, 0, CInt(ResourceStream.Length))
-                Return System.Reflection.Assembly.Load(Assembly)
+                Using ResourceStream
+                    ReDim Assembly(CInt(ResourceStream.Length))
+                    ResourceStream.Read(Assembly, 0, CInt(ResourceStream.Length))
+                    Return System.Reflection.Assembly.Load(Assembly)
+                End Using
             Catch ex As Exception
                 MsgBox("System resource not found. Resource name: " & e.Name.ToLower.Trim & ". Please notify your systema manager.")
                 Return Nothing
