@@ -59,14 +59,13 @@ Partial Public Class frmAcdGroupUsers
                 Call DeleteUserQueueFromAllQueue(UserId.Trim)
                 'update agent queue
                 Call UpdateAgentGroups(UserId.Trim, User_Name.Trim, Me.txtGroupName.Text.Trim, Me.txtExtension.Text.Trim)
+                'defined the action on path file
+                vstrPathFile = g_vStrPathToRecordCallToSaveLog & "\" & gvstrTextMsgLogAuthorizationFileName.Trim()
+                ' Written only when the agent was added here.
+                g_vstrActionRequiringAuthorization = "Action: ACD user added | User Added: " & User_Name.Trim() & " | ACD: " & Me.txtGroupName.Text.Trim() & " | User Login : " & varSalesmanName.Trim() & " | Authorized by: " & g_vstrUserWhoAutorizedTheAction.Trim()
+                'write log path
+                Call WriteLogFilesAutho(vstrPathFile.Trim, "Host: " & varStrStationHostNameMonitoring.Trim & " User: " & g_vstrUserAgentAuthorized.Trim & " Date:" & Now.ToString.Trim & vbNewLine & " Action : " & g_vstrActionRequiringAuthorization.Trim)
             End If
-            'defined the action on path file
-            vstrPathFile = g_vStrPathToRecordCallToSaveLog & "\" & gvstrTextMsgLogAuthorizationFileName.Trim()
-            ' Written whether or not the agent was added. When the agent was already listed,
-            ' User_Name is still "" and User Added is empty.
-            g_vstrActionRequiringAuthorization = "Action: ACD user added | User Added: " & User_Name.Trim() & " | ACD: " & Me.txtGroupName.Text.Trim() & " | User Login : " & varSalesmanName.Trim() & " | Authorized by: " & g_vstrUserWhoAutorizedTheAction.Trim()
-            'write log path
-            Call WriteLogFilesAutho(vstrPathFile.Trim, "Host: " & varStrStationHostNameMonitoring.Trim & " User: " & g_vstrUserAgentAuthorized.Trim & " Date:" & Now.ToString.Trim & vbNewLine & " Action : " & g_vstrActionRequiringAuthorization.Trim)
         Catch ex As Exception
             'write the error
             Call UpdateLog("Error 623001 " & ex.Message, CurDir().Trim & "\Logfile.txt")
@@ -158,6 +157,9 @@ Partial Public Class frmAcdGroupUsers
                 Catch excInsertData As Exception
                     'close the connection
                     sqlConncnConCallCenterDEx.Close()
+                    'write the error
+                    Call UpdateLog("Error 640001 " & excInsertData.Message, CurDir().Trim & "\Logfile.txt")
+                    Exit Sub
                 End Try
                 intOleSQLConvID = 450
             Else
@@ -189,6 +191,9 @@ Partial Public Class frmAcdGroupUsers
                 Catch excInsertData As Exception
                     'close the connection
                     OledbConnEvviTix3.Close()
+                    'write the error
+                    Call UpdateLog("Error 640001 " & excInsertData.Message, CurDir().Trim & "\Logfile.txt")
+                    Exit Sub
                 End Try
             End If
         Catch ex As Exception
@@ -197,8 +202,8 @@ Partial Public Class frmAcdGroupUsers
         End Try
         'end the try catch 
         If vboolUpdateRemoving = False Then
-            ' Runs only when vboolUpdateRemoving is False. It still runs after a failed database
-            ' write, because the inner catches swallow it. The early Exit Sub paths skip it.
+            ' Runs only when vboolUpdateRemoving is False. A failed database write and the
+            ' early Exit Sub paths skip it.
             Call UpdateUserQueue(uagUsrId.Trim, uagUserGroup.Trim, uagUserName.Trim, uagUserExtension.Trim, Me.txtQueueName.Text.Trim, Me.txtQueueAdd.Text.Trim, Me.txtQueueRemove.Text.Trim, 0)
         End If
     End Sub
@@ -256,6 +261,8 @@ Partial Public Class frmAcdGroupUsers
                 Catch excInsertData As Exception
                     'close the connection
                     sqlConncnConEvviTix7.Close()
+                    'write the error
+                    Call UpdateLog("Error 623004 " & excInsertData.Message, CurDir().Trim & "\Logfile.txt")
                 End Try
                 intOleSQLConvID = 450
             Else
@@ -295,6 +302,8 @@ Partial Public Class frmAcdGroupUsers
                 Catch excInsertData As Exception
                     'close the connection
                     OledbConnEvviTix8.Close()
+                    'write the error
+                    Call UpdateLog("Error 623004 " & excInsertData.Message, CurDir().Trim & "\Logfile.txt")
                 End Try
             End If
         Catch ex As Exception
@@ -327,6 +336,7 @@ Partial Public Class frmAcdGroupUsers
                     sqlConncnConEvviTix7.Close()
                 Catch excDeleteData As Exception
                     sqlConncnConEvviTix7.Close()
+                    Call UpdateLog("Error 623004 " & excDeleteData.Message, CurDir().Trim & "\Logfile.txt")
                 End Try
             Else
                 strUpdatestring = "Delete from dtAgQuLs25101 where SlsmId = ? and GrpNm = ?"
@@ -345,6 +355,7 @@ Partial Public Class frmAcdGroupUsers
                     OledbConnEvviTix8.Close()
                 Catch excDeleteData As Exception
                     OledbConnEvviTix8.Close()
+                    Call UpdateLog("Error 623004 " & excDeleteData.Message, CurDir().Trim & "\Logfile.txt")
                 End Try
             End If
         Catch ex As Exception
@@ -376,6 +387,7 @@ Partial Public Class frmAcdGroupUsers
                     sqlConncnConEvviTix7.Close()
                 Catch excDeleteData As Exception
                     sqlConncnConEvviTix7.Close()
+                    Call UpdateLog("Error 623004 " & excDeleteData.Message, CurDir().Trim & "\Logfile.txt")
                 End Try
             Else
                 strUpdatestring = "Delete from dtAgQuLs25101 where SlsmId = ?"
@@ -393,6 +405,7 @@ Partial Public Class frmAcdGroupUsers
                     OledbConnEvviTix8.Close()
                 Catch excDeleteData As Exception
                     OledbConnEvviTix8.Close()
+                    Call UpdateLog("Error 623004 " & excDeleteData.Message, CurDir().Trim & "\Logfile.txt")
                 End Try
             End If
         Catch ex As Exception
