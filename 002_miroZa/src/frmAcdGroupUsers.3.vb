@@ -57,7 +57,7 @@ Partial Public Class frmAcdGroupUsers
 
 
             If twAssignedUsers.SelectedNode.Text <> "" And twAssignedUsers.SelectedNode.Text.Trim <> "Users" Then
-                ' Errors in this block are swallowed silently and do not reach the Error 623004
+                ' Errors in this block are shown to the user and written to the Error 623004
                 ' log.
                 Try
                     If twAssignedUsers.SelectedNode.Name.Trim <> "R0" Then
@@ -70,13 +70,12 @@ Partial Public Class frmAcdGroupUsers
                         vUsrType = FindSalesmanUserTypeFromID(vusrid)
                         vboolUpdateRemoving = True
                         ' The data calls come before removing the tree node. If either one throws,
-                        ' the inner Catch swallows the error, the node stays visible and no
+                        ' the inner Catch reports the error, the node stays visible and no
                         ' completion entry is logged.
                         UpdateAgentGroups(sValue.Trim, wBelongAgentName.Trim, "", "")
                         DeleteUserQueue(sValue.Trim, txtGroupName.Text.Trim)
-                        ' Index is relative to the node's own parent. It matches this removal only
-                        ' when the selected node is a direct child of the first root.
-                        twAssignedUsers.Nodes(0).Nodes(vNodelIndex).Remove()
+                        ' The selected node is removed from its own parent, whichever root it is under.
+                        twAssignedUsers.SelectedNode.Remove()
                         'logs for Call Center
                         EvviTixVariables.g_vstrActionRequiringAuthorization = "Action: Removing ACD user " & _
                                                                             "| ACD: " & txtGroupName.Text.Trim & _
@@ -89,6 +88,8 @@ Partial Public Class frmAcdGroupUsers
                                                                             " Action : " & EvviTixVariables.g_vstrActionRequiringAuthorization.Trim)
                     End If
                 Catch exError As Exception
+                    UpdateLog("Error 623004 " & exError.Message, CurDir.Trim & "\Logfile.txt")
+                    MsgBox(exError.Message, MsgBoxStyle.Exclamation, "Removing user")
                 End Try
             End If
 
@@ -162,10 +163,8 @@ Partial Public Class frmAcdGroupUsers
                         vUsrType = FindSalesmanUserTypeFromID(vusrid)
                         UpdateAgentGroups(sValue.Trim, wBelongAgentName.Trim, "", "")
                         DeleteUserQueue(sValue.Trim, txtGroupName.Text.Trim)
-                        ' Childnode.Index is read at removal time, so it reflects earlier
-                        ' removals. For children A, B and C, A is removed at index 0, and then B
-                        ' is also at index 0.
-                        twAssignedUsers.Nodes(0).Nodes(Childnode.Index).Remove()
+                        ' Each child is removed from its own parent, so every root is handled.
+                        Childnode.Remove()
                     End If
                 Next
             Next
@@ -527,6 +526,7 @@ Partial Public Class frmAcdGroupUsers
                 cmdGroup.Connection.Close()
             Catch ex As Exception
                 cmdGroup.Connection.Close()
+                UpdateLog("Error 623005 " & ex.Message, CurDir.Trim & "\Logfile.txt")
             End Try
         Catch ex As Exception
             UpdateLog("Error 623005 " & ex.Message, CurDir.Trim & "\Logfile.txt")
