@@ -104,6 +104,7 @@ Partial Public Class frmAcdGroupUsers
                 crsrSalesmanData.Close()
             Catch ex As Exception
                 OledbConnEvviTix2.Close()
+                UpdateLog("Error 623001 " & ex.Message, CurDir.Trim & "\Logfile.txt")
             End Try
         Catch ex As Exception
             ' Errors are appended to Logfile.txt in the current directory, and the method returns
@@ -150,6 +151,7 @@ Partial Public Class frmAcdGroupUsers
                     sqlConncnConEvviTix2.Close()
                 Catch ex As Exception
                     sqlConncnConEvviTix2.Close()
+                    UpdateLog("Error 623001 " & ex.Message, CurDir.Trim & "\Logfile.txt")
                 End Try
                 Return strResult.Trim
             End If
@@ -176,6 +178,7 @@ Partial Public Class frmAcdGroupUsers
                 crsrSalesmanData.Close()
             Catch ex As Exception
                 OledbConnEvviTix2.Close()
+                UpdateLog("Error 623001 " & ex.Message, CurDir.Trim & "\Logfile.txt")
             End Try
         Catch ex As Exception
             UpdateLog("Error 623001 " & ex.Message, CurDir.Trim & "\Logfile.txt")
@@ -366,6 +369,7 @@ Partial Public Class frmAcdGroupUsers
                     Exit Sub
                 Catch ex As Exception
                     sqlConncnConEvviTix3.Close()
+                    UpdateLog("Error 623001 " & ex.Message, CurDir.Trim & "\Logfile.txt")
                 End Try
 
 
@@ -434,6 +438,7 @@ Partial Public Class frmAcdGroupUsers
             Catch ex As Exception
 
                 OledbConnEvviTix2.Close()
+                UpdateLog("Error 623001 " & ex.Message, CurDir.Trim & "\Logfile.txt")
             End Try
 
         Catch ex As Exception
@@ -564,6 +569,7 @@ Partial Public Class frmAcdGroupUsers
 
                 Catch ex As Exception
                     sqlConncnConEvviTix3.Close()
+                    UpdateLog("Error 623001 " & ex.Message, CurDir.Trim & "\Logfile.txt")
                 End Try
 
             Else
@@ -634,6 +640,7 @@ Partial Public Class frmAcdGroupUsers
                 Catch ex As Exception
 
                     OledbConnEvviTix2.Close()
+                    UpdateLog("Error 623001 " & ex.Message, CurDir.Trim & "\Logfile.txt")
                 End Try
             End If
 
@@ -700,6 +707,7 @@ Partial Public Class frmAcdGroupUsers
                     sqlConncnConEvviTix5.Close()
                 Catch ex As Exception
                     sqlConncnConEvviTix5.Close()
+                    UpdateLog("Error 623001 " & ex.Message, CurDir.Trim & "\Logfile.txt")
                 End Try
 
                 Return strResult
@@ -737,6 +745,7 @@ Partial Public Class frmAcdGroupUsers
                 crsrSalesmanData.Close()
             Catch ex As Exception
                 OledbConnEvviTix5.Close()
+                UpdateLog("Error 623001 " & ex.Message, CurDir.Trim & "\Logfile.txt")
             End Try
         Catch ex As Exception
             UpdateLog("Error 623001 " & ex.Message, CurDir.Trim & "\Logfile.txt")
