@@ -590,7 +590,7 @@ ErrorFindCtMstr:
 
                 vstrDate = ptime.ToString("hh:mm:ss")
                 vprm = vcmdODBCCtMceller.Parameters.Add("@tm", Odbc.OdbcType.DateTime)
-                vprm.Value = pdate
+                vprm.Value = ptime
 
                 vstrDate = ptime.ToString("hh:mm:ss")
                 vprm = vcmdODBCCtMceller.Parameters.Add("@InctmIni", Odbc.OdbcType.DateTime)
@@ -685,7 +685,7 @@ ErrorFindCtMstr:
 
         intMyPtr = 19
         vstrSqlFields = vstrSqlFields & ",tm"
-        vstrSqlValues = vstrSqlValues & ",'" & ptime.ToString("hh:mm:ss") & "'"
+        vstrSqlValues = vstrSqlValues & ",'" & ptime.ToString("HH:mm:ss") & "'"
 
 
         vstrDate = pdate.ToString("yyyyMMdd")
