@@ -665,9 +665,6 @@ Partial Public Class frmCMS
             WriteLogFilesCallCenter("Rejecting now. incoming call ")
 
             pDateEnd = Now
-            ' pDateStart is overwritten with Now, so the logged start and end are the same instant
-            ' and the caller's start value is not used.
-            pDateStart = Now
             CallStatus = "BUSY REJECTED"
 
             Result = vsuao.RejectCall(CallId)
