@@ -146,6 +146,7 @@ Partial Public Class frmCMS
                                 vl_Initcll = 0
                             End If
 
+                            vltempCounter = ""
                             Try
                                 If (Not String.IsNullOrEmpty((vl_dr2.Item("finctmini").ToString))) Then
                                     vl_DateIni = vl_dr2.Item("finctmini")
@@ -198,6 +199,7 @@ Partial Public Class frmCMS
                     sqlConncnConEvviTix2.Close()
 
                 Catch ex As Exception
+                    UpdateLog("Error 92120 " & ex.Message, CurDir.Trim & "\Logfile.txt")
                     sqlConncnConEvviTix2.Close()
                 End Try
 
@@ -283,6 +285,8 @@ Partial Public Class frmCMS
                                 vl_DateIni = vl_dr.Item("inctmini")
                                 vl_DateEnd = Now()
                                 vltempCounter = getElapsedTimeInSeconds(vl_DateIni, vl_DateEnd)
+                            Else
+                                vltempCounter = ""
                             End If
                             Dim row1 As New DataGridViewRow
                             row1.CreateCells(dgrdListQueueTime, vlfph.Trim, vl_Lne.Trim, vlfnm.Trim, vltempCounter.Trim, vl_cllid.Trim, vl_Initcll.ToString.Trim)
@@ -298,6 +302,7 @@ Partial Public Class frmCMS
                     vl_dr.Close()
 
                 Catch ex As Exception
+                    UpdateLog("Error 92120 " & ex.Message, CurDir.Trim & "\Logfile.txt")
                     OledbConnEvviTix2.Close()
 
                 End Try
@@ -542,7 +547,7 @@ Partial Public Class frmCMS
         Else
             ' Needs a line selected in cboLineSel; its index picks the disconnect flag. The status
             ' records whether the agent or the customer ended the call.
-            If (Not vArrayboolCustomerDisconnectedCall(cboLineSel.SelectedIndex)) Then
+            If (cboLineSel.SelectedIndex < 0) OrElse (Not vArrayboolCustomerDisconnectedCall(cboLineSel.SelectedIndex)) Then
                 varStrStatusUserAccionFromDialerAuto = "HANG UP"
             Else
                 If (Trim(varStrStatusUserAccionFromDialerAuto.Trim) <> "CUSTOMER HANGUP") Then
