@@ -281,7 +281,12 @@ Partial Public Class frmCMS
                 varCallStartTime = Now
             End If
         Catch ex As Exception
-
+            vboolPDDialerDialingManual = False
+            EvviTixVariables.gmboolvarDialerDialingCall = False
+            EvviTixVariables.CallingPhoneDialedDirect = False
+            EvviTixVariables.gmboolvarDialerOnOutBoundCall = False
+            lblDisplayInfo.Text = "ERROR "
+            Modgrl.WriteLogFilesACD("logCall.log", "Error dialing direct. " & ex.Message.ToString)
         End Try
 
     End Sub
@@ -477,7 +482,7 @@ Partial Public Class frmCMS
                     End If
                     If dev.State.ToString.Trim.ToLower = "active" Then
                         'The digital volume AudioEndpointVolume
-                        dev.AudioEndpointVolume.Mute = Not (dev.AudioEndpointVolume.Mute)
+                        dev.AudioEndpointVolume.Mute = chkMuteSpk.Checked
                     End If
                 ElseIf dev.FriendlyName.ToString.ToLower.Trim = "headphones" Then
                     If lblimgspk.Text = "x" Then
@@ -485,7 +490,7 @@ Partial Public Class frmCMS
                     End If
                     If dev.State.ToString.Trim.ToLower = "active" Then
                         'The digital volume AudioEndpointVolume
-                        dev.AudioEndpointVolume.Mute = Not (dev.AudioEndpointVolume.Mute)
+                        dev.AudioEndpointVolume.Mute = chkMuteSpk.Checked
                     End If
                 End If
             Catch ex As Exception
