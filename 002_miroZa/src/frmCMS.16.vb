@@ -100,7 +100,7 @@ Partial Public Class frmCMS
                                 m_vstrTransferPhoneNumberToAgentID = ""
                             End If
                         Catch ex As Exception
-
+                            Call Modgrl.UpdateLog("Error 310107 " & ex.Message, CurDir().Trim & "\Logfile.txt")
                         End Try
                     End If
 
@@ -396,6 +396,7 @@ Partial Public Class frmCMS
             ' This always ends offline queue, unlike the toggle button. The stored start time is
             ' kept and only replaced the next time offline queue is switched on.
             m_vboolAgentOffLineQueueTimeOn = False
+            vboolPDAgentPausedQueueWebBrowserLoadDialogBox = m_vboolAgentOffLineQueueTimeOn
             tlpQueueOffLine.Visible = False
             If m_vboolAgentOffLineWrapupTimeOn = True Then
                 UpdateStatusCallStationMon2("Wrap-up")
@@ -432,10 +433,10 @@ Partial Public Class frmCMS
 
             'Checking off-line Queue time
             If m_vboolAgentOffLineQueueTimeOn = True Then
-                ' Both times are cut to the time of day before subtracting, so the date is
-                ' ignored. For example, a start at 10:15:00 and a tick at 10:17:30 give 2 min 30
+                ' Both full date-times are used, so a period crossing midnight is measured
+                ' correctly. For example, a start at 10:15:00 and a tick at 10:17:30 give 2 min 30
                 ' s.
-                m_vstrDurationForAgentOffLineQueueTimeStart = ElapsedTimeMS(CDate(m_vdteAgentOffLineQueueTimeStart.ToString("HH:mm:ss")), CDate(Now.ToString("HH:mm:ss")))
+                m_vstrDurationForAgentOffLineQueueTimeStart = ElapsedTimeMS(m_vdteAgentOffLineQueueTimeStart, Now)
                 ' The panel is placed at (10, 190) and raised only when it first appears. Later
                 ' ticks just refresh the text.
                 If tlpQueueOffLine.Visible = False Then
