@@ -49,10 +49,10 @@ Partial Public Class frmCMS
             If varLogoffDialerOnBrakTime = True And m_vboolDialerUserBrakTimeAlreadyStarted = True Then
                 lvintSectionNo = 7
                 lvintSectionNo = 10
-                ' Times are compared as "hh:mm:ss" text, so the date part is dropped and the
-                ' ordering relies on every field being two zero-padded digits; hh is the 12-hour
+                ' Times are compared as "HH:mm:ss" text, so the date part is dropped and the
+                ' ordering relies on every field being two zero-padded digits; HH is the 24-hour
                 ' clock.
-                If Now.ToString("hh:mm:ss") >= m_vdteDialerUserRunBrakTimeIni.ToString("hh:mm:ss") And Now.ToString("hh:mm:ss") <= m_vdteDialerUserRunBrakTimeFin.ToString("hh:mm:ss") Then
+                If Now.ToString("HH:mm:ss") >= m_vdteDialerUserRunBrakTimeIni.ToString("HH:mm:ss") And Now.ToString("HH:mm:ss") <= m_vdteDialerUserRunBrakTimeFin.ToString("HH:mm:ss") Then
                     lvintSectionNo = 11
                     If m_vboolDialerUserBrakTimeAlreadyRunning = False Then
                         lvintSectionNo = 12
@@ -64,7 +64,7 @@ Partial Public Class frmCMS
                                 ' while any line is busy; the label then shows the seconds since
                                 ' the scheduled start.
                                 If (vsuao.IsLineBusy(cboLineSel.SelectedIndex) = True And vsuao.IsLineOpen(cboLineSel.SelectedIndex) = True) Or FindAnyLineBusy() = True Then
-                                    m_vstrDurationForBreakStart = ElapsedTimeMS(m_vdteDialerUserRunBrakTimeIni.ToString("hh:mm:ss"), Now.ToString("hh:mm:ss"))
+                                    m_vstrDurationForBreakStart = ElapsedTimeMS(m_vdteDialerUserRunBrakTimeIni.ToString("HH:mm:ss"), Now.ToString("HH:mm:ss"))
                                     ' Converts the elapsed text to seconds; a duration of 00:02:15
                                     ' gives 0*3600 + 2*60 + 15 = 135.
                                     m_vlongTimeForBreakTimeStart = Abs(Hour(m_vstrDurationForBreakStart)) * 3600 + Minute(m_vstrDurationForBreakStart) * 60 + Second(m_vstrDurationForBreakStart)
@@ -108,7 +108,7 @@ Partial Public Class frmCMS
                                 End If
                                 lvintSectionNo = 20
 
-                                m_vstrDurationForBreakStart = ElapsedTimeMS(m_vdteDialerUserRunBrakTimeIni.ToString("hh:mm:ss"), Now.ToString("hh:mm:ss"))
+                                m_vstrDurationForBreakStart = ElapsedTimeMS(m_vdteDialerUserRunBrakTimeIni.ToString("HH:mm:ss"), Now.ToString("HH:mm:ss"))
                                 m_vlongTimeForBreakTimeStart = Abs(Hour(m_vstrDurationForBreakStart)) * 3600 + Minute(m_vstrDurationForBreakStart) * 60 + Second(m_vstrDurationForBreakStart)
 
                                 lvintSectionNo = 21
@@ -146,14 +146,14 @@ Partial Public Class frmCMS
 
                     Else
                         lvintSectionNo = 24
-                        If Now.ToString("hh:mm:ss") <= m_vdteDialerUserRunBrakTimeFin.ToString("hh:mm:ss") And m_vdteDialerUserRunBrakTimeEnabled = True Then
+                        If Now.ToString("HH:mm:ss") <= m_vdteDialerUserRunBrakTimeFin.ToString("HH:mm:ss") And m_vdteDialerUserRunBrakTimeEnabled = True Then
                             lvintSectionNo = 25
 
-                            m_vstrDurationForBreakStart = ElapsedTimeMS(m_vdteDialerUserRunBrakTimeFin.ToString("hh:mm:ss"), Now.ToString("hh:mm:ss"))
+                            m_vstrDurationForBreakStart = ElapsedTimeMS(m_vdteDialerUserRunBrakTimeFin.ToString("HH:mm:ss"), Now.ToString("HH:mm:ss"))
                             ' The seconds value is kept as text and converted to Long when passed
                             ' to UpdateAgentBreakTimeValue, which writes it to the database on
                             ' every tick of a running break.
-                            m_vstrDurationForBreakStartinseconds = getElapsedTimeInSeconds(m_vdteDialerUserRunBrakTimeFin.ToString("hh:mm:ss"), Now.ToString("hh:mm:ss"))
+                            m_vstrDurationForBreakStartinseconds = getElapsedTimeInSeconds(m_vdteDialerUserRunBrakTimeFin.ToString("HH:mm:ss"), Now.ToString("HH:mm:ss"))
 
                             m_vlongTimeForBreakTimeStart = Hour(m_vstrDurationForBreakStart) * 3600 + Minute(m_vstrDurationForBreakStart) * 60 + Second(m_vstrDurationForBreakStart)
 
@@ -181,15 +181,15 @@ Partial Public Class frmCMS
 
                 Else
                     lvintSectionNo = 30
-                    If Now.ToString("hh:mm:ss") < m_vdteDialerUserRunBrakTimeIni.ToString("hh:mm:ss") And m_vdteDialerUserRunBrakTimeEnabled = True And m_vboolDialerUserBrakTimeAlreadyRunning = False And m_vboolAgentNotifyAutoBreakTimeEnabledCampaign = True Then
+                    If Now.ToString("HH:mm:ss") < m_vdteDialerUserRunBrakTimeIni.ToString("HH:mm:ss") And m_vdteDialerUserRunBrakTimeEnabled = True And m_vboolDialerUserBrakTimeAlreadyRunning = False And m_vboolAgentNotifyAutoBreakTimeEnabledCampaign = True Then
                         lvintSectionNo = 31
-                        m_vstrDurationForBreakStart = ElapsedTimeMS(m_vdteDialerUserRunBrakTimeIni.ToString("hh:mm:ss"), Now.ToString("hh:mm:ss"))
+                        m_vstrDurationForBreakStart = ElapsedTimeMS(m_vdteDialerUserRunBrakTimeIni.ToString("HH:mm:ss"), Now.ToString("HH:mm:ss"))
                         m_vlongTimeForBreakTimeStart = Abs(Hour(m_vstrDurationForBreakStart) * 3600 + Minute(m_vstrDurationForBreakStart) * 60 + Second(m_vstrDurationForBreakStart))
 
                         lvintSectionNo = 33
                         ' The warning is shown only while the seconds to the break start are at or
-                        ' above m_vLongAgentCounterNotifyAutoBreakTimeCampaign.
-                        If m_vlongTimeForBreakTimeStart >= m_vLongAgentCounterNotifyAutoBreakTimeCampaign Then
+                        ' below m_vLongAgentCounterNotifyAutoBreakTimeCampaign.
+                        If m_vlongTimeForBreakTimeStart <= m_vLongAgentCounterNotifyAutoBreakTimeCampaign Then
 
                             lvintSectionNo = 34
                             If tlpBreakTime.Visible = False Then
@@ -213,9 +213,9 @@ Partial Public Class frmCMS
                         End If
                     Else
                         lvintSectionNo = 37
-                        If Now.ToString("hh:mm:ss") > m_vdteDialerUserRunBrakTimeFin.ToString("hh:mm:ss") And m_vdteDialerUserRunBrakTimeEnabled = True And m_vboolDialerUserBrakTimeAlreadyRunning = True Then
+                        If Now.ToString("HH:mm:ss") > m_vdteDialerUserRunBrakTimeFin.ToString("HH:mm:ss") And m_vdteDialerUserRunBrakTimeEnabled = True And m_vboolDialerUserBrakTimeAlreadyRunning = True Then
                             lvintSectionNo = 38
-                            m_vstrDurationForBreakStart = ElapsedTimeMS(m_vdteDialerUserRunBrakTimeFin.ToString("hh:mm:ss"), Now.ToString("hh:mm:ss"))
+                            m_vstrDurationForBreakStart = ElapsedTimeMS(m_vdteDialerUserRunBrakTimeFin.ToString("HH:mm:ss"), Now.ToString("HH:mm:ss"))
                             m_vlongTimeForBreakTimeStart = Hour(m_vstrDurationForBreakStart) * 3600 + Minute(m_vstrDurationForBreakStart) * 60 + Second(m_vstrDurationForBreakStart)
                             lvintSectionNo = 40
                             If tlpBreakTime.Visible = False Then
