@@ -240,6 +240,7 @@ Partial Public Class frmCMS
                             mcmd.ExecuteNonQuery()
                             sqlConncnConCallCenterDEx.Close()
                         Catch exc As Exception
+                            UpdateLog("Error 640001 " & exc.Message, CurDir.Trim & "\Logfile.txt")
                             sqlConncnConCallCenterDEx.Close()
                         End Try
                         intCurrentStep = 450
@@ -449,8 +450,8 @@ Partial Public Class frmCMS
 
             mintCurrentStep = 1
             ' The timer is off while the tick runs, so it cannot fire again mid-handler. It is
-            ' switched back on only at the ends of the Try; if anything throws, the Catch just
-            ' logs and the timer stays off.
+            ' switched back on at the ends of the Try; if anything throws, the Catch logs and
+            ' switches it back on.
             TimerIncomingCall.Enabled = False
             mintCurrentStep = 2
             If vgboolPDIncomingcallDetectedTimerStarted Then
@@ -594,6 +595,7 @@ Partial Public Class frmCMS
 
         Catch ex As Exception
             UpdateLog("Error 640001 " & ex.Message, CurDir.Trim & "\Logfile.txt")
+            TimerIncomingCall.Enabled = True
         End Try
 
 
