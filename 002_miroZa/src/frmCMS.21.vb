@@ -8,8 +8,8 @@ Partial Public Class frmCMS
     ''' <summary>
     ''' Writes one row for a rejected or missed inbound call on the line selected in cboLineSel.
     ''' A working database type of 1 calls a stored procedure over ODBC and returns. Otherwise
-    ''' the row is inserted into the local table dtLmCRcd70110 over OLE DB. Most failures are
-    ''' swallowed, so a missing row may leave no trace.
+    ''' the row is inserted into the local table dtLmCRcd70110 over OLE DB. A failed write is
+    ''' logged to Logfile.txt, and the row is then missing.
     ''' </summary>
     Public Sub SaveRecordedCallDurationRejectedMissedCall( _
                 ByVal psrcCallerId As String, _
@@ -61,7 +61,9 @@ Partial Public Class frmCMS
 
         m_vlngIDCustomerCallOrderName = lngIDCustomerCallOrderName
 
-        ' A failed lookup leaves the station and campaign ids from the previous call in place.
+        ' A failed lookup leaves the station and campaign ids at 0, the lookups' not-found value.
+        m_vlngStationUniqueID = 0
+        m_vlngCampaignUniqueID = 0
         Try
             m_vlngStationUniqueID = GetStationUniqueID(varStationOnSales.Trim)
             m_vlngCampaignUniqueID = GetCampaignUniqueID(gvarDialerCampaignSelected.Trim)
@@ -95,7 +97,7 @@ Partial Public Class frmCMS
                 ' "00:00:00".
                 m_vstrRecordingPreIncomingCallDuration(cboLineSel.SelectedIndex) = m_vstrRecordingPreIncomingCallDuration(cboLineSel.SelectedIndex).Substring(0, 8)
                 strIncDurat = ElapsedTimeMS(pdteAgentStart, pdteAgentEnd)
-                strIncDurat.Substring(0, 8)
+                strIncDurat = strIncDurat.Substring(0, 8)
             Catch ex As Exception
                 m_vstrRecordingPreIncomingCallDuration(cboLineSel.SelectedIndex) = "00:00:00"
                 strIncDurat = "00:00:00"
@@ -225,11 +227,12 @@ Partial Public Class frmCMS
                     Try
                         ' The shared connection is opened and closed around this single call,
                         ' so it must be closed on entry. An already-open connection makes Open
-                        ' throw, and the row is then skipped without any log entry.
+                        ' throw, and the row is then skipped with the error logged.
                         ModuloConexion.sqlConncnConCallCenterDEx.Open()
                         OdbcComm1.ExecuteNonQuery()
                         ModuloConexion.sqlConncnConCallCenterDEx.Close()
                     Catch ex As Exception
+                        UpdateLog("Error 640001 " & ex.Message, CurDir.Trim & "\Logfile.txt")
                         ModuloConexion.sqlConncnConCallCenterDEx.Close()
                     End Try
                     intDatabaseType = 450
@@ -339,9 +342,10 @@ Partial Public Class frmCMS
                 sqlString = "Insert into dtLmCRcd70110 ( " & vStrFldName & " )  values (" & vStrFldVal & ")"
                 Try
                     ' Each call replaces the shared OLE DB connection object with a new one.
-                    ' If creation fails, the row is skipped with no log entry.
+                    ' If creation fails, the row is skipped with the error logged.
                     ModuloConexion.OledbConnEvviTix3 = New OleDb.OleDbConnection(gStrConnectionStringDB1)
                 Catch ex As Exception
+                    UpdateLog("Error 640001 " & ex.Message, CurDir.Trim & "\Logfile.txt")
                     Exit Sub
                 End Try
 
@@ -359,11 +363,12 @@ Partial Public Class frmCMS
                     cmdDb1.ExecuteNonQuery()
                     ModuloConexion.OledbConnEvviTix3.Close()
                 Catch ex As Exception
+                    UpdateLog("Error 640001 " & ex.Message, CurDir.Trim & "\Logfile.txt")
                     ModuloConexion.OledbConnEvviTix3.Close()
                 End Try
 
             Catch exc As Exception
-
+                Throw
             End Try
         Catch ex As Exception
             ' Only errors that escape the inner handlers reach the log. A failure on the lines
@@ -457,9 +462,9 @@ Partial Public Class frmCMS
                 End If
             End If
 
-            ' "hhmmss" uses a 12-hour clock, so 13:05:09 and 01:05:09 both give "010509". Now
-            ' is read again here, apart from the folder date.
-            vStrEdFileNameRecordwaveOnInBoundCall(srpoiLine) = varPathDir(srpoiLine) & "\" & varClientToRecord(srpoiLine).Trim & Now.ToString("hhmmss")
+            ' "HHmmss" uses a 24-hour clock, so 13:05:09 gives "130509" and 01:05:09 gives
+            ' "010509". Now is read again here, apart from the folder date.
+            vStrEdFileNameRecordwaveOnInBoundCall(srpoiLine) = varPathDir(srpoiLine) & "\" & varClientToRecord(srpoiLine).Trim & Now.ToString("HHmmss")
 
         Catch exrp As Exception
             UpdateLog("Error 650001 " & exrp.Message, CurDir.Trim & "\Logfile.txt")
