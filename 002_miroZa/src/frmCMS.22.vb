@@ -33,6 +33,8 @@ Partial Public Class frmCMS
         ScmddtmcnEvviTixPR2_INF = ""
         ScmddtmcnEvviTixPR2_INF1 = ""
 
+        varlongDuration = DateDiff(DateInterval.Second, udcTimeStart, udcTimeEnd)
+
         ' The running total is updated before the average and before both the stored-procedure and
         ' text-SQL writes. All of them use the new total.
         vcntPredictiveDialerTotalDurationCallConnected = vcntPredictiveDialerTotalDurationCallConnected + varlongDuration
@@ -76,6 +78,7 @@ Partial Public Class frmCMS
                         sqlConncnConEvviTix.Close()
                     Catch ex3 As Exception
                         sqlConncnConEvviTix.Close()
+                        Throw
                     End Try
 
                     If varmboolStationHostNamefound Then
@@ -154,6 +157,7 @@ Partial Public Class frmCMS
                             sqlConncnConCallCenterDEx.Close()
                         Catch ex2 As Exception
                             sqlConncnConCallCenterDEx.Close()
+                            Throw
                         End Try
                     Else
 
@@ -223,6 +227,7 @@ Partial Public Class frmCMS
                             sqlConncnConCallCenterDEx.Close()
                         Catch ex2 As Exception
                             sqlConncnConCallCenterDEx.Close()
+                            Throw
                         End Try
                     End If
 
@@ -258,6 +263,7 @@ Partial Public Class frmCMS
                     rsdtmcnEvviTixPR1_INF.Close()
                 Catch ex3 As Exception
                     OledbConnEvviTix1.Close()
+                    Throw
                 End Try
 
                 Dim Msql1 = ""
@@ -350,6 +356,7 @@ Partial Public Class frmCMS
                         OledbConnEvviTix3.Close()
                     Catch ex2 As Exception
                         OledbConnEvviTix3.Close()
+                        Throw
                     End Try
                 Else
                     If Strings.Left(Msql1.Trim, 1) = "," Then
@@ -380,12 +387,13 @@ Partial Public Class frmCMS
                         OledbConnEvviTix3.Close()
                     Catch ex2 As Exception
                         OledbConnEvviTix3.Close()
+                        Throw
                     End Try
                 End If
 
             Catch ex4 As Exception
-                ' Any failure in the body ends the method here without a log entry.
-                Exit Sub
+                ' Any failure in the body is passed to the handler below, which logs it.
+                Throw
             End Try
         Catch ex As Exception
             UpdateLog("Error 650005 " & ex.Message, CurDir.Trim & "\Logfile.txt")
@@ -448,15 +456,14 @@ Partial Public Class frmCMS
             End If
 
             ' The timer is paused while the tick runs and resumed on the last line of the Try. An
-            ' exception skips the resume, so the timer stays stopped. The early exit above happens
+            ' exception resumes it in the Catch instead. The early exit above happens
             ' before the pause, so the timer keeps ticking while the campaign has wrap-up
             ' disabled.
             TimerWrapup.Enabled = False
 
             If m_vboolAgentWrapupTimeOn Then
-                ' "hh" is the 12-hour clock, and the date is dropped. Start and now are therefore
-                ' compared only as times of day, without AM/PM.
-                m_vstrDurationForWrapupTimeStart = ElapsedTimeMS(CDate(m_vdteWrapupTimeStart.ToString("hh:mm:ss")), CDate(Now().ToString("hh:mm:ss")))
+                ' Start and now are compared as full date and time values.
+                m_vstrDurationForWrapupTimeStart = ElapsedTimeMS(m_vdteWrapupTimeStart, Now())
                 ' This converts the elapsed text to seconds. For example, 00:02:05 gives 0*3600 +
                 ' 2*60 + 5 = 125. m_vlongAgentWrapupTime is compared against this value in
                 ' seconds.
@@ -506,6 +513,7 @@ Partial Public Class frmCMS
 
         Catch ex2 As Exception
             UpdateLog("Error 210005 " & ex2.Message, CurDir.Trim & "\Logfile.txt")
+            TimerWrapup.Enabled = True
         End Try
 
     End Sub
