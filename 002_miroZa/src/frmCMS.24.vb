@@ -96,12 +96,14 @@ Partial Public Class frmCMS
                 Catch ex3 As Exception
 
                     sqlConncnConEvviTixStatus.Close()
+                    WriteLogFilesACD("logcall.log", "Error 1002, SaveLastNumberDialed lookup: " & ex3.Message.ToString)
+                    Exit Sub
 
                 End Try
 
 
-                ' If the lookup threw, for example because the connection failed, boolsqlReader is
-                ' still False. A failed lookup therefore falls through to the insert procedure.
+                ' If the lookup threw, for example because the connection failed, the method has
+                ' already returned, so only a completed lookup reaches the choice below.
                 If boolsqlReader = True Then
 
                     sqlStringAuxSql = "{call spUpdateSQLLstNmbrDlddtDlLstD94001 (?,?,?,?,?,?,?,?,?,?,?,?)}"
@@ -167,6 +169,8 @@ Partial Public Class frmCMS
                     Catch ex3 As Exception
 
                         sqlConncnConCallCenterDEx.Close()
+                        WriteLogFilesACD("logcall.log", "Error 1002, SaveLastNumberDialed update: " & ex3.Message.ToString)
+                        Exit Sub
 
                     End Try
 
@@ -225,6 +229,8 @@ Partial Public Class frmCMS
                     Catch ex3 As Exception
 
                         sqlConncnConCallCenterDEx.Close()
+                        WriteLogFilesACD("logcall.log", "Error 1002, SaveLastNumberDialed insert: " & ex3.Message.ToString)
+                        Exit Sub
 
                     End Try
 
@@ -279,6 +285,8 @@ Partial Public Class frmCMS
                 Catch ex3 As Exception
 
                     OledbConnEvviTix4.Close()
+                    WriteLogFilesACD("logcall.log", "Error 1002, SaveLastNumberDialed lookup: " & ex3.Message.ToString)
+                    Exit Sub
 
                 End Try
 
@@ -338,6 +346,8 @@ Partial Public Class frmCMS
                     Catch ex3 As Exception
 
                         OledbConnEvviTix3.Close()
+                        WriteLogFilesACD("logcall.log", "Error 1002, SaveLastNumberDialed update: " & ex3.Message.ToString)
+                        Exit Sub
 
                     End Try
 
@@ -422,6 +432,8 @@ Partial Public Class frmCMS
                     Catch ex3 As Exception
 
                         OledbConnEvviTix3.Close()
+                        WriteLogFilesACD("logcall.log", "Error 1002, SaveLastNumberDialed insert: " & ex3.Message.ToString)
+                        Exit Sub
 
                     End Try
 
@@ -429,8 +441,8 @@ Partial Public Class frmCMS
 
             End If
 
-            ' This runs even when the database write failed inside one of the inner Try blocks,
-            ' because those errors are swallowed. It is skipped only on the Exit Sub paths.
+            ' This runs only after the lookup and the write have completed. It is skipped on the
+            ' Exit Sub paths, which include a failed lookup or write.
             vstrtxtLastNumberDialed = sldNumberIndex
 
         Catch ex As Exception
