@@ -153,8 +153,8 @@ Partial Public Class frmCMS
                     vStartDate = pDateStartQ
                 End If
                 Err_number = 7
-                ' For Hours and Days, the header offset i - 1 with i from 1 names the same
-                ' periods that the data loops reach with offset i and i from 0.
+                ' The header offset i - 1 with i from 1 names the same periods that the data
+                ' loops reach with offset i and i from 0.
                 For i = 1 To RangeValue
                     Select Case pDateRangeType.Trim
                         Case "Hours"
@@ -227,7 +227,7 @@ Partial Public Class frmCMS
                 Else
                     RangeValue = 1
                     vStartDate = pDateStartQ
-                    vStart_Str_DateTime = pTimeStartQ.ToString("MMM dd")
+                    vStart_Str_DateTime = pDateStartQ.ToString("MMM dd")
 
                     Err_number = 16
                     ListView2.View = View.Details
@@ -296,17 +296,17 @@ Partial Public Class frmCMS
                             DateTime1 = DateAdd("d", i, vStartDate)
                             DateTime2 = DateTime1
                         Case "Weekly"
-                            DateTime1 = DateAdd("ww", i - 1, vStartDate)
-                            DateTime2 = DateAdd("ww", i, vStartDate)
+                            DateTime1 = DateAdd("ww", i, vStartDate)
+                            DateTime2 = DateAdd("ww", i + 1, vStartDate)
                             ' Same one-day shift as in the header loop, so each weekly range
                             ' starts the day after the previous one ends.
                             vStartDate = vStartDate.AddDays(1)
                         Case "Monthly"
-                            DateTime1 = DateAdd("m", i - 1, vStartDate)
-                            DateTime2 = DateAdd("m", i, vStartDate)
+                            DateTime1 = DateAdd("m", i, vStartDate)
+                            DateTime2 = DateAdd("m", i + 1, vStartDate)
                         Case "Yearly"
-                            DateTime1 = DateAdd("yyyy", i - 1, vStartDate)
-                            DateTime2 = DateAdd("yyyy", i, vStartDate)
+                            DateTime1 = DateAdd("yyyy", i, vStartDate)
+                            DateTime2 = DateAdd("yyyy", i + 1, vStartDate)
                     End Select
 
                     'ACD offered calls 
@@ -444,15 +444,15 @@ Partial Public Class frmCMS
                                 DateTime1 = DateAdd("d", i, vStartDate)
                                 DateTime2 = DateTime1
                             Case "Weekly"
-                                DateTime1 = DateAdd("ww", i - 1, vStartDate)
-                                DateTime2 = DateAdd("ww", i, vStartDate)
+                                DateTime1 = DateAdd("ww", i, vStartDate)
+                                DateTime2 = DateAdd("ww", i + 1, vStartDate)
                                 vStartDate = vStartDate.AddDays(1)
                             Case "Monthly"
-                                DateTime1 = DateAdd("m", i - 1, vStartDate)
-                                DateTime2 = DateAdd("m", i, vStartDate)
+                                DateTime1 = DateAdd("m", i, vStartDate)
+                                DateTime2 = DateAdd("m", i + 1, vStartDate)
                             Case "Yearly"
-                                DateTime1 = DateAdd("yyyy", i - 1, vStartDate)
-                                DateTime2 = DateAdd("yyyy", i, vStartDate)
+                                DateTime1 = DateAdd("yyyy", i, vStartDate)
+                                DateTime2 = DateAdd("yyyy", i + 1, vStartDate)
                         End Select
 
                         'ACD
@@ -578,20 +578,20 @@ Partial Public Class frmCMS
                             DateTime1 = DateAdd("d", i, vStartDate)
                             DateTime2 = DateTime1
                         Case "Weekly"
-                            DateTime1 = DateAdd("ww", i - 1, vStartDate)
-                            DateTime2 = DateAdd("ww", i, vStartDate)
+                            DateTime1 = DateAdd("ww", i, vStartDate)
+                            DateTime2 = DateAdd("ww", i + 1, vStartDate)
                             vStartDate = vStartDate.AddDays(1)
                         Case "Monthly"
-                            DateTime1 = DateAdd("m", i - 1, vStartDate)
-                            DateTime2 = DateAdd("m", i, vStartDate)
+                            DateTime1 = DateAdd("m", i, vStartDate)
+                            DateTime2 = DateAdd("m", i + 1, vStartDate)
                         Case "Yearly"
-                            DateTime1 = DateAdd("yyyy", i - 1, vStartDate)
-                            DateTime2 = DateAdd("yyyy", i, vStartDate)
+                            DateTime1 = DateAdd("yyyy", i, vStartDate)
+                            DateTime2 = DateAdd("yyyy", i + 1, vStartDate)
                     End Select
 
                     vTmpLongColumnValue = FindQueueStatisticValueDateUnAnswered(DateTime1, DateTime2, DateTime1, "DISCONNECTED", _
                                                                             "ADBANDONED", "TRANSFERED", "OFFERED", ManualDialing, vQueue.Trim, distinctCounter)
-                    dblResultsVDN = FindQueueStatisticValueDate(DateTime1, DateTime1, DateTime1, "", ManualDialing, vQueue.Trim, distinctCounter)
+                    dblResultsVDN = FindQueueStatisticValueDate(DateTime1, DateTime2, DateTime1, "", ManualDialing, vQueue.Trim, distinctCounter)
 
                     ' No offered calls gives a divisor of 1, so the cell shows the unanswered
                     ' count times 100 rather than Infinity or NaN, which the Long total could
@@ -733,15 +733,15 @@ Partial Public Class frmCMS
                             DateTime1 = DateAdd("d", i, vStartDate)
                             DateTime2 = DateTime1
                         Case "Weekly"
-                            DateTime1 = DateAdd("ww", i - 1, vStartDate)
-                            DateTime2 = DateAdd("ww", i, vStartDate)
+                            DateTime1 = DateAdd("ww", i, vStartDate)
+                            DateTime2 = DateAdd("ww", i + 1, vStartDate)
                             vStartDate = vStartDate.AddDays(1)
                         Case "Monthly"
-                            DateTime1 = DateAdd("m", i - 1, vStartDate)
-                            DateTime2 = DateAdd("m", i, vStartDate)
+                            DateTime1 = DateAdd("m", i, vStartDate)
+                            DateTime2 = DateAdd("m", i + 1, vStartDate)
                         Case "Yearly"
-                            DateTime1 = DateAdd("yyyy", i - 1, vStartDate)
-                            DateTime2 = DateAdd("yyyy", i, vStartDate)
+                            DateTime1 = DateAdd("yyyy", i, vStartDate)
+                            DateTime2 = DateAdd("yyyy", i + 1, vStartDate)
                     End Select
 
                     ' dblVDNAnsweredByOffered holds the overall unanswered count and goes into
@@ -911,15 +911,15 @@ Partial Public Class frmCMS
                             DateTime1 = DateAdd("d", i, vStartDate)
                             DateTime2 = DateTime1
                         Case "Weekly"
-                            DateTime1 = DateAdd("ww", i - 1, vStartDate)
-                            DateTime2 = DateAdd("ww", i, vStartDate)
+                            DateTime1 = DateAdd("ww", i, vStartDate)
+                            DateTime2 = DateAdd("ww", i + 1, vStartDate)
                             vStartDate = vStartDate.AddDays(1)
                         Case "Monthly"
-                            DateTime1 = DateAdd("m", i - 1, vStartDate)
-                            DateTime2 = DateAdd("m", i, vStartDate)
+                            DateTime1 = DateAdd("m", i, vStartDate)
+                            DateTime2 = DateAdd("m", i + 1, vStartDate)
                         Case "Yearly"
-                            DateTime1 = DateAdd("yyyy", i - 1, vStartDate)
-                            DateTime2 = DateAdd("yyyy", i, vStartDate)
+                            DateTime1 = DateAdd("yyyy", i, vStartDate)
+                            DateTime2 = DateAdd("yyyy", i + 1, vStartDate)
                     End Select
 
                     Err_number = 1325
@@ -933,7 +933,7 @@ Partial Public Class frmCMS
                     TheTime = String.Format(Str(Int(Int(dblTotAvgTalkLevel / (60 * 60)) Mod 24)), "00").Trim.PadLeft(2, "0"c) & ":" & String.Format(Str(Int(Int(dblTotAvgTalkLevel / 60) Mod 60)), "00").Trim.PadLeft(2, "0"c) & ":" & String.Format(Str(Int(dblTotAvgTalkLevel Mod 60)), "00").Trim.PadLeft(2, "0"c)
 
                     Err_number = 127
-                    vTotTime = vTotTime + vTmpLongTotalACD
+                    vTotTime = vTotTime + dblTotAvgTalkLevel
                     Err_number = 127
                     vLine = vLine & ";" & TheTime
                     ' In this branch the cell shows the raw seconds followed by " s". The
@@ -965,7 +965,7 @@ Partial Public Class frmCMS
                         TheTime = String.Format(Str(Int(Int(dblTotAvgTalkLevel / (60 * 60)) Mod 24)), "00").Trim.PadLeft(2, "0"c) & ":" & String.Format(Str(Int(Int(dblTotAvgTalkLevel / 60) Mod 60)), "00").Trim.PadLeft(2, "0"c) & ":" & String.Format(Str(Int(dblTotAvgTalkLevel Mod 60)), "00").Trim.PadLeft(2, "0"c)
 
                         Err_number = 126
-                        vTotTime = vTotTime + vTmpLongTotalACD
+                        vTotTime = vTotTime + dblTotAvgTalkLevel
                         Err_number = 127
                         vLine = vLine & ";" & TheTime
                         lstTAvgTalkType.SubItems.Add(TheTime.ToString.Trim)
@@ -994,7 +994,7 @@ Partial Public Class frmCMS
             Err_number = 132
             'average total
 
-            TheTime = Format(Str(Int(Int(vTotTime / (60 * 60)) Mod 24)), "00") & ":" & Format(Str(Int(Int(vTotTime / 60) Mod 60)), "00") & ":" & Format(Str(Int(vTotTime Mod 60)), "00")
+            TheTime = Format(Int(Int(vTotTime / (60 * 60)) Mod 24), "00") & ":" & Format(Int(Int(vTotTime / 60) Mod 60), "00") & ":" & Format(Int(vTotTime Mod 60), "00")
 
             vLine = vLine & ";" & TheTime
             lstTAvgTalkType.SubItems.Add(TheTime.Trim)
@@ -1029,15 +1029,15 @@ Partial Public Class frmCMS
                             DateTime1 = DateAdd("d", i, vStartDate)
                             DateTime2 = DateTime1
                         Case "Weekly"
-                            DateTime1 = DateAdd("ww", i - 1, vStartDate)
-                            DateTime2 = DateAdd("ww", i, vStartDate)
+                            DateTime1 = DateAdd("ww", i, vStartDate)
+                            DateTime2 = DateAdd("ww", i + 1, vStartDate)
                             vStartDate = vStartDate.AddDays(1)
                         Case "Monthly"
-                            DateTime1 = DateAdd("m", i - 1, vStartDate)
-                            DateTime2 = DateAdd("m", i, vStartDate)
+                            DateTime1 = DateAdd("m", i, vStartDate)
+                            DateTime2 = DateAdd("m", i + 1, vStartDate)
                         Case "Yearly"
-                            DateTime1 = DateAdd("yyyy", i - 1, vStartDate)
-                            DateTime2 = DateAdd("yyyy", i, vStartDate)
+                            DateTime1 = DateAdd("yyyy", i, vStartDate)
+                            DateTime2 = DateAdd("yyyy", i + 1, vStartDate)
                     End Select
 
                     ' Hang-ups are shown as a plain count per period, not as a percentage.
@@ -1090,13 +1090,14 @@ Partial Public Class frmCMS
                     DateTime1 = (pDateStartQ.ToString("yyyy/MM/dd"))
 
                     vTmpLongColumnValue = FindQueueStatisticCallHangupDate(DateTime1, DateTime1, "HANG UP", ManualDialing, vQueue.Trim, distinctCounter)
+                    vTotalACD = vTotalACD + vTmpLongColumnValue
 
                     lstVStatus.SubItems.Add(Math.Round(CDec(vTmpLongColumnValue), 2).ToString.Trim)
                 End If
 
             End If
 
-            lstVStatus.SubItems.Add(Math.Round(CDec(vTmpLongColumnValue), 2).ToString.Trim)
+            lstVStatus.SubItems.Add(Math.Round(CDec(vTotalACD), 2).ToString.Trim)
 
             ' The hang-up row is red whatever its values.
             lstVStatus.SubItems(0).ForeColor = Color.Red
