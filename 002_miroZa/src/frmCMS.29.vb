@@ -74,8 +74,8 @@ Partial Public Class frmCMS
             ' other type works by sending dial strings.
             If EvviTixVariables.m_vintTypeSystemMonitoringPropietaryAsterisk = 1 Then
                 ' A true MonOn means monitoring is already on for this host. The Else branch then
-                ' exits before any flag is written, so the label stays "Connecting" and the Start
-                ' button stays disabled.
+                ' exits before any flag is written, after resetting the label and enabling the
+                ' Start button again.
                 Dim tmpBolMonitoringOn As Boolean = FindIdFieldValueVariantAnyTable("hstnm", vstrHostName.Trim, "MonOn", "dtLmInfo70102", 0)
                 If tmpBolMonitoringOn = False Then
                     ' The selected phone is muted before the flags are set. MnProt is cleared
@@ -99,6 +99,8 @@ Partial Public Class frmCMS
                     tmpIntError = 15
                     tmpIntError = 16
                     tmpIntError = 17
+                    lblDisplayInfo.Text = "Already monitored"
+                    tstbtnStartSession.Enabled = True
                     Exit Sub
                 End If
 
@@ -177,9 +179,12 @@ Partial Public Class frmCMS
 
 
         Catch ex As Exception
-
+            lblDisplayInfo.Text = "Not connected"
+            tstbtnStartSession.Enabled = True
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
+            Exit Sub
         End Try
-        ' Reached on every path except the early exit for a host that is already being monitored.
+        ' Reached on every path except an error and the early exit for a host that is already being monitored.
         lblDisplayInfo.Text = "Connected"
     End Sub
 
@@ -261,6 +266,8 @@ Partial Public Class frmCMS
 
             End If
         Catch ex As Exception
+            UpdateLog("Error 2901001 " + tmpIntError.ToString + " " + ex.Message, CurDir.Trim + "\Logfile.txt")
+            MsgBox("The call could not be taken: " + ex.Message, MsgBoxStyle.Critical)
         End Try
 
     End Sub
@@ -567,9 +574,8 @@ ExitFunction:
     ''' Exports the supervision grid to a new workbook in a folder the user picks.
     ''' </summary>
     Private Sub tstBtnExportQualityViewer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tstBtnExportQualityViewer.Click
-        ' hh is the 12-hour clock, so 14:05:09 appears as 020509 in the time part of the name.
-        Dim fileName As String = "srpt" + Now.ToString("yyyyMMddhhmmss") + ".xlsx"
-        Dim exp_objectApp As New Microsoft.Office.Interop.Excel.ApplicationClass
+        Dim fileName As String = "srpt" + Now.ToString("yyyyMMddHHmmss") + ".xlsx"
+        Dim exp_objectApp As Microsoft.Office.Interop.Excel.ApplicationClass
         Dim exp_objectBook As Microsoft.Office.Interop.Excel.Workbook
         Dim exp_objectSheet As Microsoft.Office.Interop.Excel.Worksheet
         Dim exp_misvalue As Object = System.Reflection.Missing.Value
@@ -594,6 +600,11 @@ ExitFunction:
                 tmpRootFolder = mensajeFolder.RootFolder
 
             Else
+                exp_objectBook.Close(False)
+                exp_objectApp.Quit()
+                System.Runtime.InteropServices.Marshal.ReleaseComObject(exp_objectApp)
+                System.Runtime.InteropServices.Marshal.ReleaseComObject(exp_objectBook)
+                System.Runtime.InteropServices.Marshal.ReleaseComObject(exp_objectSheet)
                 Exit Sub
             End If
 
@@ -634,8 +645,12 @@ ExitFunction:
                 tmpRowY = tmpRowY + 1
             Loop
 
-            exp_objectSheet.SaveAs(tmpStrPath + "\" + fileName)
-            exp_objectBook.Close()
+            Try
+                exp_objectSheet.SaveAs(tmpStrPath + "\" + fileName)
+            Catch ex As Exception
+                MsgBox(ex.Message, MsgBoxStyle.Critical)
+            End Try
+            exp_objectBook.Close(False)
             exp_objectApp.Quit()
 
             System.Runtime.InteropServices.Marshal.ReleaseComObject(exp_objectApp)
