@@ -744,7 +744,7 @@ Partial Class frmCMS
         'FeaturesAndFunctionsToolStripMenuItem
         '
         Me.FeaturesAndFunctionsToolStripMenuItem.Name = "FeaturesAndFunctionsToolStripMenuItem"
-        Me.FeaturesAndFunctionsToolStripMenuItem.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.F5), System.Windows.Forms.Keys)
+        Me.FeaturesAndFunctionsToolStripMenuItem.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.F9), System.Windows.Forms.Keys)
         Me.FeaturesAndFunctionsToolStripMenuItem.Size = New System.Drawing.Size(242, 22)
         Me.FeaturesAndFunctionsToolStripMenuItem.Text = "Features and Functions"
         '
