@@ -342,7 +342,7 @@ Partial Public Class frmCMS
             Exit Sub
         End If
 
-        If vstrVoIpSIPDomainServer = "" Then
+        If vstrVoIpSIPDomainServer = "" AndAlso vstrVoIpSIPProxyServer.Trim = "" Then
             MsgBox("Please enter the SIP proxy address or URI.")
             Exit Sub
         End If
