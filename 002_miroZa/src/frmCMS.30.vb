@@ -24,8 +24,7 @@ Partial Public Class frmCMS
         Dim vobjMissing2 As Object    'Una veriable Missing.Value que usaremos al momento de Guardar la hoja
         ' The name carries the current time to the second, so exports made in different seconds
         ' land in different files.
-        vstrFile = "Qsrpt" & Microsoft.VisualBasic.Now.ToString("yyyyMMddhhmmss") & ".xlsx"  'Aqui en la variable que desarrollamos arriba le ponemos el nombre que llevara la hoja
-        Dim vobjExcelOther As New Microsoft.Office.Interop.Excel.Application
+        vstrFile = "Qsrpt" & Microsoft.VisualBasic.Now.ToString("yyyyMMddHHmmss") & ".xlsx"  'Aqui en la variable que desarrollamos arriba le ponemos el nombre que llevara la hoja
         'Ruta de salida de archivo exportado
         vobjMissing2 = System.Reflection.Missing.Value 'Asignamos a la variable Missing.value el tipo Missing
         vintCol = 0 'Ponemos las variables enteras en 0 (CERO)
@@ -50,6 +49,11 @@ Partial Public Class frmCMS
                 pathDest = fbd.SelectedPath
                 rutafolder = fbd.RootFolder
             ElseIf (vdlgResult = DialogResult.Cancel) Then
+                vobjBookExcelBook.Close(False, System.Reflection.Missing.Value, System.Reflection.Missing.Value)
+                vobjExcelApp.Quit()
+                System.Runtime.InteropServices.Marshal.ReleaseComObject(vobjExcelApp)
+                System.Runtime.InteropServices.Marshal.ReleaseComObject(vobjBookExcelBook)
+                System.Runtime.InteropServices.Marshal.ReleaseComObject(vobjWorksheet)
                 Exit Sub
 
             End If
@@ -85,10 +89,14 @@ Partial Public Class frmCMS
                 Catch ex As Exception
                 End Try
             Next
-            ' SaveAs saves the whole workbook. Because it runs before Close, the book has no
-            ' unsaved changes when Close is called with Missing arguments.
-            vobjWorksheet.SaveAs(pathDest & "\" & vstrFile) 'Guardamos el archivo
-            vobjBookExcelBook.Close(System.Reflection.Missing.Value, System.Reflection.Missing.Value, System.Reflection.Missing.Value) 'Cerramos el libro
+            ' SaveAs saves the whole workbook. A failed save is shown; either way the book is
+            ' then closed without saving again.
+            Try
+                vobjWorksheet.SaveAs(pathDest & "\" & vstrFile) 'Guardamos el archivo
+            Catch ex As Exception
+                MessageBox.Show("Error: Exportando Excel :" & ex.Message)
+            End Try
+            vobjBookExcelBook.Close(False, System.Reflection.Missing.Value, System.Reflection.Missing.Value) 'Cerramos el libro
             vobjExcelApp.Quit() 'Cerramos la hoja
             ' Each COM reference is released so the Excel process is not held open by this form.
             System.Runtime.InteropServices.Marshal.ReleaseComObject(vobjExcelApp) 'Liberamos el objeto
@@ -418,9 +426,6 @@ Partial Public Class frmCMS
 
         If Not (psqlType = 1) And pSqlQuery.Trim = "" Then
             Try
-                ' This message box blocks until it is dismissed, each time the default procedure
-                ' is used.
-                MsgBox(" start Paremeters update ")
                 Dim pmtName As OdbcParameter = vcmd.Parameters.Add("@tblName", OdbcType.NVarChar, 128)
                 pmtName.Value = psqlTable.Trim
                 pmtName = vcmd.Parameters.Add("@tblOrder", OdbcType.NVarChar, 100)
