@@ -724,23 +724,27 @@ Partial Public Class frmCMS
                                     txtCPInfo45LOFOrderAddress.Text = ""
                                 End If
                                 If Not String.IsNullOrEmpty(myReaderGetOrd.Item("addr").ToString()) Then
-                                    txtCPInfo45LOFOrderAddress.Text = myReaderGetOrd.Item("addr").ToString().Trim()
+                                    txtCPInfo45LOFOrderAddress.Text = (txtCPInfo45LOFOrderAddress.Text.Trim() & " " & myReaderGetOrd.Item("addr").ToString().Trim()).Trim()
                                 Else
-                                    txtCPInfo45LOFOrderAddress.Text = ""
+                                    txtCPInfo45LOFOrderAddress.Text = txtCPInfo45LOFOrderAddress.Text.Trim()
                                 End If
                                 If Not String.IsNullOrEmpty(myReaderGetOrd.Item("cty").ToString()) Then
-                                    txtCPInfo45LOFOrderAddress.Text = myReaderGetOrd.Item("cty").ToString().Trim()
+                                    txtCPInfo45LOFOrderAddress.Text = (txtCPInfo45LOFOrderAddress.Text.Trim() & " " & myReaderGetOrd.Item("cty").ToString().Trim()).Trim()
                                 Else
-                                    txtCPInfo45LOFOrderAddress.Text = ""
+                                    txtCPInfo45LOFOrderAddress.Text = txtCPInfo45LOFOrderAddress.Text.Trim()
                                 End If
                                 If Not String.IsNullOrEmpty(myReaderGetOrd.Item("st").ToString()) Then
-                                    txtCPInfo45LOFOrderAddress.Text = myReaderGetOrd.Item("st").ToString().Trim()
+                                    txtCPInfo45LOFOrderAddress.Text = (txtCPInfo45LOFOrderAddress.Text.Trim() & " " & myReaderGetOrd.Item("st").ToString().Trim()).Trim()
                                 Else
-                                    txtCPInfo45LOFOrderAddress.Text = ""
+                                    txtCPInfo45LOFOrderAddress.Text = txtCPInfo45LOFOrderAddress.Text.Trim()
                                 End If
                                 txtCPInfo53LOFPaymentType.Text = ""
                                 If Not String.IsNullOrEmpty(myReaderGetOrd.Item("PymtTp").ToString()) Then
                                     vPeymentType = myReaderGetOrd.Item("PymtTp").ToString().Trim()
+                                    Select Case vPeymentType
+                                        Case 0 : txtCPInfo53LOFPaymentType.Text = "CreditCard"
+                                        Case 1 : txtCPInfo53LOFPaymentType.Text = "C.O.D"
+                                    End Select
                                 End If
 
                                 ' The approval number comes from CrdOrdCfrmNo here, not from
