@@ -35,7 +35,7 @@ Partial Public Class frmCMS
         vintid = 0
         Dim vintRecords As Long = 0
         lstCloseProgress.Items.Add("Processing...")
-        lstCloseProgress.Top = lstCloseProgress.SelectedIndex
+        lstCloseProgress.TopIndex = lstCloseProgress.Items.Count - 1
         Try
             ' With any other database type the step adds only the "Processing..." line. No count
             ' is listed and the check box stays unchecked.
@@ -158,7 +158,7 @@ Partial Public Class frmCMS
                     Exit Sub
                 End Try
                 lstCloseProgress.Items.Add("Queue records: " & vintRecords.ToString.Trim)
-                lstCloseProgress.Top = lstCloseProgress.SelectedIndex
+                lstCloseProgress.TopIndex = lstCloseProgress.Items.Count - 1
                 ' Reached only when the source loop ends without an exception. An unchecked box
                 ' therefore means this step did not complete.
                 chkCloseQueueClls.Checked = True
@@ -199,7 +199,7 @@ Partial Public Class frmCMS
         vintid = 0
         Dim vintRecords As Long = 0
         lstCloseProgress.Items.Add("Processing...")
-        lstCloseProgress.Top = lstCloseProgress.SelectedIndex
+        lstCloseProgress.TopIndex = lstCloseProgress.Items.Count - 1
 
         Try
             If EvviTixVariables.m_gvintWorkingDatabaseType_SQLServer_Access = 1 Then
@@ -261,6 +261,7 @@ Partial Public Class frmCMS
                                         paramID.Value = vintid
 
                                     Catch ex As Exception
+                                        ModuloConexion.sqlConncnConEvviTix5Qry.Close()
                                         MsgBox("Error #400452 " & Err.Description & ". Please contact your system manager.")
                                         System.Windows.Forms.Cursor.Current = Cursors.Default
                                         tlpSplashLoading.Visible = False
@@ -284,6 +285,7 @@ Partial Public Class frmCMS
                                         ModuloConexion.sqlConncnConEvviTix5Close.Close()
                                     Catch ep As Exception
                                         ModuloConexion.sqlConncnConEvviTix5Close.Close()
+                                        ModuloConexion.sqlConncnConEvviTix5Qry.Close()
                                         MsgBox("Error #400453 " & Err.Description & ". Please contact your system manager.")
                                         System.Windows.Forms.Cursor.Current = Cursors.Default
                                         tlpSplashLoading.Visible = False
@@ -307,7 +309,7 @@ Partial Public Class frmCMS
                 vintstep = 453
 
                 lstCloseProgress.Items.Add("Sales header records: " & vintRecords.ToString.Trim)
-                lstCloseProgress.Top = lstCloseProgress.SelectedIndex
+                lstCloseProgress.TopIndex = lstCloseProgress.Items.Count - 1
                 ' Set only when every header row was read without an exit, so it marks a finished
                 ' header step.
                 chkCloseSalesHeaders.Checked = True
@@ -350,7 +352,7 @@ Partial Public Class frmCMS
         Dim vintRecords As Long = 0
         vintstep = 8
         lstCloseProgress.Items.Add("Processing...")
-        lstCloseProgress.Top = lstCloseProgress.SelectedIndex
+        lstCloseProgress.TopIndex = lstCloseProgress.Items.Count - 1
         vintstep = 9
         Try
             If EvviTixVariables.m_gvintWorkingDatabaseType_SQLServer_Access = 1 Then
@@ -418,6 +420,7 @@ Partial Public Class frmCMS
                                         paramID.Value = vintid
                                         vintstep = 21
                                     Catch ex As Exception
+                                        ModuloConexion.sqlConncnConEvviTix6Qry.Close()
                                         MsgBox("Error #400464 " & Err.Description & ". Please contact your system manager. " & vintstep)
                                         System.Windows.Forms.Cursor.Current = Cursors.Default
                                         tlpSplashLoading.Visible = False
@@ -442,6 +445,7 @@ Partial Public Class frmCMS
                                         ModuloConexion.sqlConncnConEvviTix6Close.Close()
                                     Catch ep As Exception
                                         ModuloConexion.sqlConncnConEvviTix6Close.Close()
+                                        ModuloConexion.sqlConncnConEvviTix6Qry.Close()
                                         MsgBox("Error #400467 " & Err.Description & ". Please contact your system manager. " & vintstep)
                                         System.Windows.Forms.Cursor.Current = Cursors.Default
                                         tlpSplashLoading.Visible = False
@@ -469,7 +473,7 @@ Partial Public Class frmCMS
                 End Try
                 vintstep = 33
                 lstCloseProgress.Items.Add("Sales details records: " & vintRecords.ToString.Trim)
-                lstCloseProgress.Top = lstCloseProgress.SelectedIndex
+                lstCloseProgress.TopIndex = lstCloseProgress.Items.Count - 1
                 vintstep = 34
                 ' Checked only after the whole line loop finishes and the total is listed.
                 chkCloseSalesDetails.Checked = True
@@ -498,7 +502,7 @@ Partial Public Class frmCMS
         Dim vstrDateTime As String = ""
         Dim vstrQuery As String = ""
         lstCloseProgress.Items.Add("Processing...")
-        lstCloseProgress.Top = lstCloseProgress.SelectedIndex
+        lstCloseProgress.TopIndex = lstCloseProgress.Items.Count - 1
 
         Try
 
@@ -553,7 +557,7 @@ Partial Public Class frmCMS
                     Exit Sub
                 End Try
                 lstCloseProgress.Items.Add("Deleted records: " & intDeldID.ToString.Trim)
-                lstCloseProgress.Top = lstCloseProgress.SelectedIndex
+                lstCloseProgress.TopIndex = lstCloseProgress.Items.Count - 1
                 ' Checked only after the procedure returned and its result was read, marking the
                 ' clearing step as finished.
                 chkCEmptyTables.Checked = True
