@@ -38,7 +38,7 @@ Partial Public Class frmCMS
         Dim vlngLoginTimeRecordsCount As Long = 0
 
         lstCloseProgress.Items.Add("Processing...")
-        lstCloseProgress.Top = lstCloseProgress.SelectedIndex
+        lstCloseProgress.TopIndex = lstCloseProgress.Items.Count - 1
         vintErrStep = 12
         Try
 
@@ -124,6 +124,7 @@ Partial Public Class frmCMS
                                         vParam = vCmdCopyToLoginTime.Parameters.Add("@pID", Odbc.OdbcType.Int)
                                         vParam.Value = vintLoginTimeID
                                     Catch ex As Exception
+                                        sqlConncnConEvviTix8Qry.Close()
                                         MsgBox("Error #400456 " & Err.Description & ". Please contact your system manager.")
                                         Cursor.Current = Cursors.Default
                                         Me.tlpSplashLoading.Visible = False
@@ -158,6 +159,7 @@ Partial Public Class frmCMS
                                         sqlConncnConEvviTix8Close.Close()
                                     Catch ex As Exception
                                         sqlConncnConEvviTix8Close.Close()
+                                        sqlConncnConEvviTix8Qry.Close()
                                         MsgBox("Error #400457 " & Err.Description & ". Please contact your system manager. " & vintErrStep)
                                         Cursor.Current = Cursors.Default
                                         Me.tlpSplashLoading.Visible = False
@@ -192,7 +194,7 @@ Partial Public Class frmCMS
                 ' The figure is the number of listed rows with ID > 0, not a count returned by the
                 ' per-row procedure.
                 lstCloseProgress.Items.Add("Login time records: " & vlngLoginTimeRecordsCount.ToString.Trim)
-                lstCloseProgress.Top = lstCloseProgress.SelectedIndex
+                lstCloseProgress.TopIndex = lstCloseProgress.Items.Count - 1
                 ' This is reached only when no step exited early, so an unchecked box means the
                 ' close did not run to the end.
                 Me.chkCLoginDetails.Checked = True
@@ -239,7 +241,7 @@ Partial Public Class frmCMS
         Dim vlngLoginTimeRecordsCount As Long = 0
 
         lstCloseProgress.Items.Add("Processing...")
-        lstCloseProgress.Top = lstCloseProgress.SelectedIndex
+        lstCloseProgress.TopIndex = lstCloseProgress.Items.Count - 1
         vintErrStep = 12
         Try
             If m_gvintWorkingDatabaseType_SQLServer_Access = 1 Then
@@ -306,6 +308,7 @@ Partial Public Class frmCMS
                                         vParam = vCmdCopyToLoginTime.Parameters.Add("@pID", Odbc.OdbcType.Int)
                                         vParam.Value = vintLoginTimeID
                                     Catch ex As Exception
+                                        sqlConncnConEvviTix8Qry.Close()
                                         MsgBox("Error #400456 " & Err.Description & ". Please contact your system manager.")
                                         Cursor.Current = Cursors.Default
                                         Me.tlpSplashLoading.Visible = False
@@ -333,6 +336,7 @@ Partial Public Class frmCMS
                                         sqlConncnConEvviTix8Close.Close()
                                     Catch ex As Exception
                                         sqlConncnConEvviTix8Close.Close()
+                                        sqlConncnConEvviTix8Qry.Close()
                                         MsgBox("Error #400457 " & Err.Description & ". Please contact your system manager. " & vintErrStep)
                                         Cursor.Current = Cursors.Default
                                         Me.tlpSplashLoading.Visible = False
@@ -357,7 +361,7 @@ Partial Public Class frmCMS
                     Exit Sub
                 End Try
                 lstCloseProgress.Items.Add("Login time records: " & vlngLoginTimeRecordsCount.ToString.Trim)
-                lstCloseProgress.Top = lstCloseProgress.SelectedIndex
+                lstCloseProgress.TopIndex = lstCloseProgress.Items.Count - 1
                 Me.chkCLoginDetails.Checked = True
 
             End If
@@ -395,7 +399,7 @@ Partial Public Class frmCMS
         vintErrStep = 0
 
         lstCloseProgress.Items.Add("Processing...")
-        lstCloseProgress.Top = lstCloseProgress.SelectedIndex
+        lstCloseProgress.TopIndex = lstCloseProgress.Items.Count - 1
         Try
             If m_gvintWorkingDatabaseType_SQLServer_Access = 1 Then
                 vstrSql03QryCloseCall = "{call SpJCopyToClseMvHstrcFrmdtLmCRcd70110TodtLmCRcR70110(?,?)}"
@@ -486,7 +490,7 @@ Partial Public Class frmCMS
                 End Try
 
                 lstCloseProgress.Items.Add("Call recorded: " & vlngClientsCount.ToString.Trim)
-                lstCloseProgress.Top = lstCloseProgress.SelectedIndex
+                lstCloseProgress.TopIndex = lstCloseProgress.Items.Count - 1
                 ' The box is checked only after both the copy and the close finished without an
                 ' exception.
                 Me.chkCloseCallRecords.Checked = True
@@ -524,7 +528,7 @@ Partial Public Class frmCMS
         vintErrStep = 0
 
         lstCloseProgress.Items.Add("Processing...")
-        lstCloseProgress.Top = lstCloseProgress.SelectedIndex
+        lstCloseProgress.TopIndex = lstCloseProgress.Items.Count - 1
         Try
             If m_gvintWorkingDatabaseType_SQLServer_Access = 1 Then
                 vstrSql03QryCloseQueueRecord = "{call SpJCopyToClseMvHstrcFrmdtLmCRQu70112TodtLmCRQu70114(?,?)}"
@@ -607,7 +611,7 @@ Partial Public Class frmCMS
                 ' This line and the check box are also reached after a failure in the close step.
                 ' In that case the count shown is 0, or whatever was read before the error.
                 lstCloseProgress.Items.Add("Queue records: " & vlngClientsCount.ToString.Trim)
-                lstCloseProgress.Top = lstCloseProgress.SelectedIndex
+                lstCloseProgress.TopIndex = lstCloseProgress.Items.Count - 1
                 Me.chkCloseQueueClls.Checked = True
             End If
         Catch ex As Exception
