@@ -56,6 +56,7 @@ Partial Public Class frmCMS
                 If sqlConnEvviTixOdbcUpdate15.State = ConnectionState.Open Then
                     sqlConnEvviTixOdbcUpdate15.Close()
                 End If
+                Exit Sub
             End Try
 
             grpNotify.BringToFront()
@@ -115,6 +116,9 @@ Partial Public Class frmCMS
                 sqlConnEvviNoOdbcMod.Close()
             Catch ex As Exception
                 MsgBox("Error #d445508, " & Err.Description & ". Please contact your system manager. ", , )
+                If sqlConnEvviNoOdbcMod.State = ConnectionState.Open Then
+                    sqlConnEvviNoOdbcMod.Close()
+                End If
             End Try
 
         Catch ex As Exception
