@@ -39,7 +39,7 @@ Partial Public Class frmCMS
                     varPDNameClientCallingInboundNow(vsuaoLineNo) = "NONAME"
                 End If
             End If
-            If (varPDPhoneClientCallingInboundNow(vsuaoLineNo).Trim = "" Or varPDPhoneClientCallingNow(vsuaoLineNo).Trim = "NOPHONE") _
+            If (varPDPhoneClientCallingInboundNow(vsuaoLineNo).Trim = "" Or varPDPhoneClientCallingInboundNow(vsuaoLineNo).Trim = "NOPHONE") _
               And txtPhoneClient.Text.Trim <> "" Then
                 varPDPhoneClientCallingInboundNow(vsuaoLineNo) = txtPhoneClient.Text.Trim
             ElseIf varPDPhoneClientCallingInboundNow(vsuaoLineNo).Trim = "" Then
@@ -105,18 +105,19 @@ Partial Public Class frmCMS
                 End If
 
                 If varCallTypeRecordingCallNow(vsuaoLineNo).Trim.ToLower = "inbound" Then
-                    ' The file name is name + phone + ddMMyyyy + hhmmss, with no separators. For
+                    ' The file name is name + phone + ddMMyyyy + HHmmss, with no separators. For
                     ' example, "NONAME" and "NOPHONE" give "NONAMENOPHONE" followed by 8 date
-                    ' digits and 6 time digits. "hh" is the 12-hour hour.
+                    ' digits and 6 time digits. "HH" is the 24-hour hour.
                     trFileNameToRecord = varPathDir(vsuaoLineNo) & "\" _
                         & varPDNameClientCallingInboundNow(vsuaoLineNo).Trim _
-                        & varPDPhoneClientCallingInboundNow(vsuaoLineNo).Trim & Now.ToString("ddMMyyyy") & Now.ToString("hhmmss")
+                        & varPDPhoneClientCallingInboundNow(vsuaoLineNo).Trim & Now.ToString("ddMMyyyy") & Now.ToString("HHmmss")
                 Else
                     trFileNameToRecord = varPathDir(vsuaoLineNo) & "\" & varPDNameClientCallingNow(vsuaoLineNo).Trim _
-                        & varPDPhoneClientCallingNow(vsuaoLineNo).Trim & Now.ToString("ddMMyyyy") & Now.ToString("hhmmss")
+                        & varPDPhoneClientCallingNow(vsuaoLineNo).Trim & Now.ToString("ddMMyyyy") & Now.ToString("HHmmss")
                 End If
 
             Catch eDirectory As Exception
+                Call WriteLogFilesCallCenter("Recording folder error: " & eDirectory.Message)
             End Try
         End If
         If trFileNameToRecord.Trim <> "" Then
@@ -133,11 +134,16 @@ Partial Public Class frmCMS
 
                 Result = vsuao.StartRecording(vsuaoLineNo, tapi.RECORD.Voice, True)
                 If Result = False Then
+                    vBoolOnRecordingCall(vsuaoLineNo) = False
+                    vstrVoIpSipFileNameBeingRecorded(vsuaoLineNo) = ""
                     ErrorMessages()
 
                     Exit Sub
                 End If
             Catch eSuaoRecord As Exception
+                vBoolOnRecordingCall(vsuaoLineNo) = False
+                vstrVoIpSipFileNameBeingRecorded(vsuaoLineNo) = ""
+                Call WriteLogFilesCallCenter("Recording start error: " & eSuaoRecord.Message)
             End Try
         End If
 
@@ -173,10 +179,10 @@ Partial Public Class frmCMS
                     End If
                 End If
 
-                If (varPDPhoneClientCallingInboundNow(vsuaoLineNo) = "" Or varPDPhoneClientCallingNow(vsuaoLineNo) = "NOPHONE") _
+                If (varPDPhoneClientCallingInboundNow(vsuaoLineNo) = "" Or varPDPhoneClientCallingInboundNow(vsuaoLineNo) = "NOPHONE") _
                And txtPhoneClient.Text.Trim <> "" Then
                     varPDPhoneClientCallingInboundNow(vsuaoLineNo) = txtPhoneClient.Text.Trim
-                Else
+                ElseIf varPDPhoneClientCallingInboundNow(vsuaoLineNo).Trim = "" Then
                     varPDPhoneClientCallingInboundNow(vsuaoLineNo) = "NOPHONE"
                 End If
             Else
@@ -185,7 +191,7 @@ Partial Public Class frmCMS
                 End If
                 If varPDPhoneClientCallingNow(vsuaoLineNo) = "" And cmbNumberToDial.Text.Trim <> "" Then
                     varPDPhoneClientCallingNow(vsuaoLineNo) = cmbNumberToDial.Text.Trim
-                Else
+                ElseIf varPDPhoneClientCallingNow(vsuaoLineNo).Trim = "" Then
                     varPDPhoneClientCallingNow(vsuaoLineNo) = "NOPHONE"
                 End If
             End If
@@ -511,7 +517,7 @@ Partial Public Class frmCMS
         Dim status As String = ""
         Dim flFirtsTimeBusy As Boolean = False
         Dim vstrLowerStatusSilent As String = ""
-        Dim vboolStatusBusy As Boolean = False
+        Static vboolStatusBusy As Boolean = False
         Dim FirstTimeBoolRunningCountStopFalse As Boolean = False
         If ListViewLineStatus.Items.Count = 0 Then
             ' The first tick builds one row per line, numbered from 1, with three sub-items preset
