@@ -433,7 +433,7 @@ Partial Public Class frmCMS
         varTimeCountForLogoffTimer = 0
 
         ' A per-day folder under CallingNow in the data path. A failure to create it is ignored.
-        vstrPathOnDialPhone = varRutaDatos & "CallingNow\" & Now.ToString("DDMMYYYY")
+        vstrPathOnDialPhone = varRutaDatos & "CallingNow\" & Now.ToString("ddMMyyyy")
 
         If Not Directory.Exists(vstrPathOnDialPhone) Then
             Try
@@ -571,9 +571,9 @@ Partial Public Class frmCMS
         Me.cmbUserIDFilterQ.Items.Add("ALL")
 
         Me.cmbUserFilterQ.SelectedIndex = BuscarIndiceCombo(Me.cmbUserFilterQ, "ALL")
-        ' This assumes the queue list loaded at least one row. On an empty combo, index 0 throws,
-        ' and this code is outside any Try.
-        Me.cmbQueueStatistics.SelectedIndex = 0
+        ' Index 0 is selected only when the queue list loaded at least one row, since on an
+        ' empty combo it would throw and this code is outside any Try.
+        If Me.cmbQueueStatistics.Items.Count > 0 Then Me.cmbQueueStatistics.SelectedIndex = 0
 
         ' The SIP diagnostic log gets one file per day, named from the year, month and day digits.
         gvstrTextMsgDiagnosticFileName = "logsip" & Now.ToString("yyyyMMdd") & ".log"
