@@ -20,9 +20,9 @@ Partial Public Class frmCMS
         Dim vboolChkPBXStickDinput As Boolean
 
         UpdateStatusCallStationMon2("Incoming Call")
-        ' This is cleared on every offer. It only gets a number once the caller ID is resolved
-        ' below, so a repeated offer leaves the missed-call log at "NOPHONE".
-        PhoneNumberOnCllerIdMissed = ""
+        ' This is cleared when a new call ID is offered. It gets a number once the caller ID is
+        ' resolved below, and a repeated offer keeps the number already saved.
+        If FindCallIdFromList(e.callId) = False Then PhoneNumberOnCllerIdMissed = ""
         varClientNameIncomingCall = ""
         vboolExitIncomingcallPopupRingingStop = False
         Dim idx As Integer = 0
