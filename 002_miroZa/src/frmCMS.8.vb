@@ -137,8 +137,8 @@ Partial Public Class frmCMS
                 cmdHangupCallClick()
 
             Else
-                cmdHangupCallClick()
                 vintTempVarWhoHangupClick = 17
+                cmdHangupCallClick()
             End If
         Catch ex As Exception
             WriteLogFilesACD("logacderr.log", "Message: " & Err.Description & ". Please notify your system manager. [SvrFalurRspnsd]")
@@ -191,10 +191,7 @@ Partial Public Class frmCMS
             m_vdteOutboundCallAgentStartTime(e.lineNo) = Now
             lngVarControlSuccessOnConnectError = 18
             EvviTixVariables.vgboolPDIncomingcallDetectedTimerRemoteAttendedCall = False
-            vAuxTsetupPromedioTiempoperCallConnectedSum = vAuxTsetupPromedioTiempoperCallConnectedSum + vAuxPromedioTiempoperCallConnected
             lngVarControlSuccessOnConnectError = 19
-            vAnswersTotalDialedPred = vAnswersTotalDialedPred + 1
-            vNinprogressTotalNumberBeingDialedPred = vNinprogressTotalNumberBeingDialedPred - 1
             lngVarControlSuccessOnConnectError = 20
             vCONNratioTotalDialedTransferedPred = vCONNratioTotalDialedTransferedPred + 1
             lngVarControlSuccessOnConnectError = 21
@@ -431,7 +428,7 @@ Partial Public Class frmCMS
     Private Sub vsuao_OnDTMFDigit(ByVal sender As System.Object, ByVal e As AxVAXSIPUSERAGENTOCXLib._DVaxSIPUserAgentOCXEvents_OnDTMFDigitEvent) Handles vsuao.OnDTMFDigit
         ' The user press a key after the connection has been established
         Try
-            AddToStatusLog("Line-" & Str(e.lineNo + 1) & ": Key-pressed: " & e.digit)
+            AddToStatusLog("Line-" & Str(e.lineNo + 1) & ": Key-pressed: " & If(EvviTixVariables.vgboolStartVisaIvr, "(hidden)", e.digit))
             ' Verify if the ivr is activated
             If EvviTixVariables.vgboolStartVisaIvr = True Then
                 ' Every key press restarts the menu's timeout count.
