@@ -103,7 +103,7 @@ Partial Class frmCMS
     ''' that thread is not pumping messages, the calling thread blocks for as long as it takes.
     ''' </summary>
     <DllImport("user32.dll", EntryPoint:="SendMessageW")>
-    Private Shared Function SendMessageW(<[In]()> ByVal hWnd As IntPtr, ByRef Msg As Integer, ByRef wParam As IntPtr, ByRef lParam As IntPtr) As IntPtr
+    Private Shared Function SendMessageW(<[In]()> ByVal hWnd As IntPtr, ByVal Msg As Integer, ByVal wParam As IntPtr, ByVal lParam As IntPtr) As IntPtr
     End Function
     ''' <summary>
     ''' WM_APPCOMMAND carries the command in the high word of lParam, so each value here is the
@@ -560,7 +560,7 @@ Partial Class frmCMS
     Private Const STATE_WAITING_FOR_BEEP As Integer = (STATE_CONNECTING + 1)
     Private Const STATE_GOT_BEEP As Integer = (STATE_WAITING_FOR_BEEP + 1)
     Private Const STATE_TALKING_TO_ANSWERINGMACHINE As Integer = (STATE_GOT_BEEP + 1)
-    Private Const STATE_TALKING_TO_HUMAN As Integer = (STATE_GOT_BEEP + 1)
+    Private Const STATE_TALKING_TO_HUMAN As Integer = (STATE_TALKING_TO_ANSWERINGMACHINE + 1)
 
     'Make the code slightly easier to read
     ''' <summary>
@@ -672,12 +672,12 @@ Partial Class frmCMS
     'exist in the path, or the windows default beep will
     'be played if the file does not exist. Fully qualified
     'file names may also be played.  Ex:  C:\ACDIncoming.wav
-    Private Declare Function PlaySound& Lib "winmm.dll" Alias "PlaySoundA" _
-        (ByVal lpszName As String, ByVal hModule&, ByVal dwFlags&)
+    Private Declare Function PlaySound Lib "winmm.dll" Alias "PlaySoundA" _
+        (ByVal lpszName As String, ByVal hModule As Integer, ByVal dwFlags As Integer) As Integer
 
     '''mixer control internal audio settings
-    Private Declare Function waveOutSetVolume Lib "Winmm" (ByVal wDeviceID As Integer, ByVal dwVolume As Long) As Integer
-    Private Declare Function waveOutGetVolume Lib "Winmm" (ByVal wDeviceID As Integer, ByVal dwVolume As Long) As Integer
+    Private Declare Function waveOutSetVolume Lib "Winmm" (ByVal wDeviceID As Integer, ByVal dwVolume As UInteger) As Integer
+    Private Declare Function waveOutGetVolume Lib "Winmm" (ByVal wDeviceID As Integer, ByRef dwVolume As UInteger) As Integer
 
     ''' <summary>
     ''' timeGetTime counts milliseconds since Windows started, in an unsigned 32-bit value, so it
@@ -685,7 +685,7 @@ Partial Class frmCMS
     ''' right only if it is taken modulo 2^32: a start of 4294967000 and an end of 200 are 496 ms
     ''' apart, not negative.
     ''' </summary>
-    Private Declare Function timeGetTime Lib "winmm.dll" () As Long
+    Private Declare Function timeGetTime Lib "winmm.dll" () As UInteger
 
 
 #End Region
