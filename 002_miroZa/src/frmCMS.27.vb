@@ -252,8 +252,8 @@ Partial Public Class frmCMS
         Dim xlApp As Excel.Application
         Dim excelWorkbook As Excel.Workbook
         Dim excelWorksheet As Excel.Worksheet
-        ' The timestamp keeps repeated exports apart. "hh" is the 12-hour clock.
-        Dim xlName As String = "rrpt" & Now.ToString("yyyyMMddhhmmss") & ".xlsx"
+        ' The timestamp keeps repeated exports apart.
+        Dim xlName As String = "rrpt" & Now.ToString("yyyyMMddHHmmss") & ".xlsx"
         Dim [nothing] As Object = System.Reflection.Missing.Value
         Dim currentRow As Integer = 0
         Dim currentColumn As Integer
@@ -344,7 +344,7 @@ Partial Public Class frmCMS
         Dim xlApp As Excel.Application
         Dim excelWorkbook As Excel.Workbook
         Dim excelWorksheet As Excel.Worksheet
-        Dim xlName As String = "orpt" & Now.ToString("yyyyMMddhhmmss") & ".xlsx"
+        Dim xlName As String = "orpt" & Now.ToString("yyyyMMddHHmmss") & ".xlsx"
         Dim [nothing] As Object = System.Reflection.Missing.Value
         Dim currentRow As Integer = 0
         Dim currentColumn As Integer
@@ -422,7 +422,7 @@ Partial Public Class frmCMS
         Dim xlApp As Excel.Application
         Dim excelWorkbook As Excel.Workbook
         Dim excelWorksheet As Excel.Worksheet
-        Dim xlName As String = "cplpt" & Now.ToString("yyyyMMddhhmmss") & ".xlsx"
+        Dim xlName As String = "cplpt" & Now.ToString("yyyyMMddHHmmss") & ".xlsx"
         Dim [nothing] As Object = System.Reflection.Missing.Value
         Dim currentRow As Integer = 0
         Dim currentColumn As Integer
