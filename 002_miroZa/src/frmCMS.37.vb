@@ -2094,7 +2094,7 @@ Partial Public Class frmCMS
                     End If
                 Next
             Next
-            excelWorksheet.SaveAs(fldrdlg.SelectedPath & "\" & "qrpt" & Now.ToString("yyyyMMddhhmmss") & ".xlsx")
+            excelWorksheet.SaveAs(fldrdlg.SelectedPath & "\" & "qrpt" & Now.ToString("yyyyMMddHHmmss") & ".xlsx")
             excelWorkbook.Close()
             xlApp.Quit()
         Catch ex As Exception
