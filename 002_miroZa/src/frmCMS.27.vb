@@ -278,6 +278,8 @@ Partial Public Class frmCMS
                     strOutputPath = fldrdlg.SelectedPath
                     Dim rootFolder As Environment.SpecialFolder = fldrdlg.RootFolder
                 ElseIf dr = DialogResult.Cancel Then
+                    excelWorkbook.Close(False)
+                    xlApp.Quit()
                     Exit Sub
                 Else
                 End If 'DialogResult takes any value you want to cancel, ok, abort etc.. 
@@ -322,9 +324,13 @@ Partial Public Class frmCMS
             Catch ex As Exception
             End Try
             ' An empty folder path gives a path starting with "\".
-            excelWorksheet.SaveAs(strOutputPath & "\" & xlName)
+            Try
+                excelWorksheet.SaveAs(strOutputPath & "\" & xlName)
+            Catch ex As Exception
+                MsgBox(ex.Message, MsgBoxStyle.Critical)
+            End Try
 
-            excelWorkbook.Close()
+            excelWorkbook.Close(False)
 
             ' Quit and ReleaseComObject drop this program's references so the Excel process can
             ' end.
@@ -368,6 +374,8 @@ Partial Public Class frmCMS
                     strOutputPath = fldrdlg.SelectedPath
                     Dim rootFolder As Environment.SpecialFolder = fldrdlg.RootFolder
                 ElseIf dr = DialogResult.Cancel Then
+                    excelWorkbook.Close(False)
+                    xlApp.Quit()
                     Exit Sub
                 Else
                 End If 'DialogResult takes any value you want to cancel, ok, abort etc.. 
@@ -402,9 +410,13 @@ Partial Public Class frmCMS
             Catch ex As Exception
             End Try
             ' The file is saved only after the row loop ends.
-            excelWorksheet.SaveAs(strOutputPath & "\" & xlName)
+            Try
+                excelWorksheet.SaveAs(strOutputPath & "\" & xlName)
+            Catch ex As Exception
+                MsgBox(ex.Message, MsgBoxStyle.Critical)
+            End Try
 
-            excelWorkbook.Close()
+            excelWorkbook.Close(False)
 
             xlApp.Quit()
             Marshal.ReleaseComObject(xlApp)
@@ -446,6 +458,8 @@ Partial Public Class frmCMS
                     strOutputPath = fldrdlg.SelectedPath
                     Dim rootFolder As Environment.SpecialFolder = fldrdlg.RootFolder
                 ElseIf dr = DialogResult.Cancel Then
+                    excelWorkbook.Close(False)
+                    xlApp.Quit()
                     Exit Sub
                 Else
                 End If 'DialogResult takes any value you want to cancel, ok, abort etc.. 
@@ -478,9 +492,13 @@ Partial Public Class frmCMS
                 End While
             Catch ex As Exception
             End Try
-            excelWorksheet.SaveAs(strOutputPath & "\" & xlName)
+            Try
+                excelWorksheet.SaveAs(strOutputPath & "\" & xlName)
+            Catch ex As Exception
+                MsgBox(ex.Message, MsgBoxStyle.Critical)
+            End Try
 
-            excelWorkbook.Close()
+            excelWorkbook.Close(False)
 
             xlApp.Quit()
             Marshal.ReleaseComObject(xlApp)
