@@ -2094,8 +2094,13 @@ Partial Public Class frmCMS
                     End If
                 Next
             Next
-            excelWorksheet.SaveAs(fldrdlg.SelectedPath & "\" & "qrpt" & Now.ToString("yyyyMMddHHmmss") & ".xlsx")
-            excelWorkbook.Close()
+            Try
+                excelWorksheet.SaveAs(fldrdlg.SelectedPath & "\" & "qrpt" & Now.ToString("yyyyMMddHHmmss") & ".xlsx")
+            Catch ex As Exception
+                UpdateLog("Error 3707001 " & ex.Message, CurDir.Trim & "\Logfile.txt")
+                MsgBox(ex.Message, MsgBoxStyle.Critical)
+            End Try
+            excelWorkbook.Close(False)
             xlApp.Quit()
         Catch ex As Exception
             UpdateLog("Error 3707001 " & ex.Message, CurDir.Trim & "\Logfile.txt")
