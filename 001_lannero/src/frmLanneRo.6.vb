@@ -84,7 +84,7 @@ Partial Public Class frmLanneRo
 
         End If
 
-        If vstrVoIpSIPDomainServer = "" Then
+        If vstrVoIpSIPDomainServer = "" AndAlso vstrVoIpSIPProxyServer.Trim = "" Then
             MsgBox("Please enter the SIP proxy address or URI.")
             Exit Sub
         End If
