@@ -1246,10 +1246,13 @@ Partial Public Class frmLanneRo
                                     txtCPInfo45LOFOrderAddress.Text = txtCPInfo45LOFOrderAddress.Text.Trim
                                 End If
                                 txtCPInfo53LOFPaymentType.Text = ""
-                                ' This branch keeps the payment type but leaves the payment box
-                                ' blank.
                                 If Not String.IsNullOrEmpty(OleDBReaderex2.Item("PymtTp").ToString) Then
                                     vPeymentType = CInt(OleDBReaderex2.Item("PymtTp").ToString.Trim)
+                                    If vPeymentType = 0 Then
+                                        txtCPInfo53LOFPaymentType.Text = "CreditCard"
+                                    ElseIf vPeymentType = 1 Then
+                                        txtCPInfo53LOFPaymentType.Text = "C.O.D"
+                                    End If
                                 End If
                                 If Not String.IsNullOrEmpty(OleDBReaderex2.Item("CrdOrdCfrmNo").ToString) Then
                                     txtCPInfo55LOFApprovalNo.Text = OleDBReaderex2.Item("CrdOrdCfrmNo").ToString.Trim
