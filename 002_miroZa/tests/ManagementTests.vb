@@ -826,4 +826,25 @@ Public Class ManagementTests
         Assert.Equal("", rowStation("slsmn").ToString)
     End Sub
 
+    ' M28: by weeks each column counts the calls of the week its title names: from ten days ago,
+    ' today's calls fall in the second week.
+    <Fact>
+    Public Sub QueueStatisticsByWeeksCountEachWeekUnderItsTitle()
+        AddTodaysQueueCalls()
+        Using frm As frmCMS = CreateForm()
+            frm.cmbQueueStatistics.Items.Add("MGQ")
+            frm.cmbQueueStatistics.SelectedIndex = frm.cmbQueueStatistics.FindStringExact("MGQ")
+            frm.cmbQueueRangeBy.SelectedIndex = frm.cmbQueueRangeBy.FindStringExact("Weekly")
+            frm.chkEnableQS.Checked = True
+            frm.dtpInitDateQS.Value = Today.AddDays(-10)
+            frm.dtpEndDateQS.Value = Today
+            Raise(frm.btnShowQStatistics)
+            Assert.Equal(Today.AddDays(-2).ToString("MMM dd") & " " & Today.AddDays(5).ToString("MMM dd"), frm.ListView2.Columns(2).Text)
+            Assert.Equal("0", StatisticValue(frm, "TOTAL", 1))
+            Assert.Equal("2", StatisticValue(frm, "TOTAL", 2))
+            Assert.Equal("1", StatisticValue(frm, "REJECTED", 2))
+            Assert.Equal("0", StatisticValue(frm, "TOTAL", 3))
+        End Using
+    End Sub
+
 End Class
