@@ -847,4 +847,23 @@ Public Class ManagementTests
         End Using
     End Sub
 
+    ' M28: today's statistics by hours total the agents' hang-ups and the talk time of every hour.
+    <Fact>
+    Public Sub QueueStatisticsByHoursTotalTheHangUpsAndTalkTimeOfEveryHour()
+        Sql("DELETE FROM dtLmCRQu70112 WHERE Grp IN ('MGQ', 'MGQ2')")
+        For Each intHour As Integer In {9, 10}
+            Sql("INSERT INTO dtLmCRQu70112 (ph, Grp, sttus, CllTp, usrAcc, dt, InctmIni, hh, mm, ss, svcslvl, svcslvlcfg) VALUES ('5550120', 'MGQ', 'ACCEPTED', 'Inbound', 'HANG UP', ?, ?, '00', '02', '00', 5, 20)", _
+                Today, Today.AddHours(intHour))
+        Next
+        Using frm As frmCMS = CreateForm()
+            frm.cmbQueueStatistics.Items.Add("MGQ")
+            frm.cmbQueueStatistics.SelectedIndex = frm.cmbQueueStatistics.FindStringExact("MGQ")
+            frm.cmbQueueRangeBy.SelectedIndex = frm.cmbQueueRangeBy.FindStringExact("Hours")
+            Raise(frm.btnShowQStatistics)
+            Assert.Equal("Total", frm.ListView2.Columns(14).Text)
+            Assert.Equal("2", StatisticValue(frm, "USERS HANGUP", 14))
+            Assert.Equal("00:04:00", StatisticValue(frm, "TALK AVG.", 14))
+        End Using
+    End Sub
+
 End Class
