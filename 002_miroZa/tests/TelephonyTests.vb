@@ -534,4 +534,22 @@ Public Class TelephonyTests
         Next
     End Sub
 
+    ' M2: an account stored with a proxy and no domain goes on line, with its proxy as the domain.
+    <Fact>
+    Public Sub AccountWithoutADomainGoesOnLineWithItsProxy()
+        CreateForm().Dispose()
+        Sql("UPDATE dtSpSrvr92101 SET LocDom = '' WHERE AccNm = 'CmsAccount'")
+        MessageBoxes.Shown.Clear()
+        Using frm As frmCMS = CmsForm.Create()
+            frm.vsuao.CreateControl()
+            Dim h As IntPtr = frm.vsuao.Handle
+            frm.cmdOnOffLine.Text = "Go On"
+            Click(frm, "cmdOnOffLine")
+            Assert.DoesNotContain(MessageBoxes.Shown.ToList(), Function(m) m.Contains("Please enter the SIP proxy address or URI."))
+            Assert.Equal("Go Off", frm.cmdOnOffLine.Text)
+            Assert.True(frm.vsuao.IsLineOpen(0))
+            Assert.Equal("127.0.0.1", frm.vstrVoIpSIPDomainServer)
+        End Using
+    End Sub
+
 End Class
