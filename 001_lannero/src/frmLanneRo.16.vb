@@ -30,8 +30,8 @@ Partial Public Class frmLanneRo
                 lblDuration.Text = ""
             End If
             If m_vboolAgentOffLineQueueTimeOn Then
-                ' Both times are passed as HH:mm:ss text, so the date plays no part.
-                m_vstrDurationForAgentOffLineQueueTimeStart = ElapsedTimeMS(m_vdteAgentOffLineQueueTimeStart.ToString("HH:mm:ss"), Now.ToString("HH:mm:ss"))
+                ' Both full date-times are used, so a period crossing midnight is measured correctly.
+                m_vstrDurationForAgentOffLineQueueTimeStart = ElapsedTimeMS(m_vdteAgentOffLineQueueTimeStart, Now)
                 ' The header and position are set only when the panel appears. They do not change
                 ' while it stays visible.
                 If tlpQueueOffLine.Visible = False Then
