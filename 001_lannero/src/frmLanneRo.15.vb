@@ -626,6 +626,7 @@ Partial Public Class frmLanneRo
         Try
 
             m_vboolAgentOffLineQueueTimeOn = False
+            vboolPDAgentPausedQueueWebBrowserLoadDialogBox = m_vboolAgentOffLineQueueTimeOn
             tlpQueueOffLine.Visible = False
             If (m_vboolAgentOffLineWrapupTimeOn) Then
                 UpdateStatusCallStationMon2("Wrap-up")
