@@ -170,7 +170,7 @@ ExitFunctionWithoutExit:
             ' and ucrTime. Only the Access path below writes the passed date and time.
             If m_gvintWorkingStoreProc_SQLServer_Enabled = 1 And m_gvintWorkingDatabaseType_SQLServer_Access = 1 Then
                 strDatTmeFormated = (Now.ToString("yyyyMMdd"))
-                strHstryIni = (Now.ToString("hh:mm:ss"))
+                strHstryIni = (Now.ToString("HH:mm:ss"))
 
 
                 srtSQLInsertOrUpdt = "{call SpInsertCllRtngHstry (?, ?, ?, ?, ?, ?, ?, ?, ?)}"
@@ -189,7 +189,7 @@ ExitFunctionWithoutExit:
                     cPrmtr.Value = ucrStrRotdTo.Trim
                     cPrmtr = cCmd.Parameters.Add("@pExtNmTo", OdbcType.NVarChar, 80)
                     cPrmtr.Value = ucrStrExtNmTo.Trim
-                    ' "hh:mm:ss" is exactly eight characters, the declared size.
+                    ' "HH:mm:ss" is exactly eight characters, the declared size.
                     cPrmtr = cCmd.Parameters.Add("@pInctmIni", OdbcType.NVarChar, 8)
                     cPrmtr.Value = strHstryIni.Trim
                     cPrmtr = cCmd.Parameters.Add("@pCllSttus", OdbcType.NVarChar, 30)
@@ -224,7 +224,7 @@ ExitFunctionWithoutExit:
             ' them by position, so the AddWithValue calls below must keep the order ph, nm, Sttus,
             ' TrsfrTo, RotdTo, ExtNmTo, CllSttus.
             sqlString = "Insert into dtAcHrtn55130 (ph,nm,Sttus,TrsfrTo,RotdTo,ExtNmTo,InctmIni,CllSttus,dt ) values (?,?,?,?,?,?,'" & _
-                    ucrTime.ToString("hh:mm:ss") & "',?,'" & strDatTmeFormated & "')"
+                    ucrTime.ToString("HH:mm:ss") & "',?,'" & strDatTmeFormated & "')"
 
             Try
                 OledbConnEvviTix4 = New OleDbConnection(gStrConnectionStringDB1)
