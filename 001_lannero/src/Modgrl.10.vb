@@ -173,7 +173,7 @@ Partial Public Module Modgrl
     ''' <summary>
     ''' Reads the number in column bpnCampo of dtCfCfgn35001, writes it back plus one and returns
     ''' the new number padded with zeros to bpnLen, for example 41 with bpnLen 6 gives "000042". An
-    ''' empty column gives 1 and nothing is written; a failed read gives 0.
+    ''' empty column gives 1, which is written back; a failed read gives 0.
     ''' </summary>
     Public Function FindNextIdNumber(ByVal bpnCampo As String, ByVal bpnLen As Integer) As String
         Dim vRecordValue As Long = 0
@@ -196,6 +196,7 @@ Partial Public Module Modgrl
                             vFieldHasvalue = True
                         Else
                             vRecordValue = 1
+                            vFieldHasvalue = True
                         End If
                     Loop
                     sqlConncnConEvviTix6b.Close()
@@ -214,6 +215,7 @@ Partial Public Module Modgrl
                         sqlConncnConEvviTix6c.Close()
                     Catch viewEx_3 As Exception
                         sqlConncnConEvviTix6c.Close()
+                        UpdateLog("Error 640003 " & viewEx_3.Message, CurDir().Trim & "\Logfile.txt")
                     End Try
                 End If
             Else
@@ -229,6 +231,7 @@ Partial Public Module Modgrl
                             vFieldHasvalue = True
                         Else
                             vRecordValue = 1
+                            vFieldHasvalue = True
                         End If
                     Loop
                     ldrWs.Close()
@@ -246,6 +249,7 @@ Partial Public Module Modgrl
                         OledbConnEvviTix8.Close()
                     Catch ex_42 As Exception
                         OledbConnEvviTix8.Close()
+                        UpdateLog("Error 640003 " & ex_42.Message, CurDir().Trim & "\Logfile.txt")
                     End Try
                 End If
             End If
