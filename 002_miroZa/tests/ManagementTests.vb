@@ -866,4 +866,30 @@ Public Class ManagementTests
         End Using
     End Sub
 
+    ' M30: adding an agent the group already lists again adds no one, and the authorization log tells of one addition only.
+    <Fact>
+    Public Sub AddingAnAgentTheGroupAlreadyListsLogsNoSecondAddition()
+        Sql("DELETE FROM dtAgScty25100 WHERE SlsmId = 'MGA'")
+        Sql("DELETE FROM dtAgQuLs25101 WHERE SlsmId = 'MGA'")
+        Sql("DELETE FROM dtAcAGrp55106 WHERE GrpNm = 'MGGRP'")
+        Sql("INSERT INTO dtAgScty25100 (SlsmId, SlsmN, tp) VALUES ('MGA', 'Mgmt Agent A', 'AGENT')")
+        Sql("INSERT INTO dtAcAGrp55106 (GrpNm, ExtNo, lqueuDs, lqueuOn, lqueuOff, CodeID) VALUES ('MGGRP', '600', 'Mgmt queue', '*45', '*46', 1)")
+        Dim strLog As String = Path.Combine(Directory.GetCurrentDirectory, "LogAuthorization" & Now.ToString("yyyyMMdd") & ".log")
+        Dim intLogStart As Integer = If(File.Exists(strLog), File.ReadAllText(strLog).Length, 0)
+        Using frm As frmCMS = CreateForm()
+            Raise(frm.ACDUserManagerToolStripMenuItem)
+            Using frmAcd As frmAcdGroupUsers = Application.OpenForms.OfType(Of frmAcdGroupUsers).Single()
+                frmAcd.TreeViewQueue.SelectedNode = FindNode(frmAcd.TreeViewQueue.Nodes, "MGGRP")
+                Raise(frmAcd.tstbEdit)
+                frmAcd.twUsers.SelectedNode = FindNode(frmAcd.twUsers.Nodes, "Mgmt Agent A")
+                Raise(frmAcd.cmdAddAgentGroups)
+                Raise(frmAcd.cmdAddAgentGroups)
+                Assert.Equal(1, frmAcd.grdSelectedDisplayAgentGroups.Rows.Cast(Of DataGridViewRow).Count(Function(r) Convert.ToString(r.Cells(0).Value) = "Mgmt Agent A"))
+            End Using
+        End Using
+        Dim strLogAdded As String = File.ReadAllText(strLog).Substring(intLogStart)
+        Assert.Equal(1, strLogAdded.Split(ControlChars.Lf).Count(Function(l) l.Contains("Action: ACD user added")))
+        Assert.DoesNotContain("User Added:  |", strLogAdded)
+    End Sub
+
 End Class
