@@ -364,7 +364,7 @@ Partial Public Class frmCMS
 
     ''' <summary>
     ''' Builds the folder and base file name, without extension, for recording the outbound call
-    ''' on line srpooLine: root\station\agent\OutBoundCall\ddMMyyyy\phone+name+hhmmss, as
+    ''' on line srpooLine: root\station\agent\OutBoundCall\ddMMyyyy\phone+name+HHmmss, as
     ''' SetRecordingParamsOnInBound does for inbound calls.
     ''' </summary>
     Public Sub SetRecordingParamsOnOutBound(ByVal srpooLine As Long)
@@ -395,7 +395,7 @@ Partial Public Class frmCMS
             If vstrName.Trim = "" Then vstrName = ClearInvalidCharFromName(txtClientName.Text.Trim)
             If vstrName.Trim = "" Then vstrName = "NONAME"
             varClientToRecord(srpooLine) = vstrPhone & vstrName.Trim
-            vStrEdFileNameRecordwaveOnOutBoundCall(srpooLine) = varPathDir(srpooLine) & "\" & varClientToRecord(srpooLine).Trim & Now.ToString("hhmmss")
+            vStrEdFileNameRecordwaveOnOutBoundCall(srpooLine) = varPathDir(srpooLine) & "\" & varClientToRecord(srpooLine).Trim & Now.ToString("HHmmss")
         Catch ex As Exception
             UpdateLog("Error 3603005 " & ex.Message, CurDir.Trim & "\Logfile.txt")
         End Try
