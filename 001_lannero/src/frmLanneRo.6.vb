@@ -363,12 +363,11 @@ Partial Public Class frmLanneRo
                 End If
 
                 If (varCallTypeRecordingCallNow(vsuaoLineNo).Trim.ToLower) = "inbound" Then
-                    ' The file name is name, phone, ddMMyyyy and hhmmss joined without separators.
-                    ' "hh" is the 12-hour hour, so 01:00:00 and 13:00:00 on the same day yield the
-                    ' same digits.
-                    trFileNameToRecord = varPathDir(vsuaoLineNo) & "\" & varPDNameClientCallingInboundNow(vsuaoLineNo).Trim & varPDPhoneClientCallingInboundNow(vsuaoLineNo).Trim & Now.ToString("ddMMyyyy") & Now.ToString("hhmmss")
+                    ' The file name is name, phone, ddMMyyyy and HHmmss joined without separators.
+                    ' "HH" is the 24-hour hour, so 01:00:00 and 13:00:00 on the same day differ.
+                    trFileNameToRecord = varPathDir(vsuaoLineNo) & "\" & varPDNameClientCallingInboundNow(vsuaoLineNo).Trim & varPDPhoneClientCallingInboundNow(vsuaoLineNo).Trim & Now.ToString("ddMMyyyy") & Now.ToString("HHmmss")
                 Else
-                    trFileNameToRecord = varPathDir(vsuaoLineNo) & "\" & varPDNameClientCallingNow(vsuaoLineNo).Trim & varPDPhoneClientCallingNow(vsuaoLineNo).Trim & Now.ToString("ddMMyyyy") & Now.ToString("hhmmss")
+                    trFileNameToRecord = varPathDir(vsuaoLineNo) & "\" & varPDNameClientCallingNow(vsuaoLineNo).Trim & varPDPhoneClientCallingNow(vsuaoLineNo).Trim & Now.ToString("ddMMyyyy") & Now.ToString("HHmmss")
                 End If
 
             Catch ex As Exception
