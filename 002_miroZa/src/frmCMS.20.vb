@@ -260,7 +260,7 @@ Partial Public Class frmCMS
                         sqlCommandPhone.Parameters(9).Scale = CByte(7)
                     End If
 
-                    ' Errors from Open or Execute are swallowed, and the connection is closed on
+                    ' Errors from Open or Execute are logged, and the connection is closed on
                     ' both paths.
                     Try
                         sqlConncnConCallCenterDEx.Open()
@@ -269,6 +269,7 @@ Partial Public Class frmCMS
 
                         sqlConncnConCallCenterDEx.Close()
                     Catch vError As Exception
+                        UpdateLog("Error 640001 " & vError.Message, CurDir.Trim & "\Logfile.txt")
                         sqlConncnConCallCenterDEx.Close()
                     End Try
 
@@ -361,9 +362,10 @@ Partial Public Class frmCMS
 
                     Try
                         ' A new connection is created on each save. If creating it fails, the
-                        ' method leaves without logging.
+                        ' method logs the error and leaves.
                         OledbConnEvviTix3 = New OleDb.OleDbConnection(gStrConnectionStringDB1)
                     Catch vError As Exception
+                        UpdateLog("Error 640001 " & vError.Message, CurDir.Trim & "\Logfile.txt")
                         Exit Sub
                     End Try
 
@@ -380,6 +382,7 @@ Partial Public Class frmCMS
                         sqlCommand.ExecuteNonQuery()
                         OledbConnEvviTix3.Close()
                     Catch vError As Exception
+                        UpdateLog("Error 640001 " & vError.Message, CurDir.Trim & "\Logfile.txt")
                         OledbConnEvviTix3.Close()
                     End Try
 
