@@ -389,7 +389,7 @@ Partial Public Class frmCMS
                     Exit Sub
                 End If
             Catch vError As Exception
-                Exit Sub
+                Throw
             End Try
         Catch vError As Exception
             ' The log file path follows the current directory at the time of the error, not the
