@@ -513,11 +513,11 @@ Partial Public Class frmCMS
                     Try
 
                         ' A new connection is made for each save. If it cannot be built, the save
-                        ' ends without a message.
+                        ' ends and the error is logged below.
                         OledbConnEvviTix3 = New System.Data.OleDb.OleDbConnection(gStrConnectionStringDB1)
 
                     Catch ex As Exception
-                        Exit Sub
+                        Throw
                     End Try
 
 
