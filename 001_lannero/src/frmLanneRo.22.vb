@@ -491,10 +491,10 @@ Partial Public Class frmLanneRo
                     Dim cmdEvviTix3 As OleDb.OleDbCommand
                     Try
                         ' A new connection is created for each save. If creating it throws, the
-                        ' method exits silently without inserting.
+                        ' error is logged below without inserting.
                         OledbConnEvviTix3 = New OleDb.OleDbConnection(gStrConnectionStringDB1)
                     Catch ex As System.Exception
-                        Exit Sub
+                        Throw
 
                     End Try
 
