@@ -197,6 +197,7 @@ Partial Public Class frmCMS
 
 
                     Catch ex2 As Exception
+                        WriteLogFilesACD("logAcd.log", "Error 1001003, Reading agent status. Please Contact your system manager." & ex2.Message.ToString)
                         ' On a failed Fill the transaction is rolled back and the connection
                         ' closed. The dataset then has no tables, so Tables(0) below throws and
                         ' the Catch further down handles it.
