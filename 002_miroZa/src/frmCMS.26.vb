@@ -203,7 +203,7 @@ Partial Public Class frmCMS
                         ' the Catch further down handles it.
                         Try
                             transaction1.Rollback()
-                        Catch ex As SqlException
+                        Catch ex As Exception
                             If transaction1.Connection IsNot Nothing Then
                                 Console.WriteLine("An exception of type " & ex.GetType().ToString() & " was encountered while attempting to roll back the transaction.")
 
