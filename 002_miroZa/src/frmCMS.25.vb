@@ -472,6 +472,7 @@ Partial Public Class frmCMS
 
                 Catch ex As Exception
                     sqlConncnConEvviTix.Close()
+                    WriteLogFilesACD("logAcd.log", "Error 1001003, Reading agent status. Please Contact your system manager." & ex.Message.ToString)
                 End Try
 
                 ' Ends the outer Try so the OLE DB block below never runs after the ODBC path.
@@ -718,8 +719,8 @@ Partial Public Class frmCMS
                 OledbConnEvviTix1.Close()
 
             Catch ex As Exception
-                ' Only this path shows a message box on failure. Errors on the ODBC path just
-                ' close the connection.
+                ' Only this path shows a message box on failure. Errors on the ODBC path are
+                ' logged and close the connection.
                 OledbConnEvviTix1.Close()
 
                 WriteLogFilesACD("logAcd.log", "Error 1001004, Setting activation key. Please Contact your system manager." & ex.Message.ToString)
