@@ -351,6 +351,7 @@ Partial Public Class frmLanneRo
 
                 Catch ex As Exception
                     sqlConncnConEvviTix.Close()
+                    Call WriteLogFilesACD("logAcd.log", "Error 1001003, Reading agent status. Please Contact your system manager." & ex.Message.ToString)
                 End Try
             Else
                 '
@@ -569,7 +570,7 @@ Partial Public Class frmLanneRo
                     OledbConnEvviTix1.Close()
                     Call WriteLogFilesACD("logAcd.log", "Error 1001004, Setting activation key. Please Contact your system manager." & ex.Message.ToString)
                     ' Only the file-database path shows a message box on failure; the ODBC path
-                    ' closes its connection silently.
+                    ' logs the error and closes its connection.
                     MsgBox("Error, " & Err.Description)
                 End Try
 
