@@ -371,6 +371,7 @@ Partial Public Class frmLanneRo
                 End If
 
             Catch ex As Exception
+                WriteLogFilesCallCenter("Recording folder error: " & ex.Message)
             End Try
 
         End If
