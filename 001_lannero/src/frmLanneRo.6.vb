@@ -388,13 +388,17 @@ Partial Public Class frmLanneRo
                 Result = vsuao.StartRecording(vsuaoLineNo, 2, True)
 
                 If Result = False Then
+                    vBoolOnRecordingCall(vsuaoLineNo) = False
+                    vstrVoIpSipFileNameBeingRecorded(vsuaoLineNo) = ""
                     ErrorMessages()
                     Exit Sub
 
                 End If
 
             Catch ex As Exception
-
+                vBoolOnRecordingCall(vsuaoLineNo) = False
+                vstrVoIpSipFileNameBeingRecorded(vsuaoLineNo) = ""
+                WriteLogFilesCallCenter("Recording start error: " & ex.Message)
             End Try
 
         End If
