@@ -460,7 +460,7 @@ Partial Public Class frmLanneRo
 
                 If varPDPhoneClientCallingNow(vsuaoLineNo) = "" And cmbNumberToDial.Text.Trim <> "" Then
                     varPDPhoneClientCallingNow(vsuaoLineNo) = cmbNumberToDial.Text.Trim
-                Else
+                ElseIf varPDPhoneClientCallingNow(vsuaoLineNo).Trim = "" Then
                     varPDPhoneClientCallingNow(vsuaoLineNo) = "NOPHONE"
                 End If
 
