@@ -1549,7 +1549,7 @@ Partial Public Class frmLanneRo
 
         vboolExitAuxPhoneRemoteFromDialogBox = False
         varTimeCountForLogoffTimer = 0
-        vstrPathOnDialPhone = varRutaDatos & "CallingNow\" & Now.ToString("DDMMYYYY")
+        vstrPathOnDialPhone = varRutaDatos & "CallingNow\" & Now.ToString("ddMMyyyy")
 
         ' The per-day calling folder is created under the data path. A failure to create it is
         ' ignored, so code that writes there must expect the folder may be missing.
