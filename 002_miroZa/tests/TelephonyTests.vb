@@ -552,4 +552,18 @@ Public Class TelephonyTests
         End Using
     End Sub
 
+    ' M6: a call offered a second time before it stops ringing, whose caller then gives up, is
+    ' still kept as a missed call with the caller's number.
+    <Fact>
+    Public Sub CallOfferedAgainThenGivenUpIsMissedWithItsNumber()
+        Using frm As frmCMS = CreateOnlineForm()
+            RingQueueCall(frm, "cms-call-18", "8095550118")
+            frm.vsuao.RaiseIncomingCall("cms-call-18", "", "8095550118", "sip:8095550118@127.0.0.1", "sip:201@127.0.0.1")
+            Application.DoEvents()
+            frm.vsuao.RaiseIncomingCallCancelled("cms-call-18")
+            Application.DoEvents()
+            Assert.Equal("8095550118", RecordedCalls("cms-call-18").Rows(0)("ph").ToString)
+        End Using
+    End Sub
+
 End Class
