@@ -110,12 +110,12 @@ Partial Public Class frmLanneRo
             End If
             lvarStrPhoneClientCalling = varPDPhoneClientCallingInboundNow(srcdLineNo).Trim
         Else
-            ' The dial box text wins whenever it is not blank, and "NOPHONE" is used otherwise.
+            ' The dial box text wins whenever it is not blank; "NOPHONE" fills only an empty number.
             If varPDPhoneClientCallingNow(srcdLineNo) = "" And cmbNumberToDial.Text.Trim <> "" Then
                 varPDPhoneClientCallingNow(srcdLineNo) = cmbNumberToDial.Text.Trim
             ElseIf (cmbNumberToDial.Text.Trim <> "") Then
                 varPDPhoneClientCallingNow(srcdLineNo) = cmbNumberToDial.Text.Trim
-            Else
+            ElseIf varPDPhoneClientCallingNow(srcdLineNo).Trim = "" Then
                 varPDPhoneClientCallingNow(srcdLineNo) = "NOPHONE"
             End If
             lvarStrPhoneClientCalling = varPDPhoneClientCallingNow(srcdLineNo).Trim
