@@ -100,11 +100,11 @@ Partial Public Class frmCMS
                 End If
                 strPH = varPDPhoneClientCallingInboundNow(srcdLineNo).Trim
             Else
-                ' After this branch the outbound phone is either the trimmed combo box text or
-                ' "NOPHONE".
+                ' After this branch the outbound phone is the number kept for the line, else the
+                ' trimmed combo box text, else "NOPHONE".
                 If varPDPhoneClientCallingNow(srcdLineNo) = "" And cmbNumberToDial.Text.Trim <> "" Then
                     varPDPhoneClientCallingNow(srcdLineNo) = cmbNumberToDial.Text.Trim
-                Else
+                ElseIf varPDPhoneClientCallingNow(srcdLineNo).Trim = "" Then
                     varPDPhoneClientCallingNow(srcdLineNo) = "NOPHONE"
                 End If
                 strPH = varPDPhoneClientCallingNow(srcdLineNo).Trim
