@@ -106,13 +106,13 @@ Partial Public Class frmCMS
             vstrVarPDPhoneClientCallingInboundNow = varPDPhoneClientCallingInboundNow(srcdLineNo).Trim
         Else 'outbound
             ' Whenever cmbNumberToDial has text, it replaces the stored number. With an empty box
-            ' the number becomes NOPHONE, even if one was stored before.
+            ' a stored number is kept, and only an empty one becomes NOPHONE.
             If varPDPhoneClientCallingNow(srcdLineNo) = "" And cmbNumberToDial.Text.Trim <> "" Then
                 varPDPhoneClientCallingNow(srcdLineNo) = cmbNumberToDial.Text.Trim
             Else
                 If cmbNumberToDial.Text.Trim <> "" Then
                     varPDPhoneClientCallingNow(srcdLineNo) = cmbNumberToDial.Text.Trim
-                Else
+                ElseIf varPDPhoneClientCallingNow(srcdLineNo).Trim = "" Then
                     varPDPhoneClientCallingNow(srcdLineNo) = "NOPHONE"
                 End If
             End If
