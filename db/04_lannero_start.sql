@@ -1,6 +1,6 @@
 -- lannero start: licence rows, station monitoring, the lists and tables loaded at start (StartLoadSection)
 -- and the menu shown first. Parameters are named p + the caller's field, in the caller's order.
--- Not here: spGetSQLTablesDetailFields3ParamShInclddtRtLMnu75101dtRtLMnu75101Cpny (frmLanneRo.72.vb): the name
+-- Not here: spGetSQLTablesDetailFields3ParamShInclddtRtLMnu75101dtRtLMnu75101Cpny (frmLanneRo.DisplayProductMenuOptionsNewPOS.vb): the name
 -- is longer than the 64 characters MariaDB allows.
 
 SET sql_mode = 'NO_ENGINE_SUBSTITUTION';
@@ -75,20 +75,20 @@ BEGIN
     ORDER BY ORDINAL_POSITION;
 END //
 
--- lannero: SetearStationHostName (frmLanneRo.13.vb); miroZa: SetearStationHostName (frmCMS.6.vb)
+-- lannero: SetearStationHostName (frmLanneRo.StationKeepAlive.vb); miroZa: SetearStationHostName (frmCMS.6.vb)
 CREATE PROCEDURE spGetSQLSttnHstnmdtLmSttn70101(IN phstnm VARCHAR(80))
 BEGIN
     SELECT * FROM dtLmSttn70101 WHERE hstnm = phstnm;
 END //
 
--- lannero: SetearStationHostName (frmLanneRo.13.vb); miroZa: SetearStationHostName (frmCMS.6.vb)
+-- lannero: SetearStationHostName (frmLanneRo.StationKeepAlive.vb); miroZa: SetearStationHostName (frmCMS.6.vb)
 CREATE PROCEDURE spInsertSQLSttnHstnmdtLmSttn70101R2(IN phstnm VARCHAR(80), IN pslsmId VARCHAR(6), IN pdt VARCHAR(8), IN ptM VARCHAR(8), IN pIpAddr VARCHAR(40), IN pMnPort VARCHAR(10), IN pMnIpAddr VARCHAR(40), IN pusrExt VARCHAR(20), IN pusrtp VARCHAR(60), IN pidSttn BIGINT, IN pidCmpgn BIGINT, IN pidQgrp BIGINT)
 BEGIN
     INSERT INTO dtLmSttn70101 (hstnm, slsmid, dt, tM, IpAddr, MnPort, MnIpAddr, usrExt, usrtp, idSttn, idCmpgn, idQgrp)
     VALUES (phstnm, pslsmId, pdt, ptM, pIpAddr, pMnPort, pMnIpAddr, pusrExt, pusrtp, pidSttn, pidCmpgn, pidQgrp);
 END //
 
--- lannero: SetearStationHostName (frmLanneRo.13.vb); miroZa: SetearStationHostName (frmCMS.6.vb)
+-- lannero: SetearStationHostName (frmLanneRo.StationKeepAlive.vb); miroZa: SetearStationHostName (frmCMS.6.vb)
 CREATE PROCEDURE spUpdateSQLSttnHstnmdtLmSttn70101R2(IN phstnm VARCHAR(80), IN pslsmId VARCHAR(6), IN pdt VARCHAR(8), IN ptM VARCHAR(8), IN pIpAddr VARCHAR(40), IN pMnPort VARCHAR(10), IN pMnIpAddr VARCHAR(40), IN pusrExt VARCHAR(20), IN pusrtp VARCHAR(60), IN pidSttn BIGINT, IN pidCmpgn BIGINT, IN pidQgrp BIGINT)
 BEGIN
     UPDATE dtLmSttn70101 SET slsmid = pslsmId, dt = pdt, tM = ptM, IpAddr = pIpAddr, MnPort = pMnPort, MnIpAddr = pMnIpAddr,
@@ -96,121 +96,121 @@ BEGIN
     WHERE hstnm = phstnm;
 END //
 
--- lannero: SetOffOnLineCallStationMon (frmLanneRo.98.vb); miroZa: SetOffOnLineCallStationMon (frmCMS.36.vb)
+-- lannero: SetOffOnLineCallStationMon (frmLanneRo.SoftphoneAndOrderScreenSetup.vb); miroZa: SetOffOnLineCallStationMon (frmCMS.36.vb)
 CREATE PROCEDURE spUpdateSQLSttnOlndtLmSttn70101(IN phstnm VARCHAR(80), IN poln INT, IN psttus VARCHAR(60), IN pslsmn VARCHAR(80), IN pcab VARCHAR(80))
 BEGIN
     UPDATE dtLmSttn70101 SET oln = poln, sttus = psttus, slsmn = pslsmn, cab = pcab WHERE hstnm = phstnm;
 END //
 
--- lannero: UpdateStatusCallStationMon2 (frmLanneRo.98.vb); miroZa: UpdateStatusCallStationMon2 (frmCMS.36.vb)
+-- lannero: UpdateStatusCallStationMon2 (frmLanneRo.SoftphoneAndOrderScreenSetup.vb); miroZa: UpdateStatusCallStationMon2 (frmCMS.36.vb)
 CREATE PROCEDURE spUpdateSQLSttnSttusdtLmSttn70101(IN phstnm VARCHAR(80), IN psttus VARCHAR(60), IN ptM VARCHAR(8))
 BEGIN
     UPDATE dtLmSttn70101 SET sttus = psttus, tM = ptM WHERE hstnm = phstnm;
 END //
 
--- lannero: UpdateStatusCallStationMon (frmLanneRo.98.vb); miroZa: UpdateStatusCallStationMon (frmCMS.36.vb)
+-- lannero: UpdateStatusCallStationMon (frmLanneRo.SoftphoneAndOrderScreenSetup.vb); miroZa: UpdateStatusCallStationMon (frmCMS.36.vb)
 CREATE PROCEDURE spUpdateSQLSttnSttusCllrdtLmSttn70101(IN phstnm VARCHAR(80), IN psttus VARCHAR(60), IN pph VARCHAR(30), IN pnm VARCHAR(80), IN ptM VARCHAR(8))
 BEGIN
     UPDATE dtLmSttn70101 SET sttus = psttus, ph = pph, nm = pnm, tM = ptM WHERE hstnm = phstnm;
 END //
 
--- lannero: FindCallStationMonStatisticRow (frmLanneRo.98.vb); miroZa: FindCallStationMonStatisticRow (frmCMS.36.vb), UpdateLoginDurationCallStationMon (frmCMS.19.vb)
+-- lannero: FindCallStationMonStatisticRow (frmLanneRo.SoftphoneAndOrderScreenSetup.vb); miroZa: FindCallStationMonStatisticRow (frmCMS.36.vb), UpdateLoginDurationCallStationMon (frmCMS.19.vb)
 CREATE PROCEDURE spGetlogdurcllsttonMondtLmSttc70103(IN phstnm VARCHAR(80), IN pdt VARCHAR(8))
 BEGIN
     SELECT * FROM dtLmSttc70103 WHERE hstnm = phstnm AND dt = pdt;
 END //
 
--- lannero: SetOffOnLineCallStationMonStatistic (frmLanneRo.98.vb); miroZa: SetOffOnLineCallStationMonStatistic (frmCMS.36.vb)
+-- lannero: SetOffOnLineCallStationMonStatistic (frmLanneRo.SoftphoneAndOrderScreenSetup.vb); miroZa: SetOffOnLineCallStationMonStatistic (frmCMS.36.vb)
 CREATE PROCEDURE spInsertSQLSttcHstnmdtLmSttc70103(IN phstnm VARCHAR(80), IN pdt VARCHAR(8), IN ptmLgSt VARCHAR(8), IN psttus VARCHAR(60), IN pslsmn VARCHAR(80), IN pcab VARCHAR(80))
 BEGIN
     INSERT INTO dtLmSttc70103 (hstnm, dt, tmLgSt, sttus, slsmn, cab, ttlg) VALUES (phstnm, pdt, ptmLgSt, psttus, pslsmn, pcab, 0);
 END //
 
--- lannero: SetOffOnLineCallStationMonStatistic (frmLanneRo.98.vb); miroZa: SetOffOnLineCallStationMonStatistic (frmCMS.36.vb)
+-- lannero: SetOffOnLineCallStationMonStatistic (frmLanneRo.SoftphoneAndOrderScreenSetup.vb); miroZa: SetOffOnLineCallStationMonStatistic (frmCMS.36.vb)
 CREATE PROCEDURE spUpdateSQLSttcSttusdtLmSttc70103(IN phstnm VARCHAR(80), IN pdt VARCHAR(8), IN psttus VARCHAR(60), IN pslsmn VARCHAR(80), IN pcab VARCHAR(80))
 BEGIN
     UPDATE dtLmSttc70103 SET sttus = psttus, slsmn = pslsmn, cab = pcab WHERE hstnm = phstnm AND dt = pdt;
 END //
 
--- lannero: UpdateMonitoringSipExtInfo (frmLanneRo.98.vb)
+-- lannero: UpdateMonitoringSipExtInfo (frmLanneRo.SoftphoneAndOrderScreenSetup.vb)
 CREATE PROCEDURE spUpdateSQLLgnVopHstNmAgnt(IN phstnm VARCHAR(80), IN pslsmid VARCHAR(6), IN pslsmn VARCHAR(80), IN pcab VARCHAR(80))
 BEGIN
     UPDATE dtLgnVopHstNm SET slsmid = pslsmid, slsmn = pslsmn, cab = pcab WHERE hstnm = phstnm;
 END //
 
--- lannero: fnDeleteReportDataOrderDtlByHostNameGrl (frmLanneRo.98.vb)
+-- lannero: fnDeleteReportDataOrderDtlByHostNameGrl (frmLanneRo.SoftphoneAndOrderScreenSetup.vb)
 CREATE PROCEDURE spDeleteSQLRprtOrdrDtlByHstnm(IN phstnm VARCHAR(80))
 BEGIN
     DELETE FROM dtRprtOrdrDtl WHERE hstnm = phstnm;
 END //
 
--- lannero: fnDeleteReportDataCallRcrdByHstnmGrl (frmLanneRo.98.vb)
+-- lannero: fnDeleteReportDataCallRcrdByHstnmGrl (frmLanneRo.SoftphoneAndOrderScreenSetup.vb)
 CREATE PROCEDURE spDeleteSQLRprtCllRcrdByHstnm(IN phstnm VARCHAR(80))
 BEGIN
     DELETE FROM dtRprtCllRcrd WHERE hstnm = phstnm;
 END //
 
--- lannero: StartLoadSection (frmLanneRo.9.vb)
+-- lannero: StartLoadSection (frmLanneRo.StartLoadSection.vb)
 CREATE PROCEDURE spGetSQLSpdtRtModL75106lst()
 BEGIN
     SELECT * FROM dtRtModL75106 ORDER BY id;
 END //
 
--- lannero: StartLoadSection (frmLanneRo.9.vb)
+-- lannero: StartLoadSection (frmLanneRo.StartLoadSection.vb)
 CREATE PROCEDURE spGetSQLSpdtRtModf75105Lst()
 BEGIN
     SELECT * FROM dtRtModf75105 ORDER BY MdId, id;
 END //
 
--- lannero: StartLoadSection (frmLanneRo.9.vb)
+-- lannero: StartLoadSection (frmLanneRo.StartLoadSection.vb)
 CREATE PROCEDURE spGetSQLSpdtRtItMd75107srclst()
 BEGIN
     SELECT * FROM dtRtItMd75107 ORDER BY itmcd, id;
 END //
 
--- lannero: StartLoadSection (frmLanneRo.9.vb)
+-- lannero: StartLoadSection (frmLanneRo.StartLoadSection.vb)
 CREATE PROCEDURE spGetSQLdtRtCbPr95101srcLst()
 BEGIN
     SELECT * FROM dtRtCbPr95101 ORDER BY id;
 END //
 
--- lannero: StartLoadSection (frmLanneRo.9.vb)
+-- lannero: StartLoadSection (frmLanneRo.StartLoadSection.vb)
 CREATE PROCEDURE spGetSQLSpdtRtCbdf95102srcLst()
 BEGIN
     SELECT * FROM dtRtCbdf95102 ORDER BY cbogrp, id;
 END //
 
--- lannero: StartLoadSection (frmLanneRo.9.vb)
+-- lannero: StartLoadSection (frmLanneRo.StartLoadSection.vb)
 CREATE PROCEDURE spGetSQLSpdtRtCbMn95103srcLst()
 BEGIN
     SELECT * FROM dtRtCbMn95103 ORDER BY cbogrp, Itmcd;
 END //
 
--- lannero: StartLoadSection (frmLanneRo.9.vb)
+-- lannero: StartLoadSection (frmLanneRo.StartLoadSection.vb)
 CREATE PROCEDURE spGetCntSQLSpdtRtCbsd95104srcLst()
 BEGIN
     SELECT * FROM dtRtCbsd95104 ORDER BY cbosq, sdeqty;
 END //
 
--- lannero: StartLoadSection (frmLanneRo.9.vb)
+-- lannero: StartLoadSection (frmLanneRo.StartLoadSection.vb)
 CREATE PROCEDURE spGetSQLSpdtRtMdMi75110srcLst()
 BEGIN
     SELECT * FROM dtRtMdMi75110 ORDER BY id;
 END //
 
--- lannero: StartLoadSection (frmLanneRo.9.vb)
+-- lannero: StartLoadSection (frmLanneRo.StartLoadSection.vb)
 CREATE PROCEDURE spGetSQLdtRtCbPr95101srcInf1Lst()
 BEGIN
     SELECT * FROM dtRtCbPr95101 ORDER BY itmcd, id;
 END //
 
--- lannero: StartLoadSection (frmLanneRo.9.vb)
+-- lannero: StartLoadSection (frmLanneRo.StartLoadSection.vb)
 CREATE PROCEDURE spGetSQLdtRtCbPr95101srcInf2Lst()
 BEGIN
     SELECT * FROM dtRtCbPr95101 ORDER BY cbogrp, cboseq, id;
 END //
 
--- lannero: StartLoadSection (frmLanneRo.9.vb)
+-- lannero: StartLoadSection (frmLanneRo.StartLoadSection.vb)
 CREATE PROCEDURE spGetSQLdtRtCbPr95101srcInf2LstR2(IN pdte DATETIME)
 BEGIN
     SELECT * FROM dtRtCbPr95101
@@ -218,199 +218,199 @@ BEGIN
     ORDER BY cbogrp, cboseq, id;
 END //
 
--- lannero: StartLoadSection (frmLanneRo.9.vb)
+-- lannero: StartLoadSection (frmLanneRo.StartLoadSection.vb)
 CREATE PROCEDURE spGetSQLSpdtRtMiCb95101srcList()
 BEGIN
     SELECT * FROM dtRtMiCb95101 ORDER BY itmcd, cboseq, id;
 END //
 
--- lannero: StartLoadSection (frmLanneRo.9.vb)
+-- lannero: StartLoadSection (frmLanneRo.StartLoadSection.vb)
 CREATE PROCEDURE spGetSQLSpdtRtModC75116srcLst()
 BEGIN
     SELECT * FROM dtRtModC75116 ORDER BY id;
 END //
 
--- lannero: StartLoadSection (frmLanneRo.9.vb)
+-- lannero: StartLoadSection (frmLanneRo.StartLoadSection.vb)
 CREATE PROCEDURE spGetSQLAgntdtAgScty25100Lst()
 BEGIN
     SELECT * FROM dtAgScty25100 ORDER BY SlsmN;
 END //
 
--- lannero: StartLoadSection (frmLanneRo.9.vb)
+-- lannero: StartLoadSection (frmLanneRo.StartLoadSection.vb)
 CREATE PROCEDURE spGetcmpgnlstdtcfCmpg35100()
 BEGIN
     SELECT * FROM dtcfCmpg35100 ORDER BY Cmpng;
 END //
 
--- lannero: StartLoadSection (frmLanneRo.9.vb)
+-- lannero: StartLoadSection (frmLanneRo.StartLoadSection.vb)
 CREATE PROCEDURE spGetSQLSpdtRtRmnu75102srclst()
 BEGIN
     SELECT * FROM dtRtRmnu75102 ORDER BY grp, id;
 END //
 
--- lannero: StartLoadSection (frmLanneRo.9.vb)
+-- lannero: StartLoadSection (frmLanneRo.StartLoadSection.vb)
 CREATE PROCEDURE spGetSQLSpdtRtMSze75104srclst()
 BEGIN
     SELECT * FROM dtRtMSze75104 ORDER BY KeyOpt, id;
 END //
 
--- lannero: StartLoadSection (frmLanneRo.9.vb)
+-- lannero: StartLoadSection (frmLanneRo.StartLoadSection.vb)
 CREATE PROCEDURE spGetSQLItmFChdtRtQstn75209OptnsLst()
 BEGIN
     SELECT * FROM dtRtQstn75209 ORDER BY QstnId, id;
 END //
 
--- lannero: StartLoadSection (frmLanneRo.9.vb)
+-- lannero: StartLoadSection (frmLanneRo.StartLoadSection.vb)
 CREATE PROCEDURE spGetSQLItmFChdtRtFcCh75208Lst()
 BEGIN
     SELECT * FROM dtRtFcCh75208 ORDER BY itmcd, QstnId, id;
 END //
 
--- lannero: StartLoadSection (frmLanneRo.9.vb)
+-- lannero: StartLoadSection (frmLanneRo.StartLoadSection.vb)
 CREATE PROCEDURE spGetSQLItmFChdtRtItCh75207Lst()
 BEGIN
     SELECT * FROM dtRtItCh75207 ORDER BY itmcd, QstnId, id;
 END //
 
--- lannero: StartLoadSection (frmLanneRo.9.vb)
+-- lannero: StartLoadSection (frmLanneRo.StartLoadSection.vb)
 CREATE PROCEDURE spGetSQLdtRtLMnu75101lstv2()
 BEGIN
     SELECT * FROM dtRtLMnu75101 ORDER BY grp, KeyOpt, id;
 END //
 
--- lannero: StartLoadSection (frmLanneRo.9.vb)
+-- lannero: StartLoadSection (frmLanneRo.StartLoadSection.vb)
 CREATE PROCEDURE spGetItmCatdtRtPxCb5805Lst()
 BEGIN
     SELECT * FROM dtRtPxCb75805 ORDER BY PrdCboID, seq, id;
 END //
 
--- lannero: StartLoadSection (frmLanneRo.9.vb)
+-- lannero: StartLoadSection (frmLanneRo.StartLoadSection.vb)
 CREATE PROCEDURE spGetItmCatdtRtPxCb75804Lst()
 BEGIN
     SELECT * FROM dtRtPxCb75804 ORDER BY PrdCboID, seq, id;
 END //
 
--- lannero: FillGeneralDataTablesLocalCustomProdField (frmLanneRo.98.vb)
+-- lannero: FillGeneralDataTablesLocalCustomProdField (frmLanneRo.SoftphoneAndOrderScreenSetup.vb)
 CREATE PROCEDURE spGetSQLdtRtLitm75101Lst()
 BEGIN
     SELECT * FROM dtRtLitm75101 ORDER BY itmcd, id;
 END //
 
--- lannero: FillStores (frmContacts.8.vb), StartLoadSection (frmLanneRo.9.vb)
+-- lannero: FillStores (frmContacts.8.vb), StartLoadSection (frmLanneRo.StartLoadSection.vb)
 CREATE PROCEDURE spGetSQLSpdtIvWhse15111Lst3()
 BEGIN
     SELECT * FROM dtIvWhse15111 ORDER BY rxcd;
 END //
 
--- lannero: StartLoadSection (frmLanneRo.9.vb)
+-- lannero: StartLoadSection (frmLanneRo.StartLoadSection.vb)
 CREATE PROCEDURE spGetSQLSpdtIvDlzn15112LstR3v3()
 BEGIN
     SELECT * FROM dtIvDlzn15112 ORDER BY dzne;
 END //
 
--- lannero: StartLoadSection (frmLanneRo.9.vb)
+-- lannero: StartLoadSection (frmLanneRo.StartLoadSection.vb)
 CREATE PROCEDURE spGetSQLSpdtCfCrTp35060Lst()
 BEGIN
     SELECT * FROM dtCfCrTp35060 ORDER BY id;
 END //
 
--- lannero: StartLoadSection (frmLanneRo.9.vb)
+-- lannero: StartLoadSection (frmLanneRo.StartLoadSection.vb)
 CREATE PROCEDURE spGetSQLSpdtCfMpPx35061Lst()
 BEGIN
     SELECT * FROM dtCfMpPx35061 ORDER BY id;
 END //
 
--- lannero: StartLoadSection (frmLanneRo.9.vb)
+-- lannero: StartLoadSection (frmLanneRo.StartLoadSection.vb)
 CREATE PROCEDURE spGetSQLSpdtCfpxGr35006Lst()
 BEGIN
     SELECT * FROM dtCfpxGr35006 ORDER BY itmcd;
 END //
 
--- lannero: FillMultiplesCombosSqlSpLocal (frmLanneRo.98.vb): the navigator's addresses shown to the agents
+-- lannero: FillMultiplesCombosSqlSpLocal (frmLanneRo.SoftphoneAndOrderScreenSetup.vb): the navigator's addresses shown to the agents
 CREATE PROCEDURE spGetSQLSpdtAgUrls25108Lst()
 BEGIN
     SELECT * FROM dtAgUrls25108 WHERE vwslsm = -1 ORDER BY id;
 END //
 
--- lannero: StartLoadSection (frmLanneRo.9.vb)
+-- lannero: StartLoadSection (frmLanneRo.StartLoadSection.vb)
 CREATE PROCEDURE spGetCSQLTablesdtSpSrvr92101Lst()
 BEGIN
     SELECT * FROM dtSpSrvr92101 ORDER BY AccNm;
 END //
 
--- lannero: StartLoadSection (frmLanneRo.9.vb)
+-- lannero: StartLoadSection (frmLanneRo.StartLoadSection.vb)
 CREATE PROCEDURE spGetSQLdtCfcabn35115lst()
 BEGIN
     SELECT * FROM dtCfcabn35115 ORDER BY id;
 END //
 
--- lannero: StartLoadSection (frmLanneRo.9.vb)
+-- lannero: StartLoadSection (frmLanneRo.StartLoadSection.vb)
 CREATE PROCEDURE spGetCLognInfVopByHostNmLst()
 BEGIN
     SELECT * FROM dtLgnVopHstNm ORDER BY hstnm;
 END //
 
--- lannero: StartLoadSection (frmLanneRo.9.vb)
+-- lannero: StartLoadSection (frmLanneRo.StartLoadSection.vb)
 CREATE PROCEDURE spGetagntgrpspdtAcaMnu55101Lst()
 BEGIN
     SELECT * FROM dtAcaMnu55101 ORDER BY MnuNm;
 END //
 
--- lannero: StartLoadSection (frmLanneRo.9.vb)
+-- lannero: StartLoadSection (frmLanneRo.StartLoadSection.vb)
 CREATE PROCEDURE spGetSQLSpdtCfstts35108srcLst()
 BEGIN
     SELECT * FROM dtCfstts35108 ORDER BY prfle, id;
 END //
 
--- lannero: StartLoadSection (frmLanneRo.9.vb)
+-- lannero: StartLoadSection (frmLanneRo.StartLoadSection.vb)
 CREATE PROCEDURE spGetSQLlstdtLQstts70115Lst()
 BEGIN
     SELECT * FROM dtLQstts70115 ORDER BY cmpng, id;
 END //
 
--- lannero: StartLoadSection (frmLanneRo.9.vb)
+-- lannero: StartLoadSection (frmLanneRo.StartLoadSection.vb)
 CREATE PROCEDURE spGetSQLSpdtCfCfGr35002Lst()
 BEGIN
     SELECT * FROM dtCfCfGr35002 ORDER BY id;
 END //
 
--- lannero: StartLoadSection (frmLanneRo.9.vb)
+-- lannero: StartLoadSection (frmLanneRo.StartLoadSection.vb)
 CREATE PROCEDURE spGetSQLSpdtCfCfGr35004Lst()
 BEGIN
     SELECT * FROM dtCfCfGr35004 ORDER BY id;
 END //
 
--- lannero: StartLoadSection (frmLanneRo.9.vb)
+-- lannero: StartLoadSection (frmLanneRo.StartLoadSection.vb)
 CREATE PROCEDURE SpGetSQLDialplninfdtSpDpln92001Lst()
 BEGIN
     SELECT * FROM dtSpDpln92001 ORDER BY AccNm, id;
 END //
 
--- lannero: FillDeliveryOrderType (frmLanneRo.10.vb), StartLoadSection (frmLanneRo.9.vb)
+-- lannero: FillDeliveryOrderType (frmLanneRo.MenuPagesAndCompanyMenu.vb), StartLoadSection (frmLanneRo.StartLoadSection.vb)
 CREATE PROCEDURE spGetSQLSpdtCfSdlv35150Lst()
 BEGIN
     SELECT * FROM dtCfSdlv35150 ORDER BY id;
 END //
 
--- lannero: FillDeliveryOrderType (frmLanneRo.10.vb)
+-- lannero: FillDeliveryOrderType (frmLanneRo.MenuPagesAndCompanyMenu.vb)
 CREATE PROCEDURE spGetSQLSpdtCfSdlv35150LstCpny(IN pCpnyID INT)
 BEGIN
     SELECT * FROM dtCfSdlv35150 WHERE CpnyID = pCpnyID ORDER BY id;
 END //
 
--- lannero: StartLoadSection (frmLanneRo.9.vb)
+-- lannero: StartLoadSection (frmLanneRo.StartLoadSection.vb)
 CREATE PROCEDURE spGetdtSotpPx20015SrcLst()
 BEGIN
     SELECT * FROM dtSotpPx20015 ORDER BY CodeId;
 END //
 
--- lannero: StartLoadSection (frmLanneRo.9.vb)
+-- lannero: StartLoadSection (frmLanneRo.StartLoadSection.vb)
 CREATE PROCEDURE spGetSQLTabledtLCfgQu70215srcLstCpgn(IN pCmpgn VARCHAR(80))
 BEGIN
     SELECT * FROM dtLCfgQu70215 WHERE Cmpgn = pCmpgn ORDER BY CpnyID;
 END //
 
--- lannero: StartLoadSection (frmLanneRo.9.vb); miroZa: MainForm_Load (frmCMS.5.vb)
+-- lannero: StartLoadSection (frmLanneRo.StartLoadSection.vb); miroZa: MainForm_Load (frmCMS.5.vb)
 CREATE PROCEDURE spGetSQLSpdtCfAcde35144Lst()
 BEGIN
     SELECT * FROM dtCfAcde35144 ORDER BY id;
@@ -428,13 +428,13 @@ BEGIN
     SELECT * FROM dtcfCmpg35100 WHERE Cmpng = pCmpng ORDER BY id;
 END //
 
--- lannero: SetCampaingFields (frmLanneRo.12.vb)
+-- lannero: SetCampaingFields (frmLanneRo.CampaignSettingsLoad.vb)
 CREATE PROCEDURE spGetSQLCmpgnflddtcfCmpg35100(IN pCmpng VARCHAR(40))
 BEGIN
     SELECT * FROM dtcfCmpg35100 WHERE Cmpng = pCmpng ORDER BY id;
 END //
 
--- lannero: FindCompanyInfoByCpnyID (frmLanneRo.92.vb), FindProductIDByCpnyID (frmLanneRo.99.vb)
+-- lannero: FindCompanyInfoByCpnyID (frmLanneRo.CompanyInfoAndCompanyPicker.vb), FindProductIDByCpnyID (frmLanneRo.OrderCartAndProductButtons.vb)
 CREATE PROCEDURE spGetSQLTabledtLCfgQu70215src3(IN pCpnyID INT)
 BEGIN
     SELECT * FROM dtLCfgQu70215 WHERE CpnyID = pCpnyID ORDER BY id;
@@ -446,85 +446,85 @@ BEGIN
     SELECT * FROM dtAgScty25100 WHERE SlsmId = pslsmid ORDER BY id;
 END //
 
--- lannero: ShowTodayCallBackPending (frmLanneRo.23.vb)
+-- lannero: ShowTodayCallBackPending (frmLanneRo.CallbacksAndBreakTime.vb)
 CREATE PROCEDURE spGetCllbcksdtCrAtty60100TdyLst(IN pdtcall VARCHAR(8))
 BEGIN
     SELECT * FROM dtCrAtty60100 WHERE dt = pdtcall ORDER BY tmcall;
 END //
 
--- lannero: GenerateStatusList (frmLanneRo.89.vb)
+-- lannero: GenerateStatusList (frmLanneRo.StatusListAndQueueStatusIds.vb)
 CREATE PROCEDURE spGetSQLlstdtCfstts35108(IN pprfle VARCHAR(60))
 BEGIN
     SELECT * FROM dtCfstts35108 WHERE prfle = pprfle ORDER BY id;
 END //
 
--- lannero: GenerateStatusQueueList (frmLanneRo.90.vb), ReadFiscalDocumentType (frmLanneRo.90.vb), ReadLogQStatusValue_DT (frmLanneRo.89.vb)
+-- lannero: GenerateStatusQueueList (frmLanneRo.QueueStatusListAndCoaching.vb), ReadFiscalDocumentType (frmLanneRo.QueueStatusListAndCoaching.vb), ReadLogQStatusValue_DT (frmLanneRo.StatusListAndQueueStatusIds.vb)
 CREATE PROCEDURE spGetSQLlstdtLQstts70115(IN pcmpng VARCHAR(80))
 BEGIN
     SELECT * FROM dtLQstts70115 WHERE cmpng = pcmpng ORDER BY id;
 END //
 
--- lannero: EditDialPlan (frmSipServerSettings.4.vb), EditDialPlan (frmSipSettingslte.5.vb), FindDialPlanInboundExtensionLen (frmLanneRo.98.vb), vfullDialString (frmLanneRo.98.vb); miroZa: CheckDialPlanInboundExtension (frmCMS.10.vb), FindDialPlanInboundExtensionLen (frmCMS.10.vb), SetDialPlanParameters (frmCMS.10.vb)
+-- lannero: EditDialPlan (frmSipServerSettings.4.vb), EditDialPlan (frmSipSettingslte.5.vb), FindDialPlanInboundExtensionLen (frmLanneRo.SoftphoneAndOrderScreenSetup.vb), vfullDialString (frmLanneRo.SoftphoneAndOrderScreenSetup.vb); miroZa: CheckDialPlanInboundExtension (frmCMS.10.vb), FindDialPlanInboundExtensionLen (frmCMS.10.vb), SetDialPlanParameters (frmCMS.10.vb)
 CREATE PROCEDURE spGetSQLdtSpDpln92001(IN pAccNm VARCHAR(60))
 BEGIN
     SELECT * FROM dtSpDpln92001 WHERE AccNm = pAccNm ORDER BY id;
 END //
 
--- lannero: SetConfigurationSipServerSettings (frmLanneRo.14.vb), frmSipServerSettings_Load (frmSipServerSettings.2.vb), frmSipSettingslte_Load (frmSipSettingslte.5.vb), tstbSave_Click (frmSipSettingslte.2.vb), twSipAccount_AfterSelect (frmSipSettingslte.2.vb)
+-- lannero: SetConfigurationSipServerSettings (frmLanneRo.SipServerAccountSetup.vb), frmSipServerSettings_Load (frmSipServerSettings.2.vb), frmSipSettingslte_Load (frmSipSettingslte.5.vb), tstbSave_Click (frmSipSettingslte.2.vb), twSipAccount_AfterSelect (frmSipSettingslte.2.vb)
 CREATE PROCEDURE spGetCSQLTablesdtSpSrvr92101(IN pAccNm VARCHAR(60))
 BEGIN
     SELECT * FROM dtSpSrvr92101 WHERE AccNm = pAccNm ORDER BY id;
 END //
 
--- lannero: FindSkillSetMenuDefault (frmLanneRo.13.vb); miroZa: FindSkillSetMenuDefault (frmCMS.6.vb)
+-- lannero: FindSkillSetMenuDefault (frmLanneRo.StationKeepAlive.vb); miroZa: FindSkillSetMenuDefault (frmCMS.6.vb)
 CREATE PROCEDURE spGetSQLACDMnu55101(IN pMnuNm VARCHAR(60))
 BEGIN
     SELECT * FROM dtAcaMnu55101 WHERE MnuNm = pMnuNm ORDER BY id;
 END //
 
--- lannero: DisplayMenuSizeGrl (frmLanneRo.98.vb)
+-- lannero: DisplayMenuSizeGrl (frmLanneRo.SoftphoneAndOrderScreenSetup.vb)
 CREATE PROCEDURE spGetSQLSpdtRtMSze75104lst()
 BEGIN
     SELECT * FROM dtRtMSze75104 ORDER BY KeyOpt, id;
 END //
 
--- lannero: DisplayMenus (frmLanneRo.98.vb)
+-- lannero: DisplayMenus (frmLanneRo.SoftphoneAndOrderScreenSetup.vb)
 CREATE PROCEDURE spGetSQLSpdtRtRmnu75102lst()
 BEGIN
     SELECT * FROM dtRtRmnu75102 ORDER BY grp, id;
 END //
 
--- lannero: RefillDataTableSettingsKeyOpt (frmLanneRo.10.vb)
+-- lannero: RefillDataTableSettingsKeyOpt (frmLanneRo.MenuPagesAndCompanyMenu.vb)
 CREATE PROCEDURE spGetSQLSpdtRtOpGr75103lst()
 BEGIN
     SELECT * FROM dtRtOpGr75103 ORDER BY grp, IdMnu, id;
 END //
 
--- lannero: FindGeneralMenuIdOptions (frmLanneRo.38.vb)
+-- lannero: FindGeneralMenuIdOptions (frmLanneRo.GeneralMenuOptionLookup.vb)
 CREATE PROCEDURE spGetSQLSpdtRtOpGr75103src3(IN pIdMnu INT, IN pgrp VARCHAR(60))
 BEGIN
     SELECT * FROM dtRtOpGr75103 WHERE IdMnu = pIdMnu AND grp = pgrp ORDER BY id;
 END //
 
--- lannero: FindGeneralMenuIdOptions (frmLanneRo.38.vb)
+-- lannero: FindGeneralMenuIdOptions (frmLanneRo.GeneralMenuOptionLookup.vb)
 CREATE PROCEDURE spGetSQLSpdtRtOpGr75103src3Cpny(IN pIdMnu INT, IN pgrp VARCHAR(60), IN pcpnyID INT)
 BEGIN
     SELECT * FROM dtRtOpGr75103 WHERE IdMnu = pIdMnu AND grp = pgrp AND CpnyID = pcpnyID ORDER BY id;
 END //
 
--- lannero: FindGeneralMenuIdOptionsv2 (frmLanneRo.38.vb)
+-- lannero: FindGeneralMenuIdOptionsv2 (frmLanneRo.GeneralMenuOptionLookup.vb)
 CREATE PROCEDURE spGetSQLSpdtRtOpGr75103src4(IN pKeyOpt VARCHAR(60), IN pgrp VARCHAR(60))
 BEGIN
     SELECT * FROM dtRtOpGr75103 WHERE KeyOpt = pKeyOpt AND grp = pgrp ORDER BY id;
 END //
 
--- lannero: FindGeneralMenuIdOptionsv2 (frmLanneRo.38.vb)
+-- lannero: FindGeneralMenuIdOptionsv2 (frmLanneRo.GeneralMenuOptionLookup.vb)
 CREATE PROCEDURE spGetSQLSpdtRtOpGr75103src4Cpny(IN pKeyOpt VARCHAR(60), IN pgrp VARCHAR(60), IN pcpnyID INT)
 BEGIN
     SELECT * FROM dtRtOpGr75103 WHERE KeyOpt = pKeyOpt AND grp = pgrp AND CpnyID = pcpnyID ORDER BY id;
 END //
 
--- lannero: FindModifierMenuIdOptions (frmLanneRo.64.vb)
+-- lannero: FindModifierMenuIdOptions (frmLanneRo.ComboToolbarHistory.vb)
 CREATE PROCEDURE spGetSQLSpdtRtModL75106srcExt3(IN pIdMnu INT)
 BEGIN
     SELECT * FROM dtRtModL75106 WHERE IdMnu = pIdMnu ORDER BY id;
@@ -542,19 +542,19 @@ BEGIN
     SELECT * FROM dtRtModL75106 WHERE mdshnm = pmdshnm AND CpnyID = pCpnyID ORDER BY id;
 END //
 
--- lannero: CheckIfItemHasPixelFeatureCodeHH (frmLanneRo.66.vb), FindIfProductIDExist (Modgrl.10.vb), FindItemHasPixelFeatureCodeHH (frmLanneRo.66.vb), FindItemNameInfo (Modgrl.10.vb), FindItemOrderRow (frmLanneRo.99.vb), FindItemsRefCode (frmLanneRo.100.vb), UploadProductsCloud (Modgrl.5.vb); miroZa: FindItemsRefCode (Modgrl.8.vb)
+-- lannero: CheckIfItemHasPixelFeatureCodeHH (frmLanneRo.FeatureCodeForcedChoices.vb), FindIfProductIDExist (Modgrl.10.vb), FindItemHasPixelFeatureCodeHH (frmLanneRo.FeatureCodeForcedChoices.vb), FindItemNameInfo (Modgrl.10.vb), FindItemOrderRow (frmLanneRo.OrderCartAndProductButtons.vb), FindItemsRefCode (frmLanneRo.CustomerLookupsAndWebMembers.vb), UploadProductsCloud (Modgrl.5.vb); miroZa: FindItemsRefCode (Modgrl.8.vb)
 CREATE PROCEDURE spGetSQLdtRtlitm75101srcInf2(IN pitmcd VARCHAR(80))
 BEGIN
     SELECT * FROM dtRtLitm75101 WHERE itmcd = pitmcd ORDER BY itmcd;
 END //
 
--- lannero: CheckIfItemHasPixelFeatureCodeHH (frmLanneRo.66.vb), FindIfProductIDExist (Modgrl.10.vb), FindItemHasPixelFeatureCodeHH (frmLanneRo.66.vb), FindItemOrderRow (frmLanneRo.99.vb), UploadProductsCloud (Modgrl.5.vb)
+-- lannero: CheckIfItemHasPixelFeatureCodeHH (frmLanneRo.FeatureCodeForcedChoices.vb), FindIfProductIDExist (Modgrl.10.vb), FindItemHasPixelFeatureCodeHH (frmLanneRo.FeatureCodeForcedChoices.vb), FindItemOrderRow (frmLanneRo.OrderCartAndProductButtons.vb), UploadProductsCloud (Modgrl.5.vb)
 CREATE PROCEDURE spGetSQLdtRtlitm75101srcInf2Cpny(IN pitmcd VARCHAR(80), IN pCpnyID INT)
 BEGIN
     SELECT * FROM dtRtLitm75101 WHERE itmcd = pitmcd AND CpnyID = pCpnyID ORDER BY itmcd;
 END //
 
--- lannero: DisplayProductMenuOptions (frmLanneRo.69.vb)
+-- lannero: DisplayProductMenuOptions (frmLanneRo.DisplayProductMenuOptions.vb)
 CREATE PROCEDURE spGetSQLdtRtlitm75101Mnusrc(IN pgrp VARCHAR(60), IN pKeyOpt VARCHAR(60), IN psze VARCHAR(20), IN pRtp INT)
 BEGIN
     SELECT * FROM dtRtLitm75101
@@ -562,7 +562,7 @@ BEGIN
     ORDER BY grp, CASE WHEN pRtp = 1 THEN ItmDs ELSE ItmDsSH END;
 END //
 
--- lannero: DisplayProductMenuOptions (frmLanneRo.69.vb)
+-- lannero: DisplayProductMenuOptions (frmLanneRo.DisplayProductMenuOptions.vb)
 CREATE PROCEDURE spGetSQLdtRtlitm75101MnusrcCpny(IN pgrp VARCHAR(60), IN pKeyOpt VARCHAR(60), IN psze VARCHAR(20), IN pRtp INT, IN pcpnyID INT)
 BEGIN
     SELECT * FROM dtRtLitm75101
@@ -570,7 +570,7 @@ BEGIN
     ORDER BY grp, CASE WHEN pRtp = 1 THEN ItmDs ELSE ItmDsSH END;
 END //
 
--- lannero: DisplayProductMenuOptions (frmLanneRo.69.vb)
+-- lannero: DisplayProductMenuOptions (frmLanneRo.DisplayProductMenuOptions.vb)
 CREATE PROCEDURE spGetSQLdtRtlitm75101MnuDtrtLmnu75101src(IN pgrp VARCHAR(60), IN pKeyOpt VARCHAR(60), IN psze VARCHAR(20), IN pRtp INT)
 BEGIN
     SELECT * FROM dtRtLMnu75101
@@ -578,7 +578,7 @@ BEGIN
     ORDER BY grp, CASE WHEN pRtp = 1 THEN ItmDs ELSE ItmDsSH END;
 END //
 
--- lannero: DisplayProductMenuOptions (frmLanneRo.69.vb)
+-- lannero: DisplayProductMenuOptions (frmLanneRo.DisplayProductMenuOptions.vb)
 CREATE PROCEDURE spGetSQLdtRtlitm75101MnuDtrtLmnu75101srcCpny(IN pgrp VARCHAR(60), IN pKeyOpt VARCHAR(60), IN psze VARCHAR(20), IN pRtp INT, IN pcpnyID INT)
 BEGIN
     SELECT * FROM dtRtLMnu75101
@@ -586,43 +586,43 @@ BEGIN
     ORDER BY grp, CASE WHEN pRtp = 1 THEN ItmDs ELSE ItmDsSH END;
 END //
 
--- lannero: DisplayProductMenuOptionsMicsCondGen (frmLanneRo.75.vb)
+-- lannero: DisplayProductMenuOptionsMicsCondGen (frmLanneRo.AllowedConditionsMenuProducts.vb)
 CREATE PROCEDURE spGetSQLdtRtlitm75101Mnusrc3(IN pKeyOpt VARCHAR(60), IN psze VARCHAR(20), IN pRtp INT)
 BEGIN
     SELECT * FROM dtRtLitm75101 WHERE KeyOpt = pKeyOpt AND (psze = '' OR sze = psze) ORDER BY ItmDsSH;
 END //
 
--- lannero: DisplayProductMenuOptionsMicsCondGen (frmLanneRo.75.vb)
+-- lannero: DisplayProductMenuOptionsMicsCondGen (frmLanneRo.AllowedConditionsMenuProducts.vb)
 CREATE PROCEDURE spGetSQLdtRtlitm75101Mnusrc3Cpny(IN pKeyOpt VARCHAR(60), IN psze VARCHAR(20), IN pRtp INT, IN pcpnyID INT)
 BEGIN
     SELECT * FROM dtRtLitm75101 WHERE KeyOpt = pKeyOpt AND (psze = '' OR sze = psze) AND CpnyID = pcpnyID ORDER BY ItmDsSH;
 END //
 
--- lannero: DisplayProductMenuOptionsMicsCondGen (frmLanneRo.75.vb)
+-- lannero: DisplayProductMenuOptionsMicsCondGen (frmLanneRo.AllowedConditionsMenuProducts.vb)
 CREATE PROCEDURE spGetSQLdtRtlitm75101Mnusrc3Mics(IN pKeyOpt VARCHAR(60), IN psze VARCHAR(20), IN pRtp INT)
 BEGIN
     SELECT * FROM dtRtLitm75101 WHERE KeyOpt = pKeyOpt AND (psze = '' OR sze = psze) ORDER BY ItmDs;
 END //
 
--- lannero: DisplayProductMenuOptionsMicsCondGen (frmLanneRo.75.vb)
+-- lannero: DisplayProductMenuOptionsMicsCondGen (frmLanneRo.AllowedConditionsMenuProducts.vb)
 CREATE PROCEDURE spGetSQLdtRtlitm75101Mnusrc3MicsCpny(IN pKeyOpt VARCHAR(60), IN psze VARCHAR(20), IN pRtp INT, IN pcpnyID INT)
 BEGIN
     SELECT * FROM dtRtLitm75101 WHERE KeyOpt = pKeyOpt AND (psze = '' OR sze = psze) AND CpnyID = pcpnyID ORDER BY ItmDs;
 END //
 
--- lannero: DisplayProductMenuOptionsMicsCondGen (frmLanneRo.75.vb)
+-- lannero: DisplayProductMenuOptionsMicsCondGen (frmLanneRo.AllowedConditionsMenuProducts.vb)
 CREATE PROCEDURE spGetSQLdtRtlitm75101Mnusrc3Pixel(IN pKeyOpt VARCHAR(60), IN psze VARCHAR(20), IN pRtp INT)
 BEGIN
     SELECT * FROM dtRtLitm75101 WHERE KeyOpt = pKeyOpt AND (psze = '' OR sze = psze) ORDER BY ItmDscht;
 END //
 
--- lannero: DisplayProductMenuOptionsMicsCondGen (frmLanneRo.75.vb)
+-- lannero: DisplayProductMenuOptionsMicsCondGen (frmLanneRo.AllowedConditionsMenuProducts.vb)
 CREATE PROCEDURE spGetSQLdtRtlitm75101Mnusrc3PixelCpny(IN pKeyOpt VARCHAR(60), IN psze VARCHAR(20), IN pRtp INT, IN pcpnyID INT)
 BEGIN
     SELECT * FROM dtRtLitm75101 WHERE KeyOpt = pKeyOpt AND (psze = '' OR sze = psze) AND CpnyID = pcpnyID ORDER BY ItmDscht;
 END //
 
--- lannero: DisplayProductAllowedModMenuOptionsMics (frmLanneRo.76.vb)
+-- lannero: DisplayProductAllowedModMenuOptionsMics (frmLanneRo.AllowedModifierMenuProducts.vb)
 CREATE PROCEDURE spGetSQLdtRtlitm75101Mnusrc4(IN pgrp VARCHAR(60), IN pKeyOpt VARCHAR(60), IN psze VARCHAR(20), IN pRtp INT)
 BEGIN
     SELECT * FROM dtRtLitm75101
@@ -630,7 +630,7 @@ BEGIN
     ORDER BY grp, CASE pRtp WHEN 1 THEN ItmDs WHEN 2 THEN ItmDscht ELSE ItmDsSH END;
 END //
 
--- lannero: DisplayProductAllowedModMenuOptionsMics (frmLanneRo.76.vb)
+-- lannero: DisplayProductAllowedModMenuOptionsMics (frmLanneRo.AllowedModifierMenuProducts.vb)
 CREATE PROCEDURE spGetSQLdtRtlitm75101Mnusrc4Cpny(IN pgrp VARCHAR(60), IN pKeyOpt VARCHAR(60), IN psze VARCHAR(20), IN pRtp INT, IN pCpnyID INT)
 BEGIN
     SELECT * FROM dtRtLitm75101
@@ -638,25 +638,25 @@ BEGIN
     ORDER BY grp, CASE pRtp WHEN 1 THEN ItmDs WHEN 2 THEN ItmDscht ELSE ItmDsSH END;
 END //
 
--- lannero: DisplayProductMenuOptionsNewPOS (frmLanneRo.72.vb)
+-- lannero: DisplayProductMenuOptionsNewPOS (frmLanneRo.DisplayProductMenuOptionsNewPOS.vb)
 CREATE PROCEDURE spGetSQLTablesDetailFields2ParamShinclddtRtLMnu75101(IN pgrp VARCHAR(60), IN pKeyOpt VARCHAR(60))
 BEGIN
     SELECT * FROM dtRtLMnu75101 WHERE grp = pgrp AND KeyOpt = pKeyOpt AND shincld = 1 ORDER BY grp, id;
 END //
 
--- lannero: DisplayProductMenuOptionsNewPOS (frmLanneRo.72.vb)
+-- lannero: DisplayProductMenuOptionsNewPOS (frmLanneRo.DisplayProductMenuOptionsNewPOS.vb)
 CREATE PROCEDURE spGetSQLTablesDetailFields2ParamShinclddtRtLMnu75101Cpny(IN pgrp VARCHAR(60), IN pKeyOpt VARCHAR(60), IN pcpnyID INT)
 BEGIN
     SELECT * FROM dtRtLMnu75101 WHERE grp = pgrp AND KeyOpt = pKeyOpt AND shincld = 1 AND CpnyID = pcpnyID ORDER BY grp, id;
 END //
 
--- lannero: DisplayProductMenuOptionsNewPOS (frmLanneRo.72.vb)
+-- lannero: DisplayProductMenuOptionsNewPOS (frmLanneRo.DisplayProductMenuOptionsNewPOS.vb)
 CREATE PROCEDURE spGetSQLTablesDetailFields3ParamShInclddtRtLMnu75101(IN pgrp VARCHAR(60), IN pKeyOpt VARCHAR(60), IN psze VARCHAR(20))
 BEGIN
     SELECT * FROM dtRtLMnu75101 WHERE grp = pgrp AND KeyOpt = pKeyOpt AND sze = psze AND shincld = 1 ORDER BY grp, id;
 END //
 
--- lannero: DisplayProductMenuOptionsMics (frmLanneRo.73.vb), ShowProductMenuOptionsOffers (frmLanneRo.71.vb)
+-- lannero: DisplayProductMenuOptionsMics (frmLanneRo.DisplayProductMenuOptionsMics.vb), ShowProductMenuOptionsOffers (frmLanneRo.ShowProductMenuOptionsOffers.vb)
 CREATE PROCEDURE spGetSQLTablesDetailFields2ParamShincld(IN ptblName VARCHAR(30), IN ptblFieldSelect VARCHAR(254), IN ptblFieldWhere1 VARCHAR(80), IN ptblValueWhere1 VARCHAR(80), IN ptblFieldWhere2 VARCHAR(80), IN ptblValueWhere2 VARCHAR(80), IN ptblOrder VARCHAR(80))
 BEGIN
     -- Rows shown on the menu (shincld = 1) of table ptblName where the two fields equal the two values.
@@ -669,7 +669,7 @@ BEGIN
     DEALLOCATE PREPARE s;
 END //
 
--- lannero: DisplayProductMenuOptionsMics (frmLanneRo.73.vb), ShowProductMenuOptionsOffers (frmLanneRo.71.vb)
+-- lannero: DisplayProductMenuOptionsMics (frmLanneRo.DisplayProductMenuOptionsMics.vb), ShowProductMenuOptionsOffers (frmLanneRo.ShowProductMenuOptionsOffers.vb)
 CREATE PROCEDURE spGetSQLTablesDetailFields2ParamShincldCpny(IN ptblName VARCHAR(30), IN ptblFieldSelect VARCHAR(254), IN ptblFieldWhere1 VARCHAR(80), IN ptblValueWhere1 VARCHAR(80), IN ptblFieldWhere2 VARCHAR(80), IN ptblValueWhere2 VARCHAR(80), IN ptblOrder VARCHAR(80), IN pcpnyID INT)
 BEGIN
     SET @q = CONCAT('SELECT ', REPLACE(ptblFieldSelect, '`', ''), ' FROM `', REPLACE(ptblName, '`', ''), '` WHERE `',
@@ -681,7 +681,7 @@ BEGIN
     DEALLOCATE PREPARE s;
 END //
 
--- lannero: DisplayProductMenuOptionsMics (frmLanneRo.73.vb), ShowProductMenuOptionsOffers (frmLanneRo.71.vb)
+-- lannero: DisplayProductMenuOptionsMics (frmLanneRo.DisplayProductMenuOptionsMics.vb), ShowProductMenuOptionsOffers (frmLanneRo.ShowProductMenuOptionsOffers.vb)
 CREATE PROCEDURE spGetSQLTablesDetailFields3ParamShIncld(IN ptblName VARCHAR(30), IN ptblFieldSelect VARCHAR(254), IN ptblFieldWhere1 VARCHAR(80), IN ptblValueWhere1 VARCHAR(80), IN ptblFieldWhere2 VARCHAR(80), IN ptblValueWhere2 VARCHAR(80), IN ptblFieldWhere3 VARCHAR(80), IN ptblValueWhere3 VARCHAR(80), IN ptblOrder VARCHAR(80))
 BEGIN
     SET @q = CONCAT('SELECT ', REPLACE(ptblFieldSelect, '`', ''), ' FROM `', REPLACE(ptblName, '`', ''), '` WHERE `',
@@ -693,7 +693,7 @@ BEGIN
     DEALLOCATE PREPARE s;
 END //
 
--- lannero: DisplayProductMenuOptionsMics (frmLanneRo.73.vb), ShowProductMenuOptionsOffers (frmLanneRo.71.vb)
+-- lannero: DisplayProductMenuOptionsMics (frmLanneRo.DisplayProductMenuOptionsMics.vb), ShowProductMenuOptionsOffers (frmLanneRo.ShowProductMenuOptionsOffers.vb)
 CREATE PROCEDURE spGetSQLTablesDetailFields3ParamShIncldCpny(IN ptblName VARCHAR(30), IN ptblFieldSelect VARCHAR(254), IN ptblFieldWhere1 VARCHAR(80), IN ptblValueWhere1 VARCHAR(80), IN ptblFieldWhere2 VARCHAR(80), IN ptblValueWhere2 VARCHAR(80), IN ptblFieldWhere3 VARCHAR(80), IN ptblValueWhere3 VARCHAR(80), IN ptblOrder VARCHAR(80), IN pcpnyID INT)
 BEGIN
     SET @q = CONCAT('SELECT ', REPLACE(ptblFieldSelect, '`', ''), ' FROM `', REPLACE(ptblName, '`', ''), '` WHERE `',
@@ -705,7 +705,7 @@ BEGIN
     DEALLOCATE PREPARE s;
 END //
 
--- lannero: ShowProductMenuOptionsOffers (frmLanneRo.71.vb)
+-- lannero: ShowProductMenuOptionsOffers (frmLanneRo.ShowProductMenuOptionsOffers.vb)
 CREATE PROCEDURE spGetSQLTablesDetailFields2ParamShincldCnt(IN ptblName VARCHAR(30), IN ptblFieldSelect VARCHAR(254), IN ptblFieldWhere1 VARCHAR(80), IN ptblValueWhere1 VARCHAR(80), IN ptblFieldWhere2 VARCHAR(80), IN ptblValueWhere2 VARCHAR(80))
 BEGIN
     SET @q = CONCAT('SELECT ', REPLACE(ptblFieldSelect, '`', ''), ' FROM `', REPLACE(ptblName, '`', ''), '` WHERE `',
@@ -716,7 +716,7 @@ BEGIN
     DEALLOCATE PREPARE s;
 END //
 
--- lannero: ShowProductMenuOptionsOffers (frmLanneRo.71.vb)
+-- lannero: ShowProductMenuOptionsOffers (frmLanneRo.ShowProductMenuOptionsOffers.vb)
 CREATE PROCEDURE spGetSQLTablesDetailFields3ParamShIncldCnt(IN ptblName VARCHAR(30), IN ptblFieldSelect VARCHAR(254), IN ptblFieldWhere1 VARCHAR(80), IN ptblValueWhere1 VARCHAR(80), IN ptblFieldWhere2 VARCHAR(80), IN ptblValueWhere2 VARCHAR(80), IN ptblFieldWhere3 VARCHAR(80), IN ptblValueWhere3 VARCHAR(80))
 BEGIN
     SET @q = CONCAT('SELECT ', REPLACE(ptblFieldSelect, '`', ''), ' FROM `', REPLACE(ptblName, '`', ''), '` WHERE `',
@@ -728,7 +728,7 @@ BEGIN
     DEALLOCATE PREPARE s;
 END //
 
--- lannero: ShowProductMenuOptionsOffers (frmLanneRo.71.vb)
+-- lannero: ShowProductMenuOptionsOffers (frmLanneRo.ShowProductMenuOptionsOffers.vb)
 CREATE PROCEDURE spGetSQLTablesDetailFields3ParamShIncldCntCpny(IN ptblName VARCHAR(30), IN ptblFieldSelect VARCHAR(254), IN ptblFieldWhere1 VARCHAR(80), IN ptblValueWhere1 VARCHAR(80), IN ptblFieldWhere2 VARCHAR(80), IN ptblValueWhere2 VARCHAR(80), IN ptblFieldWhere3 VARCHAR(80), IN ptblValueWhere3 VARCHAR(80), IN pcpnyID INT)
 BEGIN
     SET @q = CONCAT('SELECT ', REPLACE(ptblFieldSelect, '`', ''), ' FROM `', REPLACE(ptblName, '`', ''), '` WHERE `',
@@ -740,31 +740,31 @@ BEGIN
     DEALLOCATE PREPARE s;
 END //
 
--- lannero: UpdateKeepAliveHostnameAgent (frmLanneRo.13.vb); miroZa: UpdateKeepAliveHostnameAgent (frmCMS.6.vb)
+-- lannero: UpdateKeepAliveHostnameAgent (frmLanneRo.StationKeepAlive.vb); miroZa: UpdateKeepAliveHostnameAgent (frmCMS.6.vb)
 CREATE PROCEDURE spUpdateSQLAgentsttsSttn70101ForAcdKeepAliveOn(IN phstnm VARCHAR(60), IN pbsy TINYINT)
 BEGIN
     UPDATE dtLmSttn70101 SET kpalve = 1, bsy = pbsy WHERE hstnm = phstnm;
 END //
 
--- lannero: UpdateKeepAliveHostnameAgentOff (frmLanneRo.13.vb)
+-- lannero: UpdateKeepAliveHostnameAgentOff (frmLanneRo.StationKeepAlive.vb)
 CREATE PROCEDURE spUpdateSQLAgentsttsSttn70101ForAcdKeepAliveOffR1(IN phstnm VARCHAR(60))
 BEGIN
     UPDATE dtLmSttn70101 SET kpalve = 0 WHERE hstnm = phstnm;
 END //
 
--- lannero: UpdateBreakTimeDuration (frmLanneRo.23.vb)
+-- lannero: UpdateBreakTimeDuration (frmLanneRo.CallbacksAndBreakTime.vb)
 CREATE PROCEDURE spUpdateSQLSttnHstnmdtLmSttn70101BK(IN phstnm VARCHAR(80), IN ptmLgDur VARCHAR(8))
 BEGIN
     UPDATE dtLmSttn70101 SET tmLgDur = ptmLgDur WHERE hstnm = phstnm;
 END //
 
--- lannero: CheckIfAgenthasCoaching (frmLanneRo.91.vb)
+-- lannero: CheckIfAgenthasCoaching (frmLanneRo.AgentCoachingAndCartEdits.vb)
 CREATE PROCEDURE spGetSQLAgentdtAgchng20101Chng(IN phstnm VARCHAR(80))
 BEGIN
     SELECT * FROM dtAgchng20101 WHERE hstnm = phstnm ORDER BY id;
 END //
 
--- lannero: UpdateAgentCoaching (frmLanneRo.90.vb)
+-- lannero: UpdateAgentCoaching (frmLanneRo.QueueStatusListAndCoaching.vb)
 CREATE PROCEDURE spUpdateSQLAgentdtAgchng20101Chng(IN phstnm VARCHAR(80))
 BEGIN
     UPDATE dtAgchng20101 SET enbld = 0 WHERE hstnm = phstnm;

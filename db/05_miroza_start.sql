@@ -90,19 +90,19 @@ BEGIN
     VALUES (pSlsmId, pSlsmn, pGrpNm, pGrpExt, plqueuDs, plqueuOn, plqueuOff, pgrpTp);
 END //
 
--- lannero: FindStoreInOrderDBAzureOline (frmLanneRo.98.vb), FindStoresReadyTimeInformations (Modgrl.10.vb); miroZa: FindBranchLocationID (Modgrl.8.vb), FindBranchLocationValues (Modgrl.8.vb)
+-- lannero: FindStoreInOrderDBAzureOline (frmLanneRo.SoftphoneAndOrderScreenSetup.vb), FindStoresReadyTimeInformations (Modgrl.10.vb); miroZa: FindBranchLocationID (Modgrl.8.vb), FindBranchLocationValues (Modgrl.8.vb)
 CREATE PROCEDURE spGetSQLSpdtIvWhse15111src4(IN prxcd VARCHAR(60))
 BEGIN
     SELECT * FROM dtIvWhse15111 WHERE rxcd = prxcd ORDER BY rxcd;
 END //
 
--- lannero: FindCustomerLocationInfo (frmLanneRo.100.vb); miroZa: FindCustomerLocationInfo (Modgrl.4.vb)
+-- lannero: FindCustomerLocationInfo (frmLanneRo.CustomerLookupsAndWebMembers.vb); miroZa: FindCustomerLocationInfo (Modgrl.4.vb)
 CREATE PROCEDURE spGetSQLSpdtIvWhse15111src3IDv2(IN pCodeid INT)
 BEGIN
     SELECT * FROM dtIvWhse15111 WHERE codeID = pCodeid ORDER BY id;
 END //
 
--- lannero: FindCustomerLocationInfo (frmLanneRo.100.vb)
+-- lannero: FindCustomerLocationInfo (frmLanneRo.CustomerLookupsAndWebMembers.vb)
 CREATE PROCEDURE spGetSQLSpdtIvWhse15111src3IDv2Cpny(IN pCodeid INT, IN pCpnyID INT)
 BEGIN
     SELECT * FROM dtIvWhse15111 WHERE codeID = pCodeid AND CpnyID = pCpnyID ORDER BY id;
@@ -114,19 +114,19 @@ BEGIN
     SELECT * FROM dtCfSdlv35150 WHERE IFNULL(CodeId, id) = pid ORDER BY id;
 END //
 
--- lannero: FindDeliveryOrderTypeByID (frmLanneRo.100.vb)
+-- lannero: FindDeliveryOrderTypeByID (frmLanneRo.CustomerLookupsAndWebMembers.vb)
 CREATE PROCEDURE spGetSQLSpdtCfSdlv35150SrcIDCpny(IN pid INT, IN pCpnyID INT)
 BEGIN
     SELECT * FROM dtCfSdlv35150 WHERE IFNULL(CodeId, id) = pid AND CpnyID = pCpnyID ORDER BY id;
 END //
 
--- lannero: FindDriverNameInfo (frmLanneRo.100.vb); miroZa: FindDriverNameInfo (Modgrl.3.vb)
+-- lannero: FindDriverNameInfo (frmLanneRo.CustomerLookupsAndWebMembers.vb); miroZa: FindDriverNameInfo (Modgrl.3.vb)
 CREATE PROCEDURE spGetdtcfDrvr25209(IN pdrvrId BIGINT)
 BEGIN
     SELECT * FROM dtcfDrvr25209 WHERE drvrId = pdrvrId ORDER BY id;
 END //
 
--- lannero: FindDriverNameInfo (frmLanneRo.100.vb)
+-- lannero: FindDriverNameInfo (frmLanneRo.CustomerLookupsAndWebMembers.vb)
 CREATE PROCEDURE spGetdtcfDrvr25209Cpny(IN pdrvrId BIGINT, IN pCpnyID INT)
 BEGIN
     SELECT * FROM dtcfDrvr25209 WHERE drvrId = pdrvrId AND CpnyID = pCpnyID ORDER BY id;

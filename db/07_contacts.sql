@@ -114,7 +114,7 @@ BEGIN
     INSERT INTO dtAcSkll55116 (cd, Dsc, AcdGrpId) VALUES (pcd, pdsc, pAcdGrpId);
 END //
 
--- lannero: UpdateCustomerInfo (frmLanneRo.53.vb), UpdateCustomerInfoCloud (frmLanneRo.54.vb), cmdSaveAddress_Click (frmContacts.8.vb)
+-- lannero: UpdateCustomerInfo (frmLanneRo.UpdateCustomerInfo.vb), UpdateCustomerInfoCloud (frmLanneRo.UpdateCustomerInfoCloud.vb), cmdSaveAddress_Click (frmContacts.8.vb)
 CREATE PROCEDURE SpInsertspContactOrderdtCtAddr10105NR3(IN pIdAddr VARCHAR(6), IN pph VARCHAR(30), IN pOthrPh VARCHAR(30), IN paddr VARCHAR(180), IN paddr2 VARCHAR(180), IN paddr3 VARCHAR(180), IN pmpAddr VARCHAR(250), IN pzpcd VARCHAR(15), IN pcty VARCHAR(100), IN pst VARCHAR(60), IN plstdtOrd VARCHAR(8), IN prxcd VARCHAR(20), IN pzne VARCHAR(40), IN pAddrNo VARCHAR(6))
 BEGIN
     INSERT INTO dtCtAddr10105 (IdAddr, ph, OthrPh, addr, addr2, addr3, mpAddr, zpcd, cty, st, lstdtOrd, rxcd, zne, AddrNo)
@@ -127,7 +127,7 @@ BEGIN
     DELETE FROM dtCtAddr10105 WHERE IdAddr = pIdAddr AND ph = pph;
 END //
 
--- lannero: DisplayContactInfRemote (frmContacts.8.vb), FindCustomerInfo (Modgrl.4.vb), FindCustomerOrderSalesTypeInfo (frmLanneRo.100.vb), frmSipServerSettings_Load (frmContacts.2.vb), tstbSave_Click (frmContacts.8.vb), txtCustomerPhone_Validating (frmContacts.8.vb); miroZa: FindCustomerInfo (Modgrl.2.vb)
+-- lannero: DisplayContactInfRemote (frmContacts.8.vb), FindCustomerInfo (Modgrl.4.vb), FindCustomerOrderSalesTypeInfo (frmLanneRo.CustomerLookupsAndWebMembers.vb), frmSipServerSettings_Load (frmContacts.2.vb), tstbSave_Click (frmContacts.8.vb), txtCustomerPhone_Validating (frmContacts.8.vb); miroZa: FindCustomerInfo (Modgrl.2.vb)
 CREATE PROCEDURE spGetSQLSContactpdtctMstr10101(IN pph VARCHAR(30))
 BEGIN
     SELECT * FROM dtCtMstr10101 WHERE ph = pph ORDER BY id;

@@ -5,7 +5,7 @@ SET sql_mode = 'NO_ENGINE_SUBSTITUTION';
 
 DELIMITER //
 
--- lannero: FindClientDataFields (frmLanneRo.19.vb)
+-- lannero: FindClientDataFields (frmLanneRo.FindClientDataFields.vb)
 CREATE PROCEDURE spGetSQLTablesOrderCustomerDetailsN2VW(IN pfph VARCHAR(30))
 BEGIN
     -- The customer of a phone with the address it ordered to last (its IdAddr), every field prefixed f as the order
@@ -28,13 +28,13 @@ BEGIN
     ORDER BY c.id;
 END //
 
--- lannero: FindCustomerAddressInfoByPh (Modgrl.10.vb), FindCustomerOthersInfo (frmLanneRo.100.vb); miroZa: FindCustomerOthersInfo (Modgrl.3.vb)
+-- lannero: FindCustomerAddressInfoByPh (Modgrl.10.vb), FindCustomerOthersInfo (frmLanneRo.CustomerLookupsAndWebMembers.vb); miroZa: FindCustomerOthersInfo (Modgrl.3.vb)
 CREATE PROCEDURE spGetSQLTablesOrderCustomerDetailsv2(IN pph VARCHAR(30))
 BEGIN
     SELECT * FROM dtCtMstr10101 WHERE ph = pph ORDER BY id;
 END //
 
--- lannero: UpdateCustomerInfo (frmLanneRo.53.vb), UpdateCustomerInfoCloud (frmLanneRo.54.vb)
+-- lannero: UpdateCustomerInfo (frmLanneRo.UpdateCustomerInfo.vb), UpdateCustomerInfoCloud (frmLanneRo.UpdateCustomerInfoCloud.vb)
 CREATE PROCEDURE spGetSQLTablesQueryExistPhonedtCtMstr10101(IN pph VARCHAR(30))
 BEGIN
     SELECT ph, CdIntCt FROM dtCtMstr10101 WHERE ph = pph;
@@ -46,7 +46,7 @@ BEGIN
     UPDATE dtCtMstr10101 SET sttus = psttus WHERE ph = pPh;
 END //
 
--- lannero: UpdateCustomerInfo (frmLanneRo.53.vb), UpdateCustomerInfoCloud (frmLanneRo.54.vb)
+-- lannero: UpdateCustomerInfo (frmLanneRo.UpdateCustomerInfo.vb), UpdateCustomerInfoCloud (frmLanneRo.UpdateCustomerInfoCloud.vb)
 CREATE PROCEDURE SpInsertspContactOrderdtctMstr10101R5Nv6(IN pph VARCHAR(30), IN pnm VARCHAR(80), IN pIdAddr VARCHAR(6), IN peml VARCHAR(120), IN pCrdtCrd VARCHAR(25), IN pCrdHlder VARCHAR(80), IN pCrdTp VARCHAR(60), IN plstdtOrd VARCHAR(8), IN plstItmDs VARCHAR(60), IN plstrxnm VARCHAR(60), IN plstTpOrd VARCHAR(20), IN ptxId VARCHAR(30), IN pdzne VARCHAR(60), IN plstdtCll VARCHAR(8), IN pUsrdfndFldMto1 DOUBLE, IN pAddrNo VARCHAR(6), IN ptpct VARCHAR(40), IN pCmpnyDpto VARCHAR(30), IN pExtNo VARCHAR(20), IN pCrtetm DATETIME, IN pLyltyID VARCHAR(30), IN pTkn VARCHAR(30), IN pCmpny VARCHAR(60))
 BEGIN
     INSERT INTO dtCtMstr10101 (ph, nm, IdAddr, eml, CrdtCrd, CrdHlder, CrdTp, lstdtOrd, lstItmDs, lstrxNm, LstTpOrd, txId, dzne, lstdtCll,
@@ -55,7 +55,7 @@ BEGIN
             pUsrdfndFldMto1, pAddrNo, ptpct, pCmpnyDpto, pExtNo, pCrtetm, pLyltyID, pTkn, pCmpny);
 END //
 
--- lannero: UpdateCustomerInfo (frmLanneRo.53.vb), UpdateCustomerInfoCloud (frmLanneRo.54.vb)
+-- lannero: UpdateCustomerInfo (frmLanneRo.UpdateCustomerInfo.vb), UpdateCustomerInfoCloud (frmLanneRo.UpdateCustomerInfoCloud.vb)
 CREATE PROCEDURE SpUpdatespContactOrderdtctMstr10101R4Nv5(IN pph VARCHAR(30), IN pnm VARCHAR(80), IN pIdAddr VARCHAR(6), IN peml VARCHAR(120), IN pCrdtCrd VARCHAR(25), IN pCrdHlder VARCHAR(80), IN pCrdTp VARCHAR(60), IN plstdtOrd VARCHAR(8), IN plstItmDs VARCHAR(60), IN plstrxnm VARCHAR(60), IN plstTpOrd VARCHAR(20), IN pusrdfndfld5 VARCHAR(50), IN pusrdfndfld6 VARCHAR(50), IN ptxId VARCHAR(30), IN pcdintct VARCHAR(6), IN pdzne VARCHAR(60), IN plstdtCll VARCHAR(8), IN pUsrdfndFldMto1 DOUBLE, IN pAddrNo VARCHAR(6), IN ptpct VARCHAR(40), IN pCmpnyDpto VARCHAR(30), IN pExtNo VARCHAR(20), IN pCrtetm DATETIME, IN pLyltyID VARCHAR(30), IN pTkn VARCHAR(30), IN pCmpny VARCHAR(60))
 BEGIN
     -- The customer after an order, with the address it was sent to.
@@ -67,7 +67,7 @@ BEGIN
     WHERE ph = pph;
 END //
 
--- lannero: UpdateCustomerInfo (frmLanneRo.53.vb), UpdateCustomerInfoCloud (frmLanneRo.54.vb)
+-- lannero: UpdateCustomerInfo (frmLanneRo.UpdateCustomerInfo.vb), UpdateCustomerInfoCloud (frmLanneRo.UpdateCustomerInfoCloud.vb)
 CREATE PROCEDURE SpUpdatespContactOrderdtctMstr10101bR4Nv5(IN pph VARCHAR(30), IN pnm VARCHAR(80), IN peml VARCHAR(120), IN pCrdtCrd VARCHAR(25), IN pCrdHlder VARCHAR(80), IN pCrdTp VARCHAR(60), IN plstdtOrd VARCHAR(8), IN plstItmDs VARCHAR(60), IN plstrxnm VARCHAR(60), IN plstTpOrd VARCHAR(20), IN pusrdfndfld5 VARCHAR(50), IN pusrdfndfld6 VARCHAR(50), IN ptxId VARCHAR(30), IN pcdintct VARCHAR(6), IN pdzne VARCHAR(60), IN plstdtCll VARCHAR(8), IN pUsrdfndFldMto1 DOUBLE, IN pAddrNo VARCHAR(6), IN ptpct VARCHAR(40), IN pCmpnyDpto VARCHAR(30), IN pExtNo VARCHAR(20), IN pCrtetm DATETIME, IN pLyltyID VARCHAR(30), IN pTkn VARCHAR(30), IN pCmpny VARCHAR(60))
 BEGIN
     -- The same without the address id.
@@ -79,25 +79,25 @@ BEGIN
     WHERE ph = pph;
 END //
 
--- lannero: UpdateCustomerInfo (frmLanneRo.53.vb), UpdateCustomerInfoCloud (frmLanneRo.54.vb)
+-- lannero: UpdateCustomerInfo (frmLanneRo.UpdateCustomerInfo.vb), UpdateCustomerInfoCloud (frmLanneRo.UpdateCustomerInfoCloud.vb)
 CREATE PROCEDURE spGetSQLSContactpdtCtAddr10105Src2(IN pph VARCHAR(30), IN prxcd VARCHAR(20), IN paddr VARCHAR(180))
 BEGIN
     SELECT * FROM dtCtAddr10105 WHERE ph = pph AND rxcd = prxcd AND addr = paddr ORDER BY IdAddr;
 END //
 
--- lannero: FindCustomerAddressInfo (frmLanneRo.100.vb), SelectCustomerAdress (frmLanneRo.98.vb), UpdateCustomerInfoCloud (frmLanneRo.54.vb); miroZa: FindCustomerAddressInfo (Modgrl.3.vb), FindCustomerAddressInfo2 (Modgrl.3.vb)
+-- lannero: FindCustomerAddressInfo (frmLanneRo.CustomerLookupsAndWebMembers.vb), SelectCustomerAdress (frmLanneRo.SoftphoneAndOrderScreenSetup.vb), UpdateCustomerInfoCloud (frmLanneRo.UpdateCustomerInfoCloud.vb); miroZa: FindCustomerAddressInfo (Modgrl.3.vb), FindCustomerAddressInfo2 (Modgrl.3.vb)
 CREATE PROCEDURE spGetSQLSContactpdtCtAddr10105Src3(IN pidAddr VARCHAR(6))
 BEGIN
     SELECT * FROM dtCtAddr10105 WHERE IdAddr = pidAddr ORDER BY id;
 END //
 
--- lannero: FillCustomerIdAdress (frmLanneRo.98.vb), SelectCustomerAdress (frmLanneRo.98.vb)
+-- lannero: FillCustomerIdAdress (frmLanneRo.SoftphoneAndOrderScreenSetup.vb), SelectCustomerAdress (frmLanneRo.SoftphoneAndOrderScreenSetup.vb)
 CREATE PROCEDURE spGetSQLSContactpdtCtAddr10105SrcPh(IN pph VARCHAR(80))
 BEGIN
     SELECT * FROM dtCtAddr10105 WHERE ph = pph ORDER BY IdAddr;
 END //
 
--- lannero: UpdateCustomerInfo (frmLanneRo.53.vb)
+-- lannero: UpdateCustomerInfo (frmLanneRo.UpdateCustomerInfo.vb)
 CREATE PROCEDURE SpUpdatespContactOrderdtCtAddr10105Nv3(IN pIdAddr VARCHAR(6), IN pph VARCHAR(30), IN prxcd VARCHAR(20), IN paddr VARCHAR(180), IN paddr2 VARCHAR(180), IN paddr3 VARCHAR(250), IN pmpAddr VARCHAR(250), IN pzpcd VARCHAR(15), IN pcty VARCHAR(100), IN pst VARCHAR(60), IN plstdtOrd VARCHAR(8), IN pAddrNo VARCHAR(6), IN pzne VARCHAR(60))
 BEGIN
     -- The address of a phone at a store and street (no address id yet).
@@ -106,7 +106,7 @@ BEGIN
     WHERE ph = pph AND rxcd = prxcd AND addr = paddr;
 END //
 
--- lannero: UpdateCustomerInfo (frmLanneRo.53.vb)
+-- lannero: UpdateCustomerInfo (frmLanneRo.UpdateCustomerInfo.vb)
 CREATE PROCEDURE SpUpdatespContactOrderdtCtAddr101052Nv3(IN pIdAddr VARCHAR(6), IN prxcd VARCHAR(20), IN paddr VARCHAR(180), IN paddr2 VARCHAR(180), IN paddr3 VARCHAR(250), IN pmpAddr VARCHAR(250), IN pzpcd VARCHAR(15), IN pcty VARCHAR(100), IN pst VARCHAR(60), IN plstdtOrd VARCHAR(8), IN pAddrNo VARCHAR(6), IN pzne VARCHAR(60))
 BEGIN
     -- The address by its id.
@@ -115,43 +115,43 @@ BEGIN
     WHERE IdAddr = pIdAddr;
 END //
 
--- lannero: UpdateCustomerPhoneInfo (frmLanneRo.20.vb)
+-- lannero: UpdateCustomerPhoneInfo (frmLanneRo.CustomerPhoneInfo.vb)
 CREATE PROCEDURE spGetSQLCstmerCodintCntacInf(IN pph VARCHAR(30))
 BEGIN
     SELECT ph, CdIntCt FROM dtCtMstr10101 WHERE ph = pph;
 END //
 
--- lannero: FillGridCustomerPhones (frmLanneRo.98.vb), GetCustomerPhoneInfo (frmLanneRo.20.vb)
+-- lannero: FillGridCustomerPhones (frmLanneRo.SoftphoneAndOrderScreenSetup.vb), GetCustomerPhoneInfo (frmLanneRo.CustomerPhoneInfo.vb)
 CREATE PROCEDURE spGetSQLCstmerCodintCntacInfv2(IN pph VARCHAR(30))
 BEGIN
     SELECT ph, CdIntCt, Rsdtlph, OffcePh, bperPh AS BperPh, celPh AS Celph FROM dtCtMstr10101 WHERE ph = pph;
 END //
 
--- lannero: UpdateCustomerPhoneInfo (frmLanneRo.20.vb)
+-- lannero: UpdateCustomerPhoneInfo (frmLanneRo.CustomerPhoneInfo.vb)
 CREATE PROCEDURE SpUpdateCtMstrCntctPhinf(IN ppPh VARCHAR(30), IN ppRsdtlph VARCHAR(20), IN ppOffcePh VARCHAR(20), IN ppBperPh VARCHAR(20), IN ppCelph VARCHAR(20), IN ppFxNo VARCHAR(20))
 BEGIN
     UPDATE dtCtMstr10101 SET Rsdtlph = ppRsdtlph, OffcePh = ppOffcePh, bperPh = ppBperPh, celPh = ppCelph, fxno = ppFxNo WHERE ph = ppPh;
 END //
 
--- lannero: FindCustomerHappyBird (frmLanneRo.98.vb), UpdateCustomerDoB (frmLanneRo.21.vb)
+-- lannero: FindCustomerHappyBird (frmLanneRo.SoftphoneAndOrderScreenSetup.vb), UpdateCustomerDoB (frmLanneRo.CustomerBirthdayAndLookup.vb)
 CREATE PROCEDURE spGetSQLTablesQueryHappyBirddtCtDobG10111R2(IN pph VARCHAR(20), IN pnm VARCHAR(80), IN pmm INT, IN pdd INT)
 BEGIN
     SELECT * FROM dtCtDobG10111 WHERE ph = pph AND nm = pnm AND mm = pmm AND dd = pdd;
 END //
 
--- lannero: FindIDCallOrderName (frmLanneRo.98.vb), SaveCustomerOrderNameParams (modGRL.6.vb)
+-- lannero: FindIDCallOrderName (frmLanneRo.SoftphoneAndOrderScreenSetup.vb), SaveCustomerOrderNameParams (modGRL.6.vb)
 CREATE PROCEDURE spGetSQLTablesQuerydtCtMstr10119Src2(IN pph VARCHAR(30), IN pnm VARCHAR(60))
 BEGIN
     SELECT *, id AS idCstNm FROM dtCtMstr10119 WHERE ph = pph AND nm = pnm ORDER BY id;
 END //
 
--- lannero: FindCustomerNameInfo (Modgrl.4.vb), FindCustomerNameInfoFields (frmLanneRo.100.vb), FindCustomerNameInfov2 (Modgrl.4.vb); miroZa: FindCustomerNameInfoFields (Modgrl.2.vb)
+-- lannero: FindCustomerNameInfo (Modgrl.4.vb), FindCustomerNameInfoFields (frmLanneRo.CustomerLookupsAndWebMembers.vb), FindCustomerNameInfov2 (Modgrl.4.vb); miroZa: FindCustomerNameInfoFields (Modgrl.2.vb)
 CREATE PROCEDURE spGetSQLTablesQuerydtCtMstr10119SrcID(IN pfid INT)
 BEGIN
     SELECT *, id AS idCstNm FROM dtCtMstr10119 WHERE id = pfid;
 END //
 
--- lannero: FindCustomerNameInfo (Modgrl.4.vb), FindCustomerNameInfoFields (frmLanneRo.100.vb), FindCustomerNameInfov2 (Modgrl.4.vb); miroZa: FindCustomerNameInfo (Modgrl.2.vb), FindCustomerNameInfoFields (Modgrl.2.vb)
+-- lannero: FindCustomerNameInfo (Modgrl.4.vb), FindCustomerNameInfoFields (frmLanneRo.CustomerLookupsAndWebMembers.vb), FindCustomerNameInfov2 (Modgrl.4.vb); miroZa: FindCustomerNameInfo (Modgrl.2.vb), FindCustomerNameInfoFields (Modgrl.2.vb)
 CREATE PROCEDURE spGetSQLTablesQuerydtCtMstr10119SrcIDV2(IN pfCodeID INT)
 BEGIN
     SELECT *, id AS idCstNm FROM dtCtMstr10119 WHERE id = pfCodeID;
@@ -187,13 +187,13 @@ BEGIN
     SELECT ph, nm, addr, cty FROM dtCtMstr10101 WHERE nm LIKE pnm OR ph LIKE pph ORDER BY nm;
 END //
 
--- lannero: FindHollyDaysDate (frmLanneRo.98.vb); miroZa: FindHollyDaysDate (frmCMS.19.vb)
+-- lannero: FindHollyDaysDate (frmLanneRo.SoftphoneAndOrderScreenSetup.vb); miroZa: FindHollyDaysDate (frmCMS.19.vb)
 CREATE PROCEDURE spGetSQLHllydaysdtCrHlDt60234(IN pdd VARCHAR(2), IN pmm VARCHAR(2), IN pPrptl TINYINT)
 BEGIN
     SELECT yy, mm, dd, Prptl, dt FROM dtCrHlDt60234 WHERE dd = pdd AND mm = pmm AND Prptl = pPrptl;
 END //
 
--- lannero: FindHollyDaysDate (frmLanneRo.98.vb); miroZa: FindHollyDaysDate (frmCMS.19.vb)
+-- lannero: FindHollyDaysDate (frmLanneRo.SoftphoneAndOrderScreenSetup.vb); miroZa: FindHollyDaysDate (frmCMS.19.vb)
 CREATE PROCEDURE spGetSQLHllydays2yydtCrHlDt60234(IN pdd VARCHAR(2), IN pmm VARCHAR(2), IN pyy VARCHAR(4))
 BEGIN
     SELECT yy, mm, dd, Prptl, dt FROM dtCrHlDt60234 WHERE dd = pdd AND mm = pmm AND yy = pyy;

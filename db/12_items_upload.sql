@@ -43,7 +43,7 @@ BEGIN
     DEALLOCATE PREPARE s;
 END //
 
--- lannero: UpdateCustomerInfoCloud (frmLanneRo.54.vb)
+-- lannero: UpdateCustomerInfoCloud (frmLanneRo.UpdateCustomerInfoCloud.vb)
 CREATE PROCEDURE SpUpdatespContactOrderdtCtAddr10105Nv2(IN pIdAddr VARCHAR(6), IN pph VARCHAR(30), IN prxcd VARCHAR(20), IN paddr VARCHAR(180), IN paddr2 VARCHAR(180), IN paddr3 VARCHAR(250), IN pmpAddr VARCHAR(250), IN pzpcd VARCHAR(15), IN pcty VARCHAR(100), IN pst VARCHAR(60), IN plstdtOrd VARCHAR(8), IN pAddrNo VARCHAR(6))
 BEGIN
     -- The online copy of an address (UpdateCustomerInfoCloud), by phone, store and street.
@@ -52,7 +52,7 @@ BEGIN
     WHERE ph = pph AND rxcd = prxcd AND addr = paddr;
 END //
 
--- lannero: UpdateCustomerInfoCloud (frmLanneRo.54.vb)
+-- lannero: UpdateCustomerInfoCloud (frmLanneRo.UpdateCustomerInfoCloud.vb)
 CREATE PROCEDURE SpUpdatespContactOrderdtCtAddr101052Nv2(IN pIdAddr VARCHAR(6), IN paddr VARCHAR(180), IN paddr2 VARCHAR(180), IN paddr3 VARCHAR(250), IN pmpAddr VARCHAR(250), IN pzpcd VARCHAR(15), IN pcty VARCHAR(100), IN pst VARCHAR(60), IN plstdtOrd VARCHAR(8), IN pAddrNo VARCHAR(6))
 BEGIN
     UPDATE dtCtAddr10105 SET addr = paddr, addr2 = paddr2, addr3 = paddr3, mpAddr = pmpAddr, zpcd = pzpcd, cty = pcty, st = pst,

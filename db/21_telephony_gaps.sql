@@ -1,16 +1,16 @@
 -- lannero telephony gaps (L4, L10): the answers of the campaign script's questions, and the campaign columns
--- SetCampaingFields (frmLanneRo.12.vb) reads before the profile, the script flags and the disposition flag.
+-- SetCampaingFields (frmLanneRo.CampaignSettingsLoad.vb) reads before the profile, the script flags and the disposition flag.
 
 SET sql_mode = 'NO_ENGINE_SUBSTITUTION';
 
--- ShowScript (frmLanneRo.99.vb): up to six answers per question, each with the question it leads to.
+-- ShowScript (frmLanneRo.OrderCartAndProductButtons.vb): up to six answers per question, each with the question it leads to.
 ALTER TABLE dtcfScrp35102 ADD COLUMN IF NOT EXISTS Answ1 VARCHAR(255) NULL, ADD COLUMN IF NOT EXISTS Answ2 VARCHAR(255) NULL,
     ADD COLUMN IF NOT EXISTS Answ3 VARCHAR(255) NULL, ADD COLUMN IF NOT EXISTS Answ4 VARCHAR(255) NULL,
     ADD COLUMN IF NOT EXISTS Answ5 VARCHAR(255) NULL, ADD COLUMN IF NOT EXISTS Answ6 VARCHAR(255) NULL,
     ADD COLUMN IF NOT EXISTS NxtQstn1 INT NULL, ADD COLUMN IF NOT EXISTS NxtQstn2 INT NULL, ADD COLUMN IF NOT EXISTS NxtQstn3 INT NULL,
     ADD COLUMN IF NOT EXISTS NxtQstn4 INT NULL, ADD COLUMN IF NOT EXISTS NxtQstn5 INT NULL, ADD COLUMN IF NOT EXISTS NxtQstn6 INT NULL;
 
--- SetCampaingFields (frmLanneRo.12.vb): survey window dates, the three totalized detail columns and the details
+-- SetCampaingFields (frmLanneRo.CampaignSettingsLoad.vb): survey window dates, the three totalized detail columns and the details
 -- link field of the campaign.
 ALTER TABLE dtcfCmpg35100 ADD COLUMN IF NOT EXISTS DtStrtSrvyIn DATETIME NULL, ADD COLUMN IF NOT EXISTS DtEndSrvyIn DATETIME NULL,
     ADD COLUMN IF NOT EXISTS DtStrtSrvyOut DATETIME NULL, ADD COLUMN IF NOT EXISTS DtEndSrvyOut DATETIME NULL,

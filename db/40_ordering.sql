@@ -5,7 +5,7 @@
 
 SET sql_mode = 'NO_ENGINE_SUBSTITUTION';
 
--- DisplayMenuSizeGrl (frmLanneRo.98.vb) and DisplayMenuCategories (frmLanneRo.100.vb) pick the
+-- DisplayMenuSizeGrl (frmLanneRo.SoftphoneAndOrderScreenSetup.vb) and DisplayMenuCategories (frmLanneRo.CustomerLookupsAndWebMembers.vb) pick the
 -- sizes of a category by its menu group too.
 ALTER TABLE dtRtMSze75104 ADD COLUMN IF NOT EXISTS grp VARCHAR(60) NULL;
 

@@ -1,4 +1,4 @@
--- Orders (L26-L32): what the order header read by ShowLastOrderPizza (frmLanneRo.62.vb) needs beyond the
+-- Orders (L26-L32): what the order header read by ShowLastOrderPizza (frmLanneRo.ShowLastOrderPizza.vb) needs beyond the
 -- columns of 02_tables.sql (the ready date and time and the driver dispatch of the order, in the current
 -- headers and in the history headers), the complaint reasons of the last order panel, the addresses of the
 -- web navigator (vwslsm -1: shown to the agents, on this machine), the credit card types of the payment frame
@@ -15,7 +15,7 @@ INSERT INTO dtSoCmpl20510 (dsc) VALUES ('Late delivery'), ('Wrong order'), ('Col
 INSERT INTO dtAgUrls25108 (Url, vwslsm) VALUES ('http://127.0.0.1/', -1);
 INSERT INTO dtCfCrTp35060 (CodeId, ds) VALUES (1, 'Visa'), (2, 'MasterCard');
 
--- The BluePay answers, read over MySQL by GetMySQLBluePayResponse (frmLanneRo.86.vb) from myasdb.c2kbluepay;
+-- The BluePay answers, read over MySQL by GetMySQLBluePayResponse (frmLanneRo.BluePayPaymentLink.vb) from myasdb.c2kbluepay;
 -- the MySQL connection (StartConEvviTixMysql) opens on the database c2kbluepay.
 DROP DATABASE IF EXISTS c2kbluepay;
 CREATE DATABASE c2kbluepay;
