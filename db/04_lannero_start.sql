@@ -75,20 +75,20 @@ BEGIN
     ORDER BY ORDINAL_POSITION;
 END //
 
--- lannero: SetearStationHostName (frmLanneRo.StationKeepAlive.vb); miroZa: SetearStationHostName (frmCMS.6.vb)
+-- lannero: SetearStationHostName (frmLanneRo.StationKeepAlive.vb); miroZa: SetearStationHostName (frmCMS.StationKeepAliveAndTones.vb)
 CREATE PROCEDURE spGetSQLSttnHstnmdtLmSttn70101(IN phstnm VARCHAR(80))
 BEGIN
     SELECT * FROM dtLmSttn70101 WHERE hstnm = phstnm;
 END //
 
--- lannero: SetearStationHostName (frmLanneRo.StationKeepAlive.vb); miroZa: SetearStationHostName (frmCMS.6.vb)
+-- lannero: SetearStationHostName (frmLanneRo.StationKeepAlive.vb); miroZa: SetearStationHostName (frmCMS.StationKeepAliveAndTones.vb)
 CREATE PROCEDURE spInsertSQLSttnHstnmdtLmSttn70101R2(IN phstnm VARCHAR(80), IN pslsmId VARCHAR(6), IN pdt VARCHAR(8), IN ptM VARCHAR(8), IN pIpAddr VARCHAR(40), IN pMnPort VARCHAR(10), IN pMnIpAddr VARCHAR(40), IN pusrExt VARCHAR(20), IN pusrtp VARCHAR(60), IN pidSttn BIGINT, IN pidCmpgn BIGINT, IN pidQgrp BIGINT)
 BEGIN
     INSERT INTO dtLmSttn70101 (hstnm, slsmid, dt, tM, IpAddr, MnPort, MnIpAddr, usrExt, usrtp, idSttn, idCmpgn, idQgrp)
     VALUES (phstnm, pslsmId, pdt, ptM, pIpAddr, pMnPort, pMnIpAddr, pusrExt, pusrtp, pidSttn, pidCmpgn, pidQgrp);
 END //
 
--- lannero: SetearStationHostName (frmLanneRo.StationKeepAlive.vb); miroZa: SetearStationHostName (frmCMS.6.vb)
+-- lannero: SetearStationHostName (frmLanneRo.StationKeepAlive.vb); miroZa: SetearStationHostName (frmCMS.StationKeepAliveAndTones.vb)
 CREATE PROCEDURE spUpdateSQLSttnHstnmdtLmSttn70101R2(IN phstnm VARCHAR(80), IN pslsmId VARCHAR(6), IN pdt VARCHAR(8), IN ptM VARCHAR(8), IN pIpAddr VARCHAR(40), IN pMnPort VARCHAR(10), IN pMnIpAddr VARCHAR(40), IN pusrExt VARCHAR(20), IN pusrtp VARCHAR(60), IN pidSttn BIGINT, IN pidCmpgn BIGINT, IN pidQgrp BIGINT)
 BEGIN
     UPDATE dtLmSttn70101 SET slsmid = pslsmId, dt = pdt, tM = ptM, IpAddr = pIpAddr, MnPort = pMnPort, MnIpAddr = pMnIpAddr,
@@ -96,37 +96,37 @@ BEGIN
     WHERE hstnm = phstnm;
 END //
 
--- lannero: SetOffOnLineCallStationMon (frmLanneRo.SoftphoneAndOrderScreenSetup.vb); miroZa: SetOffOnLineCallStationMon (frmCMS.36.vb)
+-- lannero: SetOffOnLineCallStationMon (frmLanneRo.SoftphoneAndOrderScreenSetup.vb); miroZa: SetOffOnLineCallStationMon (frmCMS.CallStatesAndLineControl.vb)
 CREATE PROCEDURE spUpdateSQLSttnOlndtLmSttn70101(IN phstnm VARCHAR(80), IN poln INT, IN psttus VARCHAR(60), IN pslsmn VARCHAR(80), IN pcab VARCHAR(80))
 BEGIN
     UPDATE dtLmSttn70101 SET oln = poln, sttus = psttus, slsmn = pslsmn, cab = pcab WHERE hstnm = phstnm;
 END //
 
--- lannero: UpdateStatusCallStationMon2 (frmLanneRo.SoftphoneAndOrderScreenSetup.vb); miroZa: UpdateStatusCallStationMon2 (frmCMS.36.vb)
+-- lannero: UpdateStatusCallStationMon2 (frmLanneRo.SoftphoneAndOrderScreenSetup.vb); miroZa: UpdateStatusCallStationMon2 (frmCMS.CallStatesAndLineControl.vb)
 CREATE PROCEDURE spUpdateSQLSttnSttusdtLmSttn70101(IN phstnm VARCHAR(80), IN psttus VARCHAR(60), IN ptM VARCHAR(8))
 BEGIN
     UPDATE dtLmSttn70101 SET sttus = psttus, tM = ptM WHERE hstnm = phstnm;
 END //
 
--- lannero: UpdateStatusCallStationMon (frmLanneRo.SoftphoneAndOrderScreenSetup.vb); miroZa: UpdateStatusCallStationMon (frmCMS.36.vb)
+-- lannero: UpdateStatusCallStationMon (frmLanneRo.SoftphoneAndOrderScreenSetup.vb); miroZa: UpdateStatusCallStationMon (frmCMS.CallStatesAndLineControl.vb)
 CREATE PROCEDURE spUpdateSQLSttnSttusCllrdtLmSttn70101(IN phstnm VARCHAR(80), IN psttus VARCHAR(60), IN pph VARCHAR(30), IN pnm VARCHAR(80), IN ptM VARCHAR(8))
 BEGIN
     UPDATE dtLmSttn70101 SET sttus = psttus, ph = pph, nm = pnm, tM = ptM WHERE hstnm = phstnm;
 END //
 
--- lannero: FindCallStationMonStatisticRow (frmLanneRo.SoftphoneAndOrderScreenSetup.vb); miroZa: FindCallStationMonStatisticRow (frmCMS.36.vb), UpdateLoginDurationCallStationMon (frmCMS.19.vb)
+-- lannero: FindCallStationMonStatisticRow (frmLanneRo.SoftphoneAndOrderScreenSetup.vb); miroZa: FindCallStationMonStatisticRow (frmCMS.CallStatesAndLineControl.vb), UpdateLoginDurationCallStationMon (frmCMS.LoginDurationHolidaysCallAlert.vb)
 CREATE PROCEDURE spGetlogdurcllsttonMondtLmSttc70103(IN phstnm VARCHAR(80), IN pdt VARCHAR(8))
 BEGIN
     SELECT * FROM dtLmSttc70103 WHERE hstnm = phstnm AND dt = pdt;
 END //
 
--- lannero: SetOffOnLineCallStationMonStatistic (frmLanneRo.SoftphoneAndOrderScreenSetup.vb); miroZa: SetOffOnLineCallStationMonStatistic (frmCMS.36.vb)
+-- lannero: SetOffOnLineCallStationMonStatistic (frmLanneRo.SoftphoneAndOrderScreenSetup.vb); miroZa: SetOffOnLineCallStationMonStatistic (frmCMS.CallStatesAndLineControl.vb)
 CREATE PROCEDURE spInsertSQLSttcHstnmdtLmSttc70103(IN phstnm VARCHAR(80), IN pdt VARCHAR(8), IN ptmLgSt VARCHAR(8), IN psttus VARCHAR(60), IN pslsmn VARCHAR(80), IN pcab VARCHAR(80))
 BEGIN
     INSERT INTO dtLmSttc70103 (hstnm, dt, tmLgSt, sttus, slsmn, cab, ttlg) VALUES (phstnm, pdt, ptmLgSt, psttus, pslsmn, pcab, 0);
 END //
 
--- lannero: SetOffOnLineCallStationMonStatistic (frmLanneRo.SoftphoneAndOrderScreenSetup.vb); miroZa: SetOffOnLineCallStationMonStatistic (frmCMS.36.vb)
+-- lannero: SetOffOnLineCallStationMonStatistic (frmLanneRo.SoftphoneAndOrderScreenSetup.vb); miroZa: SetOffOnLineCallStationMonStatistic (frmCMS.CallStatesAndLineControl.vb)
 CREATE PROCEDURE spUpdateSQLSttcSttusdtLmSttc70103(IN phstnm VARCHAR(80), IN pdt VARCHAR(8), IN psttus VARCHAR(60), IN pslsmn VARCHAR(80), IN pcab VARCHAR(80))
 BEGIN
     UPDATE dtLmSttc70103 SET sttus = psttus, slsmn = pslsmn, cab = pcab WHERE hstnm = phstnm AND dt = pdt;
@@ -410,7 +410,7 @@ BEGIN
     SELECT * FROM dtLCfgQu70215 WHERE Cmpgn = pCmpgn ORDER BY CpnyID;
 END //
 
--- lannero: StartLoadSection (frmLanneRo.StartLoadSection.vb); miroZa: MainForm_Load (frmCMS.5.vb)
+-- lannero: StartLoadSection (frmLanneRo.StartLoadSection.vb); miroZa: MainForm_Load (frmCMS.MainFormLoad.vb)
 CREATE PROCEDURE spGetSQLSpdtCfAcde35144Lst()
 BEGIN
     SELECT * FROM dtCfAcde35144 ORDER BY id;
@@ -464,7 +464,7 @@ BEGIN
     SELECT * FROM dtLQstts70115 WHERE cmpng = pcmpng ORDER BY id;
 END //
 
--- lannero: EditDialPlan (frmSipServerSettings.4.vb), EditDialPlan (frmSipSettingslte.5.vb), FindDialPlanInboundExtensionLen (frmLanneRo.SoftphoneAndOrderScreenSetup.vb), vfullDialString (frmLanneRo.SoftphoneAndOrderScreenSetup.vb); miroZa: CheckDialPlanInboundExtension (frmCMS.10.vb), FindDialPlanInboundExtensionLen (frmCMS.10.vb), SetDialPlanParameters (frmCMS.10.vb)
+-- lannero: EditDialPlan (frmSipServerSettings.4.vb), EditDialPlan (frmSipSettingslte.5.vb), FindDialPlanInboundExtensionLen (frmLanneRo.SoftphoneAndOrderScreenSetup.vb), vfullDialString (frmLanneRo.SoftphoneAndOrderScreenSetup.vb); miroZa: CheckDialPlanInboundExtension (frmCMS.DialPlanAndCallerCleanup.vb), FindDialPlanInboundExtensionLen (frmCMS.DialPlanAndCallerCleanup.vb), SetDialPlanParameters (frmCMS.DialPlanAndCallerCleanup.vb)
 CREATE PROCEDURE spGetSQLdtSpDpln92001(IN pAccNm VARCHAR(60))
 BEGIN
     SELECT * FROM dtSpDpln92001 WHERE AccNm = pAccNm ORDER BY id;
@@ -476,7 +476,7 @@ BEGIN
     SELECT * FROM dtSpSrvr92101 WHERE AccNm = pAccNm ORDER BY id;
 END //
 
--- lannero: FindSkillSetMenuDefault (frmLanneRo.StationKeepAlive.vb); miroZa: FindSkillSetMenuDefault (frmCMS.6.vb)
+-- lannero: FindSkillSetMenuDefault (frmLanneRo.StationKeepAlive.vb); miroZa: FindSkillSetMenuDefault (frmCMS.StationKeepAliveAndTones.vb)
 CREATE PROCEDURE spGetSQLACDMnu55101(IN pMnuNm VARCHAR(60))
 BEGIN
     SELECT * FROM dtAcaMnu55101 WHERE MnuNm = pMnuNm ORDER BY id;
@@ -740,7 +740,7 @@ BEGIN
     DEALLOCATE PREPARE s;
 END //
 
--- lannero: UpdateKeepAliveHostnameAgent (frmLanneRo.StationKeepAlive.vb); miroZa: UpdateKeepAliveHostnameAgent (frmCMS.6.vb)
+-- lannero: UpdateKeepAliveHostnameAgent (frmLanneRo.StationKeepAlive.vb); miroZa: UpdateKeepAliveHostnameAgent (frmCMS.StationKeepAliveAndTones.vb)
 CREATE PROCEDURE spUpdateSQLAgentsttsSttn70101ForAcdKeepAliveOn(IN phstnm VARCHAR(60), IN pbsy TINYINT)
 BEGIN
     UPDATE dtLmSttn70101 SET kpalve = 1, bsy = pbsy WHERE hstnm = phstnm;

@@ -4,7 +4,7 @@ SET sql_mode = 'NO_ENGINE_SUBSTITUTION';
 
 DELIMITER //
 
--- lannero: frmSipServerSettings_Load (frmContacts.2.vb); miroZa: MainForm_Load (frmCMS.5.vb), StartLoadSection (frmAcdGroupUsers.3.vb), fnDisplayAgentGroups (frmAcdGroupUsers.vb), fnDisplayAgentGroupsTreeview (frmAcdGroupUsers.vb)
+-- lannero: frmSipServerSettings_Load (frmContacts.2.vb); miroZa: MainForm_Load (frmCMS.MainFormLoad.vb), StartLoadSection (frmAcdGroupUsers.RemoveAgentsAndGroupEditing.vb), fnDisplayAgentGroups (frmAcdGroupUsers.vb), fnDisplayAgentGroupsTreeview (frmAcdGroupUsers.vb)
 CREATE PROCEDURE spGetSQLAgentAgSctylst()
 BEGIN
     SELECT * FROM dtAgScty25100 ORDER BY SlsmN;
@@ -16,25 +16,25 @@ BEGIN
     SELECT * FROM dtAgScty25100 WHERE CpnyID = pCpnyID ORDER BY SlsmN;
 END //
 
--- miroZa: MainForm_Load (frmCMS.5.vb)
+-- miroZa: MainForm_Load (frmCMS.MainFormLoad.vb)
 CREATE PROCEDURE spGetSQLSpdtIvWhse15111Lst()
 BEGIN
     SELECT * FROM dtIvWhse15111 ORDER BY rxcd;
 END //
 
--- miroZa: MainForm_Load (frmCMS.5.vb)
+-- miroZa: MainForm_Load (frmCMS.MainFormLoad.vb)
 CREATE PROCEDURE spGetSQLAllACDMnu55101()
 BEGIN
     SELECT * FROM dtAcaMnu55101 ORDER BY MnuNm;
 END //
 
--- miroZa: MainForm_Load (frmCMS.5.vb)
+-- miroZa: MainForm_Load (frmCMS.MainFormLoad.vb)
 CREATE PROCEDURE spGetSQLSpdtSoCmpl20510Lst()
 BEGIN
     SELECT * FROM dtSoCmpl20510 ORDER BY id;
 END //
 
--- miroZa: MainForm_Load (frmCMS.5.vb)
+-- miroZa: MainForm_Load (frmCMS.MainFormLoad.vb)
 CREATE PROCEDURE spGetSQLTabledtLCfgQu70215srcLst()
 BEGIN
     SELECT * FROM dtLCfgQu70215 ORDER BY CpnyID;
@@ -75,7 +75,7 @@ BEGIN
     SELECT hstnm, slsmId FROM dtLmSttn70101 WHERE usrExt = pusrExt AND slsmid = pslsmId ORDER BY id;
 END //
 
--- miroZa: UpdateCallIdCallQueueonCallStationAgent (Modgrl.vb), UpdateUserQueue (frmAcdGroupUsers.2.vb)
+-- miroZa: UpdateCallIdCallQueueonCallStationAgent (Modgrl.vb), UpdateUserQueue (frmAcdGroupUsers.AddAgentsAndQueueUpdates.vb)
 CREATE PROCEDURE spUpdate70101CllIDFromCllQueue(IN pSlsmId VARCHAR(6), IN pSlsmn VARCHAR(80), IN pGrpNm VARCHAR(80), IN pGrpExt VARCHAR(20), IN plqueuDs VARCHAR(80), IN plqueuOn VARCHAR(20), IN plqueuOff VARCHAR(20), IN pgrpTp INT)
 BEGIN
     -- The queue row of an agent (its insert twin is spInsertSQLAgntQueuedtAgQuLs25101).
@@ -83,7 +83,7 @@ BEGIN
     WHERE SlsmId = pSlsmId AND GrpNm = pGrpNm;
 END //
 
--- miroZa: UpdateUserQueue (frmAcdGroupUsers.2.vb)
+-- miroZa: UpdateUserQueue (frmAcdGroupUsers.AddAgentsAndQueueUpdates.vb)
 CREATE PROCEDURE spInsertSQLAgntQueuedtAgQuLs25101(IN pSlsmId VARCHAR(6), IN pSlsmn VARCHAR(80), IN pGrpNm VARCHAR(80), IN pGrpExt VARCHAR(20), IN plqueuDs VARCHAR(80), IN plqueuOn VARCHAR(20), IN plqueuOff VARCHAR(20), IN pgrpTp INT)
 BEGIN
     INSERT INTO dtAgQuLs25101 (SlsmId, Slsmn, GrpNm, GrpExt, lqueuDs, lqueuOn, lqueuOff, grpTp)

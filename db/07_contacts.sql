@@ -6,7 +6,7 @@ SET sql_mode = 'NO_ENGINE_SUBSTITUTION';
 
 DELIMITER //
 
--- lannero: frmSipServerSettings_Load (frmContacts.2.vb); miroZa: StartLoadSection (frmAcdGroupUsers.3.vb)
+-- lannero: frmSipServerSettings_Load (frmContacts.2.vb); miroZa: StartLoadSection (frmAcdGroupUsers.RemoveAgentsAndGroupEditing.vb)
 CREATE PROCEDURE spGetagntgrpspdtAcAGrp55106Lst()
 BEGIN
     SELECT * FROM dtAcAGrp55106 ORDER BY GrpNm;

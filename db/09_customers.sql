@@ -187,13 +187,13 @@ BEGIN
     SELECT ph, nm, addr, cty FROM dtCtMstr10101 WHERE nm LIKE pnm OR ph LIKE pph ORDER BY nm;
 END //
 
--- lannero: FindHollyDaysDate (frmLanneRo.SoftphoneAndOrderScreenSetup.vb); miroZa: FindHollyDaysDate (frmCMS.19.vb)
+-- lannero: FindHollyDaysDate (frmLanneRo.SoftphoneAndOrderScreenSetup.vb); miroZa: FindHollyDaysDate (frmCMS.LoginDurationHolidaysCallAlert.vb)
 CREATE PROCEDURE spGetSQLHllydaysdtCrHlDt60234(IN pdd VARCHAR(2), IN pmm VARCHAR(2), IN pPrptl TINYINT)
 BEGIN
     SELECT yy, mm, dd, Prptl, dt FROM dtCrHlDt60234 WHERE dd = pdd AND mm = pmm AND Prptl = pPrptl;
 END //
 
--- lannero: FindHollyDaysDate (frmLanneRo.SoftphoneAndOrderScreenSetup.vb); miroZa: FindHollyDaysDate (frmCMS.19.vb)
+-- lannero: FindHollyDaysDate (frmLanneRo.SoftphoneAndOrderScreenSetup.vb); miroZa: FindHollyDaysDate (frmCMS.LoginDurationHolidaysCallAlert.vb)
 CREATE PROCEDURE spGetSQLHllydays2yydtCrHlDt60234(IN pdd VARCHAR(2), IN pmm VARCHAR(2), IN pyy VARCHAR(4))
 BEGIN
     SELECT yy, mm, dd, Prptl, dt FROM dtCrHlDt60234 WHERE dd = pdd AND mm = pmm AND yy = pyy;

@@ -5,13 +5,13 @@ SET sql_mode = 'NO_ENGINE_SUBSTITUTION';
 
 DELIMITER //
 
--- lannero: EditOrderPizza (frmLanneRo.EditOrderPizza.vb), ShowLastOrderPizza (frmLanneRo.ShowLastOrderPizza.vb); miroZa: ShowLastOrderPizza (frmCMS.31.vb)
+-- lannero: EditOrderPizza (frmLanneRo.EditOrderPizza.vb), ShowLastOrderPizza (frmLanneRo.ShowLastOrderPizza.vb); miroZa: ShowLastOrderPizza (frmCMS.ShowLastOrderPizza.vb)
 CREATE PROCEDURE spGetSQLTablesQrydtSoRtOh20109(IN pIdOrd VARCHAR(20))
 BEGIN
     SELECT * FROM dtSoRtOh20109 WHERE IdOrd = pIdOrd;
 END //
 
--- lannero: EditOrderPizza (frmLanneRo.EditOrderPizza.vb), ShowLastOrderPizza (frmLanneRo.ShowLastOrderPizza.vb); miroZa: ShowLastOrderPizza (frmCMS.31.vb)
+-- lannero: EditOrderPizza (frmLanneRo.EditOrderPizza.vb), ShowLastOrderPizza (frmLanneRo.ShowLastOrderPizza.vb); miroZa: ShowLastOrderPizza (frmCMS.ShowLastOrderPizza.vb)
 CREATE PROCEDURE spGetSQLTablesQrydtSoRtOh20109Cpny(IN pIdOrd VARCHAR(20), IN pCpnyID INT)
 BEGIN
     SELECT * FROM dtSoRtOh20109 WHERE IdOrd = pIdOrd AND CpnyID = pCpnyID;
@@ -149,32 +149,32 @@ BEGIN
     SELECT * FROM dtSoRtMd20117 WHERE ITEMNUMBR = pITEMNUMBR AND SOPNUMBR = pSOPNUMBR AND ModModId = pModModId AND CpnyID = pCpnyID ORDER BY id;
 END //
 
--- lannero: EditOrderPizza (frmLanneRo.EditOrderPizza.vb), ShowLastOrderPizza (frmLanneRo.ShowLastOrderPizza.vb); miroZa: ShowLastOrderPizza (frmCMS.31.vb)
+-- lannero: EditOrderPizza (frmLanneRo.EditOrderPizza.vb), ShowLastOrderPizza (frmLanneRo.ShowLastOrderPizza.vb); miroZa: ShowLastOrderPizza (frmCMS.ShowLastOrderPizza.vb)
 CREATE PROCEDURE spGetvwdtSoRhRh20199OrderHeaderViewHstryViewr5(IN pIdOrd VARCHAR(20))
 BEGIN
     -- An order header from the history (closed days).
     SELECT * FROM dtSoRhRh20199 WHERE IdOrd = pIdOrd;
 END //
 
--- lannero: EditOrderPizza (frmLanneRo.EditOrderPizza.vb), ShowLastOrderPizza (frmLanneRo.ShowLastOrderPizza.vb); miroZa: ShowLastOrderPizza (frmCMS.31.vb)
+-- lannero: EditOrderPizza (frmLanneRo.EditOrderPizza.vb), ShowLastOrderPizza (frmLanneRo.ShowLastOrderPizza.vb); miroZa: ShowLastOrderPizza (frmCMS.ShowLastOrderPizza.vb)
 CREATE PROCEDURE spGetvwdtSoRhRh20199OrderHeaderViewHstryViewr5Cpny(IN pIdOrd VARCHAR(20), IN pCpnyID INT)
 BEGIN
     SELECT * FROM dtSoRhRh20199 WHERE IdOrd = pIdOrd AND CpnyID = pCpnyID;
 END //
 
--- lannero: EditOrderPizza (frmLanneRo.EditOrderPizza.vb), ShowLastOrderPizza (frmLanneRo.ShowLastOrderPizza.vb); miroZa: ShowLastOrderPizza (frmCMS.31.vb)
+-- lannero: EditOrderPizza (frmLanneRo.EditOrderPizza.vb), ShowLastOrderPizza (frmLanneRo.ShowLastOrderPizza.vb); miroZa: ShowLastOrderPizza (frmCMS.ShowLastOrderPizza.vb)
 CREATE PROCEDURE spGetSQLTablesQrydtSoRhRo20198ViewHstry(IN pIdOrd VARCHAR(20))
 BEGIN
     SELECT * FROM dtSoRhRo20198 WHERE IdOrd = pIdOrd ORDER BY id;
 END //
 
--- lannero: EditOrderPizza (frmLanneRo.EditOrderPizza.vb), ShowLastOrderPizza (frmLanneRo.ShowLastOrderPizza.vb); miroZa: ShowLastOrderPizza (frmCMS.31.vb)
+-- lannero: EditOrderPizza (frmLanneRo.EditOrderPizza.vb), ShowLastOrderPizza (frmLanneRo.ShowLastOrderPizza.vb); miroZa: ShowLastOrderPizza (frmCMS.ShowLastOrderPizza.vb)
 CREATE PROCEDURE spGetSQLTablesQrydtSoRhRo20198ViewHstryCpny(IN pIdOrd VARCHAR(20), IN pCpnyID INT)
 BEGIN
     SELECT * FROM dtSoRhRo20198 WHERE IdOrd = pIdOrd AND CpnyID = pCpnyID ORDER BY id;
 END //
 
--- lannero: EditOrderPizza (frmLanneRo.EditOrderPizza.vb), ShowLastOrderPizza (frmLanneRo.ShowLastOrderPizza.vb), oldShowLastOrderPizzaold (frmLanneRo.OldShowLastOrderPizza.vb); miroZa: ShowLastOrderPizza (frmCMS.31.vb)
+-- lannero: EditOrderPizza (frmLanneRo.EditOrderPizza.vb), ShowLastOrderPizza (frmLanneRo.ShowLastOrderPizza.vb), oldShowLastOrderPizzaold (frmLanneRo.OldShowLastOrderPizza.vb); miroZa: ShowLastOrderPizza (frmCMS.ShowLastOrderPizza.vb)
 CREATE PROCEDURE spGetSQLTablesQuerydtSoRtIf20115Src(IN pSOPNUMBR VARCHAR(20))
 BEGIN
     SELECT * FROM dtSoRtIf20115 WHERE SOPNUMBR = pSOPNUMBR;
@@ -186,7 +186,7 @@ BEGIN
     SELECT * FROM dtSoRtIf20115 WHERE SOPNUMBR = pSOPNUMBR AND CpnyID = pCpnyID;
 END //
 
--- lannero: EditOrderPizza (frmLanneRo.EditOrderPizza.vb), ShowLastOrderPizza (frmLanneRo.ShowLastOrderPizza.vb), oldShowLastOrderPizzaold (frmLanneRo.OldShowLastOrderPizza.vb); miroZa: ShowLastOrderPizza (frmCMS.31.vb)
+-- lannero: EditOrderPizza (frmLanneRo.EditOrderPizza.vb), ShowLastOrderPizza (frmLanneRo.ShowLastOrderPizza.vb), oldShowLastOrderPizzaold (frmLanneRo.OldShowLastOrderPizza.vb); miroZa: ShowLastOrderPizza (frmCMS.ShowLastOrderPizza.vb)
 CREATE PROCEDURE spGetSQLTablesQuerydtSoRtPx20215Src(IN psopnmbr VARCHAR(20))
 BEGIN
     SELECT * FROM dtSoRtPx20215 WHERE sopnmbr = psopnmbr;
@@ -243,7 +243,7 @@ BEGIN
     SELECT * FROM dtSoRtPO20225 WHERE lctnid = plctnid AND sopnmbr = psopnmbr;
 END //
 
--- lannero: FindCustomerOrderToday (frmLanneRo.SoftphoneAndOrderScreenSetup.vb); miroZa: FindCustomerOrderToday (FrmCMS.13.vb)
+-- lannero: FindCustomerOrderToday (frmLanneRo.SoftphoneAndOrderScreenSetup.vb); miroZa: FindCustomerOrderToday (frmCMS.AnswerFromAcdQueueList.vb)
 CREATE PROCEDURE spGetSQLTablesDetailFields2ParamDte(IN ptblName VARCHAR(120), IN ptblFieldSelect VARCHAR(254), IN ptblFieldWhere1 VARCHAR(8), IN ptblValueWhere1 VARCHAR(8), IN ptblFieldWhere2 VARCHAR(128), IN ptblValueWhere2 VARCHAR(128), IN ptblorder VARCHAR(128))
 BEGIN
     -- Rows of a table on a day (the date field, as yyyyMMdd) with a second field equal to a value.

@@ -30,7 +30,7 @@ BEGIN
     SELECT * FROM dtCfstts35108 WHERE sttus = psttus ORDER BY id;
 END //
 
--- lannero: FindAgentGroupSipAccount (Modgrl.3.vb); miroZa: fnDisplayGroupInfo (frmAcdGroupUsers.3.vb)
+-- lannero: FindAgentGroupSipAccount (Modgrl.3.vb); miroZa: fnDisplayGroupInfo (frmAcdGroupUsers.RemoveAgentsAndGroupEditing.vb)
 CREATE PROCEDURE spGetagntgrpspdtAcAGrp55106(IN pGrpNm VARCHAR(80))
 BEGIN
     SELECT * FROM dtAcAGrp55106 WHERE GrpNm = pGrpNm ORDER BY id;
@@ -42,13 +42,13 @@ BEGIN
     SELECT * FROM dtAgTmBk25120 WHERE slsmid = pslsmid AND dt = pdt ORDER BY id;
 END //
 
--- lannero: UpdateAgentBreakTimeValue (frmLanneRo.AsteriskQueueLogin.vb); miroZa: UpdateAgentBreakTimeValue (frmCMS.17.vb)
+-- lannero: UpdateAgentBreakTimeValue (frmLanneRo.AsteriskQueueLogin.vb); miroZa: UpdateAgentBreakTimeValue (frmCMS.BreakTimeAndQueueLogin.vb)
 CREATE PROCEDURE SpUpdatedAgntBrkTmedtAgTmBk25120(IN pslsmn VARCHAR(80), IN ptmlft BIGINT, IN pdt VARCHAR(8), IN pslsmid VARCHAR(6))
 BEGIN
     UPDATE dtAgTmBk25120 SET slsmn = pslsmn, tmlft = ptmlft WHERE dt = pdt AND slsmid = pslsmid;
 END //
 
--- lannero: CalculateLoginTimeDuration (frmLanneRo.CalculateLoginTimeDuration.vb); miroZa: CalculateLoginTimeDuration (frmCMS.18.vb)
+-- lannero: CalculateLoginTimeDuration (frmLanneRo.CalculateLoginTimeDuration.vb); miroZa: CalculateLoginTimeDuration (frmCMS.CalculateLoginTimeDuration.vb)
 CREATE PROCEDURE spGetSQLAgentdStfftCmStff85125()
 BEGIN
     SELECT * FROM dtCmStff85125 ORDER BY id;
@@ -63,14 +63,14 @@ BEGIN
             phPrc, phePrc, phmto, phemto, pttMto, pidSttn, plgds, phstnm, pCpnyID);
 END //
 
--- lannero: UpdateLoginDurationCallStationMon (frmLanneRo.SoftphoneAndOrderScreenSetup.vb); miroZa: UpdateLoginDurationCallStationMon (frmCMS.19.vb)
+-- lannero: UpdateLoginDurationCallStationMon (frmLanneRo.SoftphoneAndOrderScreenSetup.vb); miroZa: UpdateLoginDurationCallStationMon (frmCMS.LoginDurationHolidaysCallAlert.vb)
 CREATE PROCEDURE SpUpdatedLgnDurCStLm(IN pphstnm VARCHAR(80), IN ppdt VARCHAR(8), IN pptmLgSt VARCHAR(8), IN pptmLgEn VARCHAR(8), IN pptmLgDur VARCHAR(8), IN ppttlg INT, IN ppttlgDur VARCHAR(8), IN ppprmlgDur VARCHAR(8))
 BEGIN
     UPDATE dtLmSttc70103 SET tmLgSt = pptmLgSt, tmLgEn = pptmLgEn, tmLgDur = pptmLgDur, ttlg = ppttlg, ttlgDur = ppttlgDur, prmLgDur = ppprmlgDur
     WHERE hstnm = pphstnm AND dt = ppdt;
 END //
 
--- lannero: SaveRecordedCallDuration (frmLanneRo.RecordedCallDuration.vb); miroZa: SaveRecordedCallDuration (frmCMS.23.vb)
+-- lannero: SaveRecordedCallDuration (frmLanneRo.RecordedCallDuration.vb); miroZa: SaveRecordedCallDuration (frmCMS.SaveRecordedCallDuration.vb)
 CREATE PROCEDURE spInsertSQLTable70110CllRcdngR9(IN pph VARCHAR(30), IN pslsmid VARCHAR(6), IN pdt DATETIME, IN ptm DATETIME, IN ptmini DATETIME, IN ptmfin DATETIME, IN ptmdur VARCHAR(20), IN pPthflenm VARCHAR(254), IN pInctmIni DATETIME, IN pInctmFin DATETIME, IN pInctmDur VARCHAR(20), IN pcllid VARCHAR(160), IN pidCstNm DOUBLE, IN pidSttn DOUBLE, IN pidCmpgn DOUBLE, IN pidsttus DOUBLE, IN pidUsrAcc DOUBLE, IN pidCllTp DOUBLE, IN pidIncSttus DOUBLE, IN pidDsptn DOUBLE)
 BEGIN
     INSERT INTO dtLmCRcd70110 (ph, slsmid, dt, tm, tmini, tmfin, tmdur, Pthflenm, InctmIni, InctmFin, InctmDur, cllid, idCstNm, idSttn, idCmpgn,
@@ -79,7 +79,7 @@ BEGIN
             pidsttus, pidUsrAcc, pidCllTp, pidIncSttus, pidDsptn);
 END //
 
--- lannero: SaveRecordedCallDuration (frmLanneRo.RecordedCallDuration.vb); miroZa: SaveRecordedCallDuration (frmCMS.23.vb)
+-- lannero: SaveRecordedCallDuration (frmLanneRo.RecordedCallDuration.vb); miroZa: SaveRecordedCallDuration (frmCMS.SaveRecordedCallDuration.vb)
 CREATE PROCEDURE spInsertSQLTable70110CllRcdngR9Cpny(IN pph VARCHAR(30), IN pslsmid VARCHAR(6), IN pdt DATETIME, IN ptm DATETIME, IN ptmini DATETIME, IN ptmfin DATETIME, IN ptmdur VARCHAR(20), IN pPthflenm VARCHAR(254), IN pInctmIni DATETIME, IN pInctmFin DATETIME, IN pInctmDur VARCHAR(20), IN pcllid VARCHAR(160), IN pidCstNm DOUBLE, IN pidSttn DOUBLE, IN pidCmpgn DOUBLE, IN pidsttus DOUBLE, IN pidUsrAcc DOUBLE, IN pidCllTp DOUBLE, IN pidIncSttus DOUBLE, IN pidDsptn DOUBLE, IN pCpnyID INT)
 BEGIN
     INSERT INTO dtLmCRcd70110 (ph, slsmid, dt, tm, tmini, tmfin, tmdur, Pthflenm, InctmIni, InctmFin, InctmDur, cllid, idCstNm, idSttn, idCmpgn,
@@ -101,7 +101,7 @@ BEGIN
     SELECT * FROM dtLmSkll55118 WHERE CllId = pCllId AND dt = pdt ORDER BY id;
 END //
 
--- lannero: cmdStartDialer (frmLanneRo.CustomerLookupsAndWebMembers.vb); miroZa: cmdStartDialer (frmCMS.36.vb)
+-- lannero: cmdStartDialer (frmLanneRo.CustomerLookupsAndWebMembers.vb); miroZa: cmdStartDialer (frmCMS.CallStatesAndLineControl.vb)
 CREATE PROCEDURE spGetSQLNextClientToDialCmpgn(IN pcmpng VARCHAR(80), IN plstdtcll VARCHAR(8))
 BEGIN
     -- The campaign customers not called yet today.

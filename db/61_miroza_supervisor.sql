@@ -53,7 +53,7 @@ ALTER TABLE dtLmSttn70101 ADD COLUMN IF NOT EXISTS clldur VARCHAR(20) NULL;
 
 DELIMITER //
 
--- miroZa: StartQueryRecordedCalls (frmCMS.37.vb). Column 16 (Pthflenm) is the recording the grid plays and copies.
+-- miroZa: StartQueryRecordedCalls (frmCMS.StartupMenusAndPanelHandlers.vb). Column 16 (Pthflenm) is the recording the grid plays and copies.
 CREATE PROCEDURE spGetSQLTable70110CllRcdByDate(IN pdtIni DATETIME, IN pdtFin DATETIME)
 BEGIN
     SELECT id AS Id, ph, nm, clltp AS CllTp, dt, tm, tmini, tmfin, tmdur, slsmn, slsmid AS SlsmId, cllid, InctmIni, InctmFin, InctmDur,
@@ -61,7 +61,7 @@ BEGIN
     FROM dtLmCRcd70110 WHERE tmini >= pdtIni AND tmini < pdtFin ORDER BY tmini;
 END //
 
--- miroZa: StartQueryRecordedCalls (frmCMS.37.vb), with the history box checked
+-- miroZa: StartQueryRecordedCalls (frmCMS.StartupMenusAndPanelHandlers.vb), with the history box checked
 CREATE PROCEDURE spGetSQLTable70110CllRcdByDateHstry(IN pdtIni DATETIME, IN pdtFin DATETIME)
 BEGIN
     SELECT id AS Id, ph, nm, clltp AS CllTp, dt, tm, tmini, tmfin, tmdur, slsmn, slsmid AS SlsmId, cllid, InctmIni, InctmFin, InctmDur,
@@ -69,52 +69,52 @@ BEGIN
     FROM dtLmCRcR70110 WHERE tmini >= pdtIni AND tmini < pdtFin ORDER BY tmini;
 END //
 
--- miroZa: StartQueryRecordedCallQueue (frmCMS.37.vb)
+-- miroZa: StartQueryRecordedCallQueue (frmCMS.StartupMenusAndPanelHandlers.vb)
 CREATE PROCEDURE spGetSQLTable70112CllQueueByDate(IN pdtIni DATETIME, IN pdtFin DATETIME)
 BEGIN
     SELECT ph, Nm AS nm, CllTp, Grp, sttus, usrAcc, slsmn, slsmId AS SlsmId, InctmIni, InctmFin, InctmDur, lne, svcslvl, cllid
     FROM dtLmCRQu70112 WHERE InctmIni >= pdtIni AND InctmIni < pdtFin ORDER BY InctmIni;
 END //
 
--- miroZa: StartQueryRecordedCallQueue (frmCMS.37.vb), with the history box checked
+-- miroZa: StartQueryRecordedCallQueue (frmCMS.StartupMenusAndPanelHandlers.vb), with the history box checked
 CREATE PROCEDURE spGetSQLTable70112CllQueueByDateHstry(IN pdtIni DATETIME, IN pdtFin DATETIME)
 BEGIN
     SELECT ph, Nm AS nm, CllTp, Grp, sttus, usrAcc, slsmn, slsmId AS SlsmId, InctmIni, InctmFin, InctmDur, lne, svcslvl, cllid
     FROM dtLmCRQu70114 WHERE InctmIni >= pdtIni AND InctmIni < pdtFin ORDER BY InctmIni;
 END //
 
--- miroZa: InsertCustomerCallForwarded (frmCMS.36.vb)
+-- miroZa: InsertCustomerCallForwarded (frmCMS.CallStatesAndLineControl.vb)
 CREATE PROCEDURE spInsertSQLCllFrwrddtLmCFwd70116(IN pph VARCHAR(30), IN pExtNo VARCHAR(20), IN pGrp VARCHAR(80), IN pfrwd INT, IN pslsmId VARCHAR(6), IN pdt DATETIME)
 BEGIN
     INSERT INTO dtLmCFwd70116 (ph, ExtNo, Grp, frwd, slsmId, dt) VALUES (pph, pExtNo, pGrp, pfrwd, pslsmId, pdt);
 END //
 
--- miroZa: SaveSupervisedCall (frmCMS.37.vb)
+-- miroZa: SaveSupervisedCall (frmCMS.StartupMenusAndPanelHandlers.vb)
 CREATE PROCEDURE spInsertSQLdtLmSpCl70118(IN pph VARCHAR(30), IN pnm VARCHAR(80), IN pslsmId VARCHAR(6), IN pslsmn VARCHAR(80), IN pcab VARCHAR(80), IN phstnm VARCHAR(80), IN pExtNo VARCHAR(20), IN pGrp VARCHAR(80), IN pspvsrId VARCHAR(6), IN pspvsrn VARCHAR(80), IN pvltn VARCHAR(30), IN pnte VARCHAR(255), IN pdt DATETIME)
 BEGIN
     INSERT INTO dtLmSpCl70118 (ph, nm, slsmId, slsmn, cab, hstnm, ExtNo, Grp, spvsrId, spvsrn, vltn, nte, dt)
     VALUES (pph, pnm, pslsmId, pslsmn, pcab, phstnm, pExtNo, pGrp, pspvsrId, pspvsrn, pvltn, pnte, pdt);
 END //
 
--- miroZa: StartQueryRecordedCallSupervised (frmCMS.37.vb)
+-- miroZa: StartQueryRecordedCallSupervised (frmCMS.StartupMenusAndPanelHandlers.vb)
 CREATE PROCEDURE spGetSQLdtLmSpCl70118ByDate(IN pdtIni DATETIME, IN pdtFin DATETIME)
 BEGIN
     SELECT * FROM dtLmSpCl70118 WHERE dt >= pdtIni AND dt < pdtFin ORDER BY dt;
 END //
 
--- miroZa: tstQRemove_Click (frmCMS.37.vb): the call no longer waits in the queue.
+-- miroZa: tstQRemove_Click (frmCMS.StartupMenusAndPanelHandlers.vb): the call no longer waits in the queue.
 CREATE PROCEDURE spUpdateSQLTable70112QueueRemove(IN pusrAcc VARCHAR(80), IN pcllid VARCHAR(160))
 BEGIN
     UPDATE dtLmCRQu70112 SET QueueEnbld = 0, usrAcc = pusrAcc WHERE cllid = pcllid;
 END //
 
--- miroZa: FindAgentCallIdFromQueue (frmCMS.36.vb)
+-- miroZa: FindAgentCallIdFromQueue (frmCMS.CallStatesAndLineControl.vb)
 CREATE PROCEDURE spGet70101CllIDFromCllQueue(IN phstnm VARCHAR(80), IN pusrExt VARCHAR(20), IN pslsmId VARCHAR(6))
 BEGIN
     SELECT inbcllid FROM dtLmSttn70101 WHERE hstnm = phstnm AND usrExt = pusrExt AND slsmid = pslsmId;
 END //
 
--- miroZa: FillListQueueTimeStatus_DS (frmCMS.36.vb), FillListQueueTimeStatus (frmCMS.14.vb): the calls of the day
+-- miroZa: FillListQueueTimeStatus_DS (frmCMS.CallStatesAndLineControl.vb), FillListQueueTimeStatus (frmCMS.QueueTimeListAndDialPad.vb): the calls of the day
 -- waiting in queue pidQgrp (QueueEnbld neither 0 nor 1) on a line.
 CREATE PROCEDURE spGetTable70112CllinQueueListr2VWR2_dt(IN pidQgrp BIGINT, IN pdt DATETIME)
 BEGIN
@@ -124,13 +124,13 @@ BEGIN
     ORDER BY q.InctmIni;
 END //
 
--- miroZa: btnAddBkOpt_Click (frmCMS.37.vb)
+-- miroZa: btnAddBkOpt_Click (frmCMS.StartupMenusAndPanelHandlers.vb)
 CREATE PROCEDURE spInsertSQLSpdtCfAcde35144(IN pacde VARCHAR(80))
 BEGIN
     INSERT INTO dtCfAcde35144 (acde) VALUES (pacde);
 END //
 
--- miroZa: btnDelBkOpt_Click (frmCMS.37.vb)
+-- miroZa: btnDelBkOpt_Click (frmCMS.StartupMenusAndPanelHandlers.vb)
 CREATE PROCEDURE spDeleteSQLSpdtCfAcde35144(IN pacde VARCHAR(80))
 BEGIN
     DELETE FROM dtCfAcde35144 WHERE acde = pacde;
