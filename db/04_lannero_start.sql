@@ -18,7 +18,7 @@ BEGIN
     SELECT * FROM dtSgstky98010 WHERE MAddr = pMAddr ORDER BY id;
 END //
 
--- lannero: UpdateHostMacAddress (Modgrl.10.vb)
+-- lannero: UpdateHostMacAddress (Modgrl.LogFilesAndLookups.vb)
 CREATE PROCEDURE SpUpdateHstnmdtSgstky98010(IN pMAddr VARCHAR(150), IN pHstnm VARCHAR(80), IN pLstdt DATETIME)
 BEGIN
     UPDATE dtSgstky98010 SET Hstnm = pHstnm, Lstdt = pLstdt WHERE MAddr = pMAddr;
@@ -43,7 +43,7 @@ BEGIN
     UPDATE dtSgstky98010 SET Idkey = pIdkey WHERE MAddr = pMAddr;
 END //
 
--- lannero: FindIdFieldValueVariantAnyTable (Modgrl.2.vb), FindIdFieldValueVariantAnyTableIfExist (Modgrl.2.vb); miroZa: FindIdFieldValueVariantAnyTable (Modgrl.2.vb), FindIdFieldValueVariantAnyTableIfExist (Modgrl.2.vb), GenerateTableStructure (Modgrl.7.vb)
+-- lannero: FindIdFieldValueVariantAnyTable (Modgrl.AnyTableFieldLookups.vb), FindIdFieldValueVariantAnyTableIfExist (Modgrl.AnyTableFieldLookups.vb); miroZa: FindIdFieldValueVariantAnyTable (Modgrl.TableFieldAndCustomerLookup.vb), FindIdFieldValueVariantAnyTableIfExist (Modgrl.TableFieldAndCustomerLookup.vb), GenerateTableStructure (Modgrl.GenerateTableStructure.vb)
 CREATE PROCEDURE spGetSQLTablesDetailParam(IN ptblName VARCHAR(100), IN ptblField VARCHAR(100), IN ptblValue VARCHAR(100), IN ptblOrder VARCHAR(100))
 BEGIN
     SET @q = CONCAT('SELECT * FROM `', REPLACE(ptblName, '`', ''), '` WHERE `', REPLACE(ptblField, '`', ''), '` = ? ORDER BY `', REPLACE(ptblOrder, '`', ''), '`');
@@ -53,7 +53,7 @@ BEGIN
     DEALLOCATE PREPARE s;
 END //
 
--- lannero: FindNextIdNumber (Modgrl.10.vb); miroZa: ChangeIdFieldValueVariantAnyTableCfg (Modgrl.5.vb), FindNextIdNumber (Modgrl.vb)
+-- lannero: FindNextIdNumber (Modgrl.LogFilesAndLookups.vb); miroZa: ChangeIdFieldValueVariantAnyTableCfg (Modgrl.SalesmanAndTableFieldChange.vb), FindNextIdNumber (Modgrl.vb)
 CREATE PROCEDURE spUpdateSQLTablesWith0fldParams(IN ptblName VARCHAR(100), IN ptblFieldset1 VARCHAR(100), IN ptblValueset1 VARCHAR(200))
 BEGIN
     SET @q = CONCAT('UPDATE `', REPLACE(ptblName, '`', ''), '` SET `', REPLACE(ptblFieldset1, '`', ''), '` = ?');
@@ -416,13 +416,13 @@ BEGIN
     SELECT * FROM dtCfAcde35144 ORDER BY id;
 END //
 
--- lannero: GetStationUniqueID (Modgrl.10.vb); miroZa: GetStationUniqueID (Modgrl.9.vb)
+-- lannero: GetStationUniqueID (Modgrl.LogFilesAndLookups.vb); miroZa: GetStationUniqueID (Modgrl.SkillSetAndUniqueIdLookup.vb)
 CREATE PROCEDURE spGetSQLSpdtCfcabn35115(IN pdsc VARCHAR(80))
 BEGIN
     SELECT * FROM dtCfcabn35115 WHERE dsc = pdsc ORDER BY id;
 END //
 
--- lannero: FindCampaignCustomerTableName (Modgrl.3.vb), GetCampaignUniqueID (Modgrl.10.vb); miroZa: GetCampaignUniqueID (Modgrl.9.vb)
+-- lannero: FindCampaignCustomerTableName (Modgrl.AgentAndCampaignLookups.vb), GetCampaignUniqueID (Modgrl.LogFilesAndLookups.vb); miroZa: GetCampaignUniqueID (Modgrl.SkillSetAndUniqueIdLookup.vb)
 CREATE PROCEDURE spGetcmpgninfdtcfCmpg35100(IN pCmpng VARCHAR(80))
 BEGIN
     SELECT * FROM dtcfCmpg35100 WHERE Cmpng = pCmpng ORDER BY id;
@@ -440,7 +440,7 @@ BEGIN
     SELECT * FROM dtLCfgQu70215 WHERE CpnyID = pCpnyID ORDER BY id;
 END //
 
--- lannero: FindAgentDataInfo (Modgrl.2.vb), FindAgentName (Modgrl.3.vb), FindSalesmanData (Modgrl.4.vb), FindSalesmanPrices (Modgrl.2.vb); miroZa: FindAgentName (Modgrl.8.vb), FindSalesmanData (Modgrl.5.vb), FindSalesmanPrices (Modgrl.5.vb)
+-- lannero: FindAgentDataInfo (Modgrl.AnyTableFieldLookups.vb), FindAgentName (Modgrl.AgentAndCampaignLookups.vb), FindSalesmanData (Modgrl.CustomerAndSalesmanLookups.vb), FindSalesmanPrices (Modgrl.AnyTableFieldLookups.vb); miroZa: FindAgentName (Modgrl.ItemCodeAndBranchLookup.vb), FindSalesmanData (Modgrl.SalesmanAndTableFieldChange.vb), FindSalesmanPrices (Modgrl.SalesmanAndTableFieldChange.vb)
 CREATE PROCEDURE spGetSQLTablesAgntAgSctyFldsdtAgScty25100(IN pslsmid VARCHAR(6))
 BEGIN
     SELECT * FROM dtAgScty25100 WHERE SlsmId = pslsmid ORDER BY id;
@@ -530,25 +530,25 @@ BEGIN
     SELECT * FROM dtRtModL75106 WHERE IdMnu = pIdMnu ORDER BY id;
 END //
 
--- lannero: fFindModifierCodeID (Modgrl.10.vb)
+-- lannero: fFindModifierCodeID (Modgrl.LogFilesAndLookups.vb)
 CREATE PROCEDURE spGetSQLSpdtRtModL75106srcShNm(IN pmdshnm VARCHAR(80))
 BEGIN
     SELECT * FROM dtRtModL75106 WHERE mdshnm = pmdshnm ORDER BY id;
 END //
 
--- lannero: fFindModifierCodeID (Modgrl.10.vb)
+-- lannero: fFindModifierCodeID (Modgrl.LogFilesAndLookups.vb)
 CREATE PROCEDURE spGetSQLSpdtRtModL75106srcShNmCpny(IN pmdshnm VARCHAR(80), IN pCpnyID INT)
 BEGIN
     SELECT * FROM dtRtModL75106 WHERE mdshnm = pmdshnm AND CpnyID = pCpnyID ORDER BY id;
 END //
 
--- lannero: CheckIfItemHasPixelFeatureCodeHH (frmLanneRo.FeatureCodeForcedChoices.vb), FindIfProductIDExist (Modgrl.10.vb), FindItemHasPixelFeatureCodeHH (frmLanneRo.FeatureCodeForcedChoices.vb), FindItemNameInfo (Modgrl.10.vb), FindItemOrderRow (frmLanneRo.OrderCartAndProductButtons.vb), FindItemsRefCode (frmLanneRo.CustomerLookupsAndWebMembers.vb), UploadProductsCloud (Modgrl.5.vb); miroZa: FindItemsRefCode (Modgrl.8.vb)
+-- lannero: CheckIfItemHasPixelFeatureCodeHH (frmLanneRo.FeatureCodeForcedChoices.vb), FindIfProductIDExist (Modgrl.LogFilesAndLookups.vb), FindItemHasPixelFeatureCodeHH (frmLanneRo.FeatureCodeForcedChoices.vb), FindItemNameInfo (Modgrl.LogFilesAndLookups.vb), FindItemOrderRow (frmLanneRo.OrderCartAndProductButtons.vb), FindItemsRefCode (frmLanneRo.CustomerLookupsAndWebMembers.vb), UploadProductsCloud (Modgrl.UploadProductsCloud.vb); miroZa: FindItemsRefCode (Modgrl.ItemCodeAndBranchLookup.vb)
 CREATE PROCEDURE spGetSQLdtRtlitm75101srcInf2(IN pitmcd VARCHAR(80))
 BEGIN
     SELECT * FROM dtRtLitm75101 WHERE itmcd = pitmcd ORDER BY itmcd;
 END //
 
--- lannero: CheckIfItemHasPixelFeatureCodeHH (frmLanneRo.FeatureCodeForcedChoices.vb), FindIfProductIDExist (Modgrl.10.vb), FindItemHasPixelFeatureCodeHH (frmLanneRo.FeatureCodeForcedChoices.vb), FindItemOrderRow (frmLanneRo.OrderCartAndProductButtons.vb), UploadProductsCloud (Modgrl.5.vb)
+-- lannero: CheckIfItemHasPixelFeatureCodeHH (frmLanneRo.FeatureCodeForcedChoices.vb), FindIfProductIDExist (Modgrl.LogFilesAndLookups.vb), FindItemHasPixelFeatureCodeHH (frmLanneRo.FeatureCodeForcedChoices.vb), FindItemOrderRow (frmLanneRo.OrderCartAndProductButtons.vb), UploadProductsCloud (Modgrl.UploadProductsCloud.vb)
 CREATE PROCEDURE spGetSQLdtRtlitm75101srcInf2Cpny(IN pitmcd VARCHAR(80), IN pCpnyID INT)
 BEGIN
     SELECT * FROM dtRtLitm75101 WHERE itmcd = pitmcd AND CpnyID = pCpnyID ORDER BY itmcd;

@@ -40,13 +40,13 @@ BEGIN
     SELECT * FROM dtLCfgQu70215 ORDER BY CpnyID;
 END //
 
--- lannero: VerificaUsuarioClaveAutoriza (Modgrl.10.vb); miroZa: VerificaUsuarioDialer (Modgrl.6.vb)
+-- lannero: VerificaUsuarioClaveAutoriza (Modgrl.LogFilesAndLookups.vb); miroZa: VerificaUsuarioDialer (Modgrl.6.vb)
 CREATE PROCEDURE spGetvalidateusrnmpwddtAgScty25100(IN pusr VARCHAR(60), IN ppass VARCHAR(60))
 BEGIN
     SELECT * FROM dtAgScty25100 WHERE UPPER(usr) = pusr AND UPPER(pass) = ppass ORDER BY id;
 END //
 
--- miroZa: ChangeIdFieldValueVariantAnyTable (Modgrl.5.vb)
+-- miroZa: ChangeIdFieldValueVariantAnyTable (Modgrl.SalesmanAndTableFieldChange.vb)
 CREATE PROCEDURE spUpdateSQLTablesWith1fldParams(IN ptblName VARCHAR(100), IN ptblFieldset1 VARCHAR(100), IN ptblValueset1 VARCHAR(200), IN ptblFieldWhere VARCHAR(100), IN ptblValueWhere VARCHAR(160))
 BEGIN
     SET @q = CONCAT('UPDATE `', REPLACE(ptblName, '`', ''), '` SET `', REPLACE(ptblFieldset1, '`', ''), '` = ? WHERE `',
@@ -57,7 +57,7 @@ BEGIN
     DEALLOCATE PREPARE s;
 END //
 
--- lannero: FindNextIdNumberBasedOnMaxCpny (Modgrl.10.vb); miroZa: FindNextIdNumberBasedOnMaxCpny (Modgrl.9.vb)
+-- lannero: FindNextIdNumberBasedOnMaxCpny (Modgrl.LogFilesAndLookups.vb); miroZa: FindNextIdNumberBasedOnMaxCpny (Modgrl.SkillSetAndUniqueIdLookup.vb)
 CREATE PROCEDURE spGetUpdateSQLTablefldMaxVlueV2Cpny(IN ptblName VARCHAR(128), IN ptblFieldset1 VARCHAR(20), IN ptblValueLen INT)
 BEGIN
     -- The next number of a numeric text field: its highest value plus one, padded with zeros to ptblValueLen.
@@ -69,7 +69,7 @@ BEGIN
     DEALLOCATE PREPARE s;
 END //
 
--- miroZa: FindExtensionHostName (Modgrl.4.vb), FindExtensionHostNameAgentID (Modgrl.4.vb)
+-- miroZa: FindExtensionHostName (Modgrl.ExtensionHostAndOrderLookup.vb), FindExtensionHostNameAgentID (Modgrl.ExtensionHostAndOrderLookup.vb)
 CREATE PROCEDURE spGet70101HstNmFromAgntExt(IN pusrExt VARCHAR(30), IN pslsmId VARCHAR(6))
 BEGIN
     SELECT hstnm, slsmId FROM dtLmSttn70101 WHERE usrExt = pusrExt AND slsmid = pslsmId ORDER BY id;
@@ -90,13 +90,13 @@ BEGIN
     VALUES (pSlsmId, pSlsmn, pGrpNm, pGrpExt, plqueuDs, plqueuOn, plqueuOff, pgrpTp);
 END //
 
--- lannero: FindStoreInOrderDBAzureOline (frmLanneRo.SoftphoneAndOrderScreenSetup.vb), FindStoresReadyTimeInformations (Modgrl.10.vb); miroZa: FindBranchLocationID (Modgrl.8.vb), FindBranchLocationValues (Modgrl.8.vb)
+-- lannero: FindStoreInOrderDBAzureOline (frmLanneRo.SoftphoneAndOrderScreenSetup.vb), FindStoresReadyTimeInformations (Modgrl.LogFilesAndLookups.vb); miroZa: FindBranchLocationID (Modgrl.ItemCodeAndBranchLookup.vb), FindBranchLocationValues (Modgrl.ItemCodeAndBranchLookup.vb)
 CREATE PROCEDURE spGetSQLSpdtIvWhse15111src4(IN prxcd VARCHAR(60))
 BEGIN
     SELECT * FROM dtIvWhse15111 WHERE rxcd = prxcd ORDER BY rxcd;
 END //
 
--- lannero: FindCustomerLocationInfo (frmLanneRo.CustomerLookupsAndWebMembers.vb); miroZa: FindCustomerLocationInfo (Modgrl.4.vb)
+-- lannero: FindCustomerLocationInfo (frmLanneRo.CustomerLookupsAndWebMembers.vb); miroZa: FindCustomerLocationInfo (Modgrl.ExtensionHostAndOrderLookup.vb)
 CREATE PROCEDURE spGetSQLSpdtIvWhse15111src3IDv2(IN pCodeid INT)
 BEGIN
     SELECT * FROM dtIvWhse15111 WHERE codeID = pCodeid ORDER BY id;
@@ -108,7 +108,7 @@ BEGIN
     SELECT * FROM dtIvWhse15111 WHERE codeID = pCodeid AND CpnyID = pCpnyID ORDER BY id;
 END //
 
--- lannero: FindDeliveryOrderTypeByIDv2 (Modgrl.4.vb); miroZa: FindDeliveryOrderTypeByID (Modgrl.3.vb)
+-- lannero: FindDeliveryOrderTypeByIDv2 (Modgrl.CustomerAndSalesmanLookups.vb); miroZa: FindDeliveryOrderTypeByID (Modgrl.CustomerAddressAndDriverLookup.vb)
 CREATE PROCEDURE spGetSQLSpdtCfSdlv35150SrcID(IN pid INT)
 BEGIN
     SELECT * FROM dtCfSdlv35150 WHERE IFNULL(CodeId, id) = pid ORDER BY id;
@@ -120,7 +120,7 @@ BEGIN
     SELECT * FROM dtCfSdlv35150 WHERE IFNULL(CodeId, id) = pid AND CpnyID = pCpnyID ORDER BY id;
 END //
 
--- lannero: FindDriverNameInfo (frmLanneRo.CustomerLookupsAndWebMembers.vb); miroZa: FindDriverNameInfo (Modgrl.3.vb)
+-- lannero: FindDriverNameInfo (frmLanneRo.CustomerLookupsAndWebMembers.vb); miroZa: FindDriverNameInfo (Modgrl.CustomerAddressAndDriverLookup.vb)
 CREATE PROCEDURE spGetdtcfDrvr25209(IN pdrvrId BIGINT)
 BEGIN
     SELECT * FROM dtcfDrvr25209 WHERE drvrId = pdrvrId ORDER BY id;

@@ -127,7 +127,7 @@ BEGIN
     DELETE FROM dtCtAddr10105 WHERE IdAddr = pIdAddr AND ph = pph;
 END //
 
--- lannero: DisplayContactInfRemote (frmContacts.8.vb), FindCustomerInfo (Modgrl.4.vb), FindCustomerOrderSalesTypeInfo (frmLanneRo.CustomerLookupsAndWebMembers.vb), frmSipServerSettings_Load (frmContacts.2.vb), tstbSave_Click (frmContacts.8.vb), txtCustomerPhone_Validating (frmContacts.8.vb); miroZa: FindCustomerInfo (Modgrl.2.vb)
+-- lannero: DisplayContactInfRemote (frmContacts.8.vb), FindCustomerInfo (Modgrl.CustomerAndSalesmanLookups.vb), FindCustomerOrderSalesTypeInfo (frmLanneRo.CustomerLookupsAndWebMembers.vb), frmSipServerSettings_Load (frmContacts.2.vb), tstbSave_Click (frmContacts.8.vb), txtCustomerPhone_Validating (frmContacts.8.vb); miroZa: FindCustomerInfo (Modgrl.TableFieldAndCustomerLookup.vb)
 CREATE PROCEDURE spGetSQLSContactpdtctMstr10101(IN pph VARCHAR(30))
 BEGIN
     SELECT * FROM dtCtMstr10101 WHERE ph = pph ORDER BY id;

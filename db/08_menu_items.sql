@@ -162,13 +162,13 @@ BEGIN
     SELECT * FROM dtRtPxCb75805 WHERE PrdLnkNo = pPrdLnkNo AND CpnyID = pcpnyID ORDER BY OptIdx, seq, id;
 END //
 
--- lannero: FindPixelComboItemRow (Modgrl.10.vb)
+-- lannero: FindPixelComboItemRow (Modgrl.LogFilesAndLookups.vb)
 CREATE PROCEDURE spGetItmCatdtRtPxCb75805SrcCbo(IN pItmCd VARCHAR(80), IN pPrdCboID VARCHAR(80))
 BEGIN
     SELECT * FROM dtRtPxCb75805 WHERE ItmCd = pItmCd AND PrdCboID = pPrdCboID;
 END //
 
--- lannero: FindPixelComboItemRow (Modgrl.10.vb)
+-- lannero: FindPixelComboItemRow (Modgrl.LogFilesAndLookups.vb)
 CREATE PROCEDURE spGetItmCatdtRtPxCb75805SrcCboCpny(IN pItmCd VARCHAR(80), IN pPrdCboID VARCHAR(80), IN pCpnyID INT)
 BEGIN
     SELECT * FROM dtRtPxCb75805 WHERE ItmCd = pItmCd AND PrdCboID = pPrdCboID AND CpnyID = pCpnyID;
@@ -198,13 +198,13 @@ BEGIN
     SELECT COUNT(*) AS cnt FROM dtRtItCh75207 WHERE itmcd = pitmcd AND CpnyID = pCpnyID;
 END //
 
--- lannero: FindForceQuestionAnswerRow (Modgrl.10.vb)
+-- lannero: FindForceQuestionAnswerRow (Modgrl.LogFilesAndLookups.vb)
 CREATE PROCEDURE spGetSQLItmFChdtRtFcCh75208Src(IN pitmcd VARCHAR(80), IN pQstnId VARCHAR(80))
 BEGIN
     SELECT * FROM dtRtFcCh75208 WHERE itmcd = pitmcd AND QstnId = pQstnId;
 END //
 
--- lannero: FindForceQuestionAnswerRow (Modgrl.10.vb)
+-- lannero: FindForceQuestionAnswerRow (Modgrl.LogFilesAndLookups.vb)
 CREATE PROCEDURE spGetSQLItmFChdtRtFcCh75208SrcCpny(IN pitmcd VARCHAR(80), IN pQstnId VARCHAR(80), IN pCpnyID INT)
 BEGIN
     SELECT * FROM dtRtFcCh75208 WHERE itmcd = pitmcd AND QstnId = pQstnId AND CpnyID = pCpnyID;
@@ -270,13 +270,13 @@ BEGIN
     SELECT itmcd, ItmDs FROM dtRtLitm75101 WHERE ItmDs = pitmds;
 END //
 
--- lannero: FindItemsCodeId (frmLanneRo.CustomerLookupsAndWebMembers.vb); miroZa: FindItemsCodeId (Modgrl.8.vb)
+-- lannero: FindItemsCodeId (frmLanneRo.CustomerLookupsAndWebMembers.vb); miroZa: FindItemsCodeId (Modgrl.ItemCodeAndBranchLookup.vb)
 CREATE PROCEDURE spGetSQLdtRtlitm75101srcInf4rf(IN prfcde VARCHAR(20))
 BEGIN
     SELECT * FROM dtRtLitm75101 WHERE rfcde = prfcde ORDER BY itmcd;
 END //
 
--- lannero: FindItemCatReportModifierPixel (frmLanneRo.CustomerLookupsAndWebMembers.vb), FindItemsOrderInfo (frmLanneRo.CustomerLookupsAndWebMembers.vb); miroZa: FindItemsOrderInfo (Modgrl.4.vb)
+-- lannero: FindItemCatReportModifierPixel (frmLanneRo.CustomerLookupsAndWebMembers.vb), FindItemsOrderInfo (frmLanneRo.CustomerLookupsAndWebMembers.vb); miroZa: FindItemsOrderInfo (Modgrl.ExtensionHostAndOrderLookup.vb)
 CREATE PROCEDURE spGetSQLdtRtlitm75101srcInfID(IN pitmcd VARCHAR(20))
 BEGIN
     SELECT * FROM dtRtLitm75101 WHERE itmcd = pitmcd ORDER BY itmcd;
@@ -288,25 +288,25 @@ BEGIN
     SELECT * FROM dtCfpxGr35006 WHERE itmcd = pitmcd;
 END //
 
--- lannero: FindItemPriceMethodByStationNo (Modgrl.10.vb)
+-- lannero: FindItemPriceMethodByStationNo (Modgrl.LogFilesAndLookups.vb)
 CREATE PROCEDURE spGetSQLPrcMddtCfStPx35062Src(IN pStnNo INT)
 BEGIN
     SELECT * FROM dtCfStPx35062 WHERE StnNo = pStnNo;
 END //
 
--- lannero: FindItemPriceMethodByStationNo (Modgrl.10.vb)
+-- lannero: FindItemPriceMethodByStationNo (Modgrl.LogFilesAndLookups.vb)
 CREATE PROCEDURE spGetSQLPrcMddtCfStPx35062SrcCpny(IN pStnNo INT, IN pCpnyID INT)
 BEGIN
     SELECT * FROM dtCfStPx35062 WHERE StnNo = pStnNo AND CpnyID = pCpnyID;
 END //
 
--- lannero: ValidateItemModRequirement (Modgrl.10.vb)
+-- lannero: ValidateItemModRequirement (Modgrl.LogFilesAndLookups.vb)
 CREATE PROCEDURE spGetSQLSpdtRtModf75105srcItm(IN pMdId VARCHAR(80), IN pItmCd VARCHAR(80))
 BEGIN
     SELECT * FROM dtRtModf75105 WHERE MdId = pMdId AND ItmCd = pItmCd;
 END //
 
--- lannero: CheckIfReqModifierHasItems (Modgrl.10.vb), DisplayProductGroupModifiers (frmLanneRo.DisplayProductGroupModifiers.vb), DisplayProductGroupModifiersMics (frmLanneRo.DisplayProductGroupModifiersMics.vb), DisplayProductPixelFeatureCode (frmLanneRo.DisplayProductPixelFeatureCode.vb)
+-- lannero: CheckIfReqModifierHasItems (Modgrl.LogFilesAndLookups.vb), DisplayProductGroupModifiers (frmLanneRo.DisplayProductGroupModifiers.vb), DisplayProductGroupModifiersMics (frmLanneRo.DisplayProductGroupModifiersMics.vb), DisplayProductPixelFeatureCode (frmLanneRo.DisplayProductPixelFeatureCode.vb)
 CREATE PROCEDURE spGetSQLSpdtRtModf75105srcExt2(IN pMdId VARCHAR(80))
 BEGIN
     SELECT * FROM dtRtModf75105 WHERE MdId = pMdId ORDER BY id;
@@ -318,19 +318,19 @@ BEGIN
     SELECT * FROM dtRtModf75105 WHERE MdId = pMdId AND CpnyID = pcpnyID ORDER BY id;
 END //
 
--- lannero: fFindModifierGroupCodeID (Modgrl.10.vb)
+-- lannero: fFindModifierGroupCodeID (Modgrl.LogFilesAndLookups.vb)
 CREATE PROCEDURE spGetSQLSpdtRtModf75105srcGrpCd(IN pItmCd VARCHAR(80), IN pmdshnm VARCHAR(80))
 BEGIN
     SELECT f.MdId FROM dtRtModf75105 f INNER JOIN dtRtModL75106 l ON f.MdId = l.MdId WHERE f.ItmCd = pItmCd AND l.mdshnm = pmdshnm;
 END //
 
--- lannero: fnAddItemsRelatedAutoSales (frmLanneRo.OrderCartAndProductButtons.vb), fnValidateIfExistItemsRelatedAutoSales (Modgrl.10.vb)
+-- lannero: fnAddItemsRelatedAutoSales (frmLanneRo.OrderCartAndProductButtons.vb), fnValidateIfExistItemsRelatedAutoSales (Modgrl.LogFilesAndLookups.vb)
 CREATE PROCEDURE spGetSQLdtRtRlAs75212Src(IN pitmcd VARCHAR(80))
 BEGIN
     SELECT * FROM dtRtRlAs75212 WHERE itmcd = pitmcd ORDER BY id;
 END //
 
--- lannero: fnAddItemsRelatedAutoSales (frmLanneRo.OrderCartAndProductButtons.vb), fnValidateIfExistItemsRelatedAutoSales (Modgrl.10.vb)
+-- lannero: fnAddItemsRelatedAutoSales (frmLanneRo.OrderCartAndProductButtons.vb), fnValidateIfExistItemsRelatedAutoSales (Modgrl.LogFilesAndLookups.vb)
 CREATE PROCEDURE spGetSQLdtRtRlAs75212SrcCpny(IN pitmcd VARCHAR(80), IN pCpnyID INT)
 BEGIN
     SELECT * FROM dtRtRlAs75212 WHERE itmcd = pitmcd AND CpnyID = pCpnyID ORDER BY id;

@@ -28,7 +28,7 @@ BEGIN
     ORDER BY c.id;
 END //
 
--- lannero: FindCustomerAddressInfoByPh (Modgrl.10.vb), FindCustomerOthersInfo (frmLanneRo.CustomerLookupsAndWebMembers.vb); miroZa: FindCustomerOthersInfo (Modgrl.3.vb)
+-- lannero: FindCustomerAddressInfoByPh (Modgrl.LogFilesAndLookups.vb), FindCustomerOthersInfo (frmLanneRo.CustomerLookupsAndWebMembers.vb); miroZa: FindCustomerOthersInfo (Modgrl.CustomerAddressAndDriverLookup.vb)
 CREATE PROCEDURE spGetSQLTablesOrderCustomerDetailsv2(IN pph VARCHAR(30))
 BEGIN
     SELECT * FROM dtCtMstr10101 WHERE ph = pph ORDER BY id;
@@ -40,7 +40,7 @@ BEGIN
     SELECT ph, CdIntCt FROM dtCtMstr10101 WHERE ph = pph;
 END //
 
--- lannero: SettingStatusClients (Modgrl.2.vb); miroZa: SettingStatusClients (Modgrl.4.vb)
+-- lannero: SettingStatusClients (Modgrl.AnyTableFieldLookups.vb); miroZa: SettingStatusClients (Modgrl.ExtensionHostAndOrderLookup.vb)
 CREATE PROCEDURE SpUpdateCtMstrStatusinf(IN pPh VARCHAR(30), IN psttus VARCHAR(60))
 BEGIN
     UPDATE dtCtMstr10101 SET sttus = psttus WHERE ph = pPh;
@@ -85,7 +85,7 @@ BEGIN
     SELECT * FROM dtCtAddr10105 WHERE ph = pph AND rxcd = prxcd AND addr = paddr ORDER BY IdAddr;
 END //
 
--- lannero: FindCustomerAddressInfo (frmLanneRo.CustomerLookupsAndWebMembers.vb), SelectCustomerAdress (frmLanneRo.SoftphoneAndOrderScreenSetup.vb), UpdateCustomerInfoCloud (frmLanneRo.UpdateCustomerInfoCloud.vb); miroZa: FindCustomerAddressInfo (Modgrl.3.vb), FindCustomerAddressInfo2 (Modgrl.3.vb)
+-- lannero: FindCustomerAddressInfo (frmLanneRo.CustomerLookupsAndWebMembers.vb), SelectCustomerAdress (frmLanneRo.SoftphoneAndOrderScreenSetup.vb), UpdateCustomerInfoCloud (frmLanneRo.UpdateCustomerInfoCloud.vb); miroZa: FindCustomerAddressInfo (Modgrl.CustomerAddressAndDriverLookup.vb), FindCustomerAddressInfo2 (Modgrl.CustomerAddressAndDriverLookup.vb)
 CREATE PROCEDURE spGetSQLSContactpdtCtAddr10105Src3(IN pidAddr VARCHAR(6))
 BEGIN
     SELECT * FROM dtCtAddr10105 WHERE IdAddr = pidAddr ORDER BY id;
@@ -139,43 +139,43 @@ BEGIN
     SELECT * FROM dtCtDobG10111 WHERE ph = pph AND nm = pnm AND mm = pmm AND dd = pdd;
 END //
 
--- lannero: FindIDCallOrderName (frmLanneRo.SoftphoneAndOrderScreenSetup.vb), SaveCustomerOrderNameParams (modGRL.6.vb)
+-- lannero: FindIDCallOrderName (frmLanneRo.SoftphoneAndOrderScreenSetup.vb), SaveCustomerOrderNameParams (Modgrl.SaveCustomerOrderNameParams.vb)
 CREATE PROCEDURE spGetSQLTablesQuerydtCtMstr10119Src2(IN pph VARCHAR(30), IN pnm VARCHAR(60))
 BEGIN
     SELECT *, id AS idCstNm FROM dtCtMstr10119 WHERE ph = pph AND nm = pnm ORDER BY id;
 END //
 
--- lannero: FindCustomerNameInfo (Modgrl.4.vb), FindCustomerNameInfoFields (frmLanneRo.CustomerLookupsAndWebMembers.vb), FindCustomerNameInfov2 (Modgrl.4.vb); miroZa: FindCustomerNameInfoFields (Modgrl.2.vb)
+-- lannero: FindCustomerNameInfo (Modgrl.CustomerAndSalesmanLookups.vb), FindCustomerNameInfoFields (frmLanneRo.CustomerLookupsAndWebMembers.vb), FindCustomerNameInfov2 (Modgrl.CustomerAndSalesmanLookups.vb); miroZa: FindCustomerNameInfoFields (Modgrl.TableFieldAndCustomerLookup.vb)
 CREATE PROCEDURE spGetSQLTablesQuerydtCtMstr10119SrcID(IN pfid INT)
 BEGIN
     SELECT *, id AS idCstNm FROM dtCtMstr10119 WHERE id = pfid;
 END //
 
--- lannero: FindCustomerNameInfo (Modgrl.4.vb), FindCustomerNameInfoFields (frmLanneRo.CustomerLookupsAndWebMembers.vb), FindCustomerNameInfov2 (Modgrl.4.vb); miroZa: FindCustomerNameInfo (Modgrl.2.vb), FindCustomerNameInfoFields (Modgrl.2.vb)
+-- lannero: FindCustomerNameInfo (Modgrl.CustomerAndSalesmanLookups.vb), FindCustomerNameInfoFields (frmLanneRo.CustomerLookupsAndWebMembers.vb), FindCustomerNameInfov2 (Modgrl.CustomerAndSalesmanLookups.vb); miroZa: FindCustomerNameInfo (Modgrl.TableFieldAndCustomerLookup.vb), FindCustomerNameInfoFields (Modgrl.TableFieldAndCustomerLookup.vb)
 CREATE PROCEDURE spGetSQLTablesQuerydtCtMstr10119SrcIDV2(IN pfCodeID INT)
 BEGIN
     SELECT *, id AS idCstNm FROM dtCtMstr10119 WHERE id = pfCodeID;
 END //
 
--- lannero: SaveCustomerOrderNameParams (modGRL.6.vb)
+-- lannero: SaveCustomerOrderNameParams (Modgrl.SaveCustomerOrderNameParams.vb)
 CREATE PROCEDURE SpInsertspContactOrderdtCtMstr10119Nv4(IN pcdintct VARCHAR(60), IN pph VARCHAR(30), IN pnm VARCHAR(80), IN pcodeID INT, IN pExtNo VARCHAR(20), IN pDpto VARCHAR(30))
 BEGIN
     INSERT INTO dtCtMstr10119 (CdIntCt, ph, nm, codeID, ExtNo, Dpto) VALUES (pcdintct, pph, pnm, pcodeID, pExtNo, pDpto);
 END //
 
--- lannero: SaveCustomerOrderNameParams (modGRL.6.vb)
+-- lannero: SaveCustomerOrderNameParams (Modgrl.SaveCustomerOrderNameParams.vb)
 CREATE PROCEDURE SpInsertspContactOrderdtCtMstr10119Nv5(IN pcdintct VARCHAR(60), IN pph VARCHAR(30), IN pnm VARCHAR(80), IN pcodeID INT, IN pcelph VARCHAR(20), IN pntfSMS BIGINT, IN pExtNo VARCHAR(20), IN pDpto VARCHAR(30))
 BEGIN
     INSERT INTO dtCtMstr10119 (CdIntCt, ph, nm, codeID, celph, ntfSMS, ExtNo, Dpto) VALUES (pcdintct, pph, pnm, pcodeID, pcelph, pntfSMS, pExtNo, pDpto);
 END //
 
--- lannero: SaveCustomerOrderNameParams (modGRL.6.vb)
+-- lannero: SaveCustomerOrderNameParams (Modgrl.SaveCustomerOrderNameParams.vb)
 CREATE PROCEDURE SpUpdateSpContactOrderdtCtMstr10119Nv4(IN pcdintct VARCHAR(60), IN pph VARCHAR(30), IN pnm VARCHAR(80), IN pcodeID INT, IN pExtNo VARCHAR(20), IN pDpto VARCHAR(30))
 BEGIN
     UPDATE dtCtMstr10119 SET CdIntCt = pcdintct, codeID = pcodeID, ExtNo = pExtNo, Dpto = pDpto WHERE ph = pph AND nm = pnm;
 END //
 
--- lannero: SaveCustomerOrderNameParams (modGRL.6.vb)
+-- lannero: SaveCustomerOrderNameParams (Modgrl.SaveCustomerOrderNameParams.vb)
 CREATE PROCEDURE SpUpdateSpContactOrderdtCtMstr10119Nv5(IN pcdintct VARCHAR(60), IN pph VARCHAR(30), IN pnm VARCHAR(80), IN pcodeID INT, IN pcelph VARCHAR(20), IN pntfSMS BIGINT, IN pExtNo VARCHAR(20), IN pDpto VARCHAR(30))
 BEGIN
     UPDATE dtCtMstr10119 SET CdIntCt = pcdintct, codeID = pcodeID, celph = pcelph, ntfSMS = pntfSMS, ExtNo = pExtNo, Dpto = pDpto WHERE ph = pph AND nm = pnm;

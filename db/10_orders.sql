@@ -17,31 +17,31 @@ BEGIN
     SELECT * FROM dtSoRtOh20109 WHERE IdOrd = pIdOrd AND CpnyID = pCpnyID;
 END //
 
--- miroZa: FindOrderInfoField (Modgrl.4.vb)
+-- miroZa: FindOrderInfoField (Modgrl.ExtensionHostAndOrderLookup.vb)
 CREATE PROCEDURE spGetSQLTablesQrydtSoRtOh20109Hdr(IN pIdOrd VARCHAR(20))
 BEGIN
     SELECT * FROM dtSoRtOh20109 WHERE IdOrd = pIdOrd;
 END //
 
--- lannero: FindOrderTrnsactTypeDataInfo (Modgrl.8.vb), fnValidateIfOrderExists (Modgrl.7.vb)
+-- lannero: FindOrderTrnsactTypeDataInfo (Modgrl.OrderDetailChecksAndDeletes.vb), fnValidateIfOrderExists (Modgrl.DeliveryZoneAndOrderChecks.vb)
 CREATE PROCEDURE spGetSQLTablesQrydtSoRtOh20109SttusSrc(IN pIdOrd VARCHAR(20))
 BEGIN
     SELECT * FROM dtSoRtOh20109 WHERE IdOrd = pIdOrd;
 END //
 
--- lannero: FindOrderTrnsactTypeDataInfo (Modgrl.8.vb), fnValidateIfOrderExists (Modgrl.7.vb)
+-- lannero: FindOrderTrnsactTypeDataInfo (Modgrl.OrderDetailChecksAndDeletes.vb), fnValidateIfOrderExists (Modgrl.DeliveryZoneAndOrderChecks.vb)
 CREATE PROCEDURE spGetSQLTablesQrydtSoRtOh20109SttusSrcCpny(IN pIdOrd VARCHAR(20), IN pCpnyID INT)
 BEGIN
     SELECT * FROM dtSoRtOh20109 WHERE IdOrd = pIdOrd AND CpnyID = pCpnyID;
 END //
 
--- lannero: FindOrderTrnsactTypeReprtDataInfo (Modgrl.8.vb), fnValidateIfOrderReprtExists (Modgrl.7.vb)
+-- lannero: FindOrderTrnsactTypeReprtDataInfo (Modgrl.OrderDetailChecksAndDeletes.vb), fnValidateIfOrderReprtExists (Modgrl.DeliveryZoneAndOrderChecks.vb)
 CREATE PROCEDURE spGetSQLdtShRtrp20108src(IN pIdOrd VARCHAR(20))
 BEGIN
     SELECT * FROM dtShRtrp20108 WHERE IdOrd = pIdOrd;
 END //
 
--- lannero: FindOrderTrnsactTypeReprtDataInfo (Modgrl.8.vb), fnValidateIfOrderReprtExists (Modgrl.7.vb)
+-- lannero: FindOrderTrnsactTypeReprtDataInfo (Modgrl.OrderDetailChecksAndDeletes.vb), fnValidateIfOrderReprtExists (Modgrl.DeliveryZoneAndOrderChecks.vb)
 CREATE PROCEDURE spGetSQLdtShRtrp20108srcCpny(IN pIdOrd VARCHAR(20), IN pCpnyID INT)
 BEGIN
     SELECT * FROM dtShRtrp20108 WHERE IdOrd = pIdOrd AND CpnyID = pCpnyID;
@@ -65,61 +65,61 @@ BEGIN
     SELECT * FROM dtSoRtOd20108 WHERE IdOrd = pIdOrd AND CpnyID = pCpnyID ORDER BY id;
 END //
 
--- lannero: fnValidateIfOrderItemExists (Modgrl.8.vb)
+-- lannero: fnValidateIfOrderItemExists (Modgrl.OrderDetailChecksAndDeletes.vb)
 CREATE PROCEDURE spGetSQLTablesQrydtSoRtOd20108ItmSrc(IN pIdOrd VARCHAR(20), IN pItmcd VARCHAR(20))
 BEGIN
     SELECT * FROM dtSoRtOd20108 WHERE IdOrd = pIdOrd AND Itmcd = pItmcd;
 END //
 
--- lannero: fnValidateIfOrderItemExists (Modgrl.8.vb)
+-- lannero: fnValidateIfOrderItemExists (Modgrl.OrderDetailChecksAndDeletes.vb)
 CREATE PROCEDURE spGetSQLTablesQrydtSoRtOd20108ItmSrcCpny(IN pIdOrd VARCHAR(20), IN pItmcd VARCHAR(20), IN pCpnyID INT)
 BEGIN
     SELECT * FROM dtSoRtOd20108 WHERE IdOrd = pIdOrd AND Itmcd = pItmcd AND CpnyID = pCpnyID;
 END //
 
--- lannero: fnDeleteOrderDetailsModifying (Modgrl.8.vb)
+-- lannero: fnDeleteOrderDetailsModifying (Modgrl.OrderDetailChecksAndDeletes.vb)
 CREATE PROCEDURE spDeleteSQLTablesQrydtSoRtOd20108Ordr(IN pIdOrd VARCHAR(20))
 BEGIN
     DELETE FROM dtSoRtOd20108 WHERE IdOrd = pIdOrd;
 END //
 
--- lannero: fnDeleteOrderDetailsModifying (Modgrl.8.vb)
+-- lannero: fnDeleteOrderDetailsModifying (Modgrl.OrderDetailChecksAndDeletes.vb)
 CREATE PROCEDURE spDeleteSQLTablesQrydtSoRtOd20108OrdrCpny(IN pIdOrd VARCHAR(20), IN pCpnyID INT)
 BEGIN
     DELETE FROM dtSoRtOd20108 WHERE IdOrd = pIdOrd AND CpnyID = pCpnyID;
 END //
 
--- lannero: fnDeleteOrderDetailsSubModifying (Modgrl.8.vb)
+-- lannero: fnDeleteOrderDetailsSubModifying (Modgrl.OrderDetailChecksAndDeletes.vb)
 CREATE PROCEDURE spDeleteSQLTablesQrydtSoRtMd20116Ordr(IN pIdOrd VARCHAR(20))
 BEGIN
     DELETE FROM dtSoRtMd20116 WHERE SOPNUMBR = pIdOrd;
 END //
 
--- lannero: fnDeleteOrderDetailsSubModifying (Modgrl.8.vb)
+-- lannero: fnDeleteOrderDetailsSubModifying (Modgrl.OrderDetailChecksAndDeletes.vb)
 CREATE PROCEDURE spDeleteSQLTablesQrydtSoRtMd20116OrdrCpny(IN pIdOrd VARCHAR(20), IN pCpnyID INT)
 BEGIN
     DELETE FROM dtSoRtMd20116 WHERE SOPNUMBR = pIdOrd AND CpnyID = pCpnyID;
 END //
 
--- lannero: fnValidateIfOrderDetailsReprtExists (Modgrl.8.vb)
+-- lannero: fnValidateIfOrderDetailsReprtExists (Modgrl.OrderDetailChecksAndDeletes.vb)
 CREATE PROCEDURE spGetSQLTablesQrydtSoRtrp20108OrdrSrc(IN pIdOrd VARCHAR(20))
 BEGIN
     SELECT * FROM dtSoRtrp20108 WHERE IdOrd = pIdOrd ORDER BY id;
 END //
 
--- lannero: fnValidateIfOrderDetailsReprtExists (Modgrl.8.vb)
+-- lannero: fnValidateIfOrderDetailsReprtExists (Modgrl.OrderDetailChecksAndDeletes.vb)
 CREATE PROCEDURE spGetSQLTablesQrydtSoRtrp20108OrdrSrcCpny(IN pIdOrd VARCHAR(20), IN pCpnyID INT)
 BEGIN
     SELECT * FROM dtSoRtrp20108 WHERE IdOrd = pIdOrd AND CpnyID = pCpnyID ORDER BY id;
 END //
 
--- lannero: fnDeleteOrderDetailsReprtModifying (Modgrl.8.vb)
+-- lannero: fnDeleteOrderDetailsReprtModifying (Modgrl.OrderDetailChecksAndDeletes.vb)
 CREATE PROCEDURE spDeleteSQLTablesQrydtSoRtrp20108Ordr(IN pIdOrd VARCHAR(20))
 BEGIN
     DELETE FROM dtSoRtrp20108 WHERE IdOrd = pIdOrd;
 END //
 
--- lannero: fnDeleteOrderDetailsReprtModifying (Modgrl.8.vb)
+-- lannero: fnDeleteOrderDetailsReprtModifying (Modgrl.OrderDetailChecksAndDeletes.vb)
 CREATE PROCEDURE spDeleteSQLTablesQrydtSoRtrp20108OrdrCpny(IN pIdOrd VARCHAR(20), IN pCpnyID INT)
 BEGIN
     DELETE FROM dtSoRtrp20108 WHERE IdOrd = pIdOrd AND CpnyID = pCpnyID;
@@ -231,13 +231,13 @@ BEGIN
     VALUES (pph, peml, psopnmbr, psttus, pdt, plctnid, plctnnm, plctnno, plicensecde, ppwdcde, pgrp, pCpnyID, pordy, pokds);
 END //
 
--- miroZa: FindBranchIntegrationStatusValues (Modgrl.9.vb)
+-- miroZa: FindBranchIntegrationStatusValues (Modgrl.SkillSetAndUniqueIdLookup.vb)
 CREATE PROCEDURE spGetSQLSpdtSoRtPx20215src1(IN plctnid VARCHAR(60), IN psopnmbr VARCHAR(20))
 BEGIN
     SELECT * FROM dtSoRtPx20215 WHERE lctnid = plctnid AND sopnmbr = psopnmbr;
 END //
 
--- miroZa: FindBranchIntegrationStatusValues (Modgrl.9.vb)
+-- miroZa: FindBranchIntegrationStatusValues (Modgrl.SkillSetAndUniqueIdLookup.vb)
 CREATE PROCEDURE spGetSQLSpdtSoRtPO20225src1(IN plctnid VARCHAR(60), IN psopnmbr VARCHAR(20))
 BEGIN
     SELECT * FROM dtSoRtPO20225 WHERE lctnid = plctnid AND sopnmbr = psopnmbr;

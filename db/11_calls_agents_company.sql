@@ -30,13 +30,13 @@ BEGIN
     SELECT * FROM dtCfstts35108 WHERE sttus = psttus ORDER BY id;
 END //
 
--- lannero: FindAgentGroupSipAccount (Modgrl.3.vb); miroZa: fnDisplayGroupInfo (frmAcdGroupUsers.RemoveAgentsAndGroupEditing.vb)
+-- lannero: FindAgentGroupSipAccount (Modgrl.AgentAndCampaignLookups.vb); miroZa: fnDisplayGroupInfo (frmAcdGroupUsers.RemoveAgentsAndGroupEditing.vb)
 CREATE PROCEDURE spGetagntgrpspdtAcAGrp55106(IN pGrpNm VARCHAR(80))
 BEGIN
     SELECT * FROM dtAcAGrp55106 WHERE GrpNm = pGrpNm ORDER BY id;
 END //
 
--- lannero: FindAgentBreakTimeValue (Modgrl.10.vb); miroZa: FindAgentBreakTimeExistValue (Modgrl.10.vb)
+-- lannero: FindAgentBreakTimeValue (Modgrl.LogFilesAndLookups.vb); miroZa: FindAgentBreakTimeExistValue (Modgrl.HourlyCallStatistics.vb)
 CREATE PROCEDURE spGetSQLTablesdtAgTmBk25120(IN pslsmid VARCHAR(6), IN pdt VARCHAR(8))
 BEGIN
     SELECT * FROM dtAgTmBk25120 WHERE slsmid = pslsmid AND dt = pdt ORDER BY id;
@@ -95,7 +95,7 @@ BEGIN
     SELECT * FROM dtLmSttn70101 WHERE sttus <> 'Off line' AND oln <> 0 ORDER BY slsmn;
 END //
 
--- lannero: FindSkillSetByCallID (Modgrl.4.vb); miroZa: FindSkillSetByCallID (Modgrl.9.vb), UpdateAcceptedSkillSetByCallID (Modgrl.9.vb)
+-- lannero: FindSkillSetByCallID (Modgrl.CustomerAndSalesmanLookups.vb); miroZa: FindSkillSetByCallID (Modgrl.SkillSetAndUniqueIdLookup.vb), UpdateAcceptedSkillSetByCallID (Modgrl.SkillSetAndUniqueIdLookup.vb)
 CREATE PROCEDURE spGetCallIDdtLmSkll55118ExistsCpny(IN pCllId VARCHAR(160), IN pdt VARCHAR(8))
 BEGIN
     SELECT * FROM dtLmSkll55118 WHERE CllId = pCllId AND dt = pdt ORDER BY id;
@@ -114,13 +114,13 @@ BEGIN
     UPDATE dtCtMstr10101 SET lstdtCll = plstdtcll WHERE ph = pph;
 END //
 
--- lannero: FindLocationFromDeliveryZone (frmLanneRo.CustomerLookupsAndWebMembers.vb), GetDeliveryZoneUniqueCodeID (Modgrl.10.vb), GetNewDeliveryZoneID (frmLanneRo.OrderCartAndProductButtons.vb), UpdateDeliveryZoneParams (Modgrl.7.vb)
+-- lannero: FindLocationFromDeliveryZone (frmLanneRo.CustomerLookupsAndWebMembers.vb), GetDeliveryZoneUniqueCodeID (Modgrl.LogFilesAndLookups.vb), GetNewDeliveryZoneID (frmLanneRo.OrderCartAndProductButtons.vb), UpdateDeliveryZoneParams (Modgrl.DeliveryZoneAndOrderChecks.vb)
 CREATE PROCEDURE spGetSQLSpdtIvDlzn15112srcdzn(IN pdzne VARCHAR(80))
 BEGIN
     SELECT * FROM dtIvDlzn15112 WHERE dzne = pdzne ORDER BY id;
 END //
 
--- lannero: FindLocationFromDeliveryZone (frmLanneRo.CustomerLookupsAndWebMembers.vb), GetDeliveryZoneUniqueCodeID (Modgrl.10.vb), GetNewDeliveryZoneID (frmLanneRo.OrderCartAndProductButtons.vb), UpdateDeliveryZoneParams (Modgrl.7.vb)
+-- lannero: FindLocationFromDeliveryZone (frmLanneRo.CustomerLookupsAndWebMembers.vb), GetDeliveryZoneUniqueCodeID (Modgrl.LogFilesAndLookups.vb), GetNewDeliveryZoneID (frmLanneRo.OrderCartAndProductButtons.vb), UpdateDeliveryZoneParams (Modgrl.DeliveryZoneAndOrderChecks.vb)
 CREATE PROCEDURE spGetSQLSpdtIvDlzn15112srcdznCpny(IN pdzne VARCHAR(80), IN pCpnyID INT)
 BEGIN
     SELECT * FROM dtIvDlzn15112 WHERE dzne = pdzne AND CpnyID = pCpnyID ORDER BY id;
@@ -138,7 +138,7 @@ BEGIN
     SELECT * FROM dtIvDlzn15112 WHERE CodeID = pCodeID AND CpnyID = pCpnyID ORDER BY id;
 END //
 
--- lannero: UpdateDeliveryZoneParams (Modgrl.7.vb)
+-- lannero: UpdateDeliveryZoneParams (Modgrl.DeliveryZoneAndOrderChecks.vb)
 CREATE PROCEDURE SpUpdateSQLTablesDnyIvDlzn15112FromFrmR6v3(IN pdzne VARCHAR(60), IN prxcd VARCHAR(20), IN prdyTm INT, IN pdzneID VARCHAR(20), IN ptmStr DATETIME, IN ptmEnd DATETIME, IN pEnbldTm TINYINT, IN pcty VARCHAR(60), IN pgeocode VARCHAR(80), IN pCodeID INT, IN pCpnyID INT)
 BEGIN
     UPDATE dtIvDlzn15112 SET rdyTm = prdyTm, dzneID = pdzneID, tmStrt = ptmStr, tmEnd = ptmEnd, EnbldTm = pEnbldTm, cty = pcty,
@@ -146,14 +146,14 @@ BEGIN
     WHERE dzne = pdzne AND rxcd = prxcd AND CpnyID = pCpnyID;
 END //
 
--- lannero: UpdateDeliveryZoneParams (Modgrl.7.vb)
+-- lannero: UpdateDeliveryZoneParams (Modgrl.DeliveryZoneAndOrderChecks.vb)
 CREATE PROCEDURE SpInsertSQLTablesDnyIvDlzn15112FromFrmR6v1(IN pdzne VARCHAR(60), IN prxcd VARCHAR(20), IN prdyTm INT, IN pdzneID VARCHAR(20), IN ptmStr DATETIME, IN ptmEnd DATETIME, IN pEnbldTm TINYINT, IN pcty VARCHAR(60), IN pgeocode VARCHAR(80), IN pCodeID INT, IN pCpnyID INT)
 BEGIN
     INSERT INTO dtIvDlzn15112 (dzne, rxcd, rdyTm, dzneID, tmStrt, tmEnd, EnbldTm, cty, geocode, CodeID, CpnyID)
     VALUES (pdzne, prxcd, prdyTm, pdzneID, ptmStr, ptmEnd, pEnbldTm, pcty, pgeocode, pCodeID, pCpnyID);
 END //
 
--- lannero: UpdateDeliveryZoneParams (Modgrl.7.vb)
+-- lannero: UpdateDeliveryZoneParams (Modgrl.DeliveryZoneAndOrderChecks.vb)
 CREATE PROCEDURE spUpdateSQLTable15112DlznTableParamsR2Nv3(IN ptblName VARCHAR(30), IN prxcd VARCHAR(20), IN pdzne VARCHAR(60), IN pdzneID VARCHAR(20), IN pCodeID INT, IN pgeocode VARCHAR(80))
 BEGIN
     -- The zone of a store in the zone table named by ptblName.
@@ -163,7 +163,7 @@ BEGIN
     DEALLOCATE PREPARE s;
 END //
 
--- lannero: UpdateDeliveryZoneParams (Modgrl.7.vb)
+-- lannero: UpdateDeliveryZoneParams (Modgrl.DeliveryZoneAndOrderChecks.vb)
 CREATE PROCEDURE spInsertSQLTable15112DlznTableParamsR3Nv2(IN ptblName VARCHAR(30), IN prxcd VARCHAR(20), IN pdzne VARCHAR(60), IN pdzneID VARCHAR(20), IN pCodeID INT, IN pgeocode VARCHAR(80))
 BEGIN
     SET @q = CONCAT('INSERT INTO `', REPLACE(ptblName, '`', ''), '` (rxcd, dzne, dzneID, CodeID, geocode) VALUES (?, ?, ?, ?, ?)');

@@ -5,7 +5,7 @@ SET sql_mode = 'NO_ENGINE_SUBSTITUTION';
 
 DELIMITER //
 
--- lannero: UploadProductsCloud (Modgrl.5.vb)
+-- lannero: UploadProductsCloud (Modgrl.UploadProductsCloud.vb)
 CREATE PROCEDURE spInsertSQLTableDnyPrdsFromPixelPOS4v4(IN ptblName VARCHAR(30), IN pitmcd VARCHAR(20), IN pItmds VARCHAR(160), IN pusrdf1 VARCHAR(20), IN pPrc DOUBLE, IN pPrc2 DOUBLE, IN pPrc3 DOUBLE, IN pPrc4 DOUBLE, IN pPrc5 DOUBLE, IN pPrc6 DOUBLE, IN pPrc7 DOUBLE, IN pPrc8 DOUBLE, IN pPrc9 DOUBLE, IN pPrc10 DOUBLE, IN ptt DOUBLE, IN pcst DOUBLE, IN pUltcst DOUBLE, IN ptxPymnt TINYINT, IN ptxId VARCHAR(20), IN pusrdf2 VARCHAR(20), IN pOutSls TINYINT, IN pbclor VARCHAR(20), IN pfclor VARCHAR(20), IN pItmDsCht VARCHAR(80), IN pusdItmCt INT, IN pItmDsSh VARCHAR(20), IN prfCde VARCHAR(20), IN ponspcal TINYINT, IN pusrdf3 VARCHAR(20), IN pspclprc DOUBLE, IN pwght VARCHAR(20), IN plngh VARCHAR(20), IN puom VARCHAR(10), IN puob VARCHAR(10), IN pcdbrr VARCHAR(13), IN pcfgNo VARCHAR(20), IN pGrp VARCHAR(20), IN pKeyOpt VARCHAR(20), IN pidord INT, IN ptx1 INT, IN ptx2 INT, IN ptx3 INT, IN ptx4 INT, IN ptx5 INT, IN pQstn1 VARCHAR(20), IN pQstn2 VARCHAR(20), IN pQstn3 VARCHAR(20), IN pQstn4 VARCHAR(20), IN pQstn5 VARCHAR(20), IN pshincld TINYINT)
 BEGIN
     -- An item uploaded from the POS into the item table named by ptblName.
@@ -15,7 +15,7 @@ BEGIN
     DEALLOCATE PREPARE s;
 END //
 
--- lannero: UploadProductsCloud (Modgrl.5.vb)
+-- lannero: UploadProductsCloud (Modgrl.UploadProductsCloud.vb)
 CREATE PROCEDURE SpUpdatedSQLTablesPrdsStatusFromPixelPOSv5(IN ptblName VARCHAR(30), IN pitmcd VARCHAR(20), IN pItmds VARCHAR(160), IN pshincld TINYINT, IN pusrdf1 VARCHAR(20), IN pGrp VARCHAR(20), IN pKeyOpt VARCHAR(20), IN pPrc DOUBLE, IN pPrc2 DOUBLE, IN pPrc3 DOUBLE, IN pPrc4 DOUBLE, IN pPrc5 DOUBLE, IN pPrc6 DOUBLE, IN pPrc7 DOUBLE, IN pPrc8 DOUBLE, IN pPrc9 DOUBLE, IN pPrc10 DOUBLE, IN ptt DOUBLE, IN pItmDsCht VARCHAR(80), IN pusdItmCt INT, IN pItmDsSh VARCHAR(20), IN prfCde VARCHAR(20), IN pidord INT, IN pQstn1 VARCHAR(20), IN pQstn2 VARCHAR(20), IN pQstn3 VARCHAR(20), IN pQstn4 VARCHAR(20), IN pQstn5 VARCHAR(20))
 BEGIN
     SET @q = CONCAT('UPDATE `', REPLACE(ptblName, '`', ''), '` SET Itmds = ?, shincld = ?, usrdf1 = ?, Grp = ?, KeyOpt = ?, Prc = ?, Prc2 = ?, Prc3 = ?, Prc4 = ?, Prc5 = ?, Prc6 = ?, Prc7 = ?, Prc8 = ?, Prc9 = ?, Prc10 = ?, tt = ?, ItmDsCht = ?, usdItmCt = ?, ItmDsSh = ?, rfCde = ?, idord = ?, Qstn1 = ?, Qstn2 = ?, Qstn3 = ?, Qstn4 = ?, Qstn5 = ? WHERE itmcd = ?');
@@ -24,7 +24,7 @@ BEGIN
     DEALLOCATE PREPARE s;
 END //
 
--- lannero: UploadProductsCloud (Modgrl.5.vb)
+-- lannero: UploadProductsCloud (Modgrl.UploadProductsCloud.vb)
 CREATE PROCEDURE spInsertSQLTableDnyPrdsFromPixelPOS4v4Cpny(IN ptblName VARCHAR(30), IN pitmcd VARCHAR(20), IN pItmds VARCHAR(160), IN pusrdf1 VARCHAR(20), IN pPrc DOUBLE, IN pPrc2 DOUBLE, IN pPrc3 DOUBLE, IN pPrc4 DOUBLE, IN pPrc5 DOUBLE, IN pPrc6 DOUBLE, IN pPrc7 DOUBLE, IN pPrc8 DOUBLE, IN pPrc9 DOUBLE, IN pPrc10 DOUBLE, IN ptt DOUBLE, IN pcst DOUBLE, IN pUltcst DOUBLE, IN ptxPymnt TINYINT, IN ptxId VARCHAR(20), IN pusrdf2 VARCHAR(20), IN pOutSls TINYINT, IN pbclor VARCHAR(20), IN pfclor VARCHAR(20), IN pItmDsCht VARCHAR(80), IN pusdItmCt INT, IN pItmDsSh VARCHAR(20), IN prfCde VARCHAR(20), IN ponspcal TINYINT, IN pusrdf3 VARCHAR(20), IN pspclprc DOUBLE, IN pwght VARCHAR(20), IN plngh VARCHAR(20), IN puom VARCHAR(10), IN puob VARCHAR(10), IN pcdbrr VARCHAR(13), IN pcfgNo VARCHAR(20), IN pGrp VARCHAR(20), IN pKeyOpt VARCHAR(20), IN pidord INT, IN ptx1 INT, IN ptx2 INT, IN ptx3 INT, IN ptx4 INT, IN ptx5 INT, IN pQstn1 VARCHAR(20), IN pQstn2 VARCHAR(20), IN pQstn3 VARCHAR(20), IN pQstn4 VARCHAR(20), IN pQstn5 VARCHAR(20), IN pshincld TINYINT, IN pCpnyID INT)
 BEGIN
     -- An item uploaded from the POS into the item table named by ptblName.
@@ -34,7 +34,7 @@ BEGIN
     DEALLOCATE PREPARE s;
 END //
 
--- lannero: UploadProductsCloud (Modgrl.5.vb)
+-- lannero: UploadProductsCloud (Modgrl.UploadProductsCloud.vb)
 CREATE PROCEDURE SpUpdatedSQLTablesPrdsStatusFromPixelPOSv5Cpny(IN ptblName VARCHAR(30), IN pitmcd VARCHAR(20), IN pItmds VARCHAR(160), IN pshincld TINYINT, IN pusrdf1 VARCHAR(20), IN pGrp VARCHAR(20), IN pKeyOpt VARCHAR(20), IN pPrc DOUBLE, IN pPrc2 DOUBLE, IN pPrc3 DOUBLE, IN pPrc4 DOUBLE, IN pPrc5 DOUBLE, IN pPrc6 DOUBLE, IN pPrc7 DOUBLE, IN pPrc8 DOUBLE, IN pPrc9 DOUBLE, IN pPrc10 DOUBLE, IN ptt DOUBLE, IN pItmDsCht VARCHAR(80), IN pusdItmCt INT, IN pItmDsSh VARCHAR(20), IN prfCde VARCHAR(20), IN pidord INT, IN pQstn1 VARCHAR(20), IN pQstn2 VARCHAR(20), IN pQstn3 VARCHAR(20), IN pQstn4 VARCHAR(20), IN pQstn5 VARCHAR(20), IN pCpnyID INT)
 BEGIN
     SET @q = CONCAT('UPDATE `', REPLACE(ptblName, '`', ''), '` SET Itmds = ?, shincld = ?, usrdf1 = ?, Grp = ?, KeyOpt = ?, Prc = ?, Prc2 = ?, Prc3 = ?, Prc4 = ?, Prc5 = ?, Prc6 = ?, Prc7 = ?, Prc8 = ?, Prc9 = ?, Prc10 = ?, tt = ?, ItmDsCht = ?, usdItmCt = ?, ItmDsSh = ?, rfCde = ?, idord = ?, Qstn1 = ?, Qstn2 = ?, Qstn3 = ?, Qstn4 = ?, Qstn5 = ? WHERE itmcd = ? AND CpnyID = ?');

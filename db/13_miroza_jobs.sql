@@ -92,7 +92,7 @@ BEGIN
     VALUES (ppph, ppnm, ppSttus, ppTrsfrTo, ppRotdTo, ppExtNmTo, ppInctmIni, ppCllSttus, ppdt);
 END //
 
--- miroZa: AddCustomerSuggestions (Modgrl.8.vb)
+-- miroZa: AddCustomerSuggestions (Modgrl.ItemCodeAndBranchLookup.vb)
 CREATE PROCEDURE SpInsertspContactOrderdtCtSgtn10106N(IN pph VARCHAR(30), IN pnm VARCHAR(60), IN pnte VARCHAR(254), IN pitmcd VARCHAR(20), IN psze VARCHAR(20), IN pSlsmId VARCHAR(6), IN pdt VARCHAR(8))
 BEGIN
     INSERT INTO dtCtSgtn10106 (ph, nm, nte, itmcd, sze, SlsmId, dt) VALUES (pph, pnm, pnte, pitmcd, psze, pSlsmId, pdt);
