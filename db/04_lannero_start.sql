@@ -63,7 +63,7 @@ BEGIN
     DEALLOCATE PREPARE s;
 END //
 
--- lannero: DeleteCtrlDataTableSp (ClassDataControles.17.vb), DisplayDataTableSp (ClassDataControles.6.vb), FindIfExistFieldDataTableSp (ClassDataControles.19.vb), GetIfUpdateOrInsertDataTableSp (ClassDataControles.16.vb), Getparamssigns (ClassDataControles.16.vb), UpdateAnyTableCtrlDataTableSp (ClassDataControles.18.vb), UpdateInsertDataTableSp (ClassDataControles.15.vb)
+-- lannero: DeleteCtrlDataTableSp (ClassDataControles.DeleteCtrlDataTable.vb), DisplayDataTableSp (ClassDataControles.DisplayDataTable.vb), FindIfExistFieldDataTableSp (ClassDataControles.FindIfExistField.vb), GetIfUpdateOrInsertDataTableSp (ClassDataControles.UpdateOrInsertCheck.vb), Getparamssigns (ClassDataControles.UpdateOrInsertCheck.vb), UpdateAnyTableCtrlDataTableSp (ClassDataControles.UpdateAnyTableCtrl.vb), UpdateInsertDataTableSp (ClassDataControles.UpdateInsertDataTableSp.vb)
 CREATE PROCEDURE spGetStoredProcParams(IN pspnm VARCHAR(254))
 BEGIN
     -- Column 0: the parameter name (p + field, so dropping its first character gives the field of the form's Tag);
