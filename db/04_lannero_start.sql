@@ -296,7 +296,7 @@ BEGIN
     SELECT * FROM dtRtLitm75101 ORDER BY itmcd, id;
 END //
 
--- lannero: FillStores (frmContacts.8.vb), StartLoadSection (frmLanneRo.StartLoadSection.vb)
+-- lannero: FillStores (frmContacts.AddressBookLabelsAndSave.vb), StartLoadSection (frmLanneRo.StartLoadSection.vb)
 CREATE PROCEDURE spGetSQLSpdtIvWhse15111Lst3()
 BEGIN
     SELECT * FROM dtIvWhse15111 ORDER BY rxcd;
@@ -464,13 +464,13 @@ BEGIN
     SELECT * FROM dtLQstts70115 WHERE cmpng = pcmpng ORDER BY id;
 END //
 
--- lannero: EditDialPlan (frmSipServerSettings.4.vb), EditDialPlan (frmSipSettingslte.5.vb), FindDialPlanInboundExtensionLen (frmLanneRo.SoftphoneAndOrderScreenSetup.vb), vfullDialString (frmLanneRo.SoftphoneAndOrderScreenSetup.vb); miroZa: CheckDialPlanInboundExtension (frmCMS.DialPlanAndCallerCleanup.vb), FindDialPlanInboundExtensionLen (frmCMS.DialPlanAndCallerCleanup.vb), SetDialPlanParameters (frmCMS.DialPlanAndCallerCleanup.vb)
+-- lannero: EditDialPlan (frmSipServerSettings.EditDialPlanAndFieldKeys.vb), EditDialPlan (frmSipSettingslte.LoadModesAndDialPlanOleDb.vb), FindDialPlanInboundExtensionLen (frmLanneRo.SoftphoneAndOrderScreenSetup.vb), vfullDialString (frmLanneRo.SoftphoneAndOrderScreenSetup.vb); miroZa: CheckDialPlanInboundExtension (frmCMS.DialPlanAndCallerCleanup.vb), FindDialPlanInboundExtensionLen (frmCMS.DialPlanAndCallerCleanup.vb), SetDialPlanParameters (frmCMS.DialPlanAndCallerCleanup.vb)
 CREATE PROCEDURE spGetSQLdtSpDpln92001(IN pAccNm VARCHAR(60))
 BEGIN
     SELECT * FROM dtSpDpln92001 WHERE AccNm = pAccNm ORDER BY id;
 END //
 
--- lannero: SetConfigurationSipServerSettings (frmLanneRo.SipServerAccountSetup.vb), frmSipServerSettings_Load (frmSipServerSettings.2.vb), frmSipSettingslte_Load (frmSipSettingslte.5.vb), tstbSave_Click (frmSipSettingslte.2.vb), twSipAccount_AfterSelect (frmSipSettingslte.2.vb)
+-- lannero: SetConfigurationSipServerSettings (frmLanneRo.SipServerAccountSetup.vb), frmSipServerSettings_Load (frmSipServerSettings.LoadAndRecordModes.vb), frmSipSettingslte_Load (frmSipSettingslte.LoadModesAndDialPlanOleDb.vb), tstbSave_Click (frmSipSettingslte.ToolbarAndTreeHandlers.vb), twSipAccount_AfterSelect (frmSipSettingslte.ToolbarAndTreeHandlers.vb)
 CREATE PROCEDURE spGetCSQLTablesdtSpSrvr92101(IN pAccNm VARCHAR(60))
 BEGIN
     SELECT * FROM dtSpSrvr92101 WHERE AccNm = pAccNm ORDER BY id;

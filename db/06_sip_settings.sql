@@ -6,51 +6,51 @@ SET sql_mode = 'NO_ENGINE_SUBSTITUTION';
 
 DELIMITER //
 
--- lannero: frmSipServerSettings_Load (frmSipServerSettings.2.vb), frmSipSettingslte_Load (frmSipSettingslte.5.vb), tstbDelete_Click (frmSipSettingslte.2.vb), tstbSave_Click (frmSipSettingslte.2.vb)
+-- lannero: frmSipServerSettings_Load (frmSipServerSettings.LoadAndRecordModes.vb), frmSipSettingslte_Load (frmSipSettingslte.LoadModesAndDialPlanOleDb.vb), tstbDelete_Click (frmSipSettingslte.ToolbarAndTreeHandlers.vb), tstbSave_Click (frmSipSettingslte.ToolbarAndTreeHandlers.vb)
 CREATE PROCEDURE spGetSQLSpAccNmSrvr92101AllFlds()
 BEGIN
     SELECT * FROM dtSpSrvr92101 ORDER BY AccNm;
 END //
 
--- lannero: tstbDelete_Click (frmSipSettingslte.2.vb)
+-- lannero: tstbDelete_Click (frmSipSettingslte.ToolbarAndTreeHandlers.vb)
 CREATE PROCEDURE SpDeleteSQLSpAccNmSrvr92101(IN pAccNm VARCHAR(60))
 BEGIN
     DELETE FROM dtSpSrvr92101 WHERE AccNm = pAccNm;
 END //
 
--- lannero: btnSetSipDefault_Click (frmSipSettingslte.2.vb)
+-- lannero: btnSetSipDefault_Click (frmSipSettingslte.ToolbarAndTreeHandlers.vb)
 CREATE PROCEDURE SpUpdateSQLSetSpccNmDefdtCfCfgn35001(IN pAccNm VARCHAR(60))
 BEGIN
     -- The selected SIP account becomes the default one (dtCfCfgn35001.SpAccntDef).
     UPDATE dtCfCfgn35001 SET SpAccntDef = pAccNm;
 END //
 
--- lannero: ProcessDialPlan (frmSipServerSettings.3.vb), ProcessDialPlan (frmSipSettingslte.3.vb)
+-- lannero: ProcessDialPlan (frmSipServerSettings.ProcessDialPlan.vb), ProcessDialPlan (frmSipSettingslte.ProcessDialPlan.vb)
 CREATE PROCEDURE SpGetSQLDilplnSrcdtSpDSrc92002()
 BEGIN
     SELECT * FROM dtSpDSrc92002 ORDER BY id;
 END //
 
--- lannero: ProcessDialPlan (frmSipServerSettings.3.vb), ProcessDialPlan (frmSipSettingslte.3.vb)
+-- lannero: ProcessDialPlan (frmSipServerSettings.ProcessDialPlan.vb), ProcessDialPlan (frmSipSettingslte.ProcessDialPlan.vb)
 CREATE PROCEDURE SpUpdateSQLSetDialPlnSrcdtSpDSrc92002(IN psrc VARCHAR(3), IN presult VARCHAR(120), IN pleng INT, IN prdy TINYINT)
 BEGIN
     UPDATE dtSpDSrc92002 SET result = presult, leng = pleng, rdy = prdy WHERE src = psrc;
 END //
 
--- lannero: ProcessDialPlan (frmSipServerSettings.3.vb), ProcessDialPlan (frmSipSettingslte.3.vb)
+-- lannero: ProcessDialPlan (frmSipServerSettings.ProcessDialPlan.vb), ProcessDialPlan (frmSipSettingslte.ProcessDialPlan.vb)
 CREATE PROCEDURE SpGetSQLDialplninfdtSpDpln92001(IN pdpln VARCHAR(254), IN pAccNm VARCHAR(60))
 BEGIN
     SELECT * FROM dtSpDpln92001 WHERE dpln = pdpln AND AccNm = pAccNm ORDER BY id;
 END //
 
--- lannero: ProcessDialPlan (frmSipServerSettings.3.vb), ProcessDialPlan (frmSipSettingslte.3.vb)
+-- lannero: ProcessDialPlan (frmSipServerSettings.ProcessDialPlan.vb), ProcessDialPlan (frmSipSettingslte.ProcessDialPlan.vb)
 CREATE PROCEDURE SpInsertSQLDialPlndtSpDpln92001(IN pdpln VARCHAR(254), IN pAccNm VARCHAR(60), IN pstrpre VARCHAR(3), IN ppre VARCHAR(120), IN pprelng INT, IN pstrsb VARCHAR(3), IN psb VARCHAR(120), IN psblng INT, IN pstrtrk VARCHAR(3), IN ptrk VARCHAR(120), IN ptrklng INT, IN pEnbld TINYINT, IN pRtngDscn INT, IN pRtnExt TINYINT)
 BEGIN
     INSERT INTO dtSpDpln92001 (dpln, AccNm, strpre, pre, prelng, strsb, sb, sblng, strtrk, trk, trklng, enbld, RtngDscn, rtnext)
     VALUES (pdpln, pAccNm, pstrpre, ppre, pprelng, pstrsb, psb, psblng, pstrtrk, ptrk, ptrklng, pEnbld, pRtngDscn, pRtnExt);
 END //
 
--- lannero: ProcessDialPlan (frmSipServerSettings.3.vb), ProcessDialPlan (frmSipSettingslte.3.vb)
+-- lannero: ProcessDialPlan (frmSipServerSettings.ProcessDialPlan.vb), ProcessDialPlan (frmSipSettingslte.ProcessDialPlan.vb)
 CREATE PROCEDURE SpUpdateSQLDialPlndtSpDpln92001(IN pdpln VARCHAR(254), IN pAccNm VARCHAR(60), IN pstrpre VARCHAR(3), IN ppre VARCHAR(120), IN pprelng INT, IN pstrsb VARCHAR(3), IN psb VARCHAR(120), IN psblng INT, IN pstrtrk VARCHAR(3), IN ptrk VARCHAR(120), IN ptrklng INT, IN pEnbld TINYINT, IN pRtngDscn INT, IN pRtnExt TINYINT)
 BEGIN
     UPDATE dtSpDpln92001 SET strpre = pstrpre, pre = ppre, prelng = pprelng, strsb = pstrsb, sb = psb, sblng = psblng,
@@ -58,7 +58,7 @@ BEGIN
     WHERE dpln = pdpln AND AccNm = pAccNm;
 END //
 
--- lannero: DeleteDialPlan (frmSipServerSettings.6.vb)
+-- lannero: DeleteDialPlan (ModSipDialPlan.vb)
 CREATE PROCEDURE SpDeleteSQLDialPlndtSpDpln92001(IN pAccNm VARCHAR(60))
 BEGIN
     DELETE FROM dtSpDpln92001 WHERE AccNm = pAccNm;
@@ -87,7 +87,7 @@ BEGIN
     WHERE hstnm = phstnm;
 END //
 
--- lannero: tstbSave_Click (frmSipSettingslte.2.vb)
+-- lannero: tstbSave_Click (frmSipSettingslte.ToolbarAndTreeHandlers.vb)
 CREATE PROCEDURE SpInsertspaccntsrvdtSpSrvr92101r2(IN pAccNm VARCHAR(255), IN pLgUsr VARCHAR(255), IN pPwd VARCHAR(255), IN pDplyNm VARCHAR(255), IN pLocDom VARCHAR(255), IN pVopSpPxy VARCHAR(255), IN pVopSpOPxy VARCHAR(255), IN pSpPrt INT, IN pRptPrt INT, IN pDomPrt VARCHAR(255), IN pTtGrlLn VARCHAR(255), IN pSingDetMonTp VARCHAR(255), IN pOnGrlUsrSip TINYINT, IN pOnGrlVopSpPxy TINYINT, IN pOnDplyNmGrl TINYINT, IN pOnRgstrSipPxy TINYINT, IN pOnHgUpDiscnnt TINYINT, IN pOnHngpOutSs TINYINT, IN pTtRngsToHngpOutSs VARCHAR(255), IN pOnMltplCllsInb TINYINT, IN pExtOnMltplCllsInb VARCHAR(255), IN pActnOnMltplCllsInb TINYINT, IN pAnsOn TINYINT, IN pAnsMshOn TINYINT, IN pDlrPbx TINYINT, IN pDone TINYINT, IN pCallRecPath VARCHAR(255), IN pMsgRecPath VARCHAR(255), IN pFileWavPb VARCHAR(255), IN pMsgPckUp VARCHAR(255), IN pMsgPly VARCHAR(255), IN pMsgNxt VARCHAR(255), IN pMsgRpt VARCHAR(255), IN pMsgDlt VARCHAR(255), IN pCdcG711A TINYINT, IN pCdcG711U TINYINT, IN pCdcGsm610 TINYINT, IN pCdciLbc TINYINT, IN pVopAgc TINYINT, IN pVopEchoCncl TINYINT, IN pVopMicBoost TINYINT, IN pVopNDisturb TINYINT)
 BEGIN
     -- One parameter per field of the form (frmSipSettingslte), bound through spGetStoredProcParams.
@@ -95,7 +95,7 @@ BEGIN
     VALUES (pAccNm, pLgUsr, pPwd, pDplyNm, pLocDom, pVopSpPxy, pVopSpOPxy, pSpPrt, pRptPrt, pDomPrt, pTtGrlLn, pSingDetMonTp, pOnGrlUsrSip, pOnGrlVopSpPxy, pOnDplyNmGrl, pOnRgstrSipPxy, pOnHgUpDiscnnt, pOnHngpOutSs, pTtRngsToHngpOutSs, pOnMltplCllsInb, pExtOnMltplCllsInb, pActnOnMltplCllsInb, pAnsOn, pAnsMshOn, pDlrPbx, pDone, pCallRecPath, pMsgRecPath, pFileWavPb, pMsgPckUp, pMsgPly, pMsgNxt, pMsgRpt, pMsgDlt, pCdcG711A, pCdcG711U, pCdcGsm610, pCdciLbc, pVopAgc, pVopEchoCncl, pVopMicBoost, pVopNDisturb);
 END //
 
--- lannero: tstbSave_Click (frmSipSettingslte.2.vb)
+-- lannero: tstbSave_Click (frmSipSettingslte.ToolbarAndTreeHandlers.vb)
 CREATE PROCEDURE SpUpdatespaccntsrvdtSpSrvr92101r2(IN pAccNm VARCHAR(255), IN pLgUsr VARCHAR(255), IN pPwd VARCHAR(255), IN pDplyNm VARCHAR(255), IN pLocDom VARCHAR(255), IN pVopSpPxy VARCHAR(255), IN pVopSpOPxy VARCHAR(255), IN pSpPrt INT, IN pRptPrt INT, IN pDomPrt VARCHAR(255), IN pTtGrlLn VARCHAR(255), IN pSingDetMonTp VARCHAR(255), IN pOnGrlUsrSip TINYINT, IN pOnGrlVopSpPxy TINYINT, IN pOnDplyNmGrl TINYINT, IN pOnRgstrSipPxy TINYINT, IN pOnHgUpDiscnnt TINYINT, IN pOnHngpOutSs TINYINT, IN pTtRngsToHngpOutSs VARCHAR(255), IN pOnMltplCllsInb TINYINT, IN pExtOnMltplCllsInb VARCHAR(255), IN pActnOnMltplCllsInb TINYINT, IN pAnsOn TINYINT, IN pAnsMshOn TINYINT, IN pDlrPbx TINYINT, IN pDone TINYINT, IN pCallRecPath VARCHAR(255), IN pMsgRecPath VARCHAR(255), IN pFileWavPb VARCHAR(255), IN pMsgPckUp VARCHAR(255), IN pMsgPly VARCHAR(255), IN pMsgNxt VARCHAR(255), IN pMsgRpt VARCHAR(255), IN pMsgDlt VARCHAR(255), IN pCdcG711A TINYINT, IN pCdcG711U TINYINT, IN pCdcGsm610 TINYINT, IN pCdciLbc TINYINT, IN pVopAgc TINYINT, IN pVopEchoCncl TINYINT, IN pVopMicBoost TINYINT, IN pVopNDisturb TINYINT)
 BEGIN
     UPDATE dtSpSrvr92101 SET LgUsr = pLgUsr,
