@@ -40,7 +40,7 @@ BEGIN
     SELECT * FROM dtLCfgQu70215 ORDER BY CpnyID;
 END //
 
--- lannero: VerificaUsuarioClaveAutoriza (Modgrl.LogFilesAndLookups.vb); miroZa: VerificaUsuarioDialer (Modgrl.6.vb)
+-- lannero: VerificaUsuarioClaveAutoriza (Modgrl.LogFilesAndLookups.vb); miroZa: VerificaUsuarioDialer (Modgrl.VerificaUsuarioDialer.vb)
 CREATE PROCEDURE spGetvalidateusrnmpwddtAgScty25100(IN pusr VARCHAR(60), IN ppass VARCHAR(60))
 BEGIN
     SELECT * FROM dtAgScty25100 WHERE UPPER(usr) = pusr AND UPPER(pass) = ppass ORDER BY id;

@@ -36,25 +36,25 @@ BEGIN
     SELECT * FROM dtCtGrCt10107 ORDER BY grpct;
 END //
 
--- lannero: btnSaveNew_Click (frmContacts.AddNewValueAndQuery.vb), frmSipServerSettings_Load (frmContacts.LoadAndRecordModes.vb); miroZa: btnSaveNew_Click (frmContacts.3.vb)
+-- lannero: btnSaveNew_Click (frmContacts.AddNewValueAndQuery.vb), frmSipServerSettings_Load (frmContacts.LoadAndRecordModes.vb); miroZa: btnSaveNew_Click (frmContacts.AddNewValueAndQuery.vb)
 CREATE PROCEDURE SpGetSQLSpdtCrZne060200Lst()
 BEGIN
     SELECT * FROM dtCrZne060200 ORDER BY dsc;
 END //
 
--- lannero: btnSaveNew_Click (frmContacts.AddNewValueAndQuery.vb), frmSipServerSettings_Load (frmContacts.LoadAndRecordModes.vb); miroZa: btnSaveNew_Click (frmContacts.3.vb)
+-- lannero: btnSaveNew_Click (frmContacts.AddNewValueAndQuery.vb), frmSipServerSettings_Load (frmContacts.LoadAndRecordModes.vb); miroZa: btnSaveNew_Click (frmContacts.AddNewValueAndQuery.vb)
 CREATE PROCEDURE SpGetSQLSpdtCrTpCt60198Lst()
 BEGIN
     SELECT * FROM dtCrTpCt60198 ORDER BY des;
 END //
 
--- lannero: btnSaveNew_Click (frmContacts.AddNewValueAndQuery.vb), frmSipServerSettings_Load (frmContacts.LoadAndRecordModes.vb); miroZa: btnSaveNew_Click (frmContacts.3.vb)
+-- lannero: btnSaveNew_Click (frmContacts.AddNewValueAndQuery.vb), frmSipServerSettings_Load (frmContacts.LoadAndRecordModes.vb); miroZa: btnSaveNew_Click (frmContacts.AddNewValueAndQuery.vb)
 CREATE PROCEDURE SpGetSQLSpdtCrCtgr60199Lst()
 BEGIN
     SELECT * FROM dtCrCtgr60199 ORDER BY des;
 END //
 
--- lannero: btnSaveNew_Click (frmContacts.AddNewValueAndQuery.vb), frmSipServerSettings_Load (frmContacts.LoadAndRecordModes.vb); miroZa: btnSaveNew_Click (frmContacts.3.vb)
+-- lannero: btnSaveNew_Click (frmContacts.AddNewValueAndQuery.vb), frmSipServerSettings_Load (frmContacts.LoadAndRecordModes.vb); miroZa: btnSaveNew_Click (frmContacts.AddNewValueAndQuery.vb)
 CREATE PROCEDURE SpGetSQLSpdtAcSkll55116Lst()
 BEGIN
     SELECT * FROM dtAcSkll55116 ORDER BY Id;
@@ -66,49 +66,49 @@ BEGIN
     SELECT * FROM dtCrCty060203 ORDER BY nm;
 END //
 
--- lannero: AddNewValueField (frmContacts.AddNewValueAndQuery.vb); miroZa: AddNewValueField (frmContacts.3.vb)
+-- lannero: AddNewValueField (frmContacts.AddNewValueAndQuery.vb); miroZa: AddNewValueField (frmContacts.AddNewValueAndQuery.vb)
 CREATE PROCEDURE SpGetSQLSpdtCrZne060200Src(IN pSrcValue VARCHAR(60))
 BEGIN
     SELECT * FROM dtCrZne060200 WHERE dsc = pSrcValue;
 END //
 
--- lannero: AddNewValueField (frmContacts.AddNewValueAndQuery.vb); miroZa: AddNewValueField (frmContacts.3.vb)
+-- lannero: AddNewValueField (frmContacts.AddNewValueAndQuery.vb); miroZa: AddNewValueField (frmContacts.AddNewValueAndQuery.vb)
 CREATE PROCEDURE SpGetSQLSpdtCrTpCt60198Src(IN pSrcValue VARCHAR(60))
 BEGIN
     SELECT * FROM dtCrTpCt60198 WHERE des = pSrcValue;
 END //
 
--- lannero: AddNewValueField (frmContacts.AddNewValueAndQuery.vb); miroZa: AddNewValueField (frmContacts.3.vb)
+-- lannero: AddNewValueField (frmContacts.AddNewValueAndQuery.vb); miroZa: AddNewValueField (frmContacts.AddNewValueAndQuery.vb)
 CREATE PROCEDURE SpGetSQLSpdtCrCtgr60199Src(IN pSrcValue VARCHAR(60))
 BEGIN
     SELECT * FROM dtCrCtgr60199 WHERE des = pSrcValue;
 END //
 
--- lannero: AddNewValueField (frmContacts.AddNewValueAndQuery.vb); miroZa: AddNewValueField (frmContacts.3.vb)
+-- lannero: AddNewValueField (frmContacts.AddNewValueAndQuery.vb); miroZa: AddNewValueField (frmContacts.AddNewValueAndQuery.vb)
 CREATE PROCEDURE SpGetSQLSpdtAcSkll55116Src(IN pSrcValue VARCHAR(60))
 BEGIN
     SELECT * FROM dtAcSkll55116 WHERE Dsc = pSrcValue;
 END //
 
--- lannero: AddNewValueField (frmContacts.AddNewValueAndQuery.vb); miroZa: AddNewValueField (frmContacts.3.vb)
+-- lannero: AddNewValueField (frmContacts.AddNewValueAndQuery.vb); miroZa: AddNewValueField (frmContacts.AddNewValueAndQuery.vb)
 CREATE PROCEDURE SpInsertspaccntsrvdtCrZne060200(IN pcd VARCHAR(10), IN pdsc VARCHAR(80))
 BEGIN
     INSERT INTO dtCrZne060200 (cd, dsc) VALUES (pcd, pdsc);
 END //
 
--- lannero: AddNewValueField (frmContacts.AddNewValueAndQuery.vb); miroZa: AddNewValueField (frmContacts.3.vb)
+-- lannero: AddNewValueField (frmContacts.AddNewValueAndQuery.vb); miroZa: AddNewValueField (frmContacts.AddNewValueAndQuery.vb)
 CREATE PROCEDURE SpInsertspaccntsrvdtCrTpCt60198(IN pcd VARCHAR(10), IN pdes VARCHAR(80))
 BEGIN
     INSERT INTO dtCrTpCt60198 (cd, des) VALUES (pcd, pdes);
 END //
 
--- lannero: AddNewValueField (frmContacts.AddNewValueAndQuery.vb); miroZa: AddNewValueField (frmContacts.3.vb)
+-- lannero: AddNewValueField (frmContacts.AddNewValueAndQuery.vb); miroZa: AddNewValueField (frmContacts.AddNewValueAndQuery.vb)
 CREATE PROCEDURE SpInsertspaccntsrvdtCrCtgr60199(IN pcd VARCHAR(10), IN pdes VARCHAR(80))
 BEGIN
     INSERT INTO dtCrCtgr60199 (cd, des) VALUES (pcd, pdes);
 END //
 
--- lannero: AddNewValueField (frmContacts.AddNewValueAndQuery.vb); miroZa: AddNewValueField (frmContacts.3.vb)
+-- lannero: AddNewValueField (frmContacts.AddNewValueAndQuery.vb); miroZa: AddNewValueField (frmContacts.AddNewValueAndQuery.vb)
 CREATE PROCEDURE SpInsertspaccntsrvdtAcSkll55116(IN pcd VARCHAR(8), IN pdsc VARCHAR(80), IN pAcdGrpId VARCHAR(20))
 BEGIN
     INSERT INTO dtAcSkll55116 (cd, Dsc, AcdGrpId) VALUES (pcd, pdsc, pAcdGrpId);

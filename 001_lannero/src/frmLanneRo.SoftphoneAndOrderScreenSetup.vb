@@ -869,8 +869,8 @@ Partial Public Class frmLanneRo
     End Sub
 
     ''' <summary>
-    ''' Registration failed: the call buttons go off and the automatic registration (timer in .16)
-    ''' tries again.
+    ''' Registration failed: the call buttons go off and the automatic registration (timer in
+    ''' frmLanneRo.NotifyAndBreakTimers.vb) tries again.
     ''' </summary>
     Private Sub vsuao_OnFailToRegisterEx(ByVal sender As System.Object, ByVal e As AxVAXSIPUSERAGENTOCXLib._DVaxSIPUserAgentOCXEvents_OnFailToRegisterExEvent) Handles vsuao.OnFailToRegisterEx
         m_vboolVoipStationRegisteredSuscessfull = False
