@@ -542,7 +542,7 @@ Partial Public Class frmLanneRo
 
             End If
 
-            i = NCBRESET
+            i = 50
             ' The item to match against the minimum slots comes from column 23 when column 24 is
             ' 1, and from column 6 otherwise, whatever the group id. A failed read gives "".
             If vstrRowItemKeyGrpId.Trim = "2" And lintRowFreeItem <> 1 Then

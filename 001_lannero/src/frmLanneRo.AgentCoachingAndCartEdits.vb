@@ -171,7 +171,7 @@ EndCmdCheckifAgenthasCoaching:
             Dim strDialString As String = ""
             Dim varLngLine As Long = 0
             strDialString = vfullDialString(pTransferExt.Trim)
-            Thread.Sleep(NCBRESET)
+            Thread.Sleep(50)
             Dim strVoIpPhoneNumber As String = ""
             strVoIpPhoneNumber = "sip:" & strDialString & "@" & vstrVoIpSIPProxyServer
             ' The line index comes from the line selector; SelectedIndex is -1 when nothing is

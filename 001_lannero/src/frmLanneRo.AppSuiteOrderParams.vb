@@ -288,14 +288,14 @@ Partial Public Class frmLanneRo
                     End If
                     strNotes.Append("/-")
                 End If
-                secId = NCBRESET
+                secId = 50
                 If vstrordermetodpayment.Trim <> "" Then
                     strNotes.Append("Payment: " + vstrordermetodpayment.Trim + "%%")
                 End If
                 If txtDepartmentClient.Text.Trim <> "" Then
                     strNotes.Append("Dep: " + txtDepartmentClient.Text.Trim + "%%")
                 End If
-                secId = NCBASTAT
+                secId = 51
                 If txtClientExtension.Text.Trim <> "" Then
                     strNotes.Append("Ext: " + txtClientExtension.Text.Trim + "%%")
                 End If
@@ -561,14 +561,14 @@ Partial Public Class frmLanneRo
                     strNotes.Append("/-")
                 End If
 
-                secId = NCBRESET
+                secId = 50
                 If vstrordermetodpayment.Trim <> "" Then
                     strNotes.Append("Payment: " + vstrordermetodpayment.Trim + "%%")
                 End If
                 If txtDepartmentClient.Text.Trim <> "" Then
                     strNotes.Append("Dep: " + txtDepartmentClient.Text.Trim + "%%")
                 End If
-                secId = NCBASTAT
+                secId = 51
                 If txtClientExtension.Text.Trim <> "" Then
                     strNotes.Append("Ext: " + txtClientExtension.Text.Trim + "%%")
                 End If

@@ -1507,7 +1507,7 @@ Partial Public Class frmLanneRo
                         vvintErrLocation = 448
                         vvOdbccmdLm.Parameters.Add("@tmfin", Odbc.OdbcType.DateTime).Value = varLoginDialerEndTime
                         vvintErrLocation = 449
-                        vvOdbccmdLm.Parameters.Add("@tmDur", Odbc.OdbcType.NVarChar, NCBRESET).Value = vvvarLoginTime.Trim
+                        vvOdbccmdLm.Parameters.Add("@tmDur", Odbc.OdbcType.NVarChar, 50).Value = vvvarLoginTime.Trim
                         vvintErrLocation = 450
                         ' Splits "HH:mm:ss" into its parts, so "02:44:59" gives "02", "44" and
                         ' "59". An empty duration gives three empty parts. Right takes the last
@@ -1519,7 +1519,7 @@ Partial Public Class frmLanneRo
                         vvintErrLocation = 452
                         vvOdbccmdLm.Parameters.Add("@ss", Odbc.OdbcType.NVarChar, 2).Value = VB.Right(vvvarLoginTime, 2)
                         vvintErrLocation = 453
-                        vvOdbccmdLm.Parameters.Add("@tmeDur", Odbc.OdbcType.NVarChar, NCBRESET).Value = vvvarLoginTimeSf.Trim
+                        vvOdbccmdLm.Parameters.Add("@tmeDur", Odbc.OdbcType.NVarChar, 50).Value = vvvarLoginTimeSf.Trim
 
                         vvintErrLocation = 454
                         vvOdbccmdLm.Parameters.Add("@ehh", Odbc.OdbcType.NVarChar, 2).Value = VB.Left(vvvarLoginTimeSf, 2)
@@ -1529,7 +1529,7 @@ Partial Public Class frmLanneRo
                         vvOdbccmdLm.Parameters.Add("@ess", Odbc.OdbcType.NVarChar, 2).Value = VB.Right(vvvarLoginTimeSf, 2)
 
                         vvintErrLocation = 457
-                        vvOdbccmdLm.Parameters.Add("@tmtDur", Odbc.OdbcType.NVarChar, NCBRESET).Value = vvvarUpTime.Trim
+                        vvOdbccmdLm.Parameters.Add("@tmtDur", Odbc.OdbcType.NVarChar, 50).Value = vvvarUpTime.Trim
                         vvintErrLocation = 458
                         vvOdbccmdLm.Parameters.Add("@thh", Odbc.OdbcType.NVarChar, 2).Value = VB.Left(vvvarUpTime, 2)
                         vvintErrLocation = 459

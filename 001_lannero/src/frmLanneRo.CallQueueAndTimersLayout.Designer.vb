@@ -610,9 +610,9 @@ Partial Class frmLanneRo
         'tbBalanceRec
         '
         Me.tbBalanceRec.AutoSize = False
-        Me.tbBalanceRec.Location = New System.Drawing.Point(82, NCBRESET)
+        Me.tbBalanceRec.Location = New System.Drawing.Point(82, 50)
         Me.tbBalanceRec.Name = "tbBalanceRec"
-        Me.tbBalanceRec.Size = New System.Drawing.Size(NCBASTAT, 29)
+        Me.tbBalanceRec.Size = New System.Drawing.Size(51, 29)
         Me.tbBalanceRec.TabIndex = 201
         Me.tbBalanceRec.Value = 5
         '
@@ -633,7 +633,7 @@ Partial Class frmLanneRo
         Me.chkMutePlayBack.AutoSize = True
         Me.chkMutePlayBack.Location = New System.Drawing.Point(8, 176)
         Me.chkMutePlayBack.Name = "chkMutePlayBack"
-        Me.chkMutePlayBack.Size = New System.Drawing.Size(NCBRESET, 17)
+        Me.chkMutePlayBack.Size = New System.Drawing.Size(50, 17)
         Me.chkMutePlayBack.TabIndex = 199
         Me.chkMutePlayBack.Text = "Mute"
         Me.chkMutePlayBack.UseVisualStyleBackColor = True
@@ -651,9 +651,9 @@ Partial Class frmLanneRo
         'tbBalancePlayB
         '
         Me.tbBalancePlayB.AutoSize = False
-        Me.tbBalancePlayB.Location = New System.Drawing.Point(7, NCBRESET)
+        Me.tbBalancePlayB.Location = New System.Drawing.Point(7, 50)
         Me.tbBalancePlayB.Name = "tbBalancePlayB"
-        Me.tbBalancePlayB.Size = New System.Drawing.Size(NCBASTAT, 29)
+        Me.tbBalancePlayB.Size = New System.Drawing.Size(51, 29)
         Me.tbBalancePlayB.TabIndex = 197
         Me.tbBalancePlayB.Value = 5
         '
@@ -907,7 +907,7 @@ Partial Class frmLanneRo
         Me.Panel115.BackColor = System.Drawing.Color.LightBlue
         Me.Panel115.Controls.Add(Me.btnRestartWrap)
         Me.Panel115.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.Panel115.Location = New System.Drawing.Point(4, SND_PURGE)
+        Me.Panel115.Location = New System.Drawing.Point(4, 64)
         Me.Panel115.Name = "Panel115"
         Me.Panel115.Size = New System.Drawing.Size(281, 33)
         Me.Panel115.TabIndex = 1

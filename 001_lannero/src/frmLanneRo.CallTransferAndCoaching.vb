@@ -25,10 +25,6 @@ Partial Public Class frmLanneRo
 
 
 
-    ''' <summary>
-    ''' &amp;H32 is 50; here it is used only as a Thread.Sleep length in milliseconds.
-    ''' </summary>
-    Const NCBRESET As Integer = &H32
 
     Private Sub tbSpeaker_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tbSpeaker.ValueChanged
 
@@ -321,7 +317,7 @@ Partial Public Class frmLanneRo
                             vfullDestToTransfer = vfullDialString(cmbNumberToDial.Text.Trim)
 
                             ' Pauses the UI thread for 50 ms.
-                            Thread.Sleep(NCBRESET)
+                            Thread.Sleep(50)
 
                             If cmbNumberToDial.Text.Trim = "" Then Exit Sub
                             fullDialString = "sip:" & vfullDestToTransfer & "@" & vstrVoIpSIPProxyServer
@@ -367,7 +363,7 @@ Partial Public Class frmLanneRo
                             If cmbNumberToDial.Text.Trim = "" Then Exit Sub
                             vfullDestToTransfer = vfullDialString(cmbNumberToDial.Text.Trim)
 
-                            Thread.Sleep(NCBRESET)
+                            Thread.Sleep(50)
 
                             fullDialString = "sip:" & vfullDestToTransfer & "@" & vstrVoIpSIPProxyServer   'set Dialstring correctly
                             LineNo = FindLine()
@@ -383,7 +379,7 @@ Partial Public Class frmLanneRo
                                 ErrorMessages()
                             End If
 
-                            Thread.Sleep(NCBRESET)
+                            Thread.Sleep(50)
                         Else
                             Exit Sub
                         End If
@@ -555,7 +551,7 @@ Partial Public Class frmLanneRo
                     Dim fullDialString
                     Dim vfullDestToConference As String
                     vfullDestToConference = vfullDialString(cmbNumberToDial.Text.Trim)
-                    Thread.Sleep(NCBRESET)
+                    Thread.Sleep(50)
 
                     'Start to Call
                     fullDialString = "sip:" & vfullDestToConference & "@" & vstrVoIpSIPProxyServer   'set Dialstring correctly

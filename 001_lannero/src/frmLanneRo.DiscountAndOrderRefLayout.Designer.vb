@@ -374,7 +374,7 @@ Partial Class frmLanneRo
         Me.Label107.AutoSize = True
         Me.Label107.Location = New System.Drawing.Point(4, 146)
         Me.Label107.Name = "Label107"
-        Me.Label107.Size = New System.Drawing.Size(NCBASTAT, 13)
+        Me.Label107.Size = New System.Drawing.Size(51, 13)
         Me.Label107.TabIndex = 380
         Me.Label107.Text = "New Qty:"
         '
@@ -473,7 +473,7 @@ Partial Class frmLanneRo
         Me.btnMenu55OkChangePrd.FlatStyle = System.Windows.Forms.FlatStyle.Flat
         Me.btnMenu55OkChangePrd.Location = New System.Drawing.Point(107, 4)
         Me.btnMenu55OkChangePrd.Name = "btnMenu55OkChangePrd"
-        Me.btnMenu55OkChangePrd.Size = New System.Drawing.Size(NCBRESET, 34)
+        Me.btnMenu55OkChangePrd.Size = New System.Drawing.Size(50, 34)
         Me.btnMenu55OkChangePrd.TabIndex = 195
         Me.btnMenu55OkChangePrd.Text = "Ok"
         Me.btnMenu55OkChangePrd.UseVisualStyleBackColor = True
@@ -484,7 +484,7 @@ Partial Class frmLanneRo
         Me.btnMenu55CancelChangePrd.FlatStyle = System.Windows.Forms.FlatStyle.Flat
         Me.btnMenu55CancelChangePrd.Location = New System.Drawing.Point(163, 4)
         Me.btnMenu55CancelChangePrd.Name = "btnMenu55CancelChangePrd"
-        Me.btnMenu55CancelChangePrd.Size = New System.Drawing.Size(NCBRESET, 34)
+        Me.btnMenu55CancelChangePrd.Size = New System.Drawing.Size(50, 34)
         Me.btnMenu55CancelChangePrd.TabIndex = 206
         Me.btnMenu55CancelChangePrd.Text = "Close"
         Me.btnMenu55CancelChangePrd.UseVisualStyleBackColor = True
@@ -1203,7 +1203,7 @@ Partial Class frmLanneRo
         'Label117
         '
         Me.Label117.AutoSize = True
-        Me.Label117.Location = New System.Drawing.Point(231, NCBASTAT)
+        Me.Label117.Location = New System.Drawing.Point(231, 51)
         Me.Label117.Name = "Label117"
         Me.Label117.Size = New System.Drawing.Size(62, 13)
         Me.Label117.TabIndex = 398
@@ -1276,7 +1276,7 @@ Partial Class frmLanneRo
         Me.Label114.AutoSize = True
         Me.Label114.Location = New System.Drawing.Point(3, 141)
         Me.Label114.Name = "Label114"
-        Me.Label114.Size = New System.Drawing.Size(NCBASTAT, 13)
+        Me.Label114.Size = New System.Drawing.Size(51, 13)
         Me.Label114.TabIndex = 389
         Me.Label114.Text = "Payment:"
         '

@@ -399,7 +399,7 @@ Partial Public Class frmLanneRo
                                 stqltxt1 += ",okds"
                                 stqlvar1 += "," & 0
 
-                                introu = NCBRESET
+                                introu = 50
                                 ' Strips the leading comma from the column list. For example,
                                 ' ",ph,eml" (7 characters) becomes "ph,eml" (6).
                                 If Strings.Left(stqltxt1.Trim, 1) = "," Then

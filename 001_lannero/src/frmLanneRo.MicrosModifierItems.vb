@@ -455,7 +455,7 @@ Partial Public Class frmLanneRo
                 End If
 
                 'First we get all the modifiers that this item supports
-                intReturnStep = NCBASTAT
+                intReturnStep = 51
 
                 ' Called only after at least one group id was found, and before any button is
                 ' added.
@@ -1201,7 +1201,7 @@ Partial Public Class frmLanneRo
                                                     ctToolBarModifiers.Items.Add(newModifierButton)
                                                     AddHandler newModifierButton.Click, AddressOf ToolStripButtonBarModifiers_Click
 
-                                                    intReturnStep = SND_APPLICATION
+                                                    intReturnStep = 128
 
                                                     intReturnStep = 133
                                                     ' The menu id is part of the element name
@@ -1930,7 +1930,7 @@ Partial Public Class frmLanneRo
                                                 ctToolBarModifiers.Items.Add(newModifierButton)
                                                 AddHandler newModifierButton.Click, AddressOf ToolStripButtonBarModifiers_Click
 
-                                                intReturnStep = SND_APPLICATION
+                                                intReturnStep = 128
 
                                                 ' Writes the menu id of this button back to the
                                                 ' modifier list row, keyed by row id and MdId. Only

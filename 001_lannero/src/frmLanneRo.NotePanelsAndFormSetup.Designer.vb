@@ -490,7 +490,7 @@ Partial Public Class frmLanneRo
         Me.Label139.ForeColor = System.Drawing.SystemColors.ControlText
         Me.Label139.Location = New System.Drawing.Point(0, 2)
         Me.Label139.Name = "Label139"
-        Me.Label139.Size = New System.Drawing.Size(SND_APPLICATION, 14)
+        Me.Label139.Size = New System.Drawing.Size(128, 14)
         Me.Label139.TabIndex = 0
         Me.Label139.Text = "Break List:"
         Me.Label139.TextAlign = System.Drawing.ContentAlignment.MiddleLeft

@@ -360,7 +360,7 @@ Partial Public Class frmLanneRo
                                 Catch ex As Exception
                                     MsgBox("Error 442501, " & Err.Description & ". Please contact your system manager. " & vDataBaseErrNBR)
                                 End Try
-                                vDataBaseErrNBR = SND_PURGE
+                                vDataBaseErrNBR = 64
                                 ' In mode 1 the item code goes through FindItemsRefCode before it
                                 ' is used as the modifier key. Other modes pass the raw code.
                                 If m_gvintPOSOnlineInterfaceInUse = 1 Then
@@ -995,7 +995,7 @@ Partial Public Class frmLanneRo
                                 Me.grdItemsMod2.Rows(vRowIndex).Cells(22).Value = vRowIndex
                                 vDataGridViewRow1.Dispose()
                                 'Mods######
-                                vDataBaseErrNBR = SND_PURGE
+                                vDataBaseErrNBR = 64
                                 If m_gvintPOSOnlineInterfaceInUse = 1 Then
                                     vItmCodeId = FindItemsRefCode(vItmCode.Trim)
                                 Else

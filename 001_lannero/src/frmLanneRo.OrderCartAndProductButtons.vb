@@ -1,10 +1,6 @@
 Partial Public Class frmLanneRo
     Inherits System.Windows.Forms.Form
 
-    ' PlaySound flag values; the code also uses them as the plain numbers 128 and 64.
-    Private Const SND_APPLICATION As Integer = &H80
-    Private Const SND_PURGE As Integer = &H40
-
     ''' <summary>
     ''' The working database engine held in m_gvintWorkingDatabaseType_SQLServer_Access: 1 is SQL
     ''' Server through ODBC stored procedures, 0 the desktop (Access) database through OLE DB.

@@ -951,7 +951,7 @@ Partial Public Class frmLanneRo
         Me.txtNoteLocationOut.Location = New System.Drawing.Point(6, 6)
         Me.txtNoteLocationOut.Multiline = True
         Me.txtNoteLocationOut.Name = "txtNoteLocationOut"
-        Me.txtNoteLocationOut.Size = New System.Drawing.Size(305, NCBASTAT)
+        Me.txtNoteLocationOut.Size = New System.Drawing.Size(305, 51)
         Me.txtNoteLocationOut.TabIndex = 390
         '
         'Label12
@@ -1194,7 +1194,7 @@ Partial Public Class frmLanneRo
         Me.cmdCloseCustomerInfo.FlatStyle = System.Windows.Forms.FlatStyle.Flat
         Me.cmdCloseCustomerInfo.Location = New System.Drawing.Point(145, 2)
         Me.cmdCloseCustomerInfo.Name = "cmdCloseCustomerInfo"
-        Me.cmdCloseCustomerInfo.Size = New System.Drawing.Size(NCBRESET, 34)
+        Me.cmdCloseCustomerInfo.Size = New System.Drawing.Size(50, 34)
         Me.cmdCloseCustomerInfo.TabIndex = 195
         Me.cmdCloseCustomerInfo.Text = "Ok"
         Me.cmdCloseCustomerInfo.UseVisualStyleBackColor = True

@@ -710,7 +710,7 @@ Partial Class frmLanneRo
         Me.btnMenu18GoBackModifier.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
         Me.btnMenu18GoBackModifier.FlatAppearance.BorderColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
         Me.btnMenu18GoBackModifier.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.btnMenu18GoBackModifier.Location = New System.Drawing.Point(55, SND_PURGE)
+        Me.btnMenu18GoBackModifier.Location = New System.Drawing.Point(55, 64)
         Me.btnMenu18GoBackModifier.Name = "btnMenu18GoBackModifier"
         Me.btnMenu18GoBackModifier.Size = New System.Drawing.Size(24, 20)
         Me.btnMenu18GoBackModifier.TabIndex = 404
@@ -720,7 +720,7 @@ Partial Class frmLanneRo
         '
         Me.txtQtyPizza.DecimalPlaces = 2
         Me.txtQtyPizza.Font = New System.Drawing.Font("Verdana", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.txtQtyPizza.Location = New System.Drawing.Point(3, SND_PURGE)
+        Me.txtQtyPizza.Location = New System.Drawing.Point(3, 64)
         Me.txtQtyPizza.Name = "txtQtyPizza"
         Me.txtQtyPizza.Size = New System.Drawing.Size(53, 22)
         Me.txtQtyPizza.TabIndex = 403
@@ -731,7 +731,7 @@ Partial Class frmLanneRo
         Me.ctToolBarModifiers.AutoSize = False
         Me.ctToolBarModifiers.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
         Me.ctToolBarModifiers.Dock = System.Windows.Forms.DockStyle.None
-        Me.ctToolBarModifiers.Location = New System.Drawing.Point(83, SND_PURGE)
+        Me.ctToolBarModifiers.Location = New System.Drawing.Point(83, 64)
         Me.ctToolBarModifiers.Name = "ctToolBarModifiers"
         Me.ctToolBarModifiers.Size = New System.Drawing.Size(841, 19)
         Me.ctToolBarModifiers.TabIndex = 401
@@ -867,7 +867,7 @@ Partial Class frmLanneRo
         Me.ctToolBarGral6AllowedCond.AutoSize = False
         Me.ctToolBarGral6AllowedCond.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
         Me.ctToolBarGral6AllowedCond.Dock = System.Windows.Forms.DockStyle.None
-        Me.ctToolBarGral6AllowedCond.Location = New System.Drawing.Point(81, SND_PURGE)
+        Me.ctToolBarGral6AllowedCond.Location = New System.Drawing.Point(81, 64)
         Me.ctToolBarGral6AllowedCond.Name = "ctToolBarGral6AllowedCond"
         Me.ctToolBarGral6AllowedCond.Size = New System.Drawing.Size(844, 19)
         Me.ctToolBarGral6AllowedCond.TabIndex = 411

@@ -269,7 +269,7 @@ Partial Public Class frmLanneRo
                         cmd1.Parameters.Add("@tmfin", OdbcType.DateTime).Value = varRecordingCallEndTime(srcdLineNo)
 
                         lSTRExtNo = 524
-                        cmd1.Parameters.Add("@tmdur", OdbcType.NVarChar, ncbReset).Value = varRecordingCallDuration(srcdLineNo).Trim
+                        cmd1.Parameters.Add("@tmdur", OdbcType.NVarChar, 50).Value = varRecordingCallDuration(srcdLineNo).Trim
 
                         lSTRExtNo = 525
 
@@ -287,7 +287,7 @@ Partial Public Class frmLanneRo
                         cmd1.Parameters.Add("@InctmFin", OdbcType.DateTime).Value = m_vdteIncomingCallAgentEndTime(srcdLineNo)
 
                         lSTRExtNo = 531
-                        cmd1.Parameters.Add("@InctmDur", OdbcType.NVarChar, ncbReset).Value = m_vstrRecordingPreIncomingCallDuration(srcdLineNo)
+                        cmd1.Parameters.Add("@InctmDur", OdbcType.NVarChar, 50).Value = m_vstrRecordingPreIncomingCallDuration(srcdLineNo)
 
                         lSTRExtNo = 532
 

@@ -276,7 +276,7 @@ Partial Public Class frmLanneRo
                     Catch ex As Exception
                         strKeyOpt = ""
                     End Try
-                    i = NCBASTAT
+                    i = 51
 
                     For Each item As ToolStripItem In tstoptPeymentType.Items
                         If TypeOf item Is ToolStripButton Then
@@ -336,9 +336,9 @@ Partial Public Class frmLanneRo
                             End If
                             cmdSSQLSPrIn1.Parameters.Add("@szeId", Data.Odbc.OdbcType.Int).Value = SzeIdCmb
                             If (rowDG.Cells(16).Value = 1) Then
-                                cmdSSQLSPrIn1.Parameters.Add("@itmcd", Data.Odbc.OdbcType.NVarChar, NCBRESET).Value = rowDG.Cells(6).Value.ToString.Trim
+                                cmdSSQLSPrIn1.Parameters.Add("@itmcd", Data.Odbc.OdbcType.NVarChar, 50).Value = rowDG.Cells(6).Value.ToString.Trim
                             ElseIf (rowDG.Cells(16).Value = 2) Then
-                                cmdSSQLSPrIn1.Parameters.Add("@itmcd", Data.Odbc.OdbcType.NVarChar, NCBRESET).Value = rowDG.Cells(20).Value.ToString.Trim
+                                cmdSSQLSPrIn1.Parameters.Add("@itmcd", Data.Odbc.OdbcType.NVarChar, 50).Value = rowDG.Cells(20).Value.ToString.Trim
                             End If
 
                             dblItmProductPriceCmb = Nothing
@@ -362,7 +362,7 @@ Partial Public Class frmLanneRo
 
                             i = 63
                             cmdSSQLSPrIn1.Parameters.Add("@cst", Data.Odbc.OdbcType.Double).Value = dblItmProductAmountChargedByCmb
-                            i = SND_PURGE
+                            i = 64
                             cmdSSQLSPrIn1.Parameters.Add("@Nte", Data.Odbc.OdbcType.NVarChar, 254).Value = Microsoft.VisualBasic.Left(vstrSOPOrderNote.Trim, 40)
                             i = 65
                             If (EvviTixVariables.m_gvintWorkingDatabaseType_SQLServer_Access = 0) Then
@@ -530,9 +530,9 @@ Partial Public Class frmLanneRo
                                 End If
                                 cmdSSQLSPrIn1g.Parameters.Add("@szeId", Data.Odbc.OdbcType.Int).Value = SzeIdCmb
                                 If (rowDG.Cells(16).Value = 1) Then
-                                    cmdSSQLSPrIn1g.Parameters.Add("@itmcd", Data.Odbc.OdbcType.NVarChar, NCBRESET).Value = rowDG.Cells(6).Value.ToString.Trim
+                                    cmdSSQLSPrIn1g.Parameters.Add("@itmcd", Data.Odbc.OdbcType.NVarChar, 50).Value = rowDG.Cells(6).Value.ToString.Trim
                                 ElseIf (rowDG.Cells(16).Value = 2) Then
-                                    cmdSSQLSPrIn1g.Parameters.Add("@itmcd", Data.Odbc.OdbcType.NVarChar, NCBRESET).Value = rowDG.Cells(20).Value.ToString.Trim
+                                    cmdSSQLSPrIn1g.Parameters.Add("@itmcd", Data.Odbc.OdbcType.NVarChar, 50).Value = rowDG.Cells(20).Value.ToString.Trim
                                 End If
 
                                 dblItmProductPriceCmb = Nothing
@@ -556,7 +556,7 @@ Partial Public Class frmLanneRo
 
                                 i = 63
                                 cmdSSQLSPrIn1g.Parameters.Add("@cst", Data.Odbc.OdbcType.Double).Value = dblItmProductAmountChargedByCmb
-                                i = SND_PURGE
+                                i = 64
                                 cmdSSQLSPrIn1g.Parameters.Add("@Nte", Data.Odbc.OdbcType.NVarChar, 254).Value = Microsoft.VisualBasic.Left(vstrSOPOrderNote.Trim, 40)
                                 i = 65
                                 If (EvviTixVariables.m_gvintWorkingDatabaseType_SQLServer_Access = 0) Then

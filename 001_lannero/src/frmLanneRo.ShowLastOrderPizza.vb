@@ -1379,7 +1379,7 @@ Partial Public Class frmLanneRo
                                 grdItemsMod2.Rows(nIDLctNcr).Cells(22).Value = nIDLctNcr
 
                                 newDataGridViewRow1.Dispose()
-                                nTimrasp = SND_PURGE
+                                nTimrasp = 64
                                 If m_gvintPOSOnlineInterfaceInUse = 1 Then
                                     sRefCode = FindItemsRefCode(sItemFoundModfySize.Trim)
                                 Else

@@ -950,7 +950,7 @@ Partial Public Class frmLanneRo
                 txtCustomerProfileInf59State.MaxLength = 10
                 txtCustomerProfileInf58ZpCd.MaxLength = 10
                 '' aviilable only for v3 set local length.
-                txtCustomerProfileInf57CmpnyRnc.MaxLength = NCBRESET
+                txtCustomerProfileInf57CmpnyRnc.MaxLength = 50
 
             Case 3, 6
                 cmbAddressClient.MaxLength = 30
@@ -971,7 +971,7 @@ Partial Public Class frmLanneRo
                 txtCustomerProfileInf59State.MaxLength = 10
                 txtCustomerProfileInf58ZpCd.MaxLength = 10
                 '' aviilable only for v3 set local length.
-                txtCustomerProfileInf57CmpnyRnc.MaxLength = NCBRESET
+                txtCustomerProfileInf57CmpnyRnc.MaxLength = 50
 
             Case Else
                 cmbAddressClient.MaxLength = 40

@@ -10,7 +10,6 @@ Partial Public Class frmLanneRo
     Friend WithEvents tstoptPeymentType As System.Windows.Forms.ToolStrip
     Friend WithEvents Quantity As System.Windows.Forms.DataGridViewTextBoxColumn
 
-    Private Const NCBASTAT As Integer = 51
 
 
 #Region "Web Printers Parameters"

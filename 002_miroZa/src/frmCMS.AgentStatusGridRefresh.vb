@@ -321,7 +321,7 @@ Partial Public Class frmCMS
                                 call_group = ""
                             End If
 
-                            vintCntFrmScrn = NCBRESET
+                            vintCntFrmScrn = 50
                             ' A missing date falls back to the current date. Both cases are
                             ' written day first as dd/MM/yyyy.
                             If Not String.IsNullOrEmpty(DtRcrdLockTsk("dt").ToString()) Then
@@ -594,7 +594,7 @@ Partial Public Class frmCMS
                             call_group = ""
                         End If
 
-                        vintCntFrmScrn = NCBRESET
+                        vintCntFrmScrn = 50
                         If Not String.IsNullOrEmpty(DtLockStts("dt").ToString()) Then
                             call_date = CDate(DtLockStts("dt"))
                             call_date_str = call_date.ToString("dd/MM/yyyy")

@@ -26,7 +26,6 @@ Partial Public Class frmCMS
 
 #Region "bulk file attach"
 
-    Private Const SND_APPLICATION As Int32 = &H80
 
 #End Region
 

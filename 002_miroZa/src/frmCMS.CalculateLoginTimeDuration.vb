@@ -1032,7 +1032,7 @@ goterminar:
                         varptrOdbcProvLogIn.Value = varLoginDialerStartTime
                         varptrOdbcProvLogIn = varOdbcProvLogIn.Parameters.Add("@tmfin", Odbc.OdbcType.DateTime)
                         varptrOdbcProvLogIn.Value = varLoginDialerEndTime
-                        varptrOdbcProvLogIn = varOdbcProvLogIn.Parameters.Add("@tmDur", Odbc.OdbcType.NVarChar, NCBRESET)
+                        varptrOdbcProvLogIn = varOdbcProvLogIn.Parameters.Add("@tmDur", Odbc.OdbcType.NVarChar, 50)
                         varptrOdbcProvLogIn.Value = vTiempoHorasNormales.Trim
                         varptrOdbcProvLogIn = varOdbcProvLogIn.Parameters.Add("@hh", Odbc.OdbcType.NVarChar, 2)
                         ' The part fields are cut from the HH:MM:SS text, so "02:29:59" gives
@@ -1042,7 +1042,7 @@ goterminar:
                         varptrOdbcProvLogIn.Value = Mid(vTiempoHorasNormales, 4, 2)
                         varptrOdbcProvLogIn = varOdbcProvLogIn.Parameters.Add("@ss", Odbc.OdbcType.NVarChar, 2)
                         varptrOdbcProvLogIn.Value = Strings.Right(vTiempoHorasNormales, 2)
-                        varptrOdbcProvLogIn = varOdbcProvLogIn.Parameters.Add("@tmeDur", Odbc.OdbcType.NVarChar, NCBRESET)
+                        varptrOdbcProvLogIn = varOdbcProvLogIn.Parameters.Add("@tmeDur", Odbc.OdbcType.NVarChar, 50)
                         varptrOdbcProvLogIn.Value = vHorasDelTiempo.Trim
                         varptrOdbcProvLogIn = varOdbcProvLogIn.Parameters.Add("@ehh", Odbc.OdbcType.NVarChar, 2)
                         varptrOdbcProvLogIn.Value = Strings.Left(vHorasDelTiempo, 2)
@@ -1050,7 +1050,7 @@ goterminar:
                         varptrOdbcProvLogIn.Value = Mid(vHorasDelTiempo, 4, 2)
                         varptrOdbcProvLogIn = varOdbcProvLogIn.Parameters.Add("@ess", Odbc.OdbcType.NVarChar, 2)
                         varptrOdbcProvLogIn.Value = Strings.Right(vHorasDelTiempo, 2)
-                        varptrOdbcProvLogIn = varOdbcProvLogIn.Parameters.Add("@tmtDur", Odbc.OdbcType.NVarChar, NCBRESET)
+                        varptrOdbcProvLogIn = varOdbcProvLogIn.Parameters.Add("@tmtDur", Odbc.OdbcType.NVarChar, 50)
                         varptrOdbcProvLogIn.Value = vTIempoTrancurrido.Trim
                         varptrOdbcProvLogIn = varOdbcProvLogIn.Parameters.Add("@thh", Odbc.OdbcType.NVarChar, 2)
                         varptrOdbcProvLogIn.Value = Strings.Left(vTIempoTrancurrido, 2)

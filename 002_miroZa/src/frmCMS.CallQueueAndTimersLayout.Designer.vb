@@ -608,9 +608,9 @@ Partial Class frmCMS
         'tbBalanceRec
         '
         Me.tbBalanceRec.AutoSize = False
-        Me.tbBalanceRec.Location = New System.Drawing.Point(82, NCBRESET)
+        Me.tbBalanceRec.Location = New System.Drawing.Point(82, 50)
         Me.tbBalanceRec.Name = "tbBalanceRec"
-        Me.tbBalanceRec.Size = New System.Drawing.Size(NCBASTAT, 29)
+        Me.tbBalanceRec.Size = New System.Drawing.Size(51, 29)
         Me.tbBalanceRec.TabIndex = 201
         Me.tbBalanceRec.Value = 5
         '
@@ -631,7 +631,7 @@ Partial Class frmCMS
         Me.chkMutePlayBack.AutoSize = True
         Me.chkMutePlayBack.Location = New System.Drawing.Point(8, 176)
         Me.chkMutePlayBack.Name = "chkMutePlayBack"
-        Me.chkMutePlayBack.Size = New System.Drawing.Size(NCBRESET, 17)
+        Me.chkMutePlayBack.Size = New System.Drawing.Size(50, 17)
         Me.chkMutePlayBack.TabIndex = 199
         Me.chkMutePlayBack.Text = "Mute"
         Me.chkMutePlayBack.UseVisualStyleBackColor = True
@@ -649,9 +649,9 @@ Partial Class frmCMS
         'tbBalancePlayB
         '
         Me.tbBalancePlayB.AutoSize = False
-        Me.tbBalancePlayB.Location = New System.Drawing.Point(7, NCBRESET)
+        Me.tbBalancePlayB.Location = New System.Drawing.Point(7, 50)
         Me.tbBalancePlayB.Name = "tbBalancePlayB"
-        Me.tbBalancePlayB.Size = New System.Drawing.Size(NCBASTAT, 29)
+        Me.tbBalancePlayB.Size = New System.Drawing.Size(51, 29)
         Me.tbBalancePlayB.TabIndex = 197
         Me.tbBalancePlayB.Value = 5
         '
@@ -698,7 +698,7 @@ Partial Class frmCMS
         '
         Me.btnRestartQOff.Location = New System.Drawing.Point(224, 14)
         Me.btnRestartQOff.Name = "btnRestartQOff"
-        Me.btnRestartQOff.Size = New System.Drawing.Size(NCBRESET, 34)
+        Me.btnRestartQOff.Size = New System.Drawing.Size(50, 34)
         Me.btnRestartQOff.TabIndex = 195
         Me.btnRestartQOff.Text = "Restart"
         Me.btnRestartQOff.UseVisualStyleBackColor = True
@@ -773,7 +773,7 @@ Partial Class frmCMS
         '
         Me.btnRestarBreakTime.Location = New System.Drawing.Point(224, 14)
         Me.btnRestarBreakTime.Name = "btnRestarBreakTime"
-        Me.btnRestarBreakTime.Size = New System.Drawing.Size(NCBRESET, 34)
+        Me.btnRestarBreakTime.Size = New System.Drawing.Size(50, 34)
         Me.btnRestarBreakTime.TabIndex = 195
         Me.btnRestarBreakTime.Text = "Restart"
         Me.btnRestarBreakTime.UseVisualStyleBackColor = True
@@ -852,7 +852,7 @@ Partial Class frmCMS
         '
         Me.btnRestartWrap.Location = New System.Drawing.Point(224, 14)
         Me.btnRestartWrap.Name = "btnRestartWrap"
-        Me.btnRestartWrap.Size = New System.Drawing.Size(NCBRESET, 34)
+        Me.btnRestartWrap.Size = New System.Drawing.Size(50, 34)
         Me.btnRestartWrap.TabIndex = 195
         Me.btnRestartWrap.Text = "Restart"
         Me.btnRestartWrap.UseVisualStyleBackColor = True
@@ -944,7 +944,7 @@ Partial Class frmCMS
         Me.btnCloseMap.Font = New System.Drawing.Font("Tahoma", 6.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnCloseMap.Location = New System.Drawing.Point(222, 171)
         Me.btnCloseMap.Name = "btnCloseMap"
-        Me.btnCloseMap.Size = New System.Drawing.Size(NCBRESET, 18)
+        Me.btnCloseMap.Size = New System.Drawing.Size(50, 18)
         Me.btnCloseMap.TabIndex = 195
         Me.btnCloseMap.Text = "Close"
         Me.btnCloseMap.UseVisualStyleBackColor = True
@@ -1005,7 +1005,7 @@ Partial Class frmCMS
         '
         Me.btnCloseBird.Location = New System.Drawing.Point(224, 14)
         Me.btnCloseBird.Name = "btnCloseBird"
-        Me.btnCloseBird.Size = New System.Drawing.Size(NCBRESET, 34)
+        Me.btnCloseBird.Size = New System.Drawing.Size(50, 34)
         Me.btnCloseBird.TabIndex = 195
         Me.btnCloseBird.Text = "Close"
         Me.btnCloseBird.UseVisualStyleBackColor = True

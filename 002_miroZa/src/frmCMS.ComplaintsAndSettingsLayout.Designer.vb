@@ -320,7 +320,7 @@ Partial Class frmCMS
         Me.CheckEchoCancel.Name = "CheckEchoCancel"
         Me.CheckEchoCancel.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me.CheckEchoCancel.Size = New System.Drawing.Size(163, 17)
-        Me.CheckEchoCancel.TabIndex = NCBASTAT
+        Me.CheckEchoCancel.TabIndex = 51
         Me.CheckEchoCancel.Text = "Echo/Noise Cancellation"
         Me.CheckEchoCancel.UseVisualStyleBackColor = False
         '
@@ -352,7 +352,7 @@ Partial Class frmCMS
         Me.CheckG729.Name = "CheckG729"
         Me.CheckG729.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me.CheckG729.Size = New System.Drawing.Size(57, 17)
-        Me.CheckG729.TabIndex = NCBASTAT
+        Me.CheckG729.TabIndex = 51
         Me.CheckG729.Text = "G729"
         Me.CheckG729.UseVisualStyleBackColor = False
         '
@@ -366,7 +366,7 @@ Partial Class frmCMS
         Me.CheckG711U.Name = "CheckG711U"
         Me.CheckG711U.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me.CheckG711U.Size = New System.Drawing.Size(98, 17)
-        Me.CheckG711U.TabIndex = NCBRESET
+        Me.CheckG711U.TabIndex = 50
         Me.CheckG711U.Text = "G711 U-LAW"
         Me.CheckG711U.UseVisualStyleBackColor = False
         '
@@ -561,7 +561,7 @@ Partial Class frmCMS
         Me.cmbCloseSettings.Font = New System.Drawing.Font("Tahoma", 6.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cmbCloseSettings.Location = New System.Drawing.Point(238, 333)
         Me.cmbCloseSettings.Name = "cmbCloseSettings"
-        Me.cmbCloseSettings.Size = New System.Drawing.Size(NCBRESET, 28)
+        Me.cmbCloseSettings.Size = New System.Drawing.Size(50, 28)
         Me.cmbCloseSettings.TabIndex = 231
         Me.cmbCloseSettings.Text = "Close"
         Me.cmbCloseSettings.UseVisualStyleBackColor = True

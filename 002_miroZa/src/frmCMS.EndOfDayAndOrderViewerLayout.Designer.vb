@@ -203,7 +203,7 @@ Partial Class frmCMS
         Me.Label154.AutoSize = True
         Me.Label154.Location = New System.Drawing.Point(3, 59)
         Me.Label154.Name = "Label154"
-        Me.Label154.Size = New System.Drawing.Size(NCBRESET, 13)
+        Me.Label154.Size = New System.Drawing.Size(50, 13)
         Me.Label154.TabIndex = 380
         Me.Label154.Text = "Order ID:"
         '
@@ -330,7 +330,7 @@ Partial Class frmCMS
         'dtpEndofDateFin
         '
         Me.dtpEndofDateFin.Format = System.Windows.Forms.DateTimePickerFormat.[Short]
-        Me.dtpEndofDateFin.Location = New System.Drawing.Point(110, NCBRESET)
+        Me.dtpEndofDateFin.Location = New System.Drawing.Point(110, 50)
         Me.dtpEndofDateFin.Name = "dtpEndofDateFin"
         Me.dtpEndofDateFin.Size = New System.Drawing.Size(97, 20)
         Me.dtpEndofDateFin.TabIndex = 388
@@ -346,7 +346,7 @@ Partial Class frmCMS
         'dtpEndofDateIni
         '
         Me.dtpEndofDateIni.Format = System.Windows.Forms.DateTimePickerFormat.[Short]
-        Me.dtpEndofDateIni.Location = New System.Drawing.Point(3, NCBRESET)
+        Me.dtpEndofDateIni.Location = New System.Drawing.Point(3, 50)
         Me.dtpEndofDateIni.Name = "dtpEndofDateIni"
         Me.dtpEndofDateIni.Size = New System.Drawing.Size(99, 20)
         Me.dtpEndofDateIni.TabIndex = 386
@@ -707,7 +707,7 @@ Partial Class frmCMS
         Me.tlpPanelReadyTime.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
         Me.tlpPanelReadyTime.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
         Me.tlpPanelReadyTime.Controls.Add(Me.GroupBox22, 0, 0)
-        Me.tlpPanelReadyTime.Location = New System.Drawing.Point(SND_APPLICATION, 1182)
+        Me.tlpPanelReadyTime.Location = New System.Drawing.Point(128, 1182)
         Me.tlpPanelReadyTime.Name = "tlpPanelReadyTime"
         Me.tlpPanelReadyTime.RowCount = 1
         Me.tlpPanelReadyTime.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 16.10169!))

@@ -100,8 +100,7 @@ Partial Public Class frmCMS
         If (psqlType <> 1) And (pSqlQuery.Trim = "") Then
             Try
                 Dim parm As OdbcParameter
-                ' The size SND_APPLICATION is &H80, which is 128 characters.
-                parm = eCmd.Parameters.Add("@tblName", OdbcType.NVarChar, SND_APPLICATION)
+                parm = eCmd.Parameters.Add("@tblName", OdbcType.NVarChar, 128)
                 parm.Value = psqlTable.Trim
                 parm = eCmd.Parameters.Add("@tblOrder", OdbcType.NVarChar, 100)
                 parm.Value = "id"

@@ -421,7 +421,7 @@ Partial Public Class frmCMS
                 Err_number = 49
                 If pDateStartQ <> pDateEndQ Then
 
-                    Err_number = NCBRESET
+                    Err_number = 50
                     RangeValue = TimeRangeValue
 
                     If pDateRangeType.Trim = "Hours" Then
@@ -431,7 +431,7 @@ Partial Public Class frmCMS
                         vStartDate = pDateStartQ
                     End If
 
-                    Err_number = NCBASTAT
+                    Err_number = 51
                     For i = 0 To RangeValue - 1
 
                         vCountRecords = vCountRecords + 1
@@ -943,7 +943,7 @@ Partial Public Class frmCMS
                     Err_number = 16
 
                 Next
-                Err_number = SND_APPLICATION
+                Err_number = 128
             Else
                 Err_number = 129
                 If pDateRangeType.Trim = "Hours" Then

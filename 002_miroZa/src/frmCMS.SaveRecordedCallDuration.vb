@@ -268,7 +268,7 @@ Partial Public Class frmCMS
 
 
                         vintNextRecordingID = 524
-                        param = vPramCostCnt0.Parameters.Add("@tmdur", OdbcType.NVarChar, NCBRESET) 'ok
+                        param = vPramCostCnt0.Parameters.Add("@tmdur", OdbcType.NVarChar, 50) 'ok
                         param.Value = varRecordingCallDuration(srcdLineNo).Trim 'ok!
 
                         vintNextRecordingID = 525
@@ -291,7 +291,7 @@ Partial Public Class frmCMS
                         '-----
                         vintNextRecordingID = 531
                         'IncomingCallAgentDuration
-                        param = vPramCostCnt0.Parameters.Add("@InctmDur", OdbcType.NVarChar, NCBRESET) 'ok
+                        param = vPramCostCnt0.Parameters.Add("@InctmDur", OdbcType.NVarChar, 50) 'ok
                         param.Value = m_vstrRecordingPreIncomingCallDuration(srcdLineNo) 'ok!
                         vintNextRecordingID = 532
                         vintNextRecordingID = 533

@@ -194,7 +194,7 @@ Partial Public Class frmCMS
                         paramPhone = sqlCommandPhone.Parameters.Add("@tmFin", OdbcType.NVarChar, 8)
                         paramPhone.Value = "00:00:00"
 
-                        paramPhone = sqlCommandPhone.Parameters.Add("@tmDur", OdbcType.NVarChar, NCBRESET)
+                        paramPhone = sqlCommandPhone.Parameters.Add("@tmDur", OdbcType.NVarChar, 50)
                         paramPhone.Value = varRecordingCallDuration(srcdLineNo)
 
                         paramPhone = sqlCommandPhone.Parameters.Add("@Pthflenm", OdbcType.NVarChar, 154)
@@ -207,7 +207,7 @@ Partial Public Class frmCMS
                         paramPhone = sqlCommandPhone.Parameters.Add("@InctmFin", OdbcType.DateTime)
                         paramPhone.Value = m_vdteIncomingCallAgentEndTime(srcdLineNo)
 
-                        paramPhone = sqlCommandPhone.Parameters.Add("@InctmDur", OdbcType.NVarChar, NCBRESET)
+                        paramPhone = sqlCommandPhone.Parameters.Add("@InctmDur", OdbcType.NVarChar, 50)
                         paramPhone.Value = m_vstrRecordingPreIncomingCallDuration(srcdLineNo)
 
                         paramPhone = sqlCommandPhone.Parameters.Add("@cllid", OdbcType.NVarChar, 160)

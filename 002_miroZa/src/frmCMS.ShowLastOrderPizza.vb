@@ -612,7 +612,7 @@ Partial Public Class frmCMS
                                             ' the loop moves on to the next row.
                                             MsgBox("Error 442501, " & Err.Description & ". Please contact your system manager. " & vLngModId)
                                         End Try
-                                        vLngModId = Snd_Purge
+                                        vLngModId = 64
                                         If m_gvintPOSOnlineInterfaceInUse = 1 Then
                                             ' With the online interface the reference code is
                                             ' looked up, falling back to the plain item code
@@ -888,7 +888,7 @@ Partial Public Class frmCMS
                                 grdItemsMod2.Rows(vIntRow).Cells(22).Value = vIntRow
                                 pFourthRowCqItm.Dispose()
 
-                                vLngModId = Snd_Purge
+                                vLngModId = 64
                                 ' With the online interface the code is mapped through
                                 ' FindItemsRefCode. Unlike the SQL Server path, an empty
                                 ' result is not replaced by the plain item code.

@@ -8,8 +8,6 @@ Partial Public Class frmCMS
     Inherits System.Windows.Forms.Form
 
 
-    Private Const NCBASTAT As Integer = 51
-    Private Const NCBRESET As Integer = 50
 
     ''' <summary>
     ''' Handles each SIP offer. It resolves the caller ID, lists the call, and then either
@@ -285,10 +283,10 @@ Partial Public Class frmCMS
                         ReDim Preserve gArrayCallerNameIncomingCallList(gIdxCallerNameICall)
                         ' The constants are used only as step markers 50 and 51, in sequence with
                         ' the numbers around them.
-                        vinttesting = NCBRESET
+                        vinttesting = 50
 
                         ReDim Preserve gArrayRingingIncomingCallList(gIdxRingCountICall)
-                        vinttesting = NCBASTAT
+                        vinttesting = 51
 
                         gArrayCallIdIncomingCallList(gIdxCallerIdICall - 1) = e.callId
                         vinttesting = 52

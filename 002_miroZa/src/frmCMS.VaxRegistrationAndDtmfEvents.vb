@@ -121,9 +121,8 @@ Partial Public Class frmCMS
                 ' Stores today's date as yyyyMMdd in the lstdtcll field for this number.
                 Me.SetClientDataField("ph", xvcallingNumber.Trim, "lstdtcll", Now.ToString("yyyyMMdd"))
                 EvviTixVariables.varStrStatusUserAccionFromDialerAuto = ""
-                ' Sleep blocks the UI thread for NCBRESET milliseconds before the next number is
-                ' dialed.
-                System.Threading.Thread.Sleep(NCBRESET)
+                ' Sleep blocks the UI thread for 50 milliseconds before the next number is dialed.
+                System.Threading.Thread.Sleep(50)
                 ' Without the stop button the next call is started, and the stop flag is used up
                 ' the same way as for a busy signal.
                 If vboolStopDialerButtonPressed = False Then
