@@ -4,7 +4,7 @@ SET sql_mode = 'NO_ENGINE_SUBSTITUTION';
 
 DELIMITER //
 
--- lannero: frmSipServerSettings_Load (frmContacts.LoadAndRecordModes.vb); miroZa: MainForm_Load (frmCMS.MainFormLoad.vb), StartLoadSection (frmAcdGroupUsers.RemoveAgentsAndGroupEditing.vb), fnDisplayAgentGroups (frmAcdGroupUsers.vb), fnDisplayAgentGroupsTreeview (frmAcdGroupUsers.vb)
+-- lannero: frmContacts_Load (frmContacts.LoadAndRecordModes.vb); miroZa: MainForm_Load (frmCMS.MainFormLoad.vb), StartLoadSection (frmAcdGroupUsers.RemoveAgentsAndGroupEditing.vb), fnDisplayAgentGroups (frmAcdGroupUsers.vb), fnDisplayAgentGroupsTreeview (frmAcdGroupUsers.vb)
 CREATE PROCEDURE spGetSQLAgentAgSctylst()
 BEGIN
     SELECT * FROM dtAgScty25100 ORDER BY SlsmN;

@@ -6,61 +6,61 @@ SET sql_mode = 'NO_ENGINE_SUBSTITUTION';
 
 DELIMITER //
 
--- lannero: frmSipServerSettings_Load (frmContacts.LoadAndRecordModes.vb); miroZa: StartLoadSection (frmAcdGroupUsers.RemoveAgentsAndGroupEditing.vb)
+-- lannero: frmContacts_Load (frmContacts.LoadAndRecordModes.vb); miroZa: StartLoadSection (frmAcdGroupUsers.RemoveAgentsAndGroupEditing.vb)
 CREATE PROCEDURE spGetagntgrpspdtAcAGrp55106Lst()
 BEGIN
     SELECT * FROM dtAcAGrp55106 ORDER BY GrpNm;
 END //
 
--- lannero: frmSipServerSettings_Load (frmContacts.LoadAndRecordModes.vb)
+-- lannero: frmContacts_Load (frmContacts.LoadAndRecordModes.vb)
 CREATE PROCEDURE SpGetSQLSpdtCrCtry60202Lst()
 BEGIN
     SELECT * FROM dtCrCtry60202 ORDER BY nm;
 END //
 
--- lannero: frmSipServerSettings_Load (frmContacts.LoadAndRecordModes.vb)
+-- lannero: frmContacts_Load (frmContacts.LoadAndRecordModes.vb)
 CREATE PROCEDURE SpGetSQLSpdtCrRgn060201Lst()
 BEGIN
     SELECT * FROM dtCrRgn060201 ORDER BY nm;
 END //
 
--- lannero: frmSipServerSettings_Load (frmContacts.LoadAndRecordModes.vb)
+-- lannero: frmContacts_Load (frmContacts.LoadAndRecordModes.vb)
 CREATE PROCEDURE SpGetSQLSpdtCrSrgn60205Lst()
 BEGIN
     SELECT * FROM dtCrSrgn60205 ORDER BY des;
 END //
 
--- lannero: frmSipServerSettings_Load (frmContacts.LoadAndRecordModes.vb)
+-- lannero: frmContacts_Load (frmContacts.LoadAndRecordModes.vb)
 CREATE PROCEDURE spGetCstmrGrpdtCtGrCt10107()
 BEGIN
     SELECT * FROM dtCtGrCt10107 ORDER BY grpct;
 END //
 
--- lannero: btnSaveNew_Click (frmContacts.AddNewValueAndQuery.vb), frmSipServerSettings_Load (frmContacts.LoadAndRecordModes.vb); miroZa: btnSaveNew_Click (frmContacts.AddNewValueAndQuery.vb)
+-- lannero: btnSaveNew_Click (frmContacts.AddNewValueAndQuery.vb), frmContacts_Load (frmContacts.LoadAndRecordModes.vb); miroZa: btnSaveNew_Click (frmContacts.AddNewValueAndQuery.vb)
 CREATE PROCEDURE SpGetSQLSpdtCrZne060200Lst()
 BEGIN
     SELECT * FROM dtCrZne060200 ORDER BY dsc;
 END //
 
--- lannero: btnSaveNew_Click (frmContacts.AddNewValueAndQuery.vb), frmSipServerSettings_Load (frmContacts.LoadAndRecordModes.vb); miroZa: btnSaveNew_Click (frmContacts.AddNewValueAndQuery.vb)
+-- lannero: btnSaveNew_Click (frmContacts.AddNewValueAndQuery.vb), frmContacts_Load (frmContacts.LoadAndRecordModes.vb); miroZa: btnSaveNew_Click (frmContacts.AddNewValueAndQuery.vb)
 CREATE PROCEDURE SpGetSQLSpdtCrTpCt60198Lst()
 BEGIN
     SELECT * FROM dtCrTpCt60198 ORDER BY des;
 END //
 
--- lannero: btnSaveNew_Click (frmContacts.AddNewValueAndQuery.vb), frmSipServerSettings_Load (frmContacts.LoadAndRecordModes.vb); miroZa: btnSaveNew_Click (frmContacts.AddNewValueAndQuery.vb)
+-- lannero: btnSaveNew_Click (frmContacts.AddNewValueAndQuery.vb), frmContacts_Load (frmContacts.LoadAndRecordModes.vb); miroZa: btnSaveNew_Click (frmContacts.AddNewValueAndQuery.vb)
 CREATE PROCEDURE SpGetSQLSpdtCrCtgr60199Lst()
 BEGIN
     SELECT * FROM dtCrCtgr60199 ORDER BY des;
 END //
 
--- lannero: btnSaveNew_Click (frmContacts.AddNewValueAndQuery.vb), frmSipServerSettings_Load (frmContacts.LoadAndRecordModes.vb); miroZa: btnSaveNew_Click (frmContacts.AddNewValueAndQuery.vb)
+-- lannero: btnSaveNew_Click (frmContacts.AddNewValueAndQuery.vb), frmContacts_Load (frmContacts.LoadAndRecordModes.vb); miroZa: btnSaveNew_Click (frmContacts.AddNewValueAndQuery.vb)
 CREATE PROCEDURE SpGetSQLSpdtAcSkll55116Lst()
 BEGIN
     SELECT * FROM dtAcSkll55116 ORDER BY Id;
 END //
 
--- lannero: frmSipServerSettings_Load (frmContacts.LoadAndRecordModes.vb)
+-- lannero: frmContacts_Load (frmContacts.LoadAndRecordModes.vb)
 CREATE PROCEDURE spGetSQLSpdtCrCty060203Lst()
 BEGIN
     SELECT * FROM dtCrCty060203 ORDER BY nm;
@@ -127,7 +127,7 @@ BEGIN
     DELETE FROM dtCtAddr10105 WHERE IdAddr = pIdAddr AND ph = pph;
 END //
 
--- lannero: DisplayContactInfRemote (frmContacts.AddressBookLabelsAndSave.vb), FindCustomerInfo (Modgrl.CustomerAndSalesmanLookups.vb), FindCustomerOrderSalesTypeInfo (frmLanneRo.CustomerLookupsAndWebMembers.vb), frmSipServerSettings_Load (frmContacts.LoadAndRecordModes.vb), tstbSave_Click (frmContacts.AddressBookLabelsAndSave.vb), txtCustomerPhone_Validating (frmContacts.AddressBookLabelsAndSave.vb); miroZa: FindCustomerInfo (Modgrl.TableFieldAndCustomerLookup.vb)
+-- lannero: DisplayContactInfRemote (frmContacts.AddressBookLabelsAndSave.vb), FindCustomerInfo (Modgrl.CustomerAndSalesmanLookups.vb), FindCustomerOrderSalesTypeInfo (frmLanneRo.CustomerLookupsAndWebMembers.vb), frmContacts_Load (frmContacts.LoadAndRecordModes.vb), tstbSave_Click (frmContacts.AddressBookLabelsAndSave.vb), txtCustomerPhone_Validating (frmContacts.AddressBookLabelsAndSave.vb); miroZa: FindCustomerInfo (Modgrl.TableFieldAndCustomerLookup.vb)
 CREATE PROCEDURE spGetSQLSContactpdtctMstr10101(IN pph VARCHAR(30))
 BEGIN
     SELECT * FROM dtCtMstr10101 WHERE ph = pph ORDER BY id;

@@ -13,7 +13,7 @@ Partial Public Class frmContacts
     ''' before any list is filled, and the phone number in Tag decides whether a contact loads at
     ''' once. An empty data path ends the whole application with End, not just this form.
     ''' </summary>
-    Private Sub frmSipServerSettings_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub frmContacts_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
 
         'Inicializamos variables de ruta
         varRutaDatos = vLoadRuta()

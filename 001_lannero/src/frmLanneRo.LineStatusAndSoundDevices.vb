@@ -235,7 +235,7 @@ Partial Public Class frmLanneRo
     End Sub
 
 
-    Private Sub frmDeskPhoneLite_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub frmLanneRo_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         Dim vCallCpnyID As Integer
         Dim varCallCpnyID As Integer
         ' With company IDs off, both values stay 0. With them on, the save gets 1 and the selected
@@ -296,7 +296,7 @@ Partial Public Class frmLanneRo
 
     End Sub
 
-    Private Sub frmDeskPhoneLite_Leave(sender As Object, e As EventArgs) Handles Me.Leave
+    Private Sub frmLanneRo_Leave(sender As Object, e As EventArgs) Handles Me.Leave
     End Sub
 
 

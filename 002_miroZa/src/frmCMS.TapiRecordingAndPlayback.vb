@@ -660,10 +660,10 @@ Partial Public Class frmCMS
         StopTone()
     End Sub
 
-    Private Sub frmDeskPhoneLite_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub frmCMS_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
     End Sub
 
-    Private Sub frmDeskPhoneLite_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Leave
+    Private Sub frmCMS_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Leave
     End Sub
 
 End Class
