@@ -321,9 +321,9 @@ EndCmdCheckifAgenthasCoaching:
             Dim strItemTypeID As String = grdShoppingCar.Rows(grdShoppingCar.CurrentRow.Index).Cells(16).Value.ToString.Trim
             ' Type 2 (modifier) lines get a blank product, so the change panel below is only shown
             ' for item lines (type 1), whose quantity is in column 0.
-            If strItemTypeID = CStr(2) Then
+            If strItemTypeID = "2" Then
                 txtCPInf62SelProdNewPrice.Text = ""
-            ElseIf strItemTypeID = CStr(1) Then
+            ElseIf strItemTypeID = "1" Then
                 txtCPInf62SelProdNewPrice.Text = grdShoppingCar.Rows(grdShoppingCar.CurrentRow.Index).Cells(2).Value.ToString.Trim
             End If
             Try
@@ -432,7 +432,7 @@ EndCmdCheckifAgenthasCoaching:
             ' Type 1 rows are keyed by column 6 with quantity in column 0; type 2 rows use column
             ' 20 as the key check, column 19 for the description and column 21 for quantity.
             Dim strItemTypeID As String = grdShoppingCar.Rows(grdShoppingCar.CurrentRow.Index).Cells(16).Value.ToString.Trim
-            If strItemTypeID = CStr(1) Then
+            If strItemTypeID = "1" Then
                 If grdShoppingCar.Rows(grdShoppingCar.CurrentRow.Index).Cells(6).Value.ToString.Trim <> "" Then
                     vboolModifiersItemDisplayed = False
                     If EvviTixVariables.m_gvintPOSOnlineInterfaceInUse = 0 Then
@@ -507,7 +507,7 @@ EndCmdCheckifAgenthasCoaching:
                         ' the same index refers to one history entry in both.
                         ReDim Preserve vstrLastModMenuGrpIDSelectedGoBack(vlngModMenuKeyOptCountGoBack), vstrLastModMenuIDTypeSelectedGoBack(vlngModMenuKeyOptCountGoBack)
                         vstrLastModMenuGrpIDSelectedGoBack(vlngModMenuKeyOptCountGoBack - 1) = grdShoppingCar.Rows(grdShoppingCar.CurrentRow.Index).Cells(6).Value.ToString.Trim
-                        vstrLastModMenuIDTypeSelectedGoBack(vlngModMenuKeyOptCountGoBack - 1) = CStr(2)
+                        vstrLastModMenuIDTypeSelectedGoBack(vlngModMenuKeyOptCountGoBack - 1) = "2"
                         vboolModMenuKeyOptCountGoForwardStart = True
                         ' Pushing a new go-back entry cuts the go-forward history back to two
                         ' slots (upper bound 1), dropping any later entries.
@@ -521,7 +521,7 @@ EndCmdCheckifAgenthasCoaching:
                         DisplayMenuModifierAllowedItemMics(vstrItemCodeChangedTemp, True, 0, "", vboolFilterCallenterID2, vLngSelectedCallCenterIDTemp)
                     End If
                 End If
-            ElseIf strItemTypeID = CStr(2) Then
+            ElseIf strItemTypeID = "2" Then
                 If grdShoppingCar.Rows(grdShoppingCar.CurrentRow.Index).Cells(20).Value.ToString.Trim <> "" Then
                     vboolModifiersItemDisplayed = False
                     If EvviTixVariables.m_gvintPOSOnlineInterfaceInUse = 0 Then
@@ -579,7 +579,7 @@ EndCmdCheckifAgenthasCoaching:
                         End Try
                         ReDim Preserve vstrLastModMenuGrpIDSelectedGoBack(vlngModMenuKeyOptCountGoBack), vstrLastModMenuIDTypeSelectedGoBack(vlngModMenuKeyOptCountGoBack)
                         vstrLastModMenuGrpIDSelectedGoBack(vlngModMenuKeyOptCountGoBack - 1) = grdShoppingCar.Rows(grdShoppingCar.CurrentRow.Index).Cells(20).Value.ToString.Trim
-                        vstrLastModMenuIDTypeSelectedGoBack(vlngModMenuKeyOptCountGoBack - 1) = CStr(2)
+                        vstrLastModMenuIDTypeSelectedGoBack(vlngModMenuKeyOptCountGoBack - 1) = "2"
                         vboolModMenuKeyOptCountGoForwardStart = True
                         ReDim Preserve vstrLastModMenuGrpIDSelectedGoForward(1), vstrLastModMenuIDTypeSelectedGoForward(1)
                     End If

@@ -197,7 +197,7 @@ Partial Public Class frmLanneRo
                                     ' The zone id passes through CLng and then CInt, so a value
                                     ' that does not fit in an Integer throws OverflowException and
                                     ' ends the load in the Error 445105 handler.
-                                    vZonaID = FindDeliveryZoneByID(CInt(CLng(readerItems("idDlzn").ToString.Trim)), pTypeMultiCpny, pCpnyID)
+                                    vZonaID = FindDeliveryZoneByID(CInt(readerItems("idDlzn").ToString.Trim), pTypeMultiCpny, pCpnyID)
                                 Else
                                     vZonaID = ""
                                 End If
