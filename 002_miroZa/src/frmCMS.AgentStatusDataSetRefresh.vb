@@ -211,8 +211,7 @@ Partial Public Class frmCMS
 
                         End Try
 
-                        ' State 1 is ConnectionState.Open.
-                        If sqlConncnConEvviTixUsrSttus.State = 1 Then
+                        If sqlConncnConEvviTixUsrSttus.State = ConnectionState.Open Then
                             sqlConncnConEvviTixUsrSttus.Close()
                         End If
                     End Try
@@ -220,7 +219,7 @@ Partial Public Class frmCMS
 
                     ' The connection is closed after a successful read too. Every row below is
                     ' read from the filled dataset, not the live connection.
-                    If sqlConncnConEvviTixUsrSttus.State = 1 Then
+                    If sqlConncnConEvviTixUsrSttus.State = ConnectionState.Open Then
                         sqlConncnConEvviTixUsrSttus.Close()
                     End If
 
@@ -557,7 +556,7 @@ Partial Public Class frmCMS
                         Next DtrAgentTmp
                     Catch ex As Exception
 
-                        If sqlConncnConEvviTixUsrSttus.State = 1 Then
+                        If sqlConncnConEvviTixUsrSttus.State = ConnectionState.Open Then
                             sqlConncnConEvviTixUsrSttus.Close()
                         End If
                     End Try

@@ -506,7 +506,7 @@ Partial Public Class frmCMS
         ' The checkbox state decides the action. Checked starts recording on the line and
         ' unchecked stops it.
         If vboolVoIpSipCheckkStartRecording = True Then
-            boolRec = vsuao.StartRecording(iLineNo, 2, True)
+            boolRec = vsuao.StartRecording(iLineNo, tapi.RECORD.Voice, True)
             If boolRec = False Then ErrorMessages()
         Else
             boolRec = vsuao.StopRecording(iLineNo)
