@@ -1,4 +1,4 @@
--- Menu, items and modifiers of the order screen (L18-L23): modifier groups, min/max and combo definitions,
+-- Menu, items and modifiers of the order screen: modifier groups, min/max and combo definitions,
 -- forced questions, POS combos, offers, discounts, scripts and related items.
 
 SET sql_mode = 'NO_ENGINE_SUBSTITUTION';

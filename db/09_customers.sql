@@ -1,4 +1,4 @@
--- Customers of the order screen (L12, L13): the customer and address of a phone, saving them after an order,
+-- Customers of the order screen: the customer and address of a phone, saving them after an order,
 -- phones, order names, birthdays, the find-contact dialog and holidays.
 
 SET sql_mode = 'NO_ENGINE_SUBSTITUTION';

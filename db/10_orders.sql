@@ -1,4 +1,4 @@
--- Orders (L27-L30): header, lines and modifiers of an order, their report copies, POS alerts, the order history
+-- Orders: header, lines and modifiers of an order, their report copies, POS alerts, the order history
 -- read by EditOrderPizza and ShowLastOrderPizza, complaints and orders by date.
 
 SET sql_mode = 'NO_ENGINE_SUBSTITUTION';

@@ -1,4 +1,4 @@
--- Calls, agents and company (L4-L10, L17, L26): DNIS and routing, dispositions, break and login time, call
+-- Calls, agents and company: DNIS and routing, dispositions, break and login time, call
 -- recordings, the live board, skill sets, the campaign dialer, delivery zones, payment links and the company
 -- settings.
 

@@ -1,4 +1,4 @@
--- miroZa jobs (M5-M32): the live board, call queue records, rejected and missed calls, login time, routing history,
+-- miroZa jobs: the live board, call queue records, rejected and missed calls, login time, routing history,
 -- last numbers dialed, items out of sale, queue and skill-set users, coaching and order reports.
 
 SET sql_mode = 'NO_ENGINE_SUBSTITUTION';

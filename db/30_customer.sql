@@ -1,4 +1,4 @@
--- Customer jobs of the order screen and of frmContacts (L12-L16, L33): what they need beyond the customer and
+-- Customer jobs of the order screen and of frmContacts: what they need beyond the customer and
 -- contact objects of 07_contacts.sql and 09_customers.sql.
 
 SET sql_mode = 'NO_ENGINE_SUBSTITUTION';

@@ -1,4 +1,4 @@
--- Order taking (L17-L25): a second company, a second store with delivery zones, and a small menu of
+-- Order taking: a second company, a second store with delivery zones, and a small menu of
 -- the Main Company (a pizza with a meat group of minimum 1 and maximum 2, a soda, a kitchen comment
 -- item, a pasta with a forced question, a POS combo, a half and half pizza, a sub with allowed
 -- condiments, an offer, two coupons and a comment), inserted plainly.

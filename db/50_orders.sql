@@ -1,4 +1,4 @@
--- Orders (L26-L32): what the order header read by ShowLastOrderPizza (frmLanneRo.ShowLastOrderPizza.vb) needs beyond the
+-- Orders: what the order header read by ShowLastOrderPizza (frmLanneRo.ShowLastOrderPizza.vb) needs beyond the
 -- columns of 02_tables.sql (the ready date and time and the driver dispatch of the order, in the current
 -- headers and in the history headers), the complaint reasons of the last order panel, the addresses of the
 -- web navigator (vwslsm -1: shown to the agents, on this machine), the credit card types of the payment frame

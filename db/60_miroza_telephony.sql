@@ -1,4 +1,4 @@
--- miroZa telephony (M1-M12): the start's queue list and station, the urgent notes of transferred calls, and what
+-- miroZa telephony: the start's queue list and station, the urgent notes of transferred calls, and what
 -- the call, missed-call, overflow and recording paths of frmCMS read and write beyond 13_miroza_jobs.sql.
 
 SET sql_mode = 'NO_ENGINE_SUBSTITUTION';

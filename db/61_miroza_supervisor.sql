@@ -1,4 +1,4 @@
--- miroZa supervisor jobs (M13-M22): recorded and queue call lists and their history, supervised calls (quality
+-- miroZa supervisor jobs: recorded and queue call lists and their history, supervised calls (quality
 -- review), queue calls handed to an agent, the queue list of waiting calls, monitoring flags, break options and
 -- the columns of the status board.
 

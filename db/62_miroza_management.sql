@@ -1,4 +1,4 @@
--- miroZa management jobs (M24-M32): products and branches out of sales, complaints, orders, the end of day close
+-- miroZa management jobs: products and branches out of sales, complaints, orders, the end of day close
 -- (SpJ* moves of the working tables to their history tables), queue statistics and urgent notes.
 
 SET sql_mode = 'NO_ENGINE_SUBSTITUTION';

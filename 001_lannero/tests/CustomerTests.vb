@@ -1,7 +1,7 @@
 ''' <summary>
-''' The customer jobs of the order screen: find a customer (L12), save the profile, address and phones
-''' (L13), map and address autocomplete (L14), web members (L15), tax id and fiscal document type (L16),
-''' and contact management in frmContacts (L33).
+''' The customer jobs of the order screen: find a customer, save the profile, address and phones,
+''' map and address autocomplete, web members, tax id and fiscal document type, and contact
+''' management in frmContacts.
 ''' </summary>
 Public Class CustomerTests
 
@@ -80,7 +80,7 @@ Public Class CustomerTests
         Return Application.OpenForms.OfType(Of T).FirstOrDefault
     End Function
 
-    ' L12: the name typed goes to the find dialog, the customer picked there comes back through
+    ' The name typed goes to the find dialog, the customer picked there comes back through
     ' TimerQuery and fills the call screen.
     <Fact>
     Public Sub FindCustomerByNameFillsTheCallScreen()
@@ -100,7 +100,7 @@ Public Class CustomerTests
         End Using
     End Sub
 
-    ' L12: the phone box takes digits, "." and editing keys only.
+    ' The phone box takes digits, "." and editing keys only.
     <Fact>
     Public Sub PhoneBoxTakesDigitsOnly()
         Using frm As New frmLanneRo
@@ -114,7 +114,7 @@ Public Class CustomerTests
         End Using
     End Sub
 
-    ' L13: the address of a caller not yet known is saved with the customer, under a new address id.
+    ' The address of a caller not yet known is saved with the customer, under a new address id.
     <Fact>
     Public Sub SaveAddressOfANewCustomerWritesCustomerAndAddress()
         Using frm As frmLanneRo = LanneroForm.Create()
@@ -136,7 +136,7 @@ Public Class CustomerTests
         End Using
     End Sub
 
-    ' L13: saving the same caller again updates the one customer row; the same address keeps its row
+    ' Saving the same caller again updates the one customer row; the same address keeps its row
     ' and id, another address gets a row and an id of its own.
     <Fact>
     Public Sub SavingAgainUpdatesTheCustomerAndAddsOnlyANewAddress()
@@ -164,7 +164,7 @@ Public Class CustomerTests
         End Using
     End Sub
 
-    ' L12 and L13: an unknown caller's number is offered as a related phone; the phones are saved
+    ' An unknown caller's number is offered as a related phone; the phones are saved
     ' (btnSavePhones) once the caller is a customer, and a second lookup shows them.
     <Fact>
     Public Sub PhonesOfANewCallerAreSavedOnTheCustomer()
@@ -194,7 +194,7 @@ Public Class CustomerTests
         End Using
     End Sub
 
-    ' L12: a known caller's last branch is listed and selected when the store list is empty.
+    ' A known caller's last branch is listed and selected when the store list is empty.
     <Fact>
     Public Sub LastBranchOfAKnownCallerIsSelectedWithAnEmptyStoreList()
         AddCustomer("5550101404", "Lea Branch", "7 Oak Road", "Main City")
@@ -206,7 +206,7 @@ Public Class CustomerTests
         End Using
     End Sub
 
-    ' L14: the address typed is offered the suggestions of the maps service (autocomplete timer),
+    ' The address typed is offered the suggestions of the maps service (autocomplete timer),
     ' asked with the default city when the policy says so; the text typed stays. Fewer than three
     ' letters ask for nothing.
     <Fact>
@@ -237,7 +237,7 @@ Public Class CustomerTests
         End Using
     End Sub
 
-    ' L15: under the web ordering integration, saving a caller who is no web member yet creates the
+    ' Under the web ordering integration, saving a caller who is no web member yet creates the
     ' member (new-member JSON) and registers the new address on it (address JSON), at the address of
     ' the settings ([GeneralSettings] WebOrderingIntegrationPostUrl).
     <Fact>
@@ -277,7 +277,7 @@ Public Class CustomerTests
         End Using
     End Sub
 
-    ' L15: the member search asks by phone, email or member id, as chosen, and the member taken from
+    ' The member search asks by phone, email or member id, as chosen, and the member taken from
     ' the list becomes the caller's member.
     <Fact>
     Public Sub MemberSearchAsksByTheChosenKindAndTakesTheMember()
@@ -304,7 +304,7 @@ Public Class CustomerTests
         End Using
     End Sub
 
-    ' L15: the tokens button lists the payment tokens saved for the caller's phone and name and takes
+    ' The tokens button lists the payment tokens saved for the caller's phone and name and takes
     ' the newest.
     <Fact>
     Public Sub ShowTokensListsTheCallersTokensAndTakesTheNewest()
@@ -319,7 +319,7 @@ Public Class CustomerTests
         End Using
     End Sub
 
-    ' L16: with the fiscal documents policy, the types of FiscalDocs.txt are offered in the tax id
+    ' With the fiscal documents policy, the types of FiscalDocs.txt are offered in the tax id
     ' panel that the tax id box opens, and the id follows the type chosen. A line with a blank type is
     ' left out of both lists, so they stay side by side.
     <Fact>
@@ -353,7 +353,7 @@ Public Class CustomerTests
         Return frm
     End Function
 
-    ' L33: the profile button opens frmContacts with the caller's phone in Tag; it shows the record,
+    ' The profile button opens frmContacts with the caller's phone in Tag; it shows the record,
     ' its lookups, its address book and its order history.
     <Fact>
     Public Sub ClientProfileOpensTheContactWithItsRecordAndBooks()
@@ -379,7 +379,7 @@ Public Class CustomerTests
         End Using
     End Sub
 
-    ' L33: the order picked in the contact's history is handed back to the order screen, whose
+    ' The order picked in the contact's history is handed back to the order screen, whose
     ' TimerQuery opens it for editing.
     <Fact>
     Public Sub OrderCopiedFromTheHistoryOpensOnTheOrderScreen()
@@ -401,7 +401,7 @@ Public Class CustomerTests
         End Using
     End Sub
 
-    ' L33: a new contact is saved, then edited and saved again (an edit cancelled is not), then
+    ' A new contact is saved, then edited and saved again (an edit cancelled is not), then
     ' deleted.
     <Fact>
     Public Sub NewContactIsSavedEditedAndDeleted()
@@ -436,7 +436,7 @@ Public Class CustomerTests
         End Using
     End Sub
 
-    ' L33: an address added to the contact's address book is listed under a new address id and can be
+    ' An address added to the contact's address book is listed under a new address id and can be
     ' removed again.
     <Fact>
     Public Sub AddressBookAddsAndRemovesAnAddress()
@@ -461,7 +461,7 @@ Public Class CustomerTests
         End Using
     End Sub
 
-    ' L33: a territory, customer type, category or priority typed in the add panel joins its list
+    ' A territory, customer type, category or priority typed in the add panel joins its list
     ' once, however often it is added.
     <Fact>
     Public Sub NewListValuesJoinTheirListsOnce()
@@ -483,7 +483,7 @@ Public Class CustomerTests
         End Using
     End Sub
 
-    ' L33: the find button of the contact form shows the contact picked in the find dialog.
+    ' The find button of the contact form shows the contact picked in the find dialog.
     <Fact>
     Public Sub ContactFoundByNameIsShown()
         TestDb.Connect()
@@ -499,7 +499,7 @@ Public Class CustomerTests
         End Using
     End Sub
 
-    ' L33: a custom label caption is kept in the label dictionary and shown the next time the form
+    ' A custom label caption is kept in the label dictionary and shown the next time the form
     ' opens.
     <Fact>
     Public Sub CustomLabelIsKeptForTheNextOpening()
@@ -531,7 +531,7 @@ Public Class CustomerTests
         tmrDialog.Start()
     End Sub
 
-    ' L33: the picture added to a contact is copied into the data folder and shown, and it is shown
+    ' The picture added to a contact is copied into the data folder and shown, and it is shown
     ' again when the contact is found.
     <Fact>
     Public Sub ContactPictureIsShownWhenAddedAndWhenFound()

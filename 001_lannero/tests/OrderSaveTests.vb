@@ -1,7 +1,6 @@
 ''' <summary>
-''' Orders: payment (L26), save and send (L27), new and cancel (L28), reorder from a reference
-''' (L29), today's orders, last order, edit and complaint (L30), navigator and phone book (L31) and
-''' exit (L32).
+''' Orders: payment, save and send, new and cancel, reorder from a reference, today's orders, last
+''' order, edit and complaint, navigator and phone book and exit.
 ''' </summary>
 Public Class OrderSaveTests
 
@@ -71,7 +70,7 @@ Public Class OrderSaveTests
         Return Rows("SELECT * FROM dtSoRtOh20109 WHERE Ph = ? ORDER BY id", pPhone)
     End Function
 
-#Region "L26 payment"
+#Region "Payment"
 
     ''' <summary>
     ''' The card payment of an order: the payment type chosen, the caller's email and member id, and
@@ -230,7 +229,7 @@ Public Class OrderSaveTests
 
 #End Region
 
-#Region "L27 save and send"
+#Region "Save and send"
 
     <Fact>
     Public Sub SendSavesTheOrderAsASaleWithItsLinesAndClearsTheScreen()
@@ -412,7 +411,7 @@ Public Class OrderSaveTests
 
 #End Region
 
-#Region "L30 today's orders, last order, edit, complaint"
+#Region "Today's orders, last order, edit, complaint"
 
     <Fact>
     Public Sub TodaysOrdersShowTheOrderItsLastOrderPanelAndTakeAComplaint()
@@ -485,7 +484,7 @@ Public Class OrderSaveTests
 
 #End Region
 
-#Region "L28 new and cancel"
+#Region "New and cancel"
 
     <Fact>
     Public Sub NewOrderClearsTheOrderAndTheCaller()
@@ -516,7 +515,7 @@ Public Class OrderSaveTests
 
 #End Region
 
-#Region "L29 reorder from a reference"
+#Region "Reorder from a reference"
 
     <Fact>
     Public Sub AnOrderKeptAsReferenceIsRestoredAfterANewOrder()
@@ -535,7 +534,7 @@ Public Class OrderSaveTests
 
 #End Region
 
-#Region "L31 navigator and phone book"
+#Region "Navigator and phone book"
 
     <Fact>
     Public Sub TheNavigatorListsTheAddressesShownToTheAgents()
@@ -563,7 +562,7 @@ Public Class OrderSaveTests
 
 #End Region
 
-#Region "L32 exit"
+#Region "Exit"
 
     ''' <summary>
     ''' The main form is being closed by the agent: its FormClosing handlers run.
@@ -677,7 +676,7 @@ Public Class OrderSaveTests
         End Using
     End Sub
 
-    ' L32: No to leaving a started web payment unsaved keeps the form open; the next exit asks
+    ' No to leaving a started web payment unsaved keeps the form open; the next exit asks
     ' again and, answered Yes, saves the order as a draft.
     <Fact>
     Public Sub ExitRefusedWithAWebPaymentStartedAsksAgainAndSavesTheDraft()

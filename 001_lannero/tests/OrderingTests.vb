@@ -1,9 +1,9 @@
 ''' <summary>
-''' Taking the order on frmLanneRo: company, store, order type and delivery zone (L17), the menu and
-''' its tool bars (L18), items (L19), modifiers and their minimum and maximum, half and half (L20),
-''' forced questions, combos and feature codes (L21), offers (L22), coupons, discounts, service
-''' charge and tip (L23), changing and removing lines (L24), and notes, kitchen and custom comments
-''' (L25). The menu is the one of db/40_ordering.sql.
+''' Taking the order on frmLanneRo: company, store, order type and delivery zone, the menu and its
+''' tool bars, items, modifiers and their minimum and maximum, half and half, forced questions,
+''' combos and feature codes, offers, coupons, discounts, service charge and tip, changing and
+''' removing lines, and notes, kitchen and custom comments. The menu is the one of
+''' db/40_ordering.sql.
 ''' </summary>
 Public Class OrderingTests
 
@@ -64,7 +64,7 @@ Public Class OrderingTests
         Product(frm, "T10")
     End Sub
 
-#Region "L17 company, store, order type and delivery zone"
+#Region "Company, store, order type and delivery zone"
 
     <Fact>
     Public Sub ChoosingADeliveryZoneSendsTheOrderToTheStoreThatServesIt()
@@ -106,7 +106,7 @@ Public Class OrderingTests
 
 #End Region
 
-#Region "L18 browse the menu"
+#Region "Browse the menu"
 
     <Fact>
     Public Sub TheCategoryChosenShowsItsProductsOnTheButtons()
@@ -169,7 +169,7 @@ Public Class OrderingTests
 
 #End Region
 
-#Region "L19 add an item"
+#Region "Add an item"
 
     <Fact>
     Public Sub AProductClickedGoesToTheOrderWithItsPriceAndTax()
@@ -201,7 +201,7 @@ Public Class OrderingTests
 
 #End Region
 
-#Region "L20 modifiers, minimum and maximum"
+#Region "Modifiers, minimum and maximum"
 
     <Fact>
     Public Sub AMeatChosenForThePizzaGoesUnderItAtItsPrice()
@@ -294,7 +294,7 @@ Public Class OrderingTests
 
 #End Region
 
-#Region "L21 forced questions and combos"
+#Region "Forced questions and combos"
 
     <Fact>
     Public Sub TheAnswerToTheForcedQuestionGoesUnderTheItemAtItsPrice()
@@ -351,7 +351,7 @@ Public Class OrderingTests
 
 #End Region
 
-#Region "L20 and L21 half and half, feature codes"
+#Region "Half and half, feature codes"
 
     <Fact>
     Public Sub AHalfChosenForAHalfAndHalfPizzaGoesUnderItAtItsPrice()
@@ -420,7 +420,7 @@ Public Class OrderingTests
 
 #End Region
 
-#Region "L22 offers"
+#Region "Offers"
 
     <Fact>
     Public Sub AnOfferShownWithItsItemsGoesInAtOfferPrices()
@@ -443,7 +443,7 @@ Public Class OrderingTests
 
 #End Region
 
-#Region "L23 coupons, discounts, service charge and tip"
+#Region "Coupons, discounts, service charge and tip"
 
     <Fact>
     Public Sub ACouponFromTheDiscountListComesOffTheTotal()
@@ -484,7 +484,7 @@ Public Class OrderingTests
 
 #End Region
 
-#Region "L24 change price or quantity, remove a line"
+#Region "Change price or quantity, remove a line"
 
     <Fact>
     Public Sub ANewQuantityAndPriceForALineRecalculateTheOrder()
@@ -520,7 +520,7 @@ Public Class OrderingTests
 
 #End Region
 
-#Region "L25 notes, kitchen and custom comments"
+#Region "Notes, kitchen and custom comments"
 
     <Fact>
     Public Sub AProductNoteStaysWithTheLineChosen()

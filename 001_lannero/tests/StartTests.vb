@@ -1,5 +1,5 @@
 ''' <summary>
-''' L1, the start: the settings file, the connection choice in ODBC mode, the configuration reads
+''' The start: the settings file, the connection choice in ODBC mode, the configuration reads
 ''' that come before the licence checks, and past them the login and the campaign of the settings.
 ''' The tests run in a working folder that holds the shipped EvviTix.ini, against the project's
 ''' MariaDB (test.sh).
@@ -97,7 +97,7 @@ Public Class StartTests
         Assert.Equal("", FindIdFieldValue("NoSuchField"))
     End Sub
 
-    ' L1, L8: the login timer's tick logs the user in; the agent (id and name) that the agent-state,
+    ' The login timer's tick logs the user in; the agent (id and name) that the agent-state,
     ' break and login-time rows are written for is the user db/ ships.
     <Fact>
     Public Sub LoginTimerLogsTheAgentIn()
@@ -108,7 +108,7 @@ Public Class StartTests
         Assert.Equal("Main Agent", EvviTixVariables.varSalesmanName)
     End Sub
 
-    ' L10: the campaign that Load reads from the shipped settings, before its checks, is shown, and
+    ' The campaign that Load reads from the shipped settings, before its checks, is shown, and
     ' db/ holds its row.
     <Fact>
     Public Sub TheCampaignOfTheSettingsIsShownAndHasItsRow()

@@ -1,5 +1,5 @@
 ''' <summary>
-''' The telephony jobs of frmLanneRo (L2-L11): on/off line and registration, dialing, incoming calls,
+''' The telephony jobs of frmLanneRo: on/off line and registration, dialing, incoming calls,
 ''' line handling, transfer and conference, recordings, agent state, coaching, the campaign dialer and
 ''' the SIP account settings. The softphone is the VaxSIP stand-in; the events it posts for what the
 ''' program asks arrive on the form's thread once the messages are pumped (Application.DoEvents).
@@ -103,7 +103,7 @@ Public Class TelephonyTests
         Return StationRow()("sttus").ToString
     End Function
 
-    ' L2: Go On opens the lines of the default account and registers; Go Off takes the station off line.
+    ' Go On opens the lines of the default account and registers; Go Off takes the station off line.
     <Fact>
     Public Sub GoOnLineRegistersAndGoOffLineUnregisters()
         Using frm As frmLanneRo = CreateForm()
@@ -124,7 +124,7 @@ Public Class TelephonyTests
         End Using
     End Sub
 
-    ' L2: an account without a login id is not put on line; the agent is told what is missing.
+    ' An account without a login id is not put on line; the agent is told what is missing.
     <Fact>
     Public Sub GoOnWithoutALoginIdTellsTheAgentAndStaysOffLine()
         Using frm As frmLanneRo = CreateForm("")
@@ -136,7 +136,7 @@ Public Class TelephonyTests
         End Using
     End Sub
 
-    ' L3: the dial pad builds the number and Enter in the number box dials it on the first free line.
+    ' The dial pad builds the number and Enter in the number box dials it on the first free line.
     <Fact>
     Public Sub DialPadAndEnterDialTheNumberOnAFreeLine()
         Using frm As frmLanneRo = CreateOnlineForm()
@@ -153,7 +153,7 @@ Public Class TelephonyTests
         End Using
     End Sub
 
-    ' L3: with a call up on the first line the next call goes out on the second, and with both
+    ' With a call up on the first line the next call goes out on the second, and with both
     ' lines busy nothing is dialed.
     <Fact>
     Public Sub DialingTakesTheNextFreeLineAndStopsWhenNoneIsFree()
@@ -168,7 +168,7 @@ Public Class TelephonyTests
         End Using
     End Sub
 
-    ' L3: the dial plan of the account adds the prefix and trunk of the first entry whose length
+    ' The dial plan of the account adds the prefix and trunk of the first entry whose length
     ' (or leading digits, for a routing entry) matches the number; other numbers go as typed.
     <Fact>
     Public Sub DialPlanAddsThePrefixAndTrunkOfTheMatchingEntry()
@@ -180,7 +180,7 @@ Public Class TelephonyTests
         End Using
     End Sub
 
-    ' L4: a call comes in: it is listed with the customer of its number; Hang up turns it down,
+    ' A call comes in: it is listed with the customer of its number; Hang up turns it down,
     ' and Dial answers the next one.
     <Fact>
     Public Sub IncomingCallShowsTheCustomerAndIsRejectedOrAnswered()
@@ -206,7 +206,7 @@ Public Class TelephonyTests
         End Using
     End Sub
 
-    ' L4: a caller who gives up before the call is answered leaves the incoming list.
+    ' A caller who gives up before the call is answered leaves the incoming list.
     <Fact>
     Public Sub AbandonedIncomingCallLeavesTheList()
         Using frm As frmLanneRo = CreateOnlineForm()
@@ -220,7 +220,7 @@ Public Class TelephonyTests
         End Using
     End Sub
 
-    ' L4: the number a call was made to (DNIS) shows with the caller when it is in the DNIS list,
+    ' The number a call was made to (DNIS) shows with the caller when it is in the DNIS list,
     ' with its routing entry; a call to a number not in the list shows none.
     <Fact>
     Public Sub IncomingCallShowsTheRoutingOfTheNumberDialed()
@@ -237,7 +237,7 @@ Public Class TelephonyTests
         End Using
     End Sub
 
-    ' L5: hold and take back a call from its line icon, set the speaker volume and mute, hang up.
+    ' Hold and take back a call from its line icon, set the speaker volume and mute, hang up.
     <Fact>
     Public Sub HoldSelectLineVolumeMuteAndHangUp()
         Using frm As frmLanneRo = CreateOnlineForm()
@@ -262,7 +262,7 @@ Public Class TelephonyTests
         End Using
     End Sub
 
-    ' L5: the far end hanging up frees the line and ends the call on screen.
+    ' The far end hanging up frees the line and ends the call on screen.
     <Fact>
     Public Sub RemoteHangUpEndsTheCall()
         Using frm As frmLanneRo = CreateOnlineForm()
@@ -275,7 +275,7 @@ Public Class TelephonyTests
         End Using
     End Sub
 
-    ' L6: Transfer hands the call over to the number typed; Three-way dials a third party on
+    ' Transfer hands the call over to the number typed; Three-way dials a third party on
     ' another line with both calls live.
     <Fact>
     Public Sub TransferHandsTheCallOverAndThreeWayAddsACaller()
@@ -301,7 +301,7 @@ Public Class TelephonyTests
         End Using
     End Sub
 
-    ' L6: the second leg of a transfer (dialed with the first call on hold) and of a three-way call
+    ' The second leg of a transfer (dialed with the first call on hold) and of a three-way call
     ' shows its line icon and is recorded with its number.
     <Fact>
     Public Sub SecondLegOfTransferAndThreeWayIsRecordedWithItsIcon()
@@ -329,7 +329,7 @@ Public Class TelephonyTests
         Assert.Equal({"200", "55503"}, Rows("SELECT ph FROM dtLmCRcd70110 WHERE slsmid = ? ORDER BY id", AgentId).Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString))
     End Sub
 
-    ' L7: a call is recorded to a wave file and saved in the recorded calls; the Recorded Calls tab
+    ' A call is recorded to a wave file and saved in the recorded calls; the Recorded Calls tab
     ' lists it and plays it.
     <Fact>
     Public Sub CallIsRecordedListedAndPlayed()
@@ -354,7 +354,7 @@ Public Class TelephonyTests
         End Using
     End Sub
 
-    ' L7: the Queue Activities tab lists the queued calls of the dates and disposition chosen.
+    ' The Queue Activities tab lists the queued calls of the dates and disposition chosen.
     <Fact>
     Public Sub QueueActivitiesListTheCallsOfTheQueueChosen()
         Sql("DELETE FROM dtLmCRQu70112 WHERE cllid LIKE 'telq-%'")
@@ -367,7 +367,7 @@ Public Class TelephonyTests
         End Using
     End Sub
 
-    ' L8: a break books the login time so far and takes the phone off; Restart brings it back.
+    ' A break books the login time so far and takes the phone off; Restart brings it back.
     <Fact>
     Public Sub BreakBooksLoginTimeAndRestartGoesBackOnLine()
         Sql("DELETE FROM dtAgTmBk25120 WHERE slsmid = ?", AgentId)
@@ -389,7 +389,7 @@ Public Class TelephonyTests
         End Using
     End Sub
 
-    ' L8: while the break runs, its timer shows the time left as HH:mm:ss and stores the seconds
+    ' While the break runs, its timer shows the time left as HH:mm:ss and stores the seconds
     ' left of the agent's break time today, with no "Logoff Time" box within the ticks that Load reads
     ' from the shipped settings.
     <Fact>
@@ -411,7 +411,7 @@ Public Class TelephonyTests
         End Using
     End Sub
 
-    ' L8: the login time booked when a break starts on a holiday of this year is all extra time.
+    ' The login time booked when a break starts on a holiday of this year is all extra time.
     <Fact>
     Public Sub LoginTimeOnAHolidayOfThisYearIsExtraTime()
         Sql("DELETE FROM dtAgTmBk25120 WHERE slsmid = ?", AgentId)
@@ -425,7 +425,7 @@ Public Class TelephonyTests
         End Using
     End Sub
 
-    ' L8: no break is taken with a call up, nor when the agent has no break time left today.
+    ' No break is taken with a call up, nor when the agent has no break time left today.
     <Fact>
     Public Sub BreakIsRefusedWithACallUpOrNoBreakTimeLeft()
         Sql("DELETE FROM dtAgTmBk25120 WHERE slsmid = ?", AgentId)
@@ -444,7 +444,7 @@ Public Class TelephonyTests
         End Using
     End Sub
 
-    ' L8: pausing the queue and the wrap-up after a call show in the station's state until restart.
+    ' Pausing the queue and the wrap-up after a call show in the station's state until restart.
     <Fact>
     Public Sub PauseAndWrapUpShowUntilRestart()
         Using frm As frmLanneRo = CreateOnlineForm()
@@ -464,7 +464,7 @@ Public Class TelephonyTests
         End Using
     End Sub
 
-    ' L9: a supervisor's coaching request takes the agent into coaching, once; its removal ends it.
+    ' A supervisor's coaching request takes the agent into coaching, once; its removal ends it.
     <Fact>
     Public Sub CoachingRequestIsTakenUpAndEnded()
         Sql("DELETE FROM dtAgchng20101 WHERE hstnm = ?", HostName)
@@ -486,7 +486,7 @@ Public Class TelephonyTests
         End Using
     End Sub
 
-    ' L9: a coaching request that cuts the call hands the call on the agent's line to the
+    ' A coaching request that cuts the call hands the call on the agent's line to the
     ' supervisor's extension.
     <Fact>
     Public Sub CoachingThatCutsTheCallTransfersItToTheSupervisor()
@@ -504,7 +504,7 @@ Public Class TelephonyTests
         End Using
     End Sub
 
-    ' L10: the campaign dialer calls the campaign's next customer not called today; Stop halts it.
+    ' The campaign dialer calls the campaign's next customer not called today; Stop halts it.
     ' Today's callbacks are loaded with the screen.
     <Fact>
     Public Sub CampaignDialerCallsTheNextCustomerAndTodaysCallbacksAreListed()
@@ -527,7 +527,7 @@ Public Class TelephonyTests
         End Using
     End Sub
 
-    ' L10: the campaign's outbound script starts when its call connects; an answer leads to its
+    ' The campaign's outbound script starts when its call connects; an answer leads to its
     ' next question (none chosen on a question that needs one: the agent is told), Back returns to
     ' the question before and Stop ends the script.
     <Fact>
@@ -553,7 +553,7 @@ Public Class TelephonyTests
         End Using
     End Sub
 
-    ' L10: an answered incoming call starts the campaign's inbound script; a campaign that binds no
+    ' An answered incoming call starts the campaign's inbound script; a campaign that binds no
     ' disposition to its calls asks for none.
     <Fact>
     Public Sub AnsweredCallRunsTheInboundScriptWithoutDisposition()
@@ -570,7 +570,7 @@ Public Class TelephonyTests
         End Using
     End Sub
 
-    ' L10: a campaign that binds dispositions to its calls lists those of its profile when a call
+    ' A campaign that binds dispositions to its calls lists those of its profile when a call
     ' connects; the one chosen with Ok is saved with the recorded call.
     <Fact>
     Public Sub CampaignCallAsksForADispositionAndSavesIt()
@@ -594,7 +594,7 @@ Public Class TelephonyTests
         End Using
     End Sub
 
-    ' L11: the SIP account button opens the account in use; a change saved there is written back
+    ' The SIP account button opens the account in use; a change saved there is written back
     ' and, on exit, taken up by the phone.
     <Fact>
     Public Sub SipAccountSettingsLoadAndSaveTheAccount()
@@ -622,7 +622,7 @@ Public Class TelephonyTests
         End Using
     End Sub
 
-    ' L11: saving the account keeps its dial plan, also an entry with no prefix.
+    ' Saving the account keeps its dial plan, also an entry with no prefix.
     <Fact>
     Public Sub SavingTheSipAccountKeepsItsDialPlan()
         Using frm As frmLanneRo = CreateOnlineForm()
@@ -638,7 +638,7 @@ Public Class TelephonyTests
         End Using
     End Sub
 
-    ' L11: a dial plan entry that repeats a sign, after an earlier sign pair passed, is refused and
+    ' A dial plan entry that repeats a sign, after an earlier sign pair passed, is refused and
     ' the account is not saved.
     <Fact>
     Public Sub SavingTheSipAccountRefusesADialPlanThatRepeatsASign()
@@ -656,7 +656,7 @@ Public Class TelephonyTests
         End Using
     End Sub
 
-    ' L2: an account whose RTP ports start above 32767 opens its lines when the phone takes up the
+    ' An account whose RTP ports start above 32767 opens its lines when the phone takes up the
     ' account saved in the SIP settings.
     <Fact>
     Public Sub AccountWithAHighRtpPortOpensItsLines()

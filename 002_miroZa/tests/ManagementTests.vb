@@ -1,5 +1,5 @@
 ''' <summary>
-''' The management jobs of frmCMS (M23-M33): card capture by phone keypad, products and branches out
+''' The management jobs of frmCMS: card capture by phone keypad, products and branches out
 ''' of sales, complaints, orders, the end of day close, queue statistics and the second queue, sound
 ''' devices and codecs, the ACD user manager, contacts, call notes and company selection, and exit.
 ''' The console is created as CmsForm leaves it (just past the activation check, with the lists Load
@@ -69,7 +69,7 @@ Public Class ManagementTests
         Application.DoEvents()
     End Sub
 
-    ' M23: the card number, expiry date and security code keyed on the phone, each closed with #, are collected in turn.
+    ' The card number, expiry date and security code keyed on the phone, each closed with #, are collected in turn.
     <Fact>
     Public Sub CardKeyedOnThePhoneIsCollectedStageByStage()
         Using frm As frmCMS = CreateForm()
@@ -89,7 +89,7 @@ Public Class ManagementTests
         End Using
     End Sub
 
-    ' M23: a wrong number (check digit or length) is asked again from empty until the count of wrong entries reaches its limit; * ends the menu.
+    ' A wrong number (check digit or length) is asked again from empty until the count of wrong entries reaches its limit; * ends the menu.
     <Fact>
     Public Sub WrongCardEntriesAreAskedAgainUntilTheLimitAndStarEndsTheMenu()
         Using frm As frmCMS = CreateForm()
@@ -121,7 +121,7 @@ Public Class ManagementTests
         grd.CurrentRowIndex = intRow
     End Sub
 
-    ' M24: a product found in the product list is taken out of sales at a branch, and its "ready" notice puts it back on sale.
+    ' A product found in the product list is taken out of sales at a branch, and its "ready" notice puts it back on sale.
     <Fact>
     Public Sub ProductTakenOutOfSalesIsListedUntilItIsNotifiedReady()
         Sql("DELETE FROM dtItmout20120")
@@ -155,7 +155,7 @@ Public Class ManagementTests
         End Using
     End Sub
 
-    ' M24: every product found goes out of sales at a branch at once (only once products are found); the list is searched,
+    ' Every product found goes out of sales at a branch at once (only once products are found); the list is searched,
     ' refreshed, and Remove All puts every product back on sale after the question.
     <Fact>
     Public Sub ProductsFoundGoOutOfSalesTogetherAndRemoveAllPutsThemBack()
@@ -190,7 +190,7 @@ Public Class ManagementTests
         End Using
     End Sub
 
-    ' M24: a whole branch goes out of sales and back; its ready time is shown and changed; "ALL" is no branch.
+    ' A whole branch goes out of sales and back; its ready time is shown and changed; "ALL" is no branch.
     <Fact>
     Public Sub BranchGoesOutOfSalesAndBackAndKeepsItsReadyTime()
         Sql("UPDATE dtIvWhse15111 SET outsls = 0, rdyTm = 30 WHERE rxcd = '001'")
@@ -215,7 +215,7 @@ Public Class ManagementTests
         End Using
     End Sub
 
-    ' M25: complaint management lists the complaints; a new one is saved, a chosen one deleted after the question.
+    ' Complaint management lists the complaints; a new one is saved, a chosen one deleted after the question.
     <Fact>
     Public Sub ComplaintsAreAddedAndDeleted()
         Sql("DELETE FROM dtSoCmpl20510")
@@ -236,7 +236,7 @@ Public Class ManagementTests
         End Using
     End Sub
 
-    ' M25: the complaints of a branch are searched by the field chosen: without the filter the first match is selected,
+    ' The complaints of a branch are searched by the field chosen: without the filter the first match is selected,
     ' with it only the matches are listed; no criterion is refused.
     <Fact>
     Public Sub ComplaintsOfABranchAreFoundByTheFieldChosen()
@@ -279,7 +279,7 @@ Public Class ManagementTests
         Assert.Equal("MG100", frm.dgrdMyOrders.CurrentRow.Cells("IdOrd").Value.ToString)
     End Sub
 
-    ' M26: today's orders of a branch are listed and searched; an order is cancelled, edited and shown in the last order panel.
+    ' Today's orders of a branch are listed and searched; an order is cancelled, edited and shown in the last order panel.
     <Fact>
     Public Sub OrderIsListedCancelledEditedAndShown()
         AddTodaysOrder()
@@ -315,7 +315,7 @@ Public Class ManagementTests
         End Using
     End Sub
 
-    ' M25/M26: a complaint chosen for the order shown is sent to its branch; the branch's complaints list it and show the order.
+    ' A complaint chosen for the order shown is sent to its branch; the branch's complaints list it and show the order.
     <Fact>
     Public Sub ComplaintOnAnOrderIsSentToItsBranchAndListedThere()
         AddTodaysOrder()
@@ -368,7 +368,7 @@ Public Class ManagementTests
         Return CInt(Rows("SELECT COUNT(*) FROM " & strTable & " WHERE " & strWhere).Rows(0)(0))
     End Function
 
-    ' M27: the end of day of a date moves its calls, sales, login times, skills and recordings to history and empties the working tables.
+    ' The end of day of a date moves its calls, sales, login times, skills and recordings to history and empties the working tables.
     <Fact>
     Public Sub EndOfDayMovesTheDayToHistoryAndEmptiesTheWorkingTables()
         AddDayToClose()
@@ -394,7 +394,7 @@ Public Class ManagementTests
         End Using
     End Sub
 
-    ' M27: by steps, the working tables are emptied only after the queue calls and sales are moved; a step done cannot run again.
+    ' By steps, the working tables are emptied only after the queue calls and sales are moved; a step done cannot run again.
     <Fact>
     Public Sub WorkingTablesAreEmptiedOnlyAfterTheQueueAndSalesAreMoved()
         AddDayToClose()
@@ -440,7 +440,7 @@ Public Class ManagementTests
         Next
     End Sub
 
-    ' M28: today's statistics of a queue count its inbound calls offered and by status.
+    ' Today's statistics of a queue count its inbound calls offered and by status.
     <Fact>
     Public Sub QueueStatisticsCountTodaysInboundCallsByStatus()
         AddTodaysQueueCalls()
@@ -458,7 +458,7 @@ Public Class ManagementTests
         End Using
     End Sub
 
-    ' M28: with the dates enabled the statistics cover each day chosen (a day before today has none); the end never precedes the start.
+    ' With the dates enabled the statistics cover each day chosen (a day before today has none); the end never precedes the start.
     <Fact>
     Public Sub QueueStatisticsByDaysCoverEachDayChosen()
         AddTodaysQueueCalls()
@@ -481,7 +481,7 @@ Public Class ManagementTests
         End Using
     End Sub
 
-    ' M28: the second queue lists the waiting calls of the queue chosen until it is stopped; no queue chosen is refused.
+    ' The second queue lists the waiting calls of the queue chosen until it is stopped; no queue chosen is refused.
     <Fact>
     Public Sub SecondQueueListsTheWaitingCallsOfTheQueueChosen()
         Sql("DELETE FROM dtLmCRQu70112 WHERE cllid = 'mg-wait-1'")
@@ -518,7 +518,7 @@ Public Class ManagementTests
         Return Nothing
     End Function
 
-    ' M29: the speaker and microphone bars set this host's speakers and microphone, the "x" mutes the speakers, and the
+    ' The speaker and microphone bars set this host's speakers and microphone, the "x" mutes the speakers, and the
     ' microphone boost and Do Not Disturb boxes switch the phone.
     <Fact>
     Public Sub SoundBarsAndSwitchesReachTheHostDevicesAndThePhone()
@@ -558,7 +558,7 @@ Public Class ManagementTests
         Return Nothing
     End Function
 
-    ' M30: the ACD user manager adds an agent to a group (its queue entry made) and removes it again after the question.
+    ' The ACD user manager adds an agent to a group (its queue entry made) and removes it again after the question.
     <Fact>
     Public Sub AcdUserManagerAddsAndRemovesAnAgentOfAGroup()
         Sql("DELETE FROM dtAgScty25100 WHERE SlsmId IN ('MGA', 'MGB')")
@@ -618,7 +618,7 @@ Public Class ManagementTests
         Return tmr
     End Function
 
-    ' M30: adding every user to a group needs a supervisor's authorization; without it no one is added.
+    ' Adding every user to a group needs a supervisor's authorization; without it no one is added.
     <Fact>
     Public Sub AddingEveryUserToAGroupNeedsASupervisorsAuthorization()
         Sql("DELETE FROM dtAgScty25100 WHERE SlsmId IN ('MGA', 'MGB', 'MGS')")
@@ -646,7 +646,7 @@ Public Class ManagementTests
         End Using
     End Sub
 
-    ' M31: contact management opens the contacts with the record of the customer whose phone is on screen.
+    ' Contact management opens the contacts with the record of the customer whose phone is on screen.
     <Fact>
     Public Sub ContactManagementOpensTheCustomerOnScreen()
         Sql("DELETE FROM dtCtMstr10101 WHERE ph = '5550160'")
@@ -664,7 +664,7 @@ Public Class ManagementTests
         End Using
     End Sub
 
-    ' M32: the urgent note received with a transferred call is removed once the agent closes it; a note the agent opens
+    ' The urgent note received with a transferred call is removed once the agent closes it; a note the agent opens
     ' to send with a call is not.
     <Fact>
     Public Sub UrgentNoteReceivedIsRemovedOnceReadAndANoteToSendIsNot()
@@ -688,7 +688,7 @@ Public Class ManagementTests
         End Using
     End Sub
 
-    ' M32: today's callbacks are recalled to the agent in turn by the reminder timer.
+    ' Today's callbacks are recalled to the agent in turn by the reminder timer.
     <Fact>
     Public Sub TodaysCallbackIsRecalledToTheAgent()
         Sql("DELETE FROM dtCrAtty60100 WHERE ph = '5550175'")
@@ -704,7 +704,7 @@ Public Class ManagementTests
         End Using
     End Sub
 
-    ' M32: the company chosen for a search limits the recorded calls listed to that company's; ALL lists every company's.
+    ' The company chosen for a search limits the recorded calls listed to that company's; ALL lists every company's.
     <Fact>
     Public Sub CompanyChosenLimitsTheCallsListed()
         Sql("DELETE FROM dtLmCRcd70110 WHERE ph IN ('5550181', '5550182')")
@@ -740,7 +740,7 @@ Public Class ManagementTests
         Return rctPlace
     End Function
 
-    ' M24-M32: each panel that a menu item, button or label shows lies wholly inside the console's window, where the
+    ' Each panel that a menu item, button or label shows lies wholly inside the console's window, where the
     ' user can see and click it.
     <Fact>
     Public Sub PanelsShownLieInsideTheConsole()
@@ -794,7 +794,7 @@ Public Class ManagementTests
         End Sub
     End Class
 
-    ' M33: File > Exit in a process of its own (the console of the station on line).
+    ' File > Exit in a process of its own (the console of the station on line).
     <ExitChildFact>
     Public Sub ExitFromTheFileMenu()
         EvviTixVariables.varStrStationHostNameMonitoring = ExitHost
@@ -803,7 +803,7 @@ Public Class ManagementTests
         End Using
     End Sub
 
-    ' M33: Exit marks the station off line in the monitor (no agent, no station) and ends the program.
+    ' Exit marks the station off line in the monitor (no agent, no station) and ends the program.
     <Fact>
     Public Sub ExitMarksTheStationOffLineAndEndsTheProgram()
         Sql("DELETE FROM dtLmSttn70101 WHERE hstnm = ?", ExitHost)
@@ -826,7 +826,7 @@ Public Class ManagementTests
         Assert.Equal("", rowStation("slsmn").ToString)
     End Sub
 
-    ' M28: by weeks each column counts the calls of the week its title names: from ten days ago,
+    ' By weeks each column counts the calls of the week its title names: from ten days ago,
     ' today's calls fall in the second week.
     <Fact>
     Public Sub QueueStatisticsByWeeksCountEachWeekUnderItsTitle()
@@ -847,7 +847,7 @@ Public Class ManagementTests
         End Using
     End Sub
 
-    ' M28: today's statistics by hours total the agents' hang-ups and the talk time of every hour.
+    ' Today's statistics by hours total the agents' hang-ups and the talk time of every hour.
     <Fact>
     Public Sub QueueStatisticsByHoursTotalTheHangUpsAndTalkTimeOfEveryHour()
         Sql("DELETE FROM dtLmCRQu70112 WHERE Grp IN ('MGQ', 'MGQ2')")
@@ -866,7 +866,7 @@ Public Class ManagementTests
         End Using
     End Sub
 
-    ' M30: adding an agent the group already lists again adds no one, and the authorization log tells of one addition only.
+    ' Adding an agent the group already lists again adds no one, and the authorization log tells of one addition only.
     <Fact>
     Public Sub AddingAnAgentTheGroupAlreadyListsLogsNoSecondAddition()
         Sql("DELETE FROM dtAgScty25100 WHERE SlsmId = 'MGA'")

@@ -1,5 +1,5 @@
 ''' <summary>
-''' M1, the start. As a user runs it, miroZa.exe in a working folder with the shipped settings reads
+''' The start. As a user runs it, miroZa.exe in a working folder with the shipped settings reads
 ''' them, connects and stops at the activation of this station with its own form. Behind that
 ''' check, Load fills the console's lists and combos.
 ''' </summary>

@@ -1,8 +1,8 @@
 ''' <summary>
-''' The supervisor's jobs of the console: recorded and queue calls (M13), exports (M14), the live
-''' status board (M15), listening and coaching (M16), quality review (M17), handing a queued call
-''' to an agent (M18), queue pause and breaks (M19), wrap-up and disposition (M20), login time and
-''' pay (M21) and station presence (M22).
+''' The supervisor's jobs of the console: recorded and queue calls, exports, the live
+''' status board, listening and coaching, quality review, handing a queued call
+''' to an agent, queue pause and breaks, wrap-up and disposition, login time and
+''' pay and station presence.
 ''' </summary>
 Public Class SupervisorTests
 
@@ -174,7 +174,7 @@ Public Class SupervisorTests
 
 #End Region
 
-#Region "M13 Recorded and queue calls"
+#Region "Recorded and queue calls"
 
     <Fact>
     Public Sub RecordedCallsAreListedFoundAndPlayed()
@@ -249,7 +249,7 @@ Public Class SupervisorTests
 
 #End Region
 
-#Region "M14 Export to Excel"
+#Region "Export to Excel"
 
     ''' <summary>The cells of an exported workbook (the Excel stand-in saves them tab-separated).</summary>
     Private Shared Function Workbook(ByVal pFolder As String, ByVal pPrefix As String) As String()()
@@ -321,7 +321,7 @@ Public Class SupervisorTests
 
 #End Region
 
-#Region "M15 Live agent status board"
+#Region "Live agent status board"
 
     <Fact>
     Public Sub StatusBoardListsTheAgentsOnLineWithTheirStateAndCounts()
@@ -353,7 +353,7 @@ Public Class SupervisorTests
 
 #End Region
 
-#Region "M16 Listen in, barge in, coach"
+#Region "Listen in, barge in, coach"
 
     <Fact>
     Public Sub SupervisorListensToTheAgentChosenWithTheMicrophoneMuted()
@@ -409,7 +409,7 @@ Public Class SupervisorTests
 
 #End Region
 
-#Region "M17 Quality review of supervised calls"
+#Region "Quality review of supervised calls"
 
     ''' <summary>Reviews the call of agent pAgent of the board with valuation pValuation.</summary>
     Private Shared Sub ReviewCall(ByVal frm As frmCMS, ByVal pAgent As String, ByVal pValuation As String, ByVal pNote As String)
@@ -469,7 +469,7 @@ Public Class SupervisorTests
 
 #End Region
 
-#Region "M18 Hand a queued call to an agent"
+#Region "Hand a queued call to an agent"
 
     ''' <summary>
     ''' The agents of the board, the queues Sales and Support, two calls waiting in Sales and one
@@ -531,7 +531,7 @@ Public Class SupervisorTests
 
 #End Region
 
-#Region "M19 Pause the queue and breaks"
+#Region "Pause the queue and breaks"
 
     Private Shared Function StationStatus() As String
         Return Rows("SELECT sttus FROM dtLmSttn70101 WHERE hstnm = ? ORDER BY id", HostName).Rows(0)(0).ToString
@@ -605,7 +605,7 @@ Public Class SupervisorTests
 
 #End Region
 
-#Region "M20 Wrap-up and disposition"
+#Region "Wrap-up and disposition"
 
     ''' <summary>The campaign's wrap-up after every call, of pSeconds.</summary>
     Private Shared Sub CampaignWithWrapUp(ByVal frm As frmCMS, ByVal pSeconds As Long)
@@ -687,7 +687,7 @@ Public Class SupervisorTests
 
 #End Region
 
-#Region "M21 Login time and pay"
+#Region "Login time and pay"
 
     ''' <summary>
     ''' The login time of today from pStart to pEnd (hours) of the agent, priced by the staff
@@ -733,7 +733,7 @@ Public Class SupervisorTests
 
 #End Region
 
-#Region "M22 Station presence and keep-alive"
+#Region "Station presence and keep-alive"
 
     Private Shared Function StationRow() As DataRow
         Return Rows("SELECT sttus, bsy, kpalve FROM dtLmSttn70101 WHERE hstnm = ? ORDER BY id", HostName).Rows(0)

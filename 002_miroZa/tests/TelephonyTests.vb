@@ -1,5 +1,5 @@
 ''' <summary>
-''' The telephony jobs of the console (M2-M12): on/off line, the SIP account, dialing and the dial
+''' The telephony jobs of the console: on/off line, the SIP account, dialing and the dial
 ''' plan, incoming calls, missed and abandoned calls, overflow and answering machine, hang-up, hold,
 ''' transfer with a note, three-way and the recording of every call. The softphone is the VaxSIP
 ''' stand-in; the events it posts for what the program asks arrive on the form's thread once the
@@ -128,7 +128,7 @@ Public Class TelephonyTests
         Application.DoEvents()
     End Sub
 
-    ' M2: Go On opens the lines of the default account and registers; Go Off takes the station off line.
+    ' Go On opens the lines of the default account and registers; Go Off takes the station off line.
     <Fact>
     Public Sub GoOnLineRegistersAndGoOffLineUnregisters()
         Using frm As frmCMS = CreateForm()
@@ -155,7 +155,7 @@ Public Class TelephonyTests
         End Using
     End Sub
 
-    ' M2: going off line needs a supervisor's authorization; cancelled, the console stays on line.
+    ' Going off line needs a supervisor's authorization; cancelled, the console stays on line.
     ' An account without a login id is not put on line, and the agent is told what is missing.
     <Fact>
     Public Sub GoOffLineNeedsASupervisorAndGoOnNeedsALoginId()
@@ -178,7 +178,7 @@ Public Class TelephonyTests
         End Using
     End Sub
 
-    ' M3: the SIP account button opens the account in use; a change saved there is written back
+    ' The SIP account button opens the account in use; a change saved there is written back
     ' and, on exit, taken up by the phone, which goes on line again with it.
     <Fact>
     Public Sub SipAccountSettingsLoadAndSaveTheAccount()
@@ -204,7 +204,7 @@ Public Class TelephonyTests
         End Using
     End Sub
 
-    ' M4: the dial pad builds the number and Enter in the number box dials it on the first free
+    ' The dial pad builds the number and Enter in the number box dials it on the first free
     ' line; the call connects. The next call takes the next line, and with both busy none goes.
     <Fact>
     Public Sub DialPadAndEnterDialTheNumberOnAFreeLine()
@@ -227,7 +227,7 @@ Public Class TelephonyTests
         End Using
     End Sub
 
-    ' M4: the dial plan of the account adds the prefix and trunk of the first entry whose length
+    ' The dial plan of the account adds the prefix and trunk of the first entry whose length
     ' (or leading digits, for a routing entry) matches the number; a trunk of 0 is no trunk, and
     ' other numbers go as typed.
     <Fact>
@@ -240,7 +240,7 @@ Public Class TelephonyTests
         End Using
     End Sub
 
-    ' M5: a call comes in: it is listed with the customer of its number and the incoming-call
+    ' A call comes in: it is listed with the customer of its number and the incoming-call
     ' dialog pops up; Answer there takes it on a free line and books it ACCEPTED in its queue row.
     <Fact>
     Public Sub IncomingCallPopsUpAndIsAnswered()
@@ -268,7 +268,7 @@ Public Class TelephonyTests
         End Using
     End Sub
 
-    ' M5: Reject in the incoming-call dialog turns the call down: it leaves the list, its queue
+    ' Reject in the incoming-call dialog turns the call down: it leaves the list, its queue
     ' row is REJECTED and the agent's calls keep it; a dialog closed without a choice books the
     ' next call as abandoned (REJECTED by the agent) the same way. With another call waiting,
     ' Reject turns down the call the dialog shows and the other stays listed.
@@ -304,7 +304,7 @@ Public Class TelephonyTests
         End Using
     End Sub
 
-    ' M6: a caller who gives up while the call rings leaves the list; the queue row is closed
+    ' A caller who gives up while the call rings leaves the list; the queue row is closed
     ' DISCONNECTED and the call is kept as a missed call of the agent.
     <Fact>
     Public Sub CallerWhoGivesUpIsLoggedAsMissed()
@@ -323,7 +323,7 @@ Public Class TelephonyTests
         End Using
     End Sub
 
-    ' M6: a caller who gives up before the popup opens gets none; the next call pops up again.
+    ' A caller who gives up before the popup opens gets none; the next call pops up again.
     <Fact>
     Public Sub NoPopupOpensForACallerWhoHasGivenUp()
         Using frm As frmCMS = CreateOnlineForm()
@@ -337,7 +337,7 @@ Public Class TelephonyTests
         End Using
     End Sub
 
-    ' M6: after a popup closed for a caller who gave up while it was open, the next caller who
+    ' After a popup closed for a caller who gave up while it was open, the next caller who
     ' gives up is still kept as a missed call of the agent.
     <Fact>
     Public Sub NextCallerWhoGivesUpIsKeptAfterAPopupForAGoneCall()
@@ -354,7 +354,7 @@ Public Class TelephonyTests
         End Using
     End Sub
 
-    ' M7: a call that comes in while the agent is on a call overflows: with a forward-on-busy
+    ' A call that comes in while the agent is on a call overflows: with a forward-on-busy
     ' extension (the host's fwdbsy) it is taken on the free line and handed to that extension;
     ' without one it is turned down, booked REJECTED BUSY and kept as a call the agent missed.
     ' Either way it is not listed and no popup opens for it.
@@ -384,7 +384,7 @@ Public Class TelephonyTests
         End Using
     End Sub
 
-    ' M7: while a predictive campaign runs, an incoming call is answered at once on a free line.
+    ' While a predictive campaign runs, an incoming call is answered at once on a free line.
     <Fact>
     Public Sub PredictiveCampaignAnswersTheIncomingCall()
         Using frm As frmCMS = CreateOnlineForm()
@@ -399,7 +399,7 @@ Public Class TelephonyTests
         End Using
     End Sub
 
-    ' M7: with the answering machine on, a call is answered at once and greeted; when the greeting
+    ' With the answering machine on, a call is answered at once and greeted; when the greeting
     ' ends the call is held and the caller's message is recorded into the messages folder, named
     ' after the caller and the number.
     <Fact>
@@ -426,7 +426,7 @@ Public Class TelephonyTests
         Assert.True(File.Exists(strMessage), strMessage)
     End Sub
 
-    ' M8: Hang up ends the call on the selected line, the station shows it and Dial is offered
+    ' Hang up ends the call on the selected line, the station shows it and Dial is offered
     ' again.
     <Fact>
     Public Sub HangUpEndsTheCall()
@@ -440,7 +440,7 @@ Public Class TelephonyTests
         End Using
     End Sub
 
-    ' M9: Hold puts the call on hold and the button offers UnHold; UnHold takes it back.
+    ' Hold puts the call on hold and the button offers UnHold; UnHold takes it back.
     <Fact>
     Public Sub HoldAndUnholdTheCall()
         Using frm As frmCMS = CreateOnlineForm()
@@ -454,7 +454,7 @@ Public Class TelephonyTests
         End Using
     End Sub
 
-    ' M10: a caller on hold is handed to the extension dialed on the second line, with an urgent
+    ' A caller on hold is handed to the extension dialed on the second line, with an urgent
     ' note for the agent there (the station at that extension).
     <Fact>
     Public Sub TransferLeavesAnUrgentNoteForTheAgentCalled()
@@ -479,7 +479,7 @@ Public Class TelephonyTests
         End Using
     End Sub
 
-    ' M10: when the agent the note was left for takes the call, the note shows.
+    ' When the agent the note was left for takes the call, the note shows.
     <Fact>
     Public Sub UrgentNoteShowsWhenTheTransferredCallIsTaken()
         Sql("DELETE FROM dtLmTrNt70117 WHERE ph = '8095550109'")
@@ -492,7 +492,7 @@ Public Class TelephonyTests
         End Using
     End Sub
 
-    ' M11: Three-way dials the number typed on a free line and joins it to the call up, both live;
+    ' Three-way dials the number typed on a free line and joins it to the call up, both live;
     ' the added call is recorded as every call is.
     <Fact>
     Public Sub ThreeWayAddsACallerWithBothCallsLive()
@@ -512,7 +512,7 @@ Public Class TelephonyTests
         End Using
     End Sub
 
-    ' M12: every call is recorded: a dialed call and an answered one each leave a wave file of
+    ' Every call is recorded: a dialed call and an answered one each leave a wave file of
     ' their length and a row in the agent's recorded calls.
     <Fact>
     Public Sub EveryCallIsRecorded()
@@ -534,7 +534,7 @@ Public Class TelephonyTests
         Next
     End Sub
 
-    ' M2: an account stored with a proxy and no domain goes on line, with its proxy as the domain.
+    ' An account stored with a proxy and no domain goes on line, with its proxy as the domain.
     <Fact>
     Public Sub AccountWithoutADomainGoesOnLineWithItsProxy()
         CreateForm().Dispose()
@@ -552,7 +552,7 @@ Public Class TelephonyTests
         End Using
     End Sub
 
-    ' M6: a call offered a second time before it stops ringing, whose caller then gives up, is
+    ' A call offered a second time before it stops ringing, whose caller then gives up, is
     ' still kept as a missed call with the caller's number.
     <Fact>
     Public Sub CallOfferedAgainThenGivenUpIsMissedWithItsNumber()

@@ -1,4 +1,4 @@
--- lannero telephony gaps (L4, L10): the answers of the campaign script's questions, and the campaign columns
+-- lannero telephony: the answers of the campaign script's questions, and the campaign columns
 -- SetCampaingFields (frmLanneRo.CampaignSettingsLoad.vb) reads before the profile, the script flags and the disposition flag.
 
 SET sql_mode = 'NO_ENGINE_SUBSTITUTION';

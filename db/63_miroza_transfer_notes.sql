@@ -1,5 +1,5 @@
--- miroZa gaps: the host and agent of the station at an extension, for the urgent note of a transfer
--- (FindExtensionHostNameAgentID, Modgrl.CustomerAndSalesmanLookups.vb; the two-argument spGet70101HstNmFromAgntExt serves FindExtensionHostName).
+-- miroZa: the host and agent of the station at an extension, for the urgent note of a transfer
+-- (FindExtensionHostNameAgentID, Modgrl.ExtensionHostAndOrderLookup.vb; the two-argument spGet70101HstNmFromAgntExt serves FindExtensionHostName).
 
 SET sql_mode = 'NO_ENGINE_SUBSTITUTION';
 
