@@ -42,7 +42,7 @@ Partial Module ModuloControl
                         ' trimmed Tag, so the name part starts at character 11. Example:
                         ' "DASK000000ORDERS@TOTAL" has 22 characters, and Mid(..., 11) gives
                         ' "ORDERS@TOTAL".
-                        lvStrTmp = Microsoft.VisualBasic.Mid(Microsoft.VisualBasic.Trim(CType(CType(scdControlSelected.Tag, String), String)), 11)
+                        lvStrTmp = Microsoft.VisualBasic.Mid(Microsoft.VisualBasic.Trim(CType(scdControlSelected.Tag, String)), 11)
 
                         ' Characters before the first "@" build the table name. At that "@", the
                         ' rest of the text, "@" included, becomes the column, and any later "@"
@@ -130,7 +130,7 @@ Partial Module ModuloControl
                             GoTo ExitSetDataControlsKeyCtrlDetail
                         End If
 
-                        lvStrTmp = Microsoft.VisualBasic.Mid(Microsoft.VisualBasic.Trim(CType(CType(scdControlSelected.Tag, String), String)), 11)
+                        lvStrTmp = Microsoft.VisualBasic.Mid(Microsoft.VisualBasic.Trim(CType(scdControlSelected.Tag, String)), 11)
 
                         For Each lvChar As Char In lvStrTmp
                             If CStr(lvChar) = "@" Then
