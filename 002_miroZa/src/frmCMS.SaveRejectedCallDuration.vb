@@ -214,7 +214,7 @@ Partial Public Class frmCMS
                         paramPhone.Value = m_vStrIncomingCallAgentCallId(srcdLineNo)
 
                         paramPhone = sqlCommandPhone.Parameters.Add("@idCstNm", OdbcType.Numeric)
-                        paramPhone.Value = m_vlngIDCustomerCallOrderName
+                        paramPhone.Value = lngIDCustomerCallOrderName
 
                         paramPhone = sqlCommandPhone.Parameters.Add("@idSttn", OdbcType.Numeric)
                         paramPhone.Value = m_vlngStationUniqueID

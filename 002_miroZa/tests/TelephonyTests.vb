@@ -304,6 +304,22 @@ Public Class TelephonyTests
         End Using
     End Sub
 
+    ' A rejected call is kept with the code of the caller's name record on screen.
+    <Fact>
+    Public Sub RejectedCallKeepsTheCallersNameRecord()
+        Sql("DELETE FROM dtCtMstr10119 WHERE ph = '8095550120'")
+        Sql("INSERT INTO dtCtMstr10119 (ph, nm, codeID) VALUES ('8095550120', 'Rita Gomez', 4321)")
+        Using frm As frmCMS = CreateOnlineForm()
+            RingQueueCall(frm, "cms-call-20", "8095550120")
+            RaiseTick(frm.TimerIncomingCall)
+            frm.txtPhoneClient.Text = "8095550120"
+            frm.txtClientName.Text = "Rita Gomez"
+            Application.OpenForms.OfType(Of dlgIncomingCall)().Single().btnReject.PerformClick()
+            RaiseTick(frm.TimerIncomingCall)
+            Assert.Equal(4321L, CLng(RecordedCalls("cms-call-20").Rows(0)("idCstNm")))
+        End Using
+    End Sub
+
     ' A caller who gives up while the call rings leaves the list; the queue row is closed
     ' DISCONNECTED and the call is kept as a missed call of the agent.
     <Fact>
