@@ -261,8 +261,8 @@ Partial Public Class frmCMS
             lvintSectionNo = 45
             If varRestartDialerByTimer = True Then
                 ' The hour test is also a text comparison, so varHourTimeToRestartDialer must hold
-                ' a two-digit 12-hour value such as "07" for it to order correctly.
-                If Now.ToString("hh") >= varHourTimeToRestartDialer Then
+                ' a two-digit 24-hour value such as "07" for it to order correctly.
+                If Now.ToString("HH") >= varHourTimeToRestartDialer Then
                     ' validates if restart dialer time arrived
 
                     EvviTixVariables.varTimeCountForLogoffTimer = 0

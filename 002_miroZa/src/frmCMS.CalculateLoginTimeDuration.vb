@@ -1132,8 +1132,8 @@ goterminar:
                 ' tmIni and tmFin carry only the time of day.
                 varOdbcProv2Lgm.Parameters.AddWithValue("@dt", ConnModule.FormatDateInUse(Now))
                 varOdbcProv2Lgm.Parameters.AddWithValue("@tm", FormatDateTime(Now, DateFormat.GeneralDate))
-                varOdbcProv2Lgm.Parameters.AddWithValue("@tmini", varLoginDialerStartTime.ToString("hh:mm:ss"))
-                varOdbcProv2Lgm.Parameters.AddWithValue("@tmfin", varLoginDialerEndTime.ToString("hh:mm:ss"))
+                varOdbcProv2Lgm.Parameters.AddWithValue("@tmini", varLoginDialerStartTime.ToString("HH:mm:ss"))
+                varOdbcProv2Lgm.Parameters.AddWithValue("@tmfin", varLoginDialerEndTime.ToString("HH:mm:ss"))
                 varOdbcProv2Lgm.Parameters.AddWithValue("@tmDur", vTiempoHorasNormales)
                 varOdbcProv2Lgm.Parameters.AddWithValue("@hh", Strings.Left(vTiempoHorasNormales, 2))
                 varOdbcProv2Lgm.Parameters.AddWithValue("@mm", Mid(vTiempoHorasNormales, 4, 2))

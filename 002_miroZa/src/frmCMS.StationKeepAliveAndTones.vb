@@ -299,7 +299,7 @@ Partial Public Class frmCMS
                 sqlCmdEnPof0022.Parameters("@slsmId").Value = varSalesmanId.Trim()
                 ' Four-digit year, month and day with no separators.
                 sqlCmdEnPof0022.Parameters("@dt").Value = Now.ToString("yyyyMMdd")
-                sqlCmdEnPof0022.Parameters("@tM").Value = Now.ToString("hh:mm:ss")
+                sqlCmdEnPof0022.Parameters("@tM").Value = Now.ToString("HH:mm:ss")
                 sqlCmdEnPof0022.Parameters("@IpAddr").Value = vstrLocalIpAddressHostName.Trim()
                 sqlCmdEnPof0022.Parameters("@MnPort").Value = m_gintInitListenerPort.ToString().Trim()
                 sqlCmdEnPof0022.Parameters("@MnIpAddr").Value = m_gintInitListenerPort.ToString().Trim()
@@ -393,7 +393,7 @@ Partial Public Class frmCMS
                 comand.Parameters.AddWithValue("@slsmn", Trim(sshAgentName))
                 ' This path stores the date as month/day/year with slashes, unlike the ODBC path.
                 comand.Parameters.AddWithValue("@dt", Now.ToString("MM/dd/yyyy"))
-                comand.Parameters.AddWithValue("@tM", Now.ToString("hh:mm:ss"))
+                comand.Parameters.AddWithValue("@tM", Now.ToString("HH:mm:ss"))
                 comand.Parameters.AddWithValue("@IpAddr", Trim(vstrLocalIpAddressHostName))
                 comand.Parameters.AddWithValue("@MnPort", m_gintInitListenerPort.ToString().Trim())
                 comand.Parameters.AddWithValue("@MnIpAddr", m_gintInitListenerPort.ToString().Trim())
