@@ -2659,7 +2659,7 @@ Partial Class frmContacts
         Me.TextBox5.Name = "TextBox5"
         Me.TextBox5.Size = New System.Drawing.Size(93, 20)
         Me.TextBox5.TabIndex = 57
-        Me.TextBox5.Tag = "DNSNSNSXX.dtctMstr10101@UsrdfndFldMto1"
+        Me.TextBox5.Tag = "DNNNSNSXX.dtctMstr10101@UsrdfndFldMto1"
         '
         'TextBox4
         '

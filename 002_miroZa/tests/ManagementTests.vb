@@ -664,6 +664,26 @@ Public Class ManagementTests
         End Using
     End Sub
 
+    ' The first user-defined amount typed on the contact is the one saved; the last amount beside it is shown only.
+    <Fact>
+    Public Sub FirstUserDefinedAmountIsSavedWithTheContact()
+        Sql("DELETE FROM dtCtMstr10101 WHERE ph = '5550161'")
+        Sql("INSERT INTO dtCtMstr10101 (ph, nm, UsrdfndFldMto1, Crtetm) VALUES ('5550161', 'Uma Amount', 40, NOW())")
+        Using frm As frmCMS = CreateForm()
+            frm.txtPhoneClient.Text = "5550161"
+            Raise(frm.ContactManagementToolStripMenuItem)
+            Using frmContact As frmContacts = Application.OpenForms.OfType(Of frmContacts).Single()
+                Application.DoEvents()
+                Assert.Equal(40, CDbl(frmContact.TextBox5.Text))
+                frmContact.tstbEdit.PerformClick()
+                frmContact.TextBox5.Text = "99"
+                frmContact.txtUserDefined7.Text = "12.5"
+                frmContact.tstbSave.PerformClick()
+                Assert.Equal(12.5, CDbl(Rows("SELECT UsrdfndFldMto1 FROM dtCtMstr10101 WHERE ph = '5550161'").Rows(0)(0)))
+            End Using
+        End Using
+    End Sub
+
     ' The urgent note received with a transferred call is removed once the agent closes it; a note the agent opens
     ' to send with a call is not.
     <Fact>
