@@ -324,16 +324,17 @@ Partial Public Class frmLanneRo
                             LineNo = cboLineSel.SelectedIndex
 
                             ' Blind transfer of the selected line to "sip:" plus the converted
-                            ' number, "@" and the proxy.
+                            ' number, "@" and the proxy. When it fails the call stays on its line
+                            ' and transfer mode stays armed.
                             If vsuao.TransferCall(LineNo, fullDialString) = False Then
                                 'Error
                                 ErrorMessages()
+                                Exit Sub
                             End If
                             Thread.Sleep(225)
 
                             LineNo = cboLineSel.SelectedIndex 'Find the Avalaible line to work with
-                            ' The selected line is disconnected and counted as closed even when
-                            ' TransferCall returned False.
+                            ' The transferred line is disconnected and counted as closed.
                             If vsuao.Disconnect(LineNo) = False Then
                                 'Error
                                 ErrorMessages()

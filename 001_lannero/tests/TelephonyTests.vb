@@ -301,6 +301,26 @@ Public Class TelephonyTests
         End Using
     End Sub
 
+    ' A transfer that fails (the line chosen holds no call) keeps the call and its line icon and
+    ' leaves transfer mode on, so the call is handed over once its line is chosen.
+    <Fact>
+    Public Sub FailedTransferKeepsTheCallAndTransferMode()
+        Using frm As frmLanneRo = CreateOnlineForm()
+            Dial(frm, "55501")
+            RaiseClick(frm.BnTransferDial)
+            frm.cboLineSel.SelectedIndex = 1
+            frm.cmbNumberToDial.Text = "200"
+            PressEnterInNumberToDial(frm)
+            Assert.True(frm.vsuao.IsLineBusy(0))
+            Assert.True(VisibleSet(frm.pictImgLine1))
+            Assert.Equal("Transfer to", frm.lblScrDisplay.Text)
+
+            frm.cboLineSel.SelectedIndex = 0
+            PressEnterInNumberToDial(frm)
+            Assert.False(frm.vsuao.IsLineBusy(0))
+        End Using
+    End Sub
+
     ' The second leg of a transfer (dialed with the first call on hold) and of a three-way call
     ' shows its line icon and is recorded with its number.
     <Fact>
