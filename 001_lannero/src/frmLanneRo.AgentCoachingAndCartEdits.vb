@@ -164,7 +164,8 @@ EndCmdCheckifAgenthasCoaching:
     End Sub
     ''' <summary>
     ''' Transfers the call on the selected line to the given extension, then disconnects that line
-    ''' and clears transfer state. A blank extension, or a line that is not busy, does nothing.
+    ''' and clears transfer state. A blank extension, or a line that is not busy, does nothing; a
+    ''' transfer that fails leaves the call on its line.
     ''' </summary>
     Public Sub TransferCallCutCoaching(pTransferExt As String)
         If pTransferExt.Trim <> "" Then
@@ -181,6 +182,7 @@ EndCmdCheckifAgenthasCoaching:
                 Result = vsuao.TransferCall(varLngLine, strVoIpPhoneNumber)
                 If Result = False Then
                     ErrorMessages()
+                    Exit Sub
                 End If
                 Thread.Sleep(225)
                 varLngLine = cboLineSel.SelectedIndex

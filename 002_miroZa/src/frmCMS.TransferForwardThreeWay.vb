@@ -197,7 +197,7 @@ Partial Public Class frmCMS
                 ElseIf vLine3LineStatusResult = 1 Then 'Transfer only to the call on Hold
                     ' This is a single call not on hold, so it is a blind transfer of the selected
                     ' line. The SIP transfer is sent first, and the local leg is disconnected 225
-                    ' ms later.
+                    ' ms later. When it fails the call stays on its line and transfer mode stays on.
                     If m_gboolIsLine2OnHold = False Then ' Dial new number 
                         If cmbNumberToDial.Text.Trim <> "" Then
                             strNumberToDialConf = vfullDialString(cmbNumberToDial.Text.Trim)
@@ -210,6 +210,7 @@ Partial Public Class frmCMS
                             Result = vsuao.TransferCall(LineNo, strNumberToDialConf)
                             If Result = False Then
                                 ErrorMessages()
+                                Exit Sub
                             End If
                             System.Threading.Thread.Sleep(225)
                             LineNo = cboLineSel.SelectedIndex

@@ -495,6 +495,25 @@ Public Class TelephonyTests
         End Using
     End Sub
 
+    ' A blind transfer that fails (the line chosen holds no call) keeps the call and leaves
+    ' transfer mode on, so the call is handed over once its line is chosen.
+    <Fact>
+    Public Sub FailedTransferKeepsTheCallAndTransferMode()
+        Using frm As frmCMS = CreateOnlineForm()
+            Dial(frm, "55501")
+            Click(frm, "BnTransferDial")
+            frm.cboLineSel.SelectedIndex = 1
+            frm.cmbNumberToDial.Text = "200"
+            PressEnterInNumberToDial(frm)
+            Assert.True(frm.vsuao.IsLineBusy(0))
+            Assert.Equal("Transfer to", frm.lblScrDisplay.Text)
+
+            frm.cboLineSel.SelectedIndex = 0
+            PressEnterInNumberToDial(frm)
+            Assert.False(frm.vsuao.IsLineBusy(0))
+        End Using
+    End Sub
+
     ' When the agent the note was left for takes the call, the note shows.
     <Fact>
     Public Sub UrgentNoteShowsWhenTheTransferredCallIsTaken()
