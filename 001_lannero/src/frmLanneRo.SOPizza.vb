@@ -391,7 +391,6 @@ Partial Public Class frmLanneRo
                         sqlCmmv.ExecuteReader()
                         intError = 41
                         sqlConncnConEvviTixOnline.Close()
-                        SaveOrderPizzaHeader = True
                     Catch ex As Exception
                         MsgBox("Error 706004, " + Err.Description + ". Please contact your system manager.")
                         sqlConncnConEvviTixOnline.Close()

@@ -565,7 +565,7 @@ Partial Public Class frmLanneRo
                     ' Without an id, the address is updated by phone and store. With an id, it is
                     ' updated by the id alone.
                     If strFindIdAddress.Trim = "" Then
-                        strSQLcommand = "{call SpUpdatespContactOrderdtCtAddr10105Nv2 (?,?,?,?,?,?,?,?,?,?,?,?,?)}"
+                        strSQLcommand = "{call SpUpdatespContactOrderdtCtAddr10105Nv2 (?,?,?,?,?,?,?,?,?,?,?,?)}"
                     Else
                         strSQLcommand = "{call SpUpdatespContactOrderdtCtAddr101052Nv2 (?,?,?,?,?,?,?,?,?,?)}"
                     End If

@@ -48,6 +48,18 @@ Public Class OrderSaveTests
     End Sub
 
     ''' <summary>
+    ''' What Load sets up when orders are placed on the cloud database too ([GeneralSettings]
+    ''' EnabledPlaceOrderCloudDB and EnabledPlaceOrderServerOnline), its DSN here the test database.
+    ''' With pOn False, orders go to the local database alone again.
+    ''' </summary>
+    Private Shared Sub UseCloudOrdering(ByVal frm As frmLanneRo, ByVal pOn As Boolean)
+        ModuloConexion.StartConEvviTixOnlineMSA(m_gvSTRWorkingDatabase_SQLServer_DSNname, m_gvSTRWorkingDatabase_SQLServer_DSNuid, m_gvSTRWorkingDatabase_SQLServer_DSNpwd)
+        For Each vstrField As String In {"vgboolConnectionPlaceOrderOnlineEnabled", "vgboolConnectionPlaceOrderServerOnline"}
+            GetType(frmLanneRo).GetField(vstrField, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).SetValue(frm, pOn)
+        Next
+    End Sub
+
+    ''' <summary>
     ''' A web member calls: email, member id and address.
     ''' </summary>
     Private Shared Sub WebMemberCalls(ByVal frm As frmLanneRo)
@@ -696,6 +708,49 @@ Public Class OrderSaveTests
             End Try
             Assert.Equal(2, bx.Texts.Where(Function(s) s.StartsWith("Payment Proccess Initialized.")).Count)
             Assert.Equal("DRAFT", OrderOf("8095550120").Rows(0)("sttus").ToString)
+        End Using
+    End Sub
+
+    ' With orders placed on the cloud database too, an order header that the local database does
+    ' not take (it cannot be reached) is reported as not saved and stays on the screen, although
+    ' the cloud copy was written.
+    <Fact>
+    Public Sub AnOrderTheLocalDatabaseDoesNotTakeIsNotSavedThoughTheCloudCopyIs()
+        Using bx As New AnsweredBoxes, frm As frmLanneRo = OrderScreen()
+            UseCloudOrdering(frm, True)
+            Dim cnLocal As Odbc.OdbcConnection = ModuloConexion.sqlConncnConEvviTix7
+            ModuloConexion.sqlConncnConEvviTix7 = New Odbc.OdbcConnection("DSN=EvviTixUnreachable;uid=evvitix;pwd=evvitix;")
+            Try
+                TakeOrder(frm, "8095553301")
+                frm.tstbtnSend.PerformClick()
+            Finally
+                ModuloConexion.sqlConncnConEvviTix7 = cnLocal
+                UseCloudOrdering(frm, False)
+            End Try
+            Assert.Contains(bx.Texts, Function(s) s.Contains("could not be saved"))
+            Assert.Equal(1, frm.grdShoppingCar.Rows.Count)
+        End Using
+    End Sub
+
+    ' With orders placed on the cloud database too, the caller's address kept there without an
+    ' address id is updated by phone, store and street when the order is sent.
+    <Fact>
+    Public Sub SendingUpdatesTheCloudAddressThatHasNoAddressId()
+        Using bx As New AnsweredBoxes, frm As frmLanneRo = OrderScreen()
+            Rows("DELETE FROM dtCtAddr10105 WHERE ph = '8095553302'")
+            Rows("INSERT INTO dtCtAddr10105 (IdAddr, ph, rxcd, addr) VALUES ('', '8095553302', '001', '12 Main Street')")
+            UseCloudOrdering(frm, True)
+            Try
+                frm.cmbAddressClient.Text = "12 Main Street"
+                frm.cmbStoresId.SelectedIndex = 0
+                TakeOrder(frm, "8095553302")
+                frm.txtCustomerProfileInf58ZpCd.Text = "10101"
+                frm.tstbtnSend.PerformClick()
+            Finally
+                UseCloudOrdering(frm, False)
+            End Try
+            Assert.DoesNotContain(bx.Texts, Function(s) s.StartsWith("Error 9021235"))
+            Assert.Equal("10101", Rows("SELECT zpcd FROM dtCtAddr10105 WHERE ph = '8095553302'").Rows(0)(0).ToString)
         End Using
     End Sub
 
