@@ -4,8 +4,9 @@ Partial Public Class ClassDataControles
 
     ''' <summary>
     ''' Reads the item file at varstrFilePath and applies each line according to
-    ''' mvarTipoActualizacion, then deletes the file. Returns -1 when the file cannot be opened
-    ''' within 120 attempts; reaching End Function without a Return gives the Integer default 0.
+    ''' mvarTipoActualizacion, then deletes the file, unless an update or the mode 1 save failed.
+    ''' Returns -1 on such a failure or when the file cannot be opened within 120 attempts;
+    ''' reaching End Function without a Return gives the Integer default 0.
     ''' When mvarTipoActualizacion is 1, oblavoSqlConexion must be closed on entry.
     ''' </summary>
     Public Function ProcesaItemChange(ByVal varListView As ListView, ByVal varstrFileName As String, ByVal varstrFilePath As String, _
@@ -613,12 +614,13 @@ ByVal stbStatus As Windows.Forms.StatusBar, ByVal mvarTipoActualizacion As Integ
                 MsgBox("2. Error. Funcion (Update de la clase ClassDataControles)  Descripcion :" & Err.Description & " SQL ", MsgBoxStyle.OkOnly)
                 MessageBox.Show(ex.Message & " Errores ")
                 oblavoSqlConexion.Close()
+                blnVerificaItemChange = True
             End Try
         End If
 
         Threading.Thread.Sleep(500)
-        ' The file is deleted whether or not the save above succeeded, but it is kept when any
-        ' line or branch update failed, so those changes can be replayed from it afterwards. Kill
+        ' The file is deleted only when the save above succeeded and no line or branch update
+        ' failed; otherwise it is kept, so those changes can be replayed from it afterwards. Kill
         ' throws if the file is gone or locked, and that exception is not caught here.
         If Not blnVerificaItemChange Then
             Kill(varstrFilePath)

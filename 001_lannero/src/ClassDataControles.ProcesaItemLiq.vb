@@ -265,14 +265,15 @@ Partial Public Class ClassDataControles
                         dvrEncontrado.Table = dsdtgprdmstr44101.Tables(0)
                         Dim intRow As Integer
 
-                        ' A result of 0 counts as not found and leads to the insert branch. Any
-                        ' other value is used directly as an index into Rows.
+                        ' The result is the position in the view, now sorted on itm, and 0 also
+                        ' when nothing is found, so a 0 is checked with Find before it leads to the
+                        ' insert branch.
                         intRow = BuscarRowsDsExacto("itm", Trim(strcodItem), dvrEncontrado, dsdtgprdmstr44101.Tables(0))
 
-                        If intRow <> 0 Then
+                        If intRow <> 0 Or dvrEncontrado.Find(Trim(strcodItem)) = 0 Then
                             ' Assigning the values marks the row Modified, so the batch Update
                             ' below sends it as an UPDATE.
-                            With dsdtgprdmstr44101.Tables(0).Rows(intRow)
+                            With dvrEncontrado(intRow).Row
                                 .Item("DscLga") = strDscLga
                                 .Item("ItmCodAlt") = strItmCodAlt
                                 .Item("Familia") = strFamiliaP

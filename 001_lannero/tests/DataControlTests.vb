@@ -41,4 +41,47 @@ Public Class DataControlTests
         Assert.Equal("Peru", cmbCountry.Text)
     End Sub
 
+    ' The product and inventory tables that the item files fill, with the columns they write.
+    Private Function ItemTables(ByVal pTable As String) As DataSet
+        Dim ds As New DataSet
+        ds.Tables.Add(pTable)
+        For Each strColumn As String In ("itm,DscLga,dsccrta,Dsc,Localid,ItmCodAlt,Familia,Grupo,Clase,Ref,CstPrm,UltCst,CstFob,PrcLista,PrcMay,PrcMin,PrcCtd,UoM," &
+                                         "CantCaja,SupPrim,CodSup,NomSup,VpartNo,SencMercado,PsoEnv,TaxCod,ComCob,ComCob2,ComCob3,ComCob4,Marca,CodDeptoInv,NomDeptoInv,QtyOnh,QtyOnhTotal").Split(","c)
+            ds.Tables(0).Columns.Add(strColumn)
+        Next
+        Return ds
+    End Function
+
+    ' An item-change file whose changes could not be saved stays in its folder, to be applied again.
+    <Fact>
+    Public Sub ItemChangeFileIsKeptWhenItsSaveFails()
+        MessageBoxes.Watch()
+        Dim strFile As String = Path.GetTempFileName()
+        File.WriteAllText(strFile, "P01;Pizza grande" & vbCrLf)
+        Dim objDataControles As New ClassDataControles
+        Dim intResult As Integer = objDataControles.ProcesaItemChange(Nothing, "", strFile, ItemTables("dtgprdmstr44101"), ItemTables("dtgivtmstr44100"), New DataTable, New StatusBar, 1, New SqlClient.SqlConnection())
+        Dim blnKept As Boolean = File.Exists(strFile)
+        File.Delete(strFile)
+        Assert.True(blnKept)
+        Assert.Equal(-1, intResult)
+    End Sub
+
+    ' Each line of a price file changes the product of its own code, wherever it stands in the table.
+    <Fact>
+    Public Sub PriceFileLineChangesTheProductOfItsCode()
+        MessageBoxes.Watch()
+        Dim cnDefault As SqlClient.SqlConnection = ModuloConexion.sqlConnDefault
+        ModuloConexion.sqlConnDefault = New SqlClient.SqlConnection()
+        Dim strFile As String = Path.GetTempFileName()
+        File.WriteAllText(strFile, "A01;1;;;;;;;SUPA;;" & vbCrLf & "B02;1;;;;;;;SUPB;;" & vbCrLf)
+        Dim dsPrd As DataSet = ItemTables("dtgprdmstr44101")
+        dsPrd.Tables(0).Rows.Add("B02")
+        dsPrd.Tables(0).Rows.Add("A01")
+        Dim objDataControles As New ClassDataControles
+        objDataControles.ProcesaItemLiq(Nothing, "", strFile, dsPrd, New DataTable, New StatusBar, 1, New SqlClient.SqlConnection())
+        File.Delete(strFile)
+        ModuloConexion.sqlConnDefault = cnDefault
+        Assert.Equal({"B02 SUPB", "A01 SUPA"}, dsPrd.Tables(0).Rows.Cast(Of DataRow).Select(Function(r) r("itm").ToString & " " & r("SupPrim").ToString))
+    End Sub
+
 End Class
