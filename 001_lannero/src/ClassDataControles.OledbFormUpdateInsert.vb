@@ -102,6 +102,7 @@ Partial Public Class ClassDataControles
                 strSQLInsert = strSQLInsert.Trim() + ";"
             Else
                 vlsKeyField = fnAssignKeyTableRecursive(idtFormulario, idtKeyTabla)
+                StrAssignedControls(vlintKeyColumns) = vlsKeyField : vlintKeyColumns += 1
                 strSQLInsert += strSQLValues + " Where " + vlsKeyField + " = @" + vlsKeyField
             End If
         Catch ex As Exception
@@ -134,13 +135,13 @@ Partial Public Class ClassDataControles
                             Case "system.string"
                                 myCommand.Parameters.Add(New OleDb.OleDbParameter(strColumnName, vlDataType))
                                 myCommand.Parameters(strColumnName).Value = vlParameterValue
-                            ' True is sent as 1 and any other value as -1.
+                            ' True is sent as 1 and any other value as 0.
                             Case "system.boolean"
                                 ' Reviso si es el campo activo o borrado.
                                 If vlParameterValue = True Then
                                     vlActiveField = 1
                                 Else
-                                    vlActiveField = -1
+                                    vlActiveField = 0
                                 End If
                                 myCommand.Parameters.Add(New OleDb.OleDbParameter(strColumnName, vlDataType))
                                 myCommand.Parameters(strColumnName).Value = vlActiveField
@@ -165,6 +166,11 @@ Partial Public Class ClassDataControles
 
                 End Try
 
+            Next
+            ' The WHERE placeholders come after the SET ones, so each key's value from its control is
+            ' added last, in key order.
+            For vlintKey As Integer = 0 To vlintKeyColumns - 1
+                myCommand.Parameters.AddWithValue("@" + StrAssignedControls(vlintKey), fnAssignDataControlRecursive(idtFormulario, idtTabla, "@" + StrAssignedControls(vlintKey)))
             Next
 
             ' Commit follows only a successful execute. On any failure the rollback leaves the
@@ -382,6 +388,7 @@ Partial Public Class ClassDataControles
                 strSQLInsert = strSQLInsert.Trim() + ";"
             Else
                 vlKeyField = fnAssignKeyTableRecursive(idtFormulario, idtKeyTabla)
+                StrKeyColumnValue(vlintKeyColumns) = vlKeyField : vlintKeyColumns += 1
                 strSQLInsert += strSQLValues + " Where " + vlKeyField + " = @" + vlKeyField
             End If
         Catch ex As Exception
@@ -410,6 +417,10 @@ Partial Public Class ClassDataControles
                     MsgBox("Error 884009, Creating Oledb Parameters. " + Err.Description + ". Please contact your system manager.")
                 End Try
 
+            Next
+            ' The key values follow, in the order of the WHERE placeholders.
+            For vlintKey As Integer = 0 To vlintKeyColumns - 1
+                vlCommand.Parameters.AddWithValue("@" + StrKeyColumnValue(vlintKey), fnAssignDataControlRecursive(idtFormulario, idtTabla, "@" + StrKeyColumnValue(vlintKey)))
             Next
 
             idtSqlConexion.Open()
