@@ -1680,7 +1680,7 @@ Partial Public Class frmLanneRo
                                                         vintCaller = 112
 
                                                         If Not String.IsNullOrEmpty(sqlConsultOdbcEtDtl09.Item("answprc").ToString) _
-                                                        And sqlConsultOdbcEtDtl09.Item("answprc") = True Then
+                                                        AndAlso sqlConsultOdbcEtDtl09.Item("answprc") = True Then
                                                             row2.Cells(32).Value = "1"
                                                         Else
                                                             row2.Cells(32).Value = "0"
@@ -1688,7 +1688,7 @@ Partial Public Class frmLanneRo
 
                                                         vintCaller = 113
                                                         If Not String.IsNullOrEmpty(sqlConsultOdbcEtDtl09.Item("frcdansw").ToString) _
-                                                        And sqlConsultOdbcEtDtl09.Item("frcdansw") = True Then
+                                                        AndAlso sqlConsultOdbcEtDtl09.Item("frcdansw") = True Then
                                                             row2.Cells(33).Value = "1"
                                                         Else
                                                             row2.Cells(33).Value = "0"
@@ -1696,7 +1696,7 @@ Partial Public Class frmLanneRo
 
                                                         vintCaller = 114
                                                         If Not String.IsNullOrEmpty(sqlConsultOdbcEtDtl09.Item("cbitmid").ToString) _
-                                                        And sqlConsultOdbcEtDtl09.Item("cbitmid") = 1 Then
+                                                        AndAlso sqlConsultOdbcEtDtl09.Item("cbitmid") = 1 Then
                                                             row2.Cells(34).Value = "0"
 
                                                         Else
@@ -2012,7 +2012,7 @@ Partial Public Class frmLanneRo
                                                                     End If
 
                                                                     If Not String.IsNullOrEmpty(sqlConsultDtl0109POS.Item("answprc").ToString) _
-                                                                    And sqlConsultDtl0109POS.Item("answprc") = True Then
+                                                                    AndAlso sqlConsultDtl0109POS.Item("answprc") = True Then
                                                                         row30.Cells(32).Value = "1"
                                                                     Else
                                                                         ' Sub-modifier rows store "" rather than "0" for a
@@ -2021,7 +2021,7 @@ Partial Public Class frmLanneRo
                                                                     End If
 
                                                                     If Not String.IsNullOrEmpty(sqlConsultDtl0109POS.Item("rcdansw").ToString) _
-                                                                     And sqlConsultDtl0109POS.Item("rcdansw") = True Then
+                                                                     AndAlso sqlConsultDtl0109POS.Item("rcdansw") = True Then
                                                                         row30.Cells(33).Value = "1"
                                                                     Else
                                                                         row30.Cells(33).Value = ""
@@ -2588,22 +2588,22 @@ Partial Public Class frmLanneRo
                                     row0.Cells(31).Value = ""
                                 End If
 
-                                If Not String.IsNullOrEmpty(oleDbConsultOleDb.Item("answprc")) _
-                                And oleDbConsultOleDb.Item("answprc") = True Then
+                                If Not String.IsNullOrEmpty(oleDbConsultOleDb.Item("answprc").ToString) _
+                                AndAlso oleDbConsultOleDb.Item("answprc") = True Then
                                     row0.Cells(32).Value = "1"
                                 Else
                                     row0.Cells(32).Value = "0"
                                 End If
 
-                                If Not String.IsNullOrEmpty(oleDbConsultOleDb.Item("rcdansw")) _
-                                And oleDbConsultOleDb.Item("rcdansw") = True Then
+                                If Not String.IsNullOrEmpty(oleDbConsultOleDb.Item("rcdansw").ToString) _
+                                AndAlso oleDbConsultOleDb.Item("rcdansw") = True Then
                                     row0.Cells(33).Value = "1"
                                 Else
                                     row0.Cells(33).Value = "0"
                                 End If
 
-                                If Not String.IsNullOrEmpty(oleDbConsultOleDb.Item("cbitmid")) _
-                                And oleDbConsultOleDb.Item("cbitmid") = 1 Then
+                                If Not String.IsNullOrEmpty(oleDbConsultOleDb.Item("cbitmid").ToString) _
+                                AndAlso oleDbConsultOleDb.Item("cbitmid") = 1 Then
                                     row0.Cells(34).Value = "0"
                                 Else
                                     row0.Cells(34).Value = "0"
@@ -2862,21 +2862,21 @@ Partial Public Class frmLanneRo
                                             End If
 
                                             If Not String.IsNullOrEmpty(oleDbConsultDtl0109OleDb.Item("answprc").ToString) _
-                                                And oleDbConsultDtl0109OleDb.Item("answprc") = True Then
+                                                AndAlso oleDbConsultDtl0109OleDb.Item("answprc") = True Then
                                                 row1.Cells(32).Value = "1"
                                             Else
                                                 row1.Cells(32).Value = "0"
                                             End If
 
                                             If Not String.IsNullOrEmpty(oleDbConsultDtl0109OleDb.Item("rcdansw").ToString) _
-                                                And oleDbConsultDtl0109OleDb.Item("rcdansw") = True Then
+                                                AndAlso oleDbConsultDtl0109OleDb.Item("rcdansw") = True Then
                                                 row1.Cells(33).Value = "1"
                                             Else
                                                 row1.Cells(33).Value = "0"
                                             End If
 
                                             If Not String.IsNullOrEmpty(oleDbConsultDtl0109OleDb.Item("cbitmid").ToString) _
-                                            And oleDbConsultDtl0109OleDb.Item("cbitmid") = 1 Then
+                                            AndAlso oleDbConsultDtl0109OleDb.Item("cbitmid") = 1 Then
                                                 row1.Cells(34).Value = "0"
                                             Else
                                                 row1.Cells(34).Value = "0"
@@ -3118,14 +3118,14 @@ Partial Public Class frmLanneRo
                                                             End If
 
                                                             If Not String.IsNullOrEmpty(oleDbConsultDtl0117OleDb.Item("answprc").ToString) _
-                                                            And oleDbConsultDtl0117OleDb.Item("answprc") = True Then
+                                                            AndAlso oleDbConsultDtl0117OleDb.Item("answprc") = True Then
                                                                 row2.Cells(32).Value = "1"
                                                             Else
                                                                 row2.Cells(32).Value = ""
                                                             End If
 
                                                             If Not String.IsNullOrEmpty(oleDbConsultDtl0117OleDb.Item("rcdansw").ToString) _
-                                                            And oleDbConsultDtl0117OleDb.Item("rcdansw") = True Then
+                                                            AndAlso oleDbConsultDtl0117OleDb.Item("rcdansw") = True Then
                                                                 row2.Cells(33).Value = "1"
                                                             Else
                                                                 row2.Cells(33).Value = ""

@@ -292,6 +292,23 @@ Public Class OrderingTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub TheMeatOfAnOrderEditedAgainComesBackUnderItsPizzaWhenItsAnswerFlagsAreEmpty()
+        Using bx As New AnsweredBoxes, frm As frmLanneRo = NewOrder()
+            frm.txtPhoneClient.Text = "8095550130"
+            frm.txtClientName.Text = "Ana Perez"
+            PizzaWithPepperoni(frm)
+            frm.tstbtnSend.PerformClick()
+            Dim vstrOrderNo As String = Rows("SELECT IdOrd FROM dtSoRtOh20109 WHERE Ph = ?", "8095550130").Rows(0)(0).ToString
+            Sql("UPDATE dtSoRtMd20116 SET answprc = NULL, frcdansw = NULL, cbitmid = NULL WHERE SOPNUMBR = ?", vstrOrderNo)
+            RaiseClick(frm.cmdFilterCallsQV)
+            frm.dgrdMyOrders.CurrentCell = frm.dgrdMyOrders.Rows.Cast(Of DataGridViewRow).First(Function(r) Convert.ToString(r.Cells("IdOrd").Value) = vstrOrderNo).Cells("IdOrd")
+            RaiseClick(frm.btnEditOrder)
+            Assert.Equal({"Cheese Pizza", "Pepperoni"}, Lines(frm))
+            Assert.DoesNotContain(bx.Texts, Function(t) t.Contains("6050302"))
+        End Using
+    End Sub
+
 #End Region
 
 #Region "Forced questions and combos"
@@ -438,6 +455,20 @@ Public Class OrderingTests
             Assert.Equal("2", Cell(frm, 0, 0))
             Assert.Equal("20.00", frm.txtOrderGranSubTotal.Text)
             Assert.Empty(Told())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AnOfferOfTheCompanyAddedSinceTheStartIsShownByTheHour()
+        Using frm As frmLanneRo = NewOrder()
+            Sql("INSERT INTO dtRtLitm75101 (itmcd, ItmDs, ItmDsSH, KeyOpt, grp, sze, prc, CpnyID, shincld) VALUES ('O900', 'Wings offer', 'Wings offer', 'OFFERS', 'MAIN', '', 5, 1, 1)")
+            Try
+                frm.AddDisplayHourPromoScreenItems(True, 1)
+                Assert.Empty(Told())
+                Assert.Equal("O900", ModuloVariables.vstrNextOffersProductIDToShow(0))
+            Finally
+                Sql("DELETE FROM dtRtLitm75101 WHERE itmcd = 'O900'")
+            End Try
         End Using
     End Sub
 
