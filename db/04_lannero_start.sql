@@ -717,6 +717,17 @@ BEGIN
 END //
 
 -- lannero: ShowProductMenuOptionsOffers (frmLanneRo.ShowProductMenuOptionsOffers.vb)
+CREATE PROCEDURE spGetSQLTablesDetailFields2ParamShincldCntCpny(IN ptblName VARCHAR(30), IN ptblFieldSelect VARCHAR(254), IN ptblFieldWhere1 VARCHAR(80), IN ptblValueWhere1 VARCHAR(80), IN ptblFieldWhere2 VARCHAR(80), IN ptblValueWhere2 VARCHAR(80), IN pcpnyID INT)
+BEGIN
+    SET @q = CONCAT('SELECT ', REPLACE(ptblFieldSelect, '`', ''), ' FROM `', REPLACE(ptblName, '`', ''), '` WHERE `',
+                    REPLACE(ptblFieldWhere1, '`', ''), '` = ? AND `', REPLACE(ptblFieldWhere2, '`', ''), '` = ? AND shincld = 1 AND CpnyID = ?');
+    SET @v1 = ptblValueWhere1; SET @v2 = ptblValueWhere2; SET @c = pcpnyID;
+    PREPARE s FROM @q;
+    EXECUTE s USING @v1, @v2, @c;
+    DEALLOCATE PREPARE s;
+END //
+
+-- lannero: ShowProductMenuOptionsOffers (frmLanneRo.ShowProductMenuOptionsOffers.vb)
 CREATE PROCEDURE spGetSQLTablesDetailFields3ParamShIncldCnt(IN ptblName VARCHAR(30), IN ptblFieldSelect VARCHAR(254), IN ptblFieldWhere1 VARCHAR(80), IN ptblValueWhere1 VARCHAR(80), IN ptblFieldWhere2 VARCHAR(80), IN ptblValueWhere2 VARCHAR(80), IN ptblFieldWhere3 VARCHAR(80), IN ptblValueWhere3 VARCHAR(80))
 BEGIN
     SET @q = CONCAT('SELECT ', REPLACE(ptblFieldSelect, '`', ''), ' FROM `', REPLACE(ptblName, '`', ''), '` WHERE `',

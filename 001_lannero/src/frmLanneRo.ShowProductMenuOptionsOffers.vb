@@ -152,13 +152,13 @@ Partial Public Class frmLanneRo
 
                 ' Fallback used only when the cached table gave no row with a grp. The
                 ' three-parameter procedures are chosen only when a size is given and the
-                ' interface is 1. The two company branches pick the same procedure.
+                ' interface is 1.
                 If Not booFound Then
                     If pTypeMultiCpny = 1 Then
                         If Not (dlvGroupSizeCategory.Trim = "") And m_gvintPOSOnlineInterfaceInUse = 1 Then
                             strSQL = "{call spGetSQLTablesDetailFields3ParamShIncldCntCpny (?,?,?,?,?,?,?,?,?)}"
                         Else
-                            strSQL = "{call spGetSQLTablesDetailFields3ParamShIncldCntCpny (?,?,?,?,?,?,?,?,?)}"
+                            strSQL = "{call spGetSQLTablesDetailFields2ParamShincldCntCpny (?,?,?,?,?,?,?)}"
                         End If
                     Else
                         If Not (dlvGroupSizeCategory.Trim = "") And m_gvintPOSOnlineInterfaceInUse = 1 Then
