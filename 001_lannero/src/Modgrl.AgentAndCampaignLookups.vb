@@ -494,7 +494,7 @@ Partial Module Modgrl
             If cfeUseComma Then
                 lc_GetLineHeader = Split(cfeHeaderofText, ",")
             Else
-                lc_GetLineHeader = Split(cfeHeaderofText, ",")
+                lc_GetLineHeader = Split(cfeHeaderofText, ";")
             End If
             Dim lc_filereader As StreamReader = Nothing
             Try
@@ -516,7 +516,7 @@ Partial Module Modgrl
                         lc_GetLine = Split(lc_fileline, ";")
                     End If
                     ' Counts are compared by upper bound, so "a;b;c" passes against the header
-                    ' "x,y,z" (both give 2). An empty line splits to one empty element and fails
+                    ' "x;y;z" (both give 2). An empty line splits to one empty element and fails
                     ' unless the header has a single field.
                     If UBound(lc_GetLine, 1) <> UBound(lc_GetLineHeader, 1) Then
                         lc_fileError = True

@@ -38,6 +38,8 @@ Partial Module ModuloControl
 
             Case "COMBOBOX"
                Try
+                  ' The index is cleared before the text, since clearing it also empties the text.
+                  DirectCast(lcdControlSelected, Windows.Forms.ComboBox).SelectedIndex = -1
                   If Microsoft.VisualBasic.Left(lcdControlSelected.Tag, 1) = "D" Then
                      lcdControlSelected.Text = "0.00"
                   ElseIf Microsoft.VisualBasic.Left(lcdControlSelected.Tag, 1) = "I" Then
@@ -45,9 +47,6 @@ Partial Module ModuloControl
                   Else
                      lcdControlSelected.Text = ""
                   End If
-                  ' The index is cleared after the text, so no item stays selected even when the
-                  ' default text equals an item's text.
-                  DirectCast(lcdControlSelected, Windows.Forms.ComboBox).SelectedIndex = -1
 
                   Return True
                Catch ex As Exception

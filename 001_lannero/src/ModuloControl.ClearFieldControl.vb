@@ -162,7 +162,11 @@ Partial Module ModuloControl
                             If cfdNomTabla.ToUpper = cfdNombreTabla.ToUpper And cfdNomcampo.ToUpper = cfdNombreCampo.ToUpper Then
 
 
-                                ' The type code is applied to Text first, as for the text boxes.
+                                ' Clearing the selection also empties the text, so it is cleared
+                                ' before the type code is applied to Text, as for the text boxes.
+                                ' The cast fails, and the handler below reports it, if a type from
+                                ' another namespace that is also named ComboBox reaches this Case.
+                                CType(cfdControlSelected, ComboBox).SelectedIndex = -1
                                 If Microsoft.VisualBasic.Left(cfdControlSelected.Tag, 1).ToUpper = "D" Then
                                     cfdControlSelected.Text = "0.00"
                                 ElseIf Microsoft.VisualBasic.Left(cfdControlSelected.Tag, 1).ToUpper = "I" Then
@@ -170,12 +174,6 @@ Partial Module ModuloControl
                                 Else
                                     cfdControlSelected.Text = ""
                                 End If
-                                ' Writing Text to a ComboBox can select an item whose text
-                                ' matches, so the selection is cleared after the text is written.
-                                ' In the other order a matching item could stay selected. The cast
-                                ' fails, and the handler below reports it, if a type from another
-                                ' namespace that is also named ComboBox reaches this Case.
-                                CType(cfdControlSelected, ComboBox).SelectedIndex = -1
 
 
                                 cfdControlSelected.Refresh()

@@ -116,6 +116,9 @@ Partial Module ModuloControl
 
                             If (ctdNombreCampo.ToUpper = ctdNombreTabla.ToUpper()) Then
 
+                                ' SelectedIndex is set before Text, since clearing the selection
+                                ' also empties the text.
+                                CType(ctdControlSelected, ComboBox).SelectedIndex = -1
                                 If (Microsoft.VisualBasic.Left(ctdControlSelected.Tag, 1).ToUpper = "D") Then
                                     ctdControlSelected.Text = "0.00"
                                 Else
@@ -125,11 +128,6 @@ Partial Module ModuloControl
                                         ctdControlSelected.Text = ""
                                     End If
                                 End If
-
-                                ' SelectedIndex is set after Text so that the combo ends with no
-                                ' item selected. This holds even when the Text just written, such
-                                ' as "0", matches an item in the list.
-                                CType(ctdControlSelected, ComboBox).SelectedIndex = -1
 
                                 ctdControlSelected.Refresh()
                                 ClearControlsTableCtrlDetail = True

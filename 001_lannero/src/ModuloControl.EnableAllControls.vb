@@ -22,7 +22,7 @@ Module ModuloControl
             txtType = scdControlSelected.GetType.Name.ToUpperInvariant
 
             Select Case txtType
-                Case "TEXTBOX"
+                Case "TEXTBOX", "MASKEDTEXTBOX"
                     scdControlSelected.Enabled = scdBAccion
                 Case "COMBOBOX"
 
@@ -179,7 +179,7 @@ Module ModuloControl
                     tiposalvet = lcwControlSel.Controls(i).GetType.Name.ToUpperInvariant.Trim
                     Select Case tiposalvet
                         ' Only these types are handed to SetearControlesCtrlDetail. It has no case
-                        ' for MASKEDTEXTBOX or LABEL, so those keep their current state.
+                        ' for LABEL, so labels keep their current state.
                         Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "AXMASKEDBOX", "DATAGRID", "DATETIMEPICKER", "CHECKBOX", "RADIOBUTTON", "BUTTON", "LABEL"
                             Dim lcwResultSet As Object
                             lcwResultSet = SetearControlesCtrlDetail(lcwControlSel.Controls(i), BAccion)

@@ -27,7 +27,7 @@ Partial Module ModuloControl
                 Select Case wformulario.Controls.Item(wlcontrol).GetType().Name.ToUpperInvariant
                     ' Controls are handed over one at a time in Controls collection order, each at
                     ' most once per call.
-                    Case "TEXTBOX", "MASKEDTEXBOX", "COMBOBOX", "DATAGRID", "CHECKBOX", "DATETIMEPICKER", "RADIOBUTTON", "BUTTON", "AXMASKEDBOX"
+                    Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "DATAGRID", "CHECKBOX", "DATETIMEPICKER", "RADIOBUTTON", "BUTTON", "AXMASKEDBOX"
                         SetearControlesCtrlDetail(wformulario.Controls.Item(wlcontrol), BAccion)
                     ' An expander or expander list is entered. A nested expander or expander list
                     ' inside it is entered one more level, and an expander inside that list one
@@ -35,12 +35,12 @@ Partial Module ModuloControl
                     Case "XPANDERLIST", "XPANDER"
                         For l_i = 0 To wformulario.Controls.Item(wlcontrol).Controls.Count - 1
                             Select Case wformulario.Controls.Item(wlcontrol).Controls.Item(l_i).GetType().Name.ToUpperInvariant
-                                Case "TEXTBOX", "MASKEDTEXBOX", "COMBOBOX", "DATAGRID", "CHECKBOX", "DATETIMEPICKER", "RADIOBUTTON", "BUTTON", "AXMASKEDBOX"
+                                Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "DATAGRID", "CHECKBOX", "DATETIMEPICKER", "RADIOBUTTON", "BUTTON", "AXMASKEDBOX"
                                     SetearControlesCtrlDetail(wformulario.Controls.Item(wlcontrol).Controls.Item(l_i), BAccion)
                                 Case "XPANDER"
                                     For l_j = 0 To wformulario.Controls.Item(wlcontrol).Controls.Item(l_i).Controls.Count - 1
                                         Select Case wformulario.Controls.Item(wlcontrol).Controls.Item(l_i).Controls.Item(l_j).GetType().Name.ToUpperInvariant
-                                            Case "TEXTBOX", "MASKEDTEXBOX", "COMBOBOX", "DATAGRID", "CHECKBOX", "DATETIMEPICKER", "RADIOBUTTON", "BUTTON", "AXMASKEDBOX"
+                                            Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "DATAGRID", "CHECKBOX", "DATETIMEPICKER", "RADIOBUTTON", "BUTTON", "AXMASKEDBOX"
                                                 SetearControlesCtrlDetail(wformulario.Controls.Item(wlcontrol).Controls.Item(l_i).Controls.Item(l_j), BAccion)
                                         End Select
                                     Next
@@ -49,12 +49,12 @@ Partial Module ModuloControl
                                 Case "XPANDERLIST"
                                     For l_j = 0 To wformulario.Controls.Item(wlcontrol).Controls.Item(l_i).Controls.Count - 1
                                         Select Case wformulario.Controls.Item(wlcontrol).Controls.Item(l_i).Controls.Item(l_j).GetType().Name.ToUpperInvariant
-                                            Case "TEXTBOX", "MASKEDTEXBOX", "COMBOBOX", "DATAGRID", "CHECKBOX", "DATETIMEPICKER", "RADIOBUTTON", "BUTTON", "AXMASKEDBOX"
+                                            Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "DATAGRID", "CHECKBOX", "DATETIMEPICKER", "RADIOBUTTON", "BUTTON", "AXMASKEDBOX"
                                                 SetearControlesCtrlDetail(wformulario.Controls.Item(wlcontrol).Controls.Item(l_i).Controls.Item(l_j), BAccion)
                                             Case "XPANDER"
                                                 For l_k = 0 To wformulario.Controls.Item(wlcontrol).Controls.Item(l_i).Controls.Item(l_j).Controls.Count - 1
                                                     Select Case wformulario.Controls.Item(wlcontrol).Controls.Item(l_i).Controls.Item(l_j).Controls.Item(l_k).GetType().Name.ToUpperInvariant
-                                                        Case "TEXTBOX", "MASKEDTEXBOX", "COMBOBOX", "DATAGRID", "CHECKBOX", "DATETIMEPICKER", "RADIOBUTTON", "BUTTON", "AXMASKEDBOX"
+                                                        Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "DATAGRID", "CHECKBOX", "DATETIMEPICKER", "RADIOBUTTON", "BUTTON", "AXMASKEDBOX"
                                                             SetearControlesCtrlDetail(wformulario.Controls.Item(wlcontrol).Controls.Item(l_i).Controls.Item(l_j).Controls.Item(l_k), BAccion)
                                                     End Select
                                                 Next l_k
@@ -70,7 +70,7 @@ Partial Module ModuloControl
                                 Case "TABPAGE"
                                     For t_p = 0 To wformulario.Controls.Item(wlcontrol).Controls.Item(c_t).Controls.Count - 1
                                         Select Case wformulario.Controls.Item(wlcontrol).Controls.Item(c_t).Controls.Item(t_p).GetType().Name.ToUpperInvariant
-                                            Case "TEXTBOX", "MASKEDTEXBOX", "COMBOBOX", "DATAGRID", "CHECKBOX", "DATETIMEPICKER", "RADIOBUTTON", "BUTTON", "AXMASKEDBOX"
+                                            Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "DATAGRID", "CHECKBOX", "DATETIMEPICKER", "RADIOBUTTON", "BUTTON", "AXMASKEDBOX"
                                                 SetearControlesCtrlDetail(wformulario.Controls.Item(wlcontrol).Controls.Item(c_t).Controls.Item(t_p), BAccion)
                                             ' This is the deepest level under a top-level tab
                                             ' control. A Panel or TabControl inside a tab page is
@@ -78,7 +78,7 @@ Partial Module ModuloControl
                                             Case "GROUPBOX"
                                                 For c_gr = 0 To wformulario.Controls.Item(wlcontrol).Controls.Item(c_t).Controls.Item(t_p).Controls.Count - 1
                                                     Select Case wformulario.Controls.Item(wlcontrol).Controls.Item(c_t).Controls.Item(t_p).Controls.Item(c_gr).GetType().Name.ToUpperInvariant
-                                                        Case "TEXTBOX", "MASKEDTEXBOX", "COMBOBOX", "DATAGRID", "CHECKBOX", "DATETIMEPICKER", "RADIOBUTTON", "BUTTON", "AXMASKEDBOX"
+                                                        Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "DATAGRID", "CHECKBOX", "DATETIMEPICKER", "RADIOBUTTON", "BUTTON", "AXMASKEDBOX"
                                                             SetearControlesCtrlDetail(wformulario.Controls.Item(wlcontrol).Controls.Item(c_t).Controls.Item(t_p).Controls.Item(c_gr), BAccion)
                                                     End Select
                                                 Next c_gr
@@ -89,7 +89,7 @@ Partial Module ModuloControl
                     Case "GROUPBOX"
                         For g_rb = 0 To wformulario.Controls.Item(wlcontrol).Controls.Count - 1
                             Select Case wformulario.Controls.Item(wlcontrol).Controls.Item(g_rb).GetType().Name.ToUpperInvariant
-                                Case "TEXTBOX", "MASKEDTEXBOX", "COMBOBOX", "DATAGRID", "CHECKBOX", "DATETIMEPICKER", "RADIOBUTTON", "BUTTON", "AXMASKEDBOX"
+                                Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "DATAGRID", "CHECKBOX", "DATETIMEPICKER", "RADIOBUTTON", "BUTTON", "AXMASKEDBOX"
                                     SetearControlesCtrlDetail(wformulario.Controls.Item(wlcontrol).Controls.Item(g_rb), BAccion)
                                 ' Under a group box, a tab control's pages are entered, but only
                                 ' their direct inputs are handed over. Containers inside those
@@ -100,7 +100,7 @@ Partial Module ModuloControl
                                             Case "TABPAGE"
                                                 For t_p = 0 To wformulario.Controls.Item(wlcontrol).Controls.Item(g_rb).Controls.Item(c_t).Controls.Count - 1
                                                     Select Case wformulario.Controls.Item(wlcontrol).Controls.Item(g_rb).Controls.Item(c_t).Controls.Item(t_p).GetType().Name.ToUpperInvariant
-                                                        Case "TEXTBOX", "MASKEDTEXBOX", "COMBOBOX", "DATAGRID", "CHECKBOX", "DATETIMEPICKER", "RADIOBUTTON", "BUTTON", "AXMASKEDBOX"
+                                                        Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "DATAGRID", "CHECKBOX", "DATETIMEPICKER", "RADIOBUTTON", "BUTTON", "AXMASKEDBOX"
                                                             SetearControlesCtrlDetail(wformulario.Controls.Item(wlcontrol).Controls.Item(g_rb).Controls.Item(c_t).Controls.Item(t_p), BAccion)
                                                     End Select
                                                 Next t_p
@@ -111,14 +111,14 @@ Partial Module ModuloControl
                                 Case "PANEL"
                                     For g_pa = 0 To wformulario.Controls.Item(wlcontrol).Controls.Item(g_rb).Controls.Count - 1
                                         Select Case wformulario.Controls.Item(wlcontrol).Controls.Item(g_rb).Controls.Item(g_pa).GetType().Name.ToUpperInvariant
-                                            Case "TEXTBOX", "MASKEDTEXBOX", "COMBOBOX", "DATAGRID", "CHECKBOX", "DATETIMEPICKER", "RADIOBUTTON", "BUTTON", "AXMASKEDBOX"
+                                            Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "DATAGRID", "CHECKBOX", "DATETIMEPICKER", "RADIOBUTTON", "BUTTON", "AXMASKEDBOX"
                                                 SetearControlesCtrlDetail(wformulario.Controls.Item(wlcontrol).Controls.Item(g_rb).Controls.Item(g_pa), BAccion)
                                         End Select
                                     Next g_pa
                                 Case "GROUPBOX"
                                     For g_gr = 0 To wformulario.Controls.Item(wlcontrol).Controls.Item(g_rb).Controls.Count - 1
                                         Select Case wformulario.Controls.Item(wlcontrol).Controls.Item(g_rb).Controls.Item(g_gr).GetType().Name.ToUpperInvariant
-                                            Case "TEXTBOX", "MASKEDTEXBOX", "COMBOBOX", "DATAGRID", "CHECKBOX", "DATETIMEPICKER", "RADIOBUTTON", "BUTTON", "AXMASKEDBOX"
+                                            Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "DATAGRID", "CHECKBOX", "DATETIMEPICKER", "RADIOBUTTON", "BUTTON", "AXMASKEDBOX"
                                                 SetearControlesCtrlDetail(wformulario.Controls.Item(wlcontrol).Controls.Item(g_rb).Controls.Item(g_gr), BAccion)
                                         End Select
                                     Next g_gr
@@ -130,7 +130,7 @@ Partial Module ModuloControl
                     Case "PANEL"
                         For p_a = 0 To wformulario.Controls.Item(wlcontrol).Controls.Count - 1
                             Select Case wformulario.Controls.Item(wlcontrol).Controls.Item(p_a).GetType().Name.ToUpperInvariant
-                                Case "TEXTBOX", "MASKEDTEXBOX", "COMBOBOX", "DATAGRID", "CHECKBOX", "DATETIMEPICKER", "RADIOBUTTON", "BUTTON", "AXMASKEDBOX"
+                                Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "DATAGRID", "CHECKBOX", "DATETIMEPICKER", "RADIOBUTTON", "BUTTON", "AXMASKEDBOX"
                                     SetearControlesCtrlDetail(wformulario.Controls.Item(wlcontrol).Controls.Item(p_a), BAccion)
                                 Case "TABCONTROL"
                                     For c_t = 0 To wformulario.Controls.Item(wlcontrol).Controls.Item(p_a).Controls.Count - 1
@@ -138,7 +138,7 @@ Partial Module ModuloControl
                                             Case "TABPAGE"
                                                 For t_p = 0 To wformulario.Controls.Item(wlcontrol).Controls.Item(p_a).Controls.Item(c_t).Controls.Count - 1
                                                     Select Case wformulario.Controls.Item(wlcontrol).Controls.Item(p_a).Controls.Item(c_t).Controls.Item(t_p).GetType().Name.ToUpperInvariant
-                                                        Case "TEXTBOX", "MASKEDTEXBOX", "COMBOBOX", "DATAGRID", "CHECKBOX", "DATETIMEPICKER", "RADIOBUTTON", "BUTTON", "AXMASKEDBOX"
+                                                        Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "DATAGRID", "CHECKBOX", "DATETIMEPICKER", "RADIOBUTTON", "BUTTON", "AXMASKEDBOX"
                                                             SetearControlesCtrlDetail(wformulario.Controls.Item(wlcontrol).Controls.Item(p_a).Controls.Item(c_t).Controls.Item(t_p), BAccion)
                                                     End Select
                                                 Next t_p
@@ -147,14 +147,14 @@ Partial Module ModuloControl
                                 Case "PANEL"
                                     For t_p = 0 To wformulario.Controls.Item(wlcontrol).Controls.Item(p_a).Controls.Count - 1
                                         Select Case wformulario.Controls.Item(wlcontrol).Controls.Item(p_a).Controls.Item(t_p).GetType().Name.ToUpperInvariant
-                                            Case "TEXTBOX", "MASKEDTEXBOX", "COMBOBOX", "DATAGRID", "CHECKBOX", "DATETIMEPICKER", "RADIOBUTTON", "BUTTON", "AXMASKEDBOX"
+                                            Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "DATAGRID", "CHECKBOX", "DATETIMEPICKER", "RADIOBUTTON", "BUTTON", "AXMASKEDBOX"
                                                 SetearControlesCtrlDetail(wformulario.Controls.Item(wlcontrol).Controls.Item(p_a).Controls.Item(t_p), BAccion)
                                         End Select
                                     Next t_p
                                 Case "GROUPBOX"
                                     For g_rp = 0 To wformulario.Controls.Item(wlcontrol).Controls.Item(p_a).Controls.Count - 1
                                         Select Case wformulario.Controls.Item(wlcontrol).Controls.Item(p_a).Controls.Item(g_rp).GetType().Name.ToUpperInvariant
-                                            Case "TEXTBOX", "MASKEDTEXBOX", "COMBOBOX", "DATAGRID", "CHECKBOX", "DATETIMEPICKER", "RADIOBUTTON", "BUTTON", "AXMASKEDBOX"
+                                            Case "TEXTBOX", "MASKEDTEXTBOX", "COMBOBOX", "DATAGRID", "CHECKBOX", "DATETIMEPICKER", "RADIOBUTTON", "BUTTON", "AXMASKEDBOX"
                                                 SetearControlesCtrlDetail(wformulario.Controls.Item(wlcontrol).Controls.Item(p_a).Controls.Item(g_rp), BAccion)
                                         End Select
                                     Next g_rp

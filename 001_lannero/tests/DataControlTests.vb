@@ -5,6 +5,51 @@
 Public Class DataControlTests
 
     <Fact>
+    Public Sub SemicolonImportFileWithSemicolonHeaderIsWellFormed()
+        MessageBoxes.Watch()
+        Dim strFile As String = IO.Path.GetTempFileName()
+        IO.File.WriteAllLines(strFile, {"Ana;555-0101;Centro", "Luis;555-0102;Norte"})
+        Assert.False(CheckFileImportError(strFile, "Name;Phone;Zone", "Name;Phone;Zone", False))
+        IO.File.Delete(strFile)
+    End Sub
+
+    <Fact>
+    Public Sub MaskedTextBoxIsDisabledWithTheFormControls()
+        Dim frm As New Form
+        Dim pnl As New Panel
+        Dim mskPhone As New MaskedTextBox With {.Name = "mskPhone"}
+        Dim mskZip As New MaskedTextBox With {.Name = "mskZip"}
+        frm.Controls.Add(mskPhone)
+        pnl.Controls.Add(mskZip)
+        frm.Controls.Add(pnl)
+
+        SetearControles(False, frm)
+        Assert.False(mskPhone.Enabled)
+        Assert.False(mskZip.Enabled)
+        fnSetEnabledDisableControlsRecursive(frm, True)
+        Assert.True(mskZip.Enabled)
+    End Sub
+
+    ' A numeric combo keeps its zero once cleared, whichever clearing walks it.
+    <Fact>
+    Public Sub ClearedNumericComboShowsItsZero()
+        Dim frm As New Form
+        Dim cmbQty As New ComboBox With {.Name = "cmbQty", .Tag = "INSNSNSXX.dtctMstr10101@Qty"}
+        cmbQty.Items.AddRange({"1", "2"})
+        frm.Controls.Add(cmbQty)
+
+        cmbQty.SelectedIndex = 1
+        fnClearControlsRecursive(frm)
+        Assert.Equal("0", cmbQty.Text)
+        cmbQty.SelectedIndex = 1
+        fnClearControlsTableRecursive(frm, "dtctMstr10101")
+        Assert.Equal("0", cmbQty.Text)
+        cmbQty.SelectedIndex = 1
+        LimpiarControlesCampo(frm, "dtctMstr10101", "Qty")
+        Assert.Equal("0", cmbQty.Text)
+    End Sub
+
+    <Fact>
     Public Sub RequiredFieldLeftEmptyIsReportedFromInsideItsContainer()
         Dim frm As New Form
         Dim pnl As New Panel
