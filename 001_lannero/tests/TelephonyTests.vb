@@ -431,7 +431,8 @@ Public Class TelephonyTests
         End Using
     End Sub
 
-    ' The login time booked when a break starts on a holiday of this year is all extra time.
+    ' The login time booked when a break starts on a holiday of this year is all extra time (the
+    ' few seconds since the login).
     <Fact>
     Public Sub LoginTimeOnAHolidayOfThisYearIsExtraTime()
         Sql("DELETE FROM dtAgTmBk25120 WHERE slsmid = ?", AgentId)
@@ -441,7 +442,7 @@ Public Class TelephonyTests
         Using frm As frmLanneRo = CreateOnlineForm()
             frm.GoBreakToolStripMenuItem.PerformClick()
             RaiseClick(frm.btnStartBreak)
-            Assert.Equal("00:00:00", Rows("SELECT tmeDur FROM dtLmLgTm70125 WHERE hstnm = ?", HostName).Rows(0)(0).ToString)
+            Assert.Matches("^00:00:0\d$", Rows("SELECT tmeDur FROM dtLmLgTm70125 WHERE hstnm = ?", HostName).Rows(0)(0).ToString)
         End Using
     End Sub
 
