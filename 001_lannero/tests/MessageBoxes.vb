@@ -23,6 +23,8 @@ Public Module MessageBoxes
             For Each frm As Form In Application.OpenForms.Cast(Of Form).ToList()
                 If frm.GetType.Name = "MessageBoxForm" And frm.IsHandleCreated Then
                     frm.BeginInvoke(New MethodInvoker(Sub()
+                                                          ' A box seen by two ticks is kept once.
+                                                          If Not frm.Visible Then Return
                                                           SyncLock Shown
                                                               Shown.Add(String.Join(" ", frm.GetType.GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Where(Function(f) f.FieldType Is GetType(String)).Select(Function(f) CStr(f.GetValue(frm)))))
                                                           End SyncLock
