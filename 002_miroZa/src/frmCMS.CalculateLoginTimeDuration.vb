@@ -83,9 +83,9 @@ Partial Public Class frmCMS
             WriteLogFilesCallCenter("Searching hollydays")
             aa = 6
             vblnIsHollyday = FindHollyDaysDate(varCurrentDateDialerLogIn_YYYY, varCurrentDateDialerLogIn_mm, varCurrentDateDialerLogIn_dd, varCurrentDateDialerLogIn)
-            ' Last second of the day. A session that crosses midnight has its first part
-            ' measured up to this time.
-            varCurrentDateDialerLogInOnTime = "23:59:59"
+            ' Midnight at the end of the login day. A session that crosses midnight has its
+            ' first part measured up to this time.
+            varCurrentDateDialerLogInOnTime = CStr(varLoginDialerStartTime.Date.AddDays(1))
             varTmeHHMMBrk_BrkTmesStartCallStationMon = "00:01:01"
             aa = 2
 
@@ -112,12 +112,12 @@ Partial Public Class frmCMS
                 WriteLogFilesCallCenter("On Hollyday. Calculating elapsed time")
                 aa = 6
 
-                varstrCurrentDateDialerLogin = CStr(varLoginDialerStartTime)  ' Convierte la horas inicial del lgin
-                varstrCurrentDateDialerLogOut = CStr(varLoginDialerEndTime)  ' convierte la hora final del login
+                varstrCurrentDateDialerLogin = varLoginDialerStartTime.ToString("HH:mm:ss")  ' Convierte la horas inicial del lgin
+                varstrCurrentDateDialerLogOut = varLoginDialerEndTime.ToString("HH:mm:ss")  ' convierte la hora final del login
 
-                ' The first two characters of the text forms of start and end are compared as
-                ' text. When the start's are greater, the session is treated as crossing
-                ' midnight and is measured in two parts that are added together.
+                ' The hours of the 24-hour times of start and end are compared as text. When
+                ' the start's are greater, the session is treated as crossing midnight and is
+                ' measured in two parts that are added together.
                 If Strings.Left(varstrCurrentDateDialerLogin.Trim, 2) > Strings.Left(varstrCurrentDateDialerLogOut.Trim, 2) Then
                     aa = 7
                     vLngHrEx = 0
@@ -239,8 +239,8 @@ Partial Public Class frmCMS
                                             ' as 0 for a session that lies fully inside the
                                             ' shift.
                                             varDoubleSlsmnPrcsL1 = 0
-                                            varstrCurrentDateDialerLogin = CStr(varLoginDialerStartTime)  ' Convierte la horas inicial del lgin
-                                            varstrCurrentDateDialerLogOut = CStr(varLoginDialerEndTime)  ' convierte la hora final del login
+                                            varstrCurrentDateDialerLogin = varLoginDialerStartTime.ToString("HH:mm:ss")  ' Convierte la horas inicial del lgin
+                                            varstrCurrentDateDialerLogOut = varLoginDialerEndTime.ToString("HH:mm:ss")  ' convierte la hora final del login
 
                                             ' Same midnight split as in the holiday branch,
                                             ' priced here at the regular rate.
@@ -295,8 +295,8 @@ Partial Public Class frmCMS
                                                 End If
                                             End If
                                             varDoubleSlsmnPrcsAm = 0
-                                            varstrCurrentDateDialerLogin = CStr(varLoginDialerStartTime)  ' Convierte la horas inicial del lgin
-                                            varstrCurrentDateDialerLogOut = CStr(varLoginDialerEndTime)  ' convierte la hora final del login
+                                            varstrCurrentDateDialerLogin = varLoginDialerStartTime.ToString("HH:mm:ss")  ' Convierte la horas inicial del lgin
+                                            varstrCurrentDateDialerLogOut = varLoginDialerEndTime.ToString("HH:mm:ss")  ' convierte la hora final del login
 
                                             ' Same midnight split, priced at the extra rate.
                                             If Strings.Left(varstrCurrentDateDialerLogin.Trim, 2) > Strings.Left(varstrCurrentDateDialerLogOut.Trim, 2) Then
@@ -360,8 +360,8 @@ Partial Public Class frmCMS
 
                                         ' First part: from login up to the shift end, counted
                                         ' as regular time.
-                                        varstrCurrentDateDialerLogin = CStr(varLoginDialerStartTime)  ' Convierte la horas inicial del lgin
-                                        varstrCurrentDateDialerLogOut = CStr(varDateRgeForSchLge)  ' convierte la hora final del login
+                                        varstrCurrentDateDialerLogin = varLoginDialerStartTime.ToString("HH:mm:ss")  ' Convierte la horas inicial del lgin
+                                        varstrCurrentDateDialerLogOut = varDateRgeForSchLge.ToString("HH:mm:ss")  ' convierte la hora final del login
 
                                         If Strings.Left(varstrCurrentDateDialerLogin.Trim, 2) > Strings.Left(varstrCurrentDateDialerLogOut.Trim, 2) Then
                                             vLngHrEx = 0
@@ -394,8 +394,8 @@ Partial Public Class frmCMS
                                         ' Second part: from the shift end to logout, counted
                                         ' as extra time at hePrc. The midnight test runs again
                                         ' for this part on its own.
-                                        varstrCurrentDateDialerLogin = CStr(varDateRgeForSchLge)
-                                        varstrCurrentDateDialerLogOut = CStr(varLoginDialerEndTime)
+                                        varstrCurrentDateDialerLogin = varDateRgeForSchLge.ToString("HH:mm:ss")
+                                        varstrCurrentDateDialerLogOut = varLoginDialerEndTime.ToString("HH:mm:ss")
 
                                         If Strings.Left(varstrCurrentDateDialerLogin.Trim, 2) > Strings.Left(varstrCurrentDateDialerLogOut.Trim, 2) Then
                                             vLngHrEx = 0
@@ -454,8 +454,8 @@ Partial Public Class frmCMS
 
                                         ' The regular part is measured first here, from the
                                         ' shift start to logout.
-                                        varstrCurrentDateDialerLogin = CStr(varDateRgeForSchLge)  ' Convierte la horas inicial del lgin
-                                        varstrCurrentDateDialerLogOut = CStr(varLoginDialerEndTime)  ' convierte la hora final del login
+                                        varstrCurrentDateDialerLogin = varDateRgeForSchLge.ToString("HH:mm:ss")  ' Convierte la horas inicial del lgin
+                                        varstrCurrentDateDialerLogOut = varLoginDialerEndTime.ToString("HH:mm:ss")  ' convierte la hora final del login
 
                                         If Strings.Left(varstrCurrentDateDialerLogin.Trim, 2) > Strings.Left(varstrCurrentDateDialerLogOut.Trim, 2) Then
                                             vLngHrEx = 0
@@ -485,8 +485,8 @@ Partial Public Class frmCMS
 
                                         ' Extra part: from login up to the shift start, priced
                                         ' at hePrc.
-                                        varstrCurrentDateDialerLogin = CStr(varLoginDialerStartTime)
-                                        varstrCurrentDateDialerLogOut = CStr(varDateRgeForSchLge)
+                                        varstrCurrentDateDialerLogin = varLoginDialerStartTime.ToString("HH:mm:ss")
+                                        varstrCurrentDateDialerLogOut = varDateRgeForSchLge.ToString("HH:mm:ss")
 
                                         If Strings.Left(varstrCurrentDateDialerLogin.Trim, 2) > Strings.Left(varstrCurrentDateDialerLogOut.Trim, 2) Then
                                             vLngHrEx = 0
@@ -540,8 +540,8 @@ Partial Public Class frmCMS
                                         vHorasDelTiempo = ElapsedTimeMS(varLoginDialerStartTime, varLoginDialerEndTime)
                                         varDblAcumulateMTOAmountForSalesmanExtrTime = ElapsedTimeInSecondsAmount(varLoginDialerStartTime, varLoginDialerEndTime, varDoubleSlsmnPrcsL1)
 
-                                        varstrCurrentDateDialerLogin = CStr(varLoginDialerStartTime)  ' Convierte la horas inicial del lgin
-                                        varstrCurrentDateDialerLogOut = CStr(varLoginDialerEndTime)  ' convierte la hora final del login
+                                        varstrCurrentDateDialerLogin = varLoginDialerStartTime.ToString("HH:mm:ss")  ' Convierte la horas inicial del lgin
+                                        varstrCurrentDateDialerLogOut = varLoginDialerEndTime.ToString("HH:mm:ss")  ' convierte la hora final del login
 
                                         If Strings.Left(varstrCurrentDateDialerLogin.Trim, 2) > Strings.Left(varstrCurrentDateDialerLogOut.Trim, 2) Then
                                             vLngHrEx = 0
@@ -637,8 +637,8 @@ Partial Public Class frmCMS
                                         ' Clearing the extra rate stores hePrc as 0 for a
                                         ' session fully inside the shift.
                                         varDoubleSlsmnPrcsL1 = 0
-                                        varstrCurrentDateDialerLogin = CStr(varLoginDialerStartTime)  ' Convierte la horas inicial del lgin
-                                        varstrCurrentDateDialerLogOut = CStr(varLoginDialerEndTime)  ' convierte la hora final del login
+                                        varstrCurrentDateDialerLogin = varLoginDialerStartTime.ToString("HH:mm:ss")  ' Convierte la horas inicial del lgin
+                                        varstrCurrentDateDialerLogOut = varLoginDialerEndTime.ToString("HH:mm:ss")  ' convierte la hora final del login
 
                                         If Strings.Left(varstrCurrentDateDialerLogin.Trim, 2) > Strings.Left(varstrCurrentDateDialerLogOut.Trim, 2) Then
                                             vLngHrEx = 0
@@ -685,8 +685,8 @@ Partial Public Class frmCMS
                                             End If
                                         End If
                                         varDoubleSlsmnPrcsAm = 0
-                                        varstrCurrentDateDialerLogin = CStr(varLoginDialerStartTime)  ' Convierte la horas inicial del lgin
-                                        varstrCurrentDateDialerLogOut = CStr(varLoginDialerEndTime)  ' convierte la hora final del login
+                                        varstrCurrentDateDialerLogin = varLoginDialerStartTime.ToString("HH:mm:ss")  ' Convierte la horas inicial del lgin
+                                        varstrCurrentDateDialerLogOut = varLoginDialerEndTime.ToString("HH:mm:ss")  ' convierte la hora final del login
 
                                         If Strings.Left(varstrCurrentDateDialerLogin.Trim, 2) > Strings.Left(varstrCurrentDateDialerLogOut.Trim, 2) Then
                                             vLngHrEx = 0
@@ -742,8 +742,8 @@ Partial Public Class frmCMS
                                         End If
                                     End If
 
-                                    varstrCurrentDateDialerLogin = CStr(varLoginDialerStartTime)  ' Convierte la horas inicial del lgin
-                                    varstrCurrentDateDialerLogOut = CStr(varDateRgeForSchLge)  ' convierte la hora final del login
+                                    varstrCurrentDateDialerLogin = varLoginDialerStartTime.ToString("HH:mm:ss")  ' Convierte la horas inicial del lgin
+                                    varstrCurrentDateDialerLogOut = varDateRgeForSchLge.ToString("HH:mm:ss")  ' convierte la hora final del login
 
                                     If Strings.Left(varstrCurrentDateDialerLogin.Trim, 2) > Strings.Left(varstrCurrentDateDialerLogOut.Trim, 2) Then
                                         vLngHrEx = 0
@@ -773,8 +773,8 @@ Partial Public Class frmCMS
 
                                     ' Second part: from the shift end to logout, priced at
                                     ' hePrc.
-                                    varstrCurrentDateDialerLogin = CStr(varDateRgeForSchLge)
-                                    varstrCurrentDateDialerLogOut = CStr(varLoginDialerEndTime)
+                                    varstrCurrentDateDialerLogin = varDateRgeForSchLge.ToString("HH:mm:ss")
+                                    varstrCurrentDateDialerLogOut = varLoginDialerEndTime.ToString("HH:mm:ss")
 
                                     If Strings.Left(varstrCurrentDateDialerLogin.Trim, 2) > Strings.Left(varstrCurrentDateDialerLogOut.Trim, 2) Then
                                         vLngHrEx = 0
@@ -825,8 +825,8 @@ Partial Public Class frmCMS
                                         End If
                                     End If
 
-                                    varstrCurrentDateDialerLogin = CStr(varDateRgeForSchLge)  ' Convierte la horas inicial del lgin
-                                    varstrCurrentDateDialerLogOut = CStr(varLoginDialerEndTime)  ' convierte la hora final del login
+                                    varstrCurrentDateDialerLogin = varDateRgeForSchLge.ToString("HH:mm:ss")  ' Convierte la horas inicial del lgin
+                                    varstrCurrentDateDialerLogOut = varLoginDialerEndTime.ToString("HH:mm:ss")  ' convierte la hora final del login
 
                                     If Strings.Left(varstrCurrentDateDialerLogin.Trim, 2) > Strings.Left(varstrCurrentDateDialerLogOut.Trim, 2) Then
                                         vLngHrEx = 0
@@ -855,8 +855,8 @@ Partial Public Class frmCMS
                                     End If
 
                                     ' Extra part: from login up to the shift start.
-                                    varstrCurrentDateDialerLogin = CStr(varLoginDialerStartTime)
-                                    varstrCurrentDateDialerLogOut = CStr(varDateRgeForSchLge)
+                                    varstrCurrentDateDialerLogin = varLoginDialerStartTime.ToString("HH:mm:ss")
+                                    varstrCurrentDateDialerLogOut = varDateRgeForSchLge.ToString("HH:mm:ss")
 
                                     If Strings.Left(varstrCurrentDateDialerLogin.Trim, 2) > Strings.Left(varstrCurrentDateDialerLogOut.Trim, 2) Then
                                         vLngHrEx = 0
@@ -906,8 +906,8 @@ Partial Public Class frmCMS
                                     vHorasDelTiempo = ElapsedTimeMS(varLoginDialerStartTime, varLoginDialerEndTime)
                                     varDblAcumulateMTOAmountForSalesmanExtrTime = ElapsedTimeInSecondsAmount(varLoginDialerStartTime, varLoginDialerEndTime, varDoubleSlsmnPrcsL1)
 
-                                    varstrCurrentDateDialerLogin = CStr(varLoginDialerStartTime)  ' Convierte la horas inicial del lgin
-                                    varstrCurrentDateDialerLogOut = CStr(varLoginDialerEndTime)  ' convierte la hora final del login
+                                    varstrCurrentDateDialerLogin = varLoginDialerStartTime.ToString("HH:mm:ss")  ' Convierte la horas inicial del lgin
+                                    varstrCurrentDateDialerLogOut = varLoginDialerEndTime.ToString("HH:mm:ss")  ' convierte la hora final del login
 
                                     If Strings.Left(varstrCurrentDateDialerLogin.Trim, 2) > Strings.Left(varstrCurrentDateDialerLogOut.Trim, 2) Then
                                         vLngHrEx = 0
@@ -961,8 +961,8 @@ goterminar:
             ' schedule read failed.
             m_vcntMonDialerTotalLogin = m_vcntMonDialerTotalLogin + 1
 
-            varstrCurrentDateDialerLogin = CStr(varLoginDialerStartTime)
-            varstrCurrentDateDialerLogOut = CStr(varLoginDialerEndTime)
+            varstrCurrentDateDialerLogin = varLoginDialerStartTime.ToString("HH:mm:ss")
+            varstrCurrentDateDialerLogOut = varLoginDialerEndTime.ToString("HH:mm:ss")
 
             aa = 93
             ' Total elapsed time from login to logout with no schedule split. It is stored as

@@ -729,6 +729,11 @@ Public Class SupervisorTests
     Public Sub LoginTimeOnAHolidayOfThisYearIsAllExtraTime()
         Dim rowTime As DataRow = LoginTime(13, 15.5, True)
         Assert.Equal({"", "02:30:00", "02:30:00"}, {rowTime("tmDur").ToString, rowTime("tmeDur").ToString, rowTime("tmtDur").ToString})
+        ' A night from 22:00 on 31 December to 02:00 on 1 January.
+        Dim dblYearEnd As Double = (New Date(Today.Year, 12, 31) - Today).TotalHours
+        rowTime = LoginTime(dblYearEnd + 22, dblYearEnd + 26, True)
+        Assert.Equal({"", "04:00:00", "04:00:00"}, {rowTime("tmDur").ToString, rowTime("tmeDur").ToString, rowTime("tmtDur").ToString})
+        Assert.Equal(80.0, CDbl(rowTime("hemto")))
     End Sub
 
 #End Region
