@@ -395,9 +395,9 @@ Partial Public Class frmCMS
                 vstrCounter = 450
                 Return IsHollyDayDate
             End If
-            ' Access stores True as -1, so this matches recurring holidays by day and month only;
-            ' the year is not consulted on this path.
-            sqlString = "select yy,mm,dd,Prptl,dt from dtCrHlDt60234 where dd = ? and mm = ? and Prptl = -1 "
+            ' Access stores True as -1, so this matches recurring holidays by day and month, or a
+            ' holiday of that day and month tied to the year fhdYear, as the stored procedures do.
+            sqlString = "select yy,mm,dd,Prptl,dt from dtCrHlDt60234 where dd = ? and mm = ? and (Prptl = -1 or yy = ?) "
 
             Try
                 OledbConnEvviTix1 = New OleDbConnection(gStrConnectionStringDB1)
@@ -408,6 +408,7 @@ Partial Public Class frmCMS
             cmd4.CommandType = CommandType.Text
             cmd4.Parameters.AddWithValue("@dd", fhdDay.Trim)
             cmd4.Parameters.AddWithValue("@mm", fhdMonth.Trim)
+            cmd4.Parameters.AddWithValue("@yy", fhdYear.Trim)
 
             Try
                 OledbConnEvviTix1.Open()
