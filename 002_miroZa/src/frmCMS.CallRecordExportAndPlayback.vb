@@ -280,6 +280,13 @@ Partial Public Class frmCMS
                 ElseIf dr = DialogResult.Cancel Then
                     excelWorkbook.Close(False)
                     xlApp.Quit()
+                    ' Released as after a save. ReleaseComObject throws for an object that is not
+                    ' COM, and a throw here would reach the Catch below and go on to save.
+                    If Marshal.IsComObject(xlApp) Then
+                        Marshal.ReleaseComObject(xlApp)
+                        Marshal.ReleaseComObject(excelWorkbook)
+                        Marshal.ReleaseComObject(excelWorksheet)
+                    End If
                     Exit Sub
                 Else
                 End If 'DialogResult takes any value you want to cancel, ok, abort etc.. 
@@ -376,6 +383,13 @@ Partial Public Class frmCMS
                 ElseIf dr = DialogResult.Cancel Then
                     excelWorkbook.Close(False)
                     xlApp.Quit()
+                    ' Released as after a save. ReleaseComObject throws for an object that is not
+                    ' COM, and a throw here would reach the Catch below and go on to save.
+                    If Marshal.IsComObject(xlApp) Then
+                        Marshal.ReleaseComObject(xlApp)
+                        Marshal.ReleaseComObject(excelWorkbook)
+                        Marshal.ReleaseComObject(excelWorksheet)
+                    End If
                     Exit Sub
                 Else
                 End If 'DialogResult takes any value you want to cancel, ok, abort etc.. 
@@ -460,6 +474,13 @@ Partial Public Class frmCMS
                 ElseIf dr = DialogResult.Cancel Then
                     excelWorkbook.Close(False)
                     xlApp.Quit()
+                    ' Released as after a save. ReleaseComObject throws for an object that is not
+                    ' COM, and a throw here would reach the Catch below and go on to save.
+                    If Marshal.IsComObject(xlApp) Then
+                        Marshal.ReleaseComObject(xlApp)
+                        Marshal.ReleaseComObject(excelWorkbook)
+                        Marshal.ReleaseComObject(excelWorksheet)
+                    End If
                     Exit Sub
                 Else
                 End If 'DialogResult takes any value you want to cancel, ok, abort etc.. 
