@@ -8,8 +8,9 @@ Partial Public Class frmCMS
     ''' Fills the last-order panel for eoOrderId. It sets header fields, address text, driver
     ''' and duration, then adds one grid row per item, modifier and supplied combo modifier, and
     ''' finally adds notes and ready time from the info tables. pTypeMultiCpny and pCpnyID only
-    ''' change which SQL Server procedures run for header and items. The Access queries and the
-    ''' info queries filter on the order id alone. eoOrderId is trimmed at every use.
+    ''' change which SQL Server procedures run for header, items and modifiers. The Access
+    ''' queries and the info queries filter on the order id alone. eoOrderId is trimmed at every
+    ''' use.
     ''' </summary>
     Public Sub ShowLastOrderPizza(ByVal eoOrderId As String, ByVal pTypeMultiCpny As Boolean, ByVal pCpnyID As Integer)
         Dim vStrCqSlsmn As String = ""
@@ -624,6 +625,322 @@ Partial Public Class frmCMS
                                         Else
                                             vstrCqMdSlItmCode = vStrCqItm.Trim()
                                         End If
+
+                                        ' Modifiers and supplied combo modifiers of the item are
+                                        ' read and added to the grid as in the Access branch below.
+                                        If pTypeMultiCpny Then
+                                            vStSqlGetModSel = "{call spGetSQLTablesOrderDetailMod3ParamsCpny(?,?,?,?)}"
+                                        Else
+                                            vStSqlGetModSel = "{call spGetSQLTablesOrderDetailMod3Params(?,?,?)}"
+                                        End If
+                                        ' The header and item readers are still open, so modifiers
+                                        ' are read on a connection of their own, in the order item,
+                                        ' order, ItmModId, then @CpnyID.
+                                        Dim CmdGetVwdtSoRtItm As OdbcCommand = New OdbcCommand(vStSqlGetModSel, sqlConncnConEvviTix4)
+                                        CmdGetVwdtSoRtItm.CommandType = CommandType.StoredProcedure
+                                        CmdGetVwdtSoRtItm.Parameters.Add("@ITEMNUMBR", OdbcType.NVarChar, 20).Value = vstrCqMdSlItmCode.Trim()
+                                        CmdGetVwdtSoRtItm.Parameters.Add("@SOPNUMBR", OdbcType.NVarChar, 20).Value = eoOrderId.Trim()
+                                        CmdGetVwdtSoRtItm.Parameters.Add("@ItmModId", OdbcType.NVarChar, 10).Value = vstrItemModId.Trim()
+                                        If pTypeMultiCpny Then
+                                            CmdGetVwdtSoRtItm.Parameters.Add("@CpnyID", OdbcType.Int).Value = pCpnyID
+                                        End If
+                                        Try
+                                            sqlConncnConEvviTix4.Open()
+                                            Dim myReaderGetVwdtSoRtItm As OdbcDataReader = CmdGetVwdtSoRtItm.ExecuteReader()
+                                            vLngModId = 4
+                                            If myReaderGetVwdtSoRtItm.HasRows Then
+                                                vLngModId = 9
+                                                While myReaderGetVwdtSoRtItm.Read()
+
+                                                    Dim pSeventhRowCQMod = New DataGridViewRow()
+
+                                                    pSeventhRowCQMod.CreateCells(grdItemsMod2)
+                                                    vLngModId = 93
+                                                    pSeventhRowCQMod.Cells(16).Value = "2"
+
+                                                    vLngModId = 193
+                                                    pSeventhRowCQMod.Cells(26).Value = 0
+                                                    vLngModId = 194
+                                                    pSeventhRowCQMod.Cells(24).Value = 0
+                                                    vLngModId = 195
+                                                    vLngModId = 196
+
+                                                    If Not String.IsNullOrEmpty(myReaderGetVwdtSoRtItm.Item("MODGRPID").ToString()) And myReaderGetVwdtSoRtItm.Item("MODGRPID").ToString().Trim() <> "" Then
+                                                        vLngModId = 197
+                                                        vlngPosition = InStr(myReaderGetVwdtSoRtItm.Item("MODGRPID").ToString().Trim(), "-", CompareMethod.Text)
+                                                        If vlngPosition > 0 Then
+                                                            vstrCqModCode = Microsoft.VisualBasic.Left(myReaderGetVwdtSoRtItm.Item("MODGRPID").ToString().Trim(), vlngPosition - 1)
+                                                        Else
+                                                            vstrCqModCode = myReaderGetVwdtSoRtItm.Item("MODGRPID").ToString().Trim()
+                                                        End If
+                                                        If m_gvintPOSOnlineInterfaceInUse = 1 Then
+                                                            Try
+                                                                vintCqModCodeMinMax = vstrCqModCode
+                                                            Catch ex As Exception
+                                                                vintCqModCodeMinMax = 0
+                                                            End Try
+                                                            vstrModCodeMgr = FindModifierUseMinMaxSold(vintCqModCodeMinMax, vStrCqItm.Trim(), eoOrderId.Trim())
+                                                        Else
+                                                            vstrModCodeMgr = vstrCqModCode
+                                                        End If
+
+                                                        vLngModId = 198
+                                                        pSeventhRowCQMod.Cells(19).Value = vstrModCodeMgr.Trim()
+                                                    Else
+                                                        vLngModId = 199
+                                                        pSeventhRowCQMod.Cells(19).Value = ""
+                                                    End If
+
+                                                    vLngModId = 94
+                                                    If Not String.IsNullOrEmpty(myReaderGetVwdtSoRtItm.Item("ITEMID").ToString()) Then
+                                                        vLngModId = 95
+                                                        vstrCqItemId = myReaderGetVwdtSoRtItm.Item("ITEMID").ToString().Trim()
+                                                        vLngModId = 96
+
+                                                        If m_gvintPOSOnlineInterfaceInUse = 1 Then
+                                                            vLngModId = 197
+                                                            vstrItemCodeCq = FindItemsCodeId(myReaderGetVwdtSoRtItm.Item("ITEMID").ToString().Trim())
+                                                            vLngModId = 98
+                                                            pSeventhRowCQMod.Cells(20).Value = vstrItemCodeCq.Trim()
+                                                        Else
+                                                            pSeventhRowCQMod.Cells(20).Value = myReaderGetVwdtSoRtItm.Item("ITEMID")
+                                                        End If
+
+                                                    Else
+                                                        pSeventhRowCQMod.Cells(20).Value = ""
+                                                        vstrCqItemId = ""
+                                                    End If
+                                                    vLngModId = 100
+                                                    If Not String.IsNullOrEmpty(myReaderGetVwdtSoRtItm.Item("QTY").ToString()) Then
+                                                        pSeventhRowCQMod.Cells(21).Value = myReaderGetVwdtSoRtItm.Item("QTY")
+                                                    Else
+                                                        pSeventhRowCQMod.Cells(21).Value = 1
+                                                    End If
+                                                    vLngModId = 101
+                                                    If Not String.IsNullOrEmpty(myReaderGetVwdtSoRtItm.Item("MODCODE").ToString()) Then
+                                                        pSeventhRowCQMod.Cells(18).Value = myReaderGetVwdtSoRtItm.Item("MODCODE")
+                                                    Else
+                                                        pSeventhRowCQMod.Cells(18).Value = ""
+                                                    End If
+                                                    vLngModId = 102
+                                                    If Not String.IsNullOrEmpty(myReaderGetVwdtSoRtItm.Item("ITEMNUMBR").ToString()) Then
+                                                        If m_gvintPOSOnlineInterfaceInUse = 1 Then
+                                                            vstrItemCodeCq = FindItemsCodeId(Trim(myReaderGetVwdtSoRtItm.Item("ITEMNUMBR")))
+                                                            pSeventhRowCQMod.Cells(6).Value = vstrItemCodeCq
+                                                        Else
+                                                            pSeventhRowCQMod.Cells(6).Value = myReaderGetVwdtSoRtItm.Item("ITEMNUMBR")
+                                                        End If
+                                                    Else
+                                                        pSeventhRowCQMod.Cells(6).Value = ""
+                                                    End If
+                                                    vLngModId = 103
+                                                    If Not String.IsNullOrEmpty(myReaderGetVwdtSoRtItm.Item("ITEMMODNAME").ToString()) Then
+                                                        pSeventhRowCQMod.Cells(2).Value = Space(10) & myReaderGetVwdtSoRtItm.Item("ITEMMODNAME").ToString().Trim()
+                                                    Else
+                                                        pSeventhRowCQMod.Cells(2).Value = ""
+                                                    End If
+                                                    vLngModId = 104
+                                                    If Not String.IsNullOrEmpty(myReaderGetVwdtSoRtItm.Item("prc").ToString()) Then
+                                                        pSeventhRowCQMod.Cells(3).Value = myReaderGetVwdtSoRtItm.Item("prc")
+                                                    Else
+                                                        pSeventhRowCQMod.Cells(3).Value = 0
+                                                    End If
+                                                    If Not String.IsNullOrEmpty(myReaderGetVwdtSoRtItm.Item("Tt").ToString()) Then
+                                                        pSeventhRowCQMod.Cells(4).Value = myReaderGetVwdtSoRtItm.Item("Tt")
+                                                    Else
+                                                        pSeventhRowCQMod.Cells(4).Value = 0
+                                                    End If
+
+                                                    If Not String.IsNullOrEmpty(myReaderGetVwdtSoRtItm.Item("txMto").ToString()) Then
+                                                        pSeventhRowCQMod.Cells(5).Value = myReaderGetVwdtSoRtItm.Item("txMto")
+                                                    Else
+                                                        pSeventhRowCQMod.Cells(5).Value = 0
+                                                    End If
+
+                                                    If Not String.IsNullOrEmpty(myReaderGetVwdtSoRtItm.Item("ModModId").ToString()) Then
+                                                        pSeventhRowCQMod.Cells(28).Value = myReaderGetVwdtSoRtItm.Item("ModModId")
+                                                        vstrModModId = myReaderGetVwdtSoRtItm.Item("ModModId").ToString().Trim()
+                                                    Else
+                                                        pSeventhRowCQMod.Cells(28).Value = ""
+                                                        vstrModModId = ""
+                                                    End If
+
+                                                    If Not String.IsNullOrEmpty(myReaderGetVwdtSoRtItm.Item("ItmModId").ToString()) Then
+                                                        pSeventhRowCQMod.Cells(27).Value = myReaderGetVwdtSoRtItm.Item("ItmModId")
+                                                    Else
+                                                        pSeventhRowCQMod.Cells(27).Value = ""
+                                                    End If
+
+                                                    vIntRow = grdItemsMod2.Rows.Add(pSeventhRowCQMod)
+                                                    grdItemsMod2.Rows(vIntRow).Cells(22).Value = vIntRow
+                                                    pSeventhRowCQMod.Dispose()
+                                                    If vstrCqItemId.Trim() <> "" Then
+                                                        If pTypeMultiCpny Then
+                                                            vStSqlGetSuppliedModifier = "{call spGetSQLTablesOrderDetailModMod3ParamsCpny(?,?,?,?)}"
+                                                        Else
+                                                            vStSqlGetSuppliedModifier = "{call spGetSQLTablesOrderDetailModMod3Params(?,?,?)}"
+                                                        End If
+                                                        ' A third connection, because the modifier reader is
+                                                        ' still open while supplied modifiers are read.
+                                                        Dim pCmdSlItm As OdbcCommand = New OdbcCommand(vStSqlGetSuppliedModifier, sqlConncnConEvviTix5)
+                                                        pCmdSlItm.CommandType = CommandType.StoredProcedure
+                                                        pCmdSlItm.Parameters.Add("@ITEMNUMBR", OdbcType.NVarChar, 100).Value = vstrCqItemId.Trim()
+                                                        pCmdSlItm.Parameters.Add("@SOPNUMBR", OdbcType.NVarChar, 100).Value = eoOrderId.Trim()
+                                                        pCmdSlItm.Parameters.Add("@ModModId", OdbcType.NVarChar, 160).Value = vstrModModId.Trim()
+                                                        If pTypeMultiCpny Then
+                                                            pCmdSlItm.Parameters.Add("@CpnyID", OdbcType.Int).Value = pCpnyID
+                                                        End If
+                                                        Try
+                                                            sqlConncnConEvviTix5.Open()
+                                                            Dim mydsrCqSlItm As OdbcDataReader = pCmdSlItm.ExecuteReader()
+                                                            vLngModId = 4
+                                                            Dim bolFirstSupplierModifier As Boolean = True
+                                                            If mydsrCqSlItm.HasRows Then
+                                                                vLngModId = 9
+
+                                                                While mydsrCqSlItm.Read()
+                                                                    If bolFirstSupplierModifier Then
+                                                                        bolFirstSupplierModifier = False
+                                                                        grdItemsMod2.Rows(vIntRow).Cells(24).Value = 1  'Para que se pueda expandir la fila del modificador
+                                                                        vLngModId = 113
+                                                                        If m_gvintPOSOnlineInterfaceInUse = 1 Then
+                                                                            vstrItemCodeCq = FindItemsCodeId(vstrCqItemId.Trim())
+
+                                                                            grdItemsMod2.Rows(vIntRow).Cells(23).Value = vstrItemCodeCq.Trim()
+                                                                        Else
+                                                                            grdItemsMod2.Rows(vIntRow).Cells(23).Value = vstrCqItemId.Trim()
+                                                                        End If
+                                                                        vLngModId = 114
+                                                                    End If 'es el primer modificador 08072015
+
+                                                                    Dim pFirstModRowCQMod = New DataGridViewRow()
+                                                                    pFirstModRowCQMod.CreateCells(grdItemsMod2)
+                                                                    vLngModId = 115
+                                                                    pFirstModRowCQMod.Cells(16).Value = "2" 'Esto evita que se duplique el modificador cuando se hace ungroup
+                                                                    pFirstModRowCQMod.Cells(26).Value = 1 'Este campo identifica el primer modificador que se adiciona 20050811
+                                                                    vLngModId = 116
+
+                                                                    If Not String.IsNullOrEmpty(mydsrCqSlItm.Item("MODGRPID").ToString()) And mydsrCqSlItm.Item("MODGRPID").ToString().Trim() <> "" Then
+                                                                        vlngPosition = InStr(mydsrCqSlItm.Item("MODGRPID").ToString().Trim(), "-", CompareMethod.Text)
+                                                                        If vlngPosition > 0 Then
+                                                                            vstrCqModCode = Microsoft.VisualBasic.Left(mydsrCqSlItm.Item("MODGRPID").ToString().Trim(), vlngPosition - 1)
+                                                                        Else
+                                                                            vstrCqModCode = mydsrCqSlItm.Item("MODGRPID").ToString().Trim()
+                                                                        End If
+                                                                        If m_gvintPOSOnlineInterfaceInUse = 1 Then
+                                                                            Try
+                                                                                vintCqModCodeMinMax = vstrCqModCode
+                                                                            Catch ex As Exception
+                                                                                vintCqModCodeMinMax = 0
+                                                                            End Try
+                                                                            vstrModCodeMgr = FindModifierUseMinMaxSold(vintCqModCodeMinMax, vStrCqItm.Trim(), eoOrderId.Trim())
+                                                                        Else
+                                                                            vstrModCodeMgr = vstrCqModCode
+                                                                        End If
+
+                                                                        pFirstModRowCQMod.Cells(19).Value = vstrModCodeMgr.Trim()
+                                                                    Else
+                                                                        pFirstModRowCQMod.Cells(19).Value = ""
+                                                                    End If
+
+                                                                    vLngModId = 117
+                                                                    If Not String.IsNullOrEmpty(mydsrCqSlItm.Item("ITEMID").ToString()) Then
+
+                                                                        If m_gvintPOSOnlineInterfaceInUse = 1 Then
+                                                                            vstrItemCodeCq = FindItemsCodeId(mydsrCqSlItm.Item("ITEMID").ToString())
+                                                                            pFirstModRowCQMod.Cells(20).Value = vstrItemCodeCq
+                                                                        Else
+                                                                            pFirstModRowCQMod.Cells(20).Value = mydsrCqSlItm.Item("ITEMID")
+                                                                        End If
+                                                                    Else
+                                                                        pFirstModRowCQMod.Cells(20).Value = ""
+                                                                    End If
+
+                                                                    vLngModId = 119
+                                                                    If Not String.IsNullOrEmpty(mydsrCqSlItm.Item("QTY").ToString()) Then
+                                                                        pFirstModRowCQMod.Cells(21).Value = mydsrCqSlItm.Item("QTY")
+                                                                    Else
+                                                                        pFirstModRowCQMod.Cells(21).Value = 1
+                                                                    End If
+                                                                    vLngModId = 120
+                                                                    If Not String.IsNullOrEmpty(mydsrCqSlItm.Item("MODCODE").ToString()) Then
+                                                                        pFirstModRowCQMod.Cells(18).Value = mydsrCqSlItm.Item("MODCODE")
+                                                                    Else
+                                                                        pFirstModRowCQMod.Cells(18).Value = ""
+                                                                    End If
+                                                                    vLngModId = 121
+
+                                                                    If m_gvintPOSOnlineInterfaceInUse = 1 Then
+                                                                        vstrItemCodeCq = FindItemsCodeId(vStrCqItm.Trim()) 'Lo vuelve codigo propio
+                                                                        pFirstModRowCQMod.Cells(6).Value = vstrItemCodeCq
+                                                                    Else
+                                                                        pFirstModRowCQMod.Cells(6).Value = vStrCqItm
+                                                                    End If
+
+                                                                    If Not String.IsNullOrEmpty(mydsrCqSlItm.Item("ITEMNUMBR").ToString()) Then
+                                                                        If m_gvintPOSOnlineInterfaceInUse = 1 Then
+                                                                            vstrItemCodeCq = FindItemsCodeId(mydsrCqSlItm.Item("ITEMNUMBR").ToString().Trim())
+                                                                            pFirstModRowCQMod.Cells(23).Value = vstrItemCodeCq
+                                                                        Else
+                                                                            pFirstModRowCQMod.Cells(23).Value = mydsrCqSlItm.Item("ITEMNUMBR")
+                                                                        End If
+                                                                    Else
+                                                                        pFirstModRowCQMod.Cells(23).Value = ""
+                                                                    End If
+                                                                    vLngModId = 122
+                                                                    If Not String.IsNullOrEmpty(mydsrCqSlItm.Item("ITEMMODNAME").ToString()) Then
+                                                                        pFirstModRowCQMod.Cells(2).Value = Space(10) & mydsrCqSlItm.Item("ITEMMODNAME").ToString().Trim()
+                                                                    Else
+                                                                        pFirstModRowCQMod.Cells(2).Value = ""
+                                                                    End If
+                                                                    vLngModId = 123
+                                                                    If Not String.IsNullOrEmpty(mydsrCqSlItm.Item("prc").ToString()) Then
+                                                                        pFirstModRowCQMod.Cells(3).Value = mydsrCqSlItm.Item("prc")
+                                                                    Else
+                                                                        pFirstModRowCQMod.Cells(3).Value = 0
+                                                                    End If
+                                                                    vLngModId = 124
+                                                                    If Not String.IsNullOrEmpty(mydsrCqSlItm.Item("Tt").ToString()) Then
+                                                                        pFirstModRowCQMod.Cells(4).Value = mydsrCqSlItm.Item("Tt")
+                                                                    Else
+                                                                        pFirstModRowCQMod.Cells(4).Value = 0
+                                                                    End If
+
+                                                                    If Not String.IsNullOrEmpty(mydsrCqSlItm.Item("txMto").ToString()) Then
+                                                                        pFirstModRowCQMod.Cells(5).Value = mydsrCqSlItm.Item("txMto")
+                                                                    Else
+                                                                        pFirstModRowCQMod.Cells(5).Value = 0
+                                                                    End If
+                                                                    If Not String.IsNullOrEmpty(mydsrCqSlItm.Item("ModModId").ToString()) Then
+                                                                        pFirstModRowCQMod.Cells(28).Value = mydsrCqSlItm.Item("ModModId")
+                                                                    Else
+                                                                        pFirstModRowCQMod.Cells(28).Value = ""
+                                                                    End If
+                                                                    If Not String.IsNullOrEmpty(mydsrCqSlItm.Item("ItmModId").ToString()) Then
+                                                                        pFirstModRowCQMod.Cells(27).Value = mydsrCqSlItm.Item("ItmModId")
+                                                                    Else
+                                                                        pFirstModRowCQMod.Cells(27).Value = ""
+                                                                    End If
+                                                                    vIntRow = grdItemsMod2.Rows.Add(pFirstModRowCQMod)
+                                                                    grdItemsMod2.Rows(vIntRow).Cells(22).Value = vIntRow
+                                                                    pFirstModRowCQMod.Dispose()
+                                                                End While
+
+                                                            End If
+                                                            sqlConncnConEvviTix5.Close()
+                                                        Catch ex As Exception
+                                                            sqlConncnConEvviTix5.Close()
+                                                        End Try
+
+                                                    End If 'Este es el cierre del if que busca si tiene modificadores suplidos 08072015
+
+                                                End While
+                                            End If
+                                            sqlConncnConEvviTix4.Close()
+                                        Catch ex As Exception
+                                            MsgBox("Error 445003, " & Err.Description & ". Please contact your system manager. " & vLngModId)
+                                            sqlConncnConEvviTix4.Close()
+                                        End Try
 
                                     End While
                                 End If

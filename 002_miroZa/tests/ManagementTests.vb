@@ -283,6 +283,10 @@ Public Class ManagementTests
     <Fact>
     Public Sub OrderIsListedCancelledEditedAndShown()
         AddTodaysOrder()
+        Sql("DELETE FROM dtSoRtrp20108 WHERE IdOrd LIKE 'MG%'")
+        Sql("DELETE FROM dtSoRtMd20116 WHERE SOPNUMBR LIKE 'MG%'")
+        Sql("INSERT INTO dtSoRtrp20108 (IdOrd, Itmcd, qty, prc, Tt, ItmModId) VALUES ('MG100', 'P100', 1, 10, 10, '1')")
+        Sql("INSERT INTO dtSoRtMd20116 (SOPNUMBR, ITEMNUMBR, ITEMID, ITEMMODNAME, prc, Tt, ItmModId) VALUES ('MG100', 'P100', 'T10', 'Pepperoni', 1.5, 1.5, '1')")
         Using frm As frmCMS = CreateForm()
             frm.cmbOrderBranch.SelectedIndex = frm.cmbOrderBranch.FindStringExact("Main Store")
             Raise(frm.cmdFilterCallsQO)
@@ -311,6 +315,8 @@ Public Class ManagementTests
             Assert.Equal("MG100", frm.txtCPInfo46LOFOrderID.Text)
             Assert.Equal("RECEIVED", frm.txtCPInfo51LOFStatus.Text)
             Assert.Equal("Main Store", frm.txtCPInfo54LOFBranch.Text)
+            Assert.Equal({"Cheese Pizza", Space(10) & "Pepperoni"}, frm.grdItemsMod2.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells(2).Value)).ToArray)
+            Assert.Equal("11.50", frm.txtLastSubTotal.Text)
             Assert.Empty(MessageBoxes.Shown)
         End Using
     End Sub
