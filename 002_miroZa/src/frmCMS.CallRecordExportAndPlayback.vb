@@ -493,12 +493,13 @@ Partial Public Class frmCMS
                 While (sw)
                     Try
                         ' Same rule as the orders export: a Nothing cell value throws and ends the
-                        ' export at that row.
+                        ' export at that row. The titles stop at the grid's last column, so a list
+                        ' of fewer than 15 columns is exported whole.
                         For currentColumn = 0 To dgrdComplains.Columns.Count - 1
                             If Not String.IsNullOrEmpty(dgrdComplains.Rows(i).Cells(currentColumn).Value.ToString) Then
                                 excelWorksheet.Cells(i + 2, currentColumn + 1) = dgrdComplains.Rows(i).Cells(currentColumn).Value
                                 Dim currentCol As Integer = 1
-                                While (currentCol <= 15)
+                                While (currentCol <= 15 AndAlso currentCol <= dgrdComplains.Columns.Count)
                                     excelWorksheet.Cells(1, currentCol) = dgrdComplains.Columns(currentCol - 1).HeaderText
                                     excelWorksheet.Cells(i + 2, currentColumn + 1) = dgrdComplains.Rows(i).Cells(currentColumn).Value
                                     currentCol = currentCol + 1
