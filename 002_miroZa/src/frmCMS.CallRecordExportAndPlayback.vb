@@ -280,6 +280,13 @@ Partial Public Class frmCMS
                 ElseIf dr = DialogResult.Cancel Then
                     excelWorkbook.Close(False)
                     xlApp.Quit()
+                    ' Released as after a save. ReleaseComObject throws for an object that is not
+                    ' COM, and a throw here would reach the Catch below and go on to save.
+                    If Marshal.IsComObject(xlApp) Then
+                        Marshal.ReleaseComObject(xlApp)
+                        Marshal.ReleaseComObject(excelWorkbook)
+                        Marshal.ReleaseComObject(excelWorksheet)
+                    End If
                     Exit Sub
                 Else
                 End If 'DialogResult takes any value you want to cancel, ok, abort etc.. 
@@ -376,6 +383,13 @@ Partial Public Class frmCMS
                 ElseIf dr = DialogResult.Cancel Then
                     excelWorkbook.Close(False)
                     xlApp.Quit()
+                    ' Released as after a save. ReleaseComObject throws for an object that is not
+                    ' COM, and a throw here would reach the Catch below and go on to save.
+                    If Marshal.IsComObject(xlApp) Then
+                        Marshal.ReleaseComObject(xlApp)
+                        Marshal.ReleaseComObject(excelWorkbook)
+                        Marshal.ReleaseComObject(excelWorksheet)
+                    End If
                     Exit Sub
                 Else
                 End If 'DialogResult takes any value you want to cancel, ok, abort etc.. 
@@ -460,6 +474,13 @@ Partial Public Class frmCMS
                 ElseIf dr = DialogResult.Cancel Then
                     excelWorkbook.Close(False)
                     xlApp.Quit()
+                    ' Released as after a save. ReleaseComObject throws for an object that is not
+                    ' COM, and a throw here would reach the Catch below and go on to save.
+                    If Marshal.IsComObject(xlApp) Then
+                        Marshal.ReleaseComObject(xlApp)
+                        Marshal.ReleaseComObject(excelWorkbook)
+                        Marshal.ReleaseComObject(excelWorksheet)
+                    End If
                     Exit Sub
                 Else
                 End If 'DialogResult takes any value you want to cancel, ok, abort etc.. 
@@ -472,12 +493,13 @@ Partial Public Class frmCMS
                 While (sw)
                     Try
                         ' Same rule as the orders export: a Nothing cell value throws and ends the
-                        ' export at that row.
+                        ' export at that row. The titles stop at the grid's last column, so a list
+                        ' of fewer than 15 columns is exported whole.
                         For currentColumn = 0 To dgrdComplains.Columns.Count - 1
                             If Not String.IsNullOrEmpty(dgrdComplains.Rows(i).Cells(currentColumn).Value.ToString) Then
                                 excelWorksheet.Cells(i + 2, currentColumn + 1) = dgrdComplains.Rows(i).Cells(currentColumn).Value
                                 Dim currentCol As Integer = 1
-                                While (currentCol <= 15)
+                                While (currentCol <= 15 AndAlso currentCol <= dgrdComplains.Columns.Count)
                                     excelWorksheet.Cells(1, currentCol) = dgrdComplains.Columns(currentCol - 1).HeaderText
                                     excelWorksheet.Cells(i + 2, currentColumn + 1) = dgrdComplains.Rows(i).Cells(currentColumn).Value
                                     currentCol = currentCol + 1
