@@ -6,8 +6,8 @@ Partial Public Class frmLanneRo
     ''' <summary>
     ''' Adds the item or ingredient aioItemCode to the current order. It checks branch, order type
     ''' and customer, credits the matching minimum and maximum modifier rules, then shows the next
-    ''' required or allowed modifier choices. Any exception is caught at the end without a message,
-    ''' and changes made before the failure are kept.
+    ''' required or allowed modifier choices. Any exception is caught at the end and shown in a
+    ''' message, and changes made before the failure are kept.
     ''' </summary>
     Private Sub AddNewItemOrderAllowedCondMicros(ByVal aioItemCode As String)
         Try
@@ -608,8 +608,8 @@ Partial Public Class frmLanneRo
             End If
 
             ' The quantity has to be numeric here. An empty box was already set to "1" above; any
-            ' other non-numeric text makes CDbl throw, and the outer Catch ends the method before
-            ' the item is added.
+            ' other non-numeric text makes CDbl throw, and the outer Catch shows the error and ends
+            ' the method before the item is added.
             dblItemQuantity = CDbl(txtQtyPizza.Text)
 
             strSelectedModifierMyBased = vstrActiveModifierOpt
@@ -933,7 +933,7 @@ Partial Public Class frmLanneRo
             End If
 
         Catch ex As Exception
-
+            MsgBox("Error #456595, " & Err.Description & ". Please contact your system manager.")
         End Try
     End Sub
 

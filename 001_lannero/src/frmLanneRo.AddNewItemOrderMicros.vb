@@ -10,7 +10,7 @@ Partial Public Class frmLanneRo
     ''' minimum and maximum modifier slots and linked to a parent in the parent/child grid.
     ''' Afterwards the routine shows the allowed, combo and required modifier toolbars and, once the
     ''' required slots are filled, the option toolbar. Any exception that no inner handler catches
-    ''' reaches the outer Catch and ends the routine without a message.
+    ''' reaches the outer Catch, which shows it in a message and ends the routine.
     ''' </summary>
     Private Sub AddNewItemOrderMicros(ByVal aioItemCode As String)
 
@@ -1347,8 +1347,8 @@ Partial Public Class frmLanneRo
             Dim vintTmpValueItemModifier As Integer
 
 
-            ' Non-numeric quantity text throws here. The outer handler then ends the routine
-            ' without adding a line, while counts raised by the passes above stay raised.
+            ' Non-numeric quantity text throws here. The outer handler then shows the error and ends
+            ' the routine without adding a line, while counts raised by the passes above stay raised.
             dblActualQty = txtQtyPizza.Text
             ' From here on vstrRowItemKeyGrpId holds the active modifier option text rather than a
             ' cart cell; the keyword test below and the modifier group lookup both read it.
@@ -2094,7 +2094,7 @@ Partial Public Class frmLanneRo
             End If
             i = 260
         Catch ex As Exception
-
+            MsgBox("Error #456594, " & Err.Description & ". Please contact your system manager. " & i)
         End Try
     End Sub
 

@@ -153,6 +153,13 @@ Public Class OrderingTests
                 Assert.Equal({"SAUCES MENU"}, frm.ctToolBarGral4.Items.Cast(Of ToolStripItem).Select(Function(btn) btn.Text).ToArray)
                 frm.ctToolBarGral4.Items(0).PerformClick()
                 Assert.Equal({"SAUCES"}, frm.ctToolBarGral5.Items.Cast(Of ToolStripItem).Select(Function(btn) btn.Text).ToArray)
+                ' A quantity mistyped in the box adds no sauce, and the agent is told why.
+                frm.txtQtyPizza.Controls.OfType(Of TextBox).First.Text = "1..5"
+                frm.ctToolBarGral5.Items(0).PerformClick()
+                Product(frm, "S910")
+                Assert.Equal({"Sub sandwich"}, Lines(frm))
+                Assert.Equal(2, Told().Count(Function(t) t.Contains("1..5")))
+                frm.txtQtyPizza.Text = "1"
                 frm.ctToolBarGral5.Items(0).PerformClick()
                 Assert.Equal({"BBQ sauce", "Hot sauce"}, {frm.btnPrd01.Text, frm.btnPrd02.Text})
                 Product(frm, "S910")
@@ -160,7 +167,7 @@ Public Class OrderingTests
                 Assert.Equal("U800", Cell(frm, 2, 6))
                 Assert.Equal("2", Cell(frm, 2, 16))
                 Assert.Equal("7.50", frm.txtOrderGranTotal.Text)
-                Assert.Empty(Told())
+                Assert.Equal(2, Told().Length)
             End Using
         Finally
             EvviTixVariables.m_gvintPOSOnlineInterfaceInUse = 0
