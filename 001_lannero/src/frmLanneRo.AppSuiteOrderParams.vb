@@ -14,8 +14,9 @@ Partial Public Class frmLanneRo
     Friend WithEvents txtSelectedEmail As System.Windows.Forms.TextBox
 
     ''' <summary>
-    ''' Builds the order from the form fields and the cart grid and returns it as JSON text. It
-    ''' writes defaults back into the total, tip, tax and address-id boxes and into grid cells.
+    ''' Builds the order from the form fields and the cart grid and returns it as JSON text, or ""
+    ''' after an error. It writes defaults back into the total, tip, tax and address-id boxes and
+    ''' into grid cells.
     ''' </summary>
     Private Function InitializeAppSuiteOrderParams(pOrderSelId As String,
                                                    pTypeMultiCpny As Integer,
@@ -305,14 +306,13 @@ Partial Public Class frmLanneRo
             secId = 52
 
         Catch ex As Exception
-            ' The error is shown and then swallowed, so execution goes on to serialize whatever
-            ' was filled before the failure. secId is the last checkpoint passed. For example, 42
-            ' means a grid row failed at or after its column 4 price.
+            ' The error is shown and "" is returned, so no partly built order goes out. secId is
+            ' the last checkpoint passed. For example, 42 means a grid row failed at or after its
+            ' column 4 price.
             MsgBox("Error 718021, " & Err.Description & ". Please contact your system manager. " & secId)
+            Return ""
         End Try
 
-        ' This runs even after a caught error, so the JSON can describe a partly built order, for
-        ' example one without items when a grid row failed.
         pstrTmpJsonString = New System.Web.Script.Serialization.JavaScriptSerializer().Serialize(lobjAppSuiteOrderParams)
 
         Return pstrTmpJsonString.Trim
@@ -578,8 +578,8 @@ Partial Public Class frmLanneRo
             secId = 52
 
         Catch ex As Exception
-            ' As in the JSON builder, the partly filled order is still returned after this
-            ' message.
+            ' Unlike the JSON builder, which then returns "", the partly filled order is still
+            ' returned after this message.
             MsgBox("Error 719021, " & Err.Description & ". Please contact your system manager. " & secId)
         End Try
 

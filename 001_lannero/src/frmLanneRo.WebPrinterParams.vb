@@ -264,6 +264,7 @@ Partial Public Class frmLanneRo
             EvviTixVariables.m_vStrWebPrinterOrderString = lstrHeader.ToString.Trim & lstrOrderItems.ToString.Trim & LstrHeaderOrder.ToString.Trim
         Catch LobjEx As Exception
             MsgBox("Error 718020, " & Err.Description & ". Please contact your system manager. " & lobjError)
+            Return ""
         End Try
 
         LobjWebOrder.login = LobjWebLogin

@@ -387,6 +387,17 @@ Public Class OrderSaveTests
             Assert.Equal("Cheese Pizza", CType(CType(dicData("Order"), Object())(0), Dictionary(Of String, Object))("Food_Name"))
             Assert.Equal("Main City", dicData("Customer_Address"))
             Assert.Equal("", dicData("customer_Comments"))
+            ' A quantity mistyped in the cart stops the printer order with a message: no part of it is sent.
+            EvviTixVariables.m_vboolEnabledWebOrderPrinter = True
+            Try
+                TakeOrder(frm, "8095550124")
+                frm.grdShoppingCar.Rows(0).Cells(0).Value = "2x"
+                frm.tstbtnSend.PerformClick()
+            Finally
+                EvviTixVariables.m_vboolEnabledWebOrderPrinter = False
+            End Try
+            Assert.Contains(bx.Texts, Function(t) t.StartsWith("Error 718020"))
+            Assert.Single(web.Requests, Function(r) r.Contains("Order_No"))
         End Using
     End Sub
 
@@ -415,6 +426,18 @@ Public Class OrderSaveTests
                 Assert.Equal({"12 Main Street", "Main City", "", ""}, {dicAddress("address"), dicAddress("city"), dicAddress("state"), dicAddress("zip")})
                 ' Each item carries its own addon alone.
                 Assert.Single(CType(CType(dicOrder("items"), Object())(1), Dictionary(Of String, Object))("addons"))
+                ' A quantity mistyped in the cart stops the web order with a message: no part of it is sent.
+                UseWebOrdering(frm, web.Url & "api/c2k/members/purchases/orders")
+                Try
+                    WebMemberCalls(frm)
+                    TakeOrder(frm, "8095550125", "1001")
+                    frm.grdShoppingCar.Rows(0).Cells(0).Value = "2x"
+                    frm.tstbtnSend.PerformClick()
+                Finally
+                    UseWebOrdering(frm, "")
+                End Try
+                Assert.Contains(bx.Texts, Function(t) t.StartsWith("Error 718021"))
+                Assert.Single(web.Requests, Function(r) r.StartsWith("/api/c2k/members/purchases/orders/ {"))
             End Using
         Finally
             Rows("DELETE FROM dtRtLitm75101 WHERE itmcd = '1001'")
