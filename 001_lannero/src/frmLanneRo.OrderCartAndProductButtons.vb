@@ -1456,7 +1456,8 @@ Partial Public Class frmLanneRo
 
             vintStep = 8
             If m_gvintPOSOnlineInterfaceInUse = 4 And m_vboolPolicyEnabledSubPosOptionWebIntegreation And m_gvintPolicyWebIPOSOnlineInterfaceInUse = 9 Then
-                SendWebOrderingRequest("", InitializeAppSuiteOrderParams(vstrOrderNo, pTypeMultiCpny, pCpnyID))
+                Dim vstrAppSuiteOrder As String = InitializeAppSuiteOrderParams(vstrOrderNo, pTypeMultiCpny, pCpnyID)
+                If vstrAppSuiteOrder <> "" Then SendWebOrderingRequest("", vstrAppSuiteOrder)
             End If
             If m_vboolEnabledWebOrderPrinter AndAlso m_vstrWebPrinterURL.Trim <> "" Then
                 Dim vstrPrinterOrder As String = InitializeWebPrinterParams(vstrOrderNo, pTypeMultiCpny, pCpnyID)
@@ -1464,7 +1465,7 @@ Partial Public Class frmLanneRo
                     Using wcWebPrinter As New System.Net.WebClient
                         wcWebPrinter.Headers.Add("Content-Type", "application/json")
                         If m_vstrWebPrinterUserID.Trim <> "" Then wcWebPrinter.Credentials = New System.Net.NetworkCredential(m_vstrWebPrinterUserID.Trim, m_vstrWebPrinterUserPWD.Trim)
-                        wcWebPrinter.UploadString(m_vstrWebPrinterURL.Trim, "POST", vstrPrinterOrder)
+                        If vstrPrinterOrder <> "" Then wcWebPrinter.UploadString(m_vstrWebPrinterURL.Trim, "POST", vstrPrinterOrder)
                     End Using
                 Catch ex As Exception
                     UpdateLog("Error 9901015 " & ex.Message, CurDir.Trim & "\Logfile.txt")

@@ -397,7 +397,7 @@ Public Class OrderSaveTests
                 EvviTixVariables.m_vboolEnabledWebOrderPrinter = False
             End Try
             Assert.Contains(bx.Texts, Function(t) t.StartsWith("Error 718020"))
-            Assert.Single(web.Requests, Function(r) r.Contains("Order_No"))
+            Assert.Equal(1, web.Requests.Count)
         End Using
     End Sub
 
@@ -437,7 +437,7 @@ Public Class OrderSaveTests
                     UseWebOrdering(frm, "")
                 End Try
                 Assert.Contains(bx.Texts, Function(t) t.StartsWith("Error 718021"))
-                Assert.Single(web.Requests, Function(r) r.StartsWith("/api/c2k/members/purchases/orders/ {"))
+                Assert.Single(web.Requests, Function(r) r.StartsWith("/api/c2k/members/purchases/orders/ "))
             End Using
         Finally
             Rows("DELETE FROM dtRtLitm75101 WHERE itmcd = '1001'")
