@@ -104,3 +104,12 @@ INSERT INTO dtRtOpGr75103 (grp, KeyOpt, dsc, itmcd, IdMnu, ofrs, tppng, pages, C
 -- settings).
 INSERT INTO dtRtLitm75101 (itmcd, ItmDs, ItmDsSH, KeyOpt, grp, sze, prc, tx1, txPymnt, CpnyID, shincld) VALUES
     ('N1', 'Call on arrival', 'Call on arrival', 'COMMENTS', 'MAIN', '', 0, 0, 0, 1, 1);
+
+-- EditOrderPizza (frmLanneRo.EditOrderPizza.vb) reads the sub-modifiers of an order with the columns
+-- of its modifiers.
+ALTER TABLE dtSoRtMd20117 ADD COLUMN IF NOT EXISTS MODCODE INT NULL, ADD COLUMN IF NOT EXISTS Tt DOUBLE NULL,
+    ADD COLUMN IF NOT EXISTS txMto DOUBLE NULL, ADD COLUMN IF NOT EXISTS ItmModId VARCHAR(30) NULL,
+    ADD COLUMN IF NOT EXISTS itmid INT NULL, ADD COLUMN IF NOT EXISTS prntid INT NULL, ADD COLUMN IF NOT EXISTS answid INT NULL,
+    ADD COLUMN IF NOT EXISTS answprc BIT(1) NULL, ADD COLUMN IF NOT EXISTS rcdansw BIT(1) NULL, ADD COLUMN IF NOT EXISTS cbitmid INT NULL,
+    ADD COLUMN IF NOT EXISTS cbitmtp INT NULL, ADD COLUMN IF NOT EXISTS cbGrpid VARCHAR(20) NULL, ADD COLUMN IF NOT EXISTS CboGrpObj BIGINT NULL,
+    ADD COLUMN IF NOT EXISTS cboMlInf1 VARCHAR(20) NULL, ADD COLUMN IF NOT EXISTS cbgrpitm VARCHAR(20) NULL;

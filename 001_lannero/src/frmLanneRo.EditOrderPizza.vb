@@ -1857,12 +1857,12 @@ Partial Public Class frmLanneRo
 
                                                                     vintCaller = 116
                                                                     If Not String.IsNullOrEmpty(sqlConsultDtl0109POS.Item("MODGRPID").ToString) And sqlConsultDtl0109POS.Item("MODGRPID").ToString.Trim() <> "" Then
-                                                                        aPos = InStr(sqlConsultOdbcEtDtl09.Item("MODGRPID").ToString.Trim(), "-", CompareMethod.Text)
+                                                                        aPos = InStr(sqlConsultDtl0109POS.Item("MODGRPID").ToString.Trim(), "-", CompareMethod.Text)
 
                                                                         If aPos > 0 Then
-                                                                            strModIdPart = Microsoft.VisualBasic.Left(sqlConsultOdbcEtDtl09.Item("MODGRPID").ToString.Trim(), aPos - 1)
+                                                                            strModIdPart = Microsoft.VisualBasic.Left(sqlConsultDtl0109POS.Item("MODGRPID").ToString.Trim(), aPos - 1)
                                                                         Else
-                                                                            strModIdPart = sqlConsultOdbcEtDtl09.Item("MODGRPID").ToString.Trim()
+                                                                            strModIdPart = sqlConsultDtl0109POS.Item("MODGRPID").ToString.Trim()
                                                                         End If
 
                                                                         If m_gvintPOSOnlineInterfaceInUse = 1 Then
@@ -2967,12 +2967,12 @@ Partial Public Class frmLanneRo
                                                             vintCaller = 116
 
                                                             If Not String.IsNullOrEmpty(oleDbConsultDtl0117OleDb.Item("MODGRPID").ToString) And oleDbConsultDtl0117OleDb.Item("MODGRPID").ToString.Trim() <> "" Then
-                                                                aPos = InStr(oleDbConsultDtl0109OleDb.Item("MODGRPID").ToString.Trim(), "-", CompareMethod.Text)
+                                                                aPos = InStr(oleDbConsultDtl0117OleDb.Item("MODGRPID").ToString.Trim(), "-", CompareMethod.Text)
 
                                                                 If aPos > 0 Then
-                                                                    strModIdPart = Microsoft.VisualBasic.Left(oleDbConsultDtl0109OleDb.Item("MODGRPID").ToString.Trim(), aPos - 1)
+                                                                    strModIdPart = Microsoft.VisualBasic.Left(oleDbConsultDtl0117OleDb.Item("MODGRPID").ToString.Trim(), aPos - 1)
                                                                 Else
-                                                                    strModIdPart = oleDbConsultDtl0109OleDb.Item("MODGRPID").ToString.Trim()
+                                                                    strModIdPart = oleDbConsultDtl0117OleDb.Item("MODGRPID").ToString.Trim()
                                                                 End If
 
                                                                 If m_gvintPOSOnlineInterfaceInUse = 1 Then
