@@ -287,6 +287,7 @@ Partial Public Class frmLanneRo
                                     txtCustomerProfileInf58ZpCd.Text = aReturn2(0)
 
                                     vstrCstAddr = (aReturn2(1))
+                                    txtAddressClient2.Text = aReturn2(2)
 
                                     If vstrCstAddr.Trim() <> "" Then
                                         ' The address line may hold two parts separated by a tab.
@@ -300,7 +301,7 @@ Partial Public Class frmLanneRo
                                             cmbAddressClient.Text = Microsoft.VisualBasic.Left(vstrCstAddr.Trim(), vintTabPos)
 
                                             ' The part after the tab goes into txtAddressClient2
-                                            ' only when that box is empty.
+                                            ' only when the address has no second line.
                                             If txtAddressClient2.Text.Trim() = "" Then
                                                 txtAddressClient2.Text = Microsoft.VisualBasic.Right(vstrCstAddr.Trim(), vstrCstAddr.Trim().Length - vintTabPos)
                                             End If
@@ -313,7 +314,6 @@ Partial Public Class frmLanneRo
                                     End If
 
                                     Dim aReturn0 As String = ""
-                                    txtAddressClient2.Text = aReturn2(2)
                                     txtCustomerProfileInf64Addr3.Text = aReturn2(3)
                                     aReturn0 = aReturn2(4)
 
