@@ -187,7 +187,7 @@ Partial Public Class frmLanneRo
                     ' Rows come back ordered by id, which sets the button order and numbering.
                     lstrSQLString2 = "select * from dtRtModL75106 where " & lstrWhereV2 & " order by id"
                     lodbcCommand = New OdbcCommand(lstrSQLString2, sqlConncnConEvviTix5)
-                    lodbcCommand.CommandType = CommandType.StoredProcedure
+                    lodbcCommand.CommandType = CommandType.Text
 
                     ' The array gets lintCount + 1 elements. Only 0 to lintCount - 1 are filled,
                     ' matching the filled part of larrValues and the number of ? marks in
