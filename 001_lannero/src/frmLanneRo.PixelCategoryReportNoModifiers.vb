@@ -985,9 +985,10 @@ Partial Public Class frmLanneRo
 
             Else
                 vintLogTrackErrorCounter = 60
-                ' The query has no item filter. Every row becomes a candidate group in descending
-                ' MdId order, and each is recorded against dmoItemRprtNo.
-                strsql2 = "select * from dtRtModL75106  order by MdId DESC"
+                ' As in the SQL Server path, the groups are those named in the five slots of the
+                ' report's rows. Each becomes a candidate group in descending MdId order, and each
+                ' is recorded against dmoItemRprtNo.
+                strsql2 = "select m.* from dtRtModL75106 m, dtRtPxCt75801 r where r.rprtno = ? and (m.MdId = r.mdfsc1 or m.MdId = r.mdfsc2 or m.MdId = r.mdfsc3 or m.MdId = r.mdfsc4 or m.MdId = r.mdfsc5) order by m.MdId DESC"
                 Try
                     ' A fresh connection object is assigned to the shared field on every call. If
                     ' creating it throws, the field keeps its earlier value and the command below
@@ -997,6 +998,7 @@ Partial Public Class frmLanneRo
                 End Try
                 cmdSelect = New OleDbCommand(strsql2, ModuloConexion.OledbConnEvviTix5)
                 cmdSelect.CommandType = CommandType.Text
+                cmdSelect.Parameters.Add("@rprtno", OleDbType.VarWChar).Value = dmoItemRprtNo
                 ' Open connection.
                 Try
                     ModuloConexion.OledbConnEvviTix5.Open()
