@@ -581,7 +581,7 @@ Partial Public Class frmLanneRo
                                 Errsec = 27
                                 ' Interface 1 prefers ItmDs and falls back to ItmDsSH.
                                 ' Interface 2 prefers ItmDscht and falls back to ItmDs. Any
-                                ' other interface keeps the previous row's description.
+                                ' other interface prefers ItmDsSH and falls back to ItmDs.
                                 If m_gvintPOSOnlineInterfaceInUse = 1 Then
                                     Errsec = 28
                                     If Not String.IsNullOrEmpty(dbReader1("ItmDs").ToString) And Not dbReader1("ItmDs").ToString.Trim = "" Then
@@ -607,6 +607,8 @@ Partial Public Class frmLanneRo
                                                 vstrItemDescription = ""
                                             End If
                                         End If
+                                    Else
+                                        vstrItemDescription = ShortOrFullItemName(dbReader1("ItmDsSH"), dbReader1("ItmDs"))
                                     End If
                                 End If
                                 Errsec = 32
