@@ -771,10 +771,11 @@ Partial Public Class frmLanneRo
                     sqlConncnConEvviTix5.Close()
                 End Try
             Else
-                ' This path reads the whole table in descending MdId order, and dmoItem is not
-                ' used in the query. Each row is one group here rather than a list of IDs.
-                strSQL = "select * from dtRtModL75106 " & _
-                         " order by MdId DESC"
+                ' As in the SQL Server path, the groups are those named in the five slots of the
+                ' item's rows, read in descending MdId order. Each row is one group here rather
+                ' than a list of IDs.
+                strSQL = "select m.* from dtRtModL75106 m, dtRtPxPr75701 r where r.Itmcd = ? and (m.MdId = r.mdfsc1 or m.MdId = r.mdfsc2 or m.MdId = r.mdfsc3 or m.MdId = r.mdfsc4 or m.MdId = r.mdfsc5) " & _
+                         " order by m.MdId DESC"
                 Try
                     OledbConnEvviTix5 = New OleDb.OleDbConnection(gStrConnectionStringDB1)
                 Catch ex As Exception
@@ -783,6 +784,7 @@ Partial Public Class frmLanneRo
 
                 Dim _CommandOle As OleDbCommand = New OleDbCommand(strSQL, OledbConnEvviTix5)
                 _CommandOle.CommandType = System.Data.CommandType.Text
+                _CommandOle.Parameters.Add("@Itmcd", OleDbType.VarWChar).Value = dmoItem.Trim
                 Try
                     OledbConnEvviTix5.Open()
 
