@@ -117,9 +117,9 @@ Partial Public Class frmLanneRo
             ' and the band rules further down.
             vvboolGetHollyDay = FindHollyDaysDate(vvYear1Hollydays, vvMonthHollydays, vvDayHollydays, vvstrModuleTypeStartFor)
 
-            ' Spans that cross midnight are measured up to the first constant, 23:59:59, so they
-            ' leave out the last second before midnight.
-            vvstrStartTimeConstDefault = "23:59:59"
+            ' Spans that cross midnight are measured up to the first constant, 23:59:59 of the
+            ' start's own day, so they leave out the last second before midnight.
+            vvstrStartTimeConstDefault = varLoginDialerStartTime.ToString("yyyy-MM-dd") & " 23:59:59"
             vvstrEndTimeConstDefault = "00:01:01"
 
 
@@ -255,10 +255,12 @@ Partial Public Class frmLanneRo
 
                         vvintErrLocation = 443
 
-                        ' Returns the band rows; the command takes no parameters.
+                        ' Returns the band rows; the command takes no parameters. They are read
+                        ' on their own connection, because the rate lookups inside the loop open
+                        ' and close sqlConncnConEvviTix.
                         vvstrSQLCommand = "{call spGetSQLAgentdStfftCmStff85125 }"
 
-                        vvOdbccmdLm = New OdbcCommand(vvstrSQLCommand, sqlConncnConEvviTix)
+                        vvOdbccmdLm = New OdbcCommand(vvstrSQLCommand, sqlConncnConCallCenterDEx)
                         vvOdbccmdLm.CommandType = CommandType.StoredProcedure
 
                         Try
@@ -266,7 +268,7 @@ Partial Public Class frmLanneRo
                             ' Opened only for this read, and closed after the loop or in the
                             ' catch. A failure while opening or reading is passed on, and no
                             ' record is stored.
-                            sqlConncnConEvviTix.Open()
+                            sqlConncnConCallCenterDEx.Open()
 
                             vvOdbcrstLm = vvOdbccmdLm.ExecuteReader()
 
@@ -485,10 +487,11 @@ Partial Public Class frmLanneRo
                                         ' With a band of 09:00:00 to 17:00:00, a session from
                                         ' 15:00:00 to 19:30:00 gives two hours regular (start to
                                         ' ntmFin) and two and a half hours extra (ntmFin to end).
-                                        ' If ntmfin is empty, vvvarTmFin keeps the value from an
-                                        ' earlier row, or the default Date on the first row.
+                                        ' The band's end is taken on the start's day. If ntmfin is
+                                        ' empty, vvvarTmFin keeps the value from an earlier row, or
+                                        ' the default Date on the first row.
                                         If Not String.IsNullOrEmpty(vvOdbcrstLm.Item("ntmfin").ToString) Then
-                                            vvvarTmFin = vvOdbcrstLm.Item("ntmfin")
+                                            vvvarTmFin = varLoginDialerStartTime.Date.Add(CDate(vvOdbcrstLm.Item("ntmfin")).TimeOfDay)
                                         End If
 
                                         If FindIdFieldValueVariant("PymHrSls", 0) = True Then
@@ -608,13 +611,13 @@ Partial Public Class frmLanneRo
 
                                     ElseIf vvintEndTimeCondition = 1 And (vvintStartTimeCondition = 2 Or vvintStartTimeCondition = 3) Then
 
-                                        ' End inside and start outside: vvvarTmFin takes ntmIni,
-                                        ' and the span is cut there. With a band of 09:00:00 to
+                                        ' End inside and start outside: vvvarTmFin takes ntmIni on
+                                        ' the end's day, and the span is cut there. With a band of 09:00:00 to
                                         ' 17:00:00, a session from 07:00:00 to 12:00:00 gives
                                         ' three hours regular (ntmIni to end) and two hours extra
                                         ' (start to ntmIni).
                                         If Not String.IsNullOrEmpty(vvOdbcrstLm.Item("ntmIni").ToString) Then
-                                            vvvarTmFin = vvOdbcrstLm.Item("ntmIni")
+                                            vvvarTmFin = varLoginDialerEndTime.Date.Add(CDate(vvOdbcrstLm.Item("ntmIni")).TimeOfDay)
                                         End If
 
 
@@ -729,12 +732,9 @@ Partial Public Class frmLanneRo
 
                                     Else
 
-                                        ' Any other pair of codes, such as a start before the band
-                                        ' with an end after it, puts the whole span into extra
-                                        ' time at hePrc, even when the span passes through the
-                                        ' band. For example, 07:00:00 to 18:00:00 against a band
-                                        ' of 09:00:00 to 17:00:00 gives eleven hours extra and no
-                                        ' regular time.
+                                        ' Any other pair of codes puts the whole span into extra
+                                        ' time at hePrc. A start before the band with an end after
+                                        ' it then has the band taken out as regular time below.
                                         vvvarIniPricePart1 = 0.0#
 
                                         If FindIdFieldValueVariant("PymHrSls", 0) = True Then
@@ -810,6 +810,23 @@ Partial Public Class frmLanneRo
 
                                         End If
 
+                                        ' A span from before the band to after it holds the whole
+                                        ' band: those hours are regular time at hPrc and only the
+                                        ' rest stays extra time. For example, 07:00:00 to 18:00:00
+                                        ' against a band of 09:00:00 to 17:00:00 gives eight hours
+                                        ' regular and three extra.
+                                        If vvintStartTimeCondition = 2 And vvintEndTimeCondition = 3 Then
+                                            If FindIdFieldValueVariant("PymHrSls", 0) = True Then
+                                                vvvarIniPricePart1 = FindSalesmanPrices(Trim(varSalesmanId), "hPrc")
+                                            ElseIf Not String.IsNullOrEmpty(vvOdbcrstLm.Item("hPrc").ToString) Then
+                                                vvvarIniPricePart1 = vvOdbcrstLm.Item("hPrc")
+                                            End If
+                                            vvvarLoginTime = ElapsedTimeMS(vvOdbcrstLm.Item("ntmIni"), vvOdbcrstLm.Item("ntmFin"))
+                                            vvdblLmLgTmIni = ElapsedTimeInSecondsAmount(vvOdbcrstLm.Item("ntmIni"), vvOdbcrstLm.Item("ntmFin"), vvvarIniPricePart1)
+                                            vvvarLoginTimeSf = ElapsedTimeMS(vvvarLoginTime, vvvarLoginTimeSf)
+                                            vvvarFinalPrice = vvvarFinalPrice - ElapsedTimeInSecondsAmount(vvOdbcrstLm.Item("ntmIni"), vvOdbcrstLm.Item("ntmFin"), vvdblLmLgTmFin)
+                                        End If
+
                                         vvvarFinalAmount = vvdblLmLgTmIni + vvvarFinalPrice
 
                                     End If
@@ -820,11 +837,11 @@ Partial Public Class frmLanneRo
 
                             ' Closed after reading on success; the catch below closes it on
                             ' failure.
-                            sqlConncnConEvviTix.Close()
+                            sqlConncnConCallCenterDEx.Close()
 
                         Catch myerror As System.Exception
 
-                            sqlConncnConEvviTix.Close()
+                            sqlConncnConCallCenterDEx.Close()
                             Throw
 
                         End Try
@@ -1043,7 +1060,7 @@ Partial Public Class frmLanneRo
                                         ' Start inside and end outside: the span is cut at ntmFin,
                                         ' as in the ODBC branch.
                                         If Not String.IsNullOrEmpty(vvrstLm.Item("ntmfin").ToString) Then
-                                            vvvarTmFin = vvrstLm.Item("ntmfin")
+                                            vvvarTmFin = varLoginDialerStartTime.Date.Add(CDate(vvrstLm.Item("ntmfin")).TimeOfDay)
                                         End If
 
                                         If FindIdFieldValueVariant("PymHrSls", 0) = True Then
@@ -1158,7 +1175,7 @@ Partial Public Class frmLanneRo
                                         ' End inside and start outside: the span is cut at ntmIni,
                                         ' as in the ODBC branch.
                                         If Not String.IsNullOrEmpty(vvrstLm.Item("ntmIni").ToString) Then
-                                            vvvarTmFin = vvrstLm.Item("ntmIni")
+                                            vvvarTmFin = varLoginDialerEndTime.Date.Add(CDate(vvrstLm.Item("ntmIni")).TimeOfDay)
                                         End If
 
 
@@ -1270,8 +1287,7 @@ Partial Public Class frmLanneRo
 
                                     Else
 
-                                        ' Any other pair of codes puts all the time into extra
-                                        ' time, as in the ODBC branch.
+                                        ' Any other pair of codes is priced as in the ODBC branch.
                                         vvvarIniPricePart1 = 0.0#
 
                                         If FindIdFieldValueVariant("PymHrSls", 0) = True Then
@@ -1343,6 +1359,23 @@ Partial Public Class frmLanneRo
                                             vvvarLoginTimeSf = ElapsedTimeMS(varLoginDialerStartTime, varLoginDialerEndTime)
                                             vvvarFinalPrice = ElapsedTimeInSecondsAmount(varLoginDialerStartTime, varLoginDialerEndTime, vvdblLmLgTmFin)
 
+                                        End If
+
+                                        ' A span from before the band to after it holds the whole
+                                        ' band: those hours are regular time at hPrc and only the
+                                        ' rest stays extra time. For example, 07:00:00 to 18:00:00
+                                        ' against a band of 09:00:00 to 17:00:00 gives eight hours
+                                        ' regular and three extra.
+                                        If vvintStartTimeCondition = 2 And vvintEndTimeCondition = 3 Then
+                                            If FindIdFieldValueVariant("PymHrSls", 0) = True Then
+                                                vvvarIniPricePart1 = FindSalesmanPrices(Trim(varSalesmanId), "hPrc")
+                                            ElseIf Not String.IsNullOrEmpty(vvrstLm.Item("hPrc").ToString) Then
+                                                vvvarIniPricePart1 = vvrstLm.Item("hPrc")
+                                            End If
+                                            vvvarLoginTime = ElapsedTimeMS(vvrstLm.Item("ntmIni"), vvrstLm.Item("ntmFin"))
+                                            vvdblLmLgTmIni = ElapsedTimeInSecondsAmount(vvrstLm.Item("ntmIni"), vvrstLm.Item("ntmFin"), vvvarIniPricePart1)
+                                            vvvarLoginTimeSf = ElapsedTimeMS(vvvarLoginTime, vvvarLoginTimeSf)
+                                            vvvarFinalPrice = vvvarFinalPrice - ElapsedTimeInSecondsAmount(vvrstLm.Item("ntmIni"), vvrstLm.Item("ntmFin"), vvdblLmLgTmFin)
                                         End If
 
                                         vvvarFinalAmount = vvdblLmLgTmIni + vvvarFinalPrice

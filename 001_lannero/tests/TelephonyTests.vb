@@ -25,6 +25,7 @@ Public Class TelephonyTests
         Sql("UPDATE dtCfCfgn35001 SET SpAccntDef = NULL")
         Sql("DELETE FROM dtcfCmpg35100 WHERE Cmpng = ?", Campaign)
         Sql("DELETE FROM dtCrHlDt60234")
+        Sql("DELETE FROM dtCmStff85125")
         EvviTixVariables.vboolActivateCampaignScriptOutBound = False
         EvviTixVariables.vboolActivateCampaignScriptInBound = False
         EvviTixVariables.vboolcampngEnabledBindingDisposition = False
@@ -443,6 +444,32 @@ Public Class TelephonyTests
             frm.GoBreakToolStripMenuItem.PerformClick()
             RaiseClick(frm.btnStartBreak)
             Assert.Matches("^00:00:0\d$", Rows("SELECT tmeDur FROM dtLmLgTm70125 WHERE hstnm = ?", HostName).Rows(0)(0).ToString)
+        End Using
+    End Sub
+
+    ' The login time booked at a break is cut at the pay band: the part of the session inside the
+    ' band is regular time at hPrc and the rest extra time; a session from before midnight counts
+    ' its seconds up to midnight and those after it.
+    <Fact>
+    Public Sub LoginTimeIsCutAtThePayBand()
+        Dim dtNow As Date = CDate(Now.ToString("yyyy-MM-dd HH:mm:ss"))
+        Sql("DELETE FROM dtAgTmBk25120 WHERE slsmid = ?", AgentId)
+        Sql("INSERT INTO dtAgTmBk25120 (slsmid, slsmn, dt, tmlft) VALUES (?, 'Tel Agent', ?, 900)", AgentId, dtNow.ToString("yyyyMMdd"))
+        Sql("DELETE FROM dtLmLgTm70125 WHERE hstnm = ?", HostName)
+        Sql("INSERT INTO dtCmStff85125 (hPrc, hePrc, ntmIni, ntmFin) VALUES (360, 720, ?, ?)", dtNow.AddSeconds(-40).ToString("HH:mm:ss"), dtNow.AddSeconds(-30).ToString("HH:mm:ss"))
+        Dim fStart = GetType(frmLanneRo).GetField("varLoginDialerStartTime", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+        Using frm As frmLanneRo = CreateOnlineForm()
+            For Each dtStart As Date In {dtNow.AddSeconds(-50), dtNow.AddSeconds(-35), Today.AddSeconds(-30)}
+                fStart.SetValue(frm, dtStart)
+                dtNow = Now
+                Click(frm, "GoBreakToolStripMenuItem")
+                Click(frm, "btnStartBreak")
+                Click(frm, "btnRestarBreakTime")
+            Next
+            Dim dtLogin As DataTable = Rows("SELECT tmDur, hmto, tmtDur FROM dtLmLgTm70125 WHERE hstnm = ? ORDER BY id", HostName)
+            Assert.Equal({"00:00:10", "1"}, {dtLogin.Rows(0)("tmDur").ToString, dtLogin.Rows(0)("hmto").ToString})
+            Assert.Equal({"00:00:05", "0.5"}, {dtLogin.Rows(1)("tmDur").ToString, dtLogin.Rows(1)("hmto").ToString})
+            Assert.InRange(dtLogin.Rows(2)("tmtDur").ToString, dtNow.AddSeconds(29).ToString("HH:mm:ss"), Now.AddSeconds(29).ToString("HH:mm:ss"))
         End Using
     End Sub
 
