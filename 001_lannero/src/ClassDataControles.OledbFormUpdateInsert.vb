@@ -174,7 +174,7 @@ Partial Public Class ClassDataControles
             Next
 
             ' Commit follows only a successful execute. On any failure the rollback leaves the
-            ' table unchanged, and the messages go to the console only.
+            ' table unchanged, and the error is shown to the user as well as the console.
             Try
                 myCommand.ExecuteNonQuery()
                 myTRans.Commit()
@@ -189,10 +189,11 @@ Partial Public Class ClassDataControles
                 Console.WriteLine("An exception of type " + ex.GetType().ToString() + _
                                   "was encountered while inserting the data.")
                 Console.WriteLine("Neither record was written to database.")
+                MessageBox.Show(ex.Message + " Errores ")
             End Try
             idtSqlConexion.Close()
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message + " Errores ")
         End Try
 
     End Sub
@@ -298,6 +299,7 @@ Partial Public Class ClassDataControles
                 Console.WriteLine("An exception of type " + ex.GetType().ToString() + _
                                   "was encountered while inserting the data.")
                 Console.WriteLine("Neither record was written to database.")
+                MessageBox.Show(ex.Message + " Errores ")
             End Try
             idtSqlConexion.Close()
 
