@@ -286,7 +286,9 @@ Partial Module ModuloControl
                 Case "MONTHCALENDARADV"
                     Try
                         If (Mid(crdControlSelected.Tag, 2, 1) = "S") Then
-                            Dim crdControlCurrentDate As DateTimePicker = (CType(crdControlSelected, DateTimePicker))
+                            ' A month calendar is no date picker, so it is read as the plain control
+                            ' it is. The flag stays True, so it counts as filled.
+                            Dim crdControlCurrentDate As Control = (CType(crdControlSelected, Control))
                             Return crdControlNome
                         End If
                     Catch ex As Exception
@@ -320,7 +322,9 @@ Partial Module ModuloControl
                 Case "TRACKBAREX"
                     Try
                         If (Mid(crdControlSelected.Tag, 2, 1) = "S") Then
-                            Dim crdControlTextBox As TextBox = CType(crdControlSelected, TextBox)
+                            ' A track bar is no text box, so it is read as the plain control it is,
+                            ' and a required one is reported by name.
+                            Dim crdControlTextBox As Control = CType(crdControlSelected, Control)
                             m_lvboolControlReady = False
                             crdControlNome = crdControlTextBox.Name
                             Return crdControlNome
