@@ -516,10 +516,10 @@ Partial Public Class frmCMS
 
                                         varDblTotalMTOAmount = varDblAcumulateMTOAmountForSalesman + varDblAcumulateMTOAmountForSalesmanExtrTime
                                     Else
-                                        ' Any other flag combination, such as one end before
-                                        ' the shift and the other after it, prices the whole
-                                        ' session as extra time at hePrc with a regular part
-                                        ' of 0.
+                                        ' Any other flag combination prices the whole session
+                                        ' as extra time at hePrc with a regular part of 0. A
+                                        ' start before the shift with an end after it then has
+                                        ' the shift taken out as regular time below.
                                         varDoubleSlsmnPrcsAm = 0
                                         ' Searches the salesman Prices from dtCmStff table
                                         If FindIdFieldValueVariant("PymHrSls", 0) = True Then
@@ -572,6 +572,23 @@ Partial Public Class frmCMS
 
                                             vHorasDelTiempo = ElapsedTimeMS(varLoginDialerStartTime, varLoginDialerEndTime)
                                             varDblAcumulateMTOAmountForSalesmanExtrTime = ElapsedTimeInSecondsAmount(varLoginDialerStartTime, varLoginDialerEndTime, varDoubleSlsmnPrcsL1)
+                                        End If
+
+                                        ' A session from before the shift to after it holds the
+                                        ' whole shift: those hours are regular time at hPrc and
+                                        ' only the rest stays extra time. Example: 07:00:00 to
+                                        ' 19:00:00 against a shift of 08:00:00 to 18:00:00 gives
+                                        ' ten hours regular and two extra.
+                                        If varErrorflag1 = 2 And varErrorflag2 = 3 Then
+                                            If FindIdFieldValueVariant("PymHrSls", 0) = True Then
+                                                varDoubleSlsmnPrcsAm = FindSalesmanPrices(Trim(varSalesmanId), "hPrc")
+                                            ElseIf Not String.IsNullOrEmpty(varRsDtCmStff("hPrc").ToString) Then
+                                                varDoubleSlsmnPrcsAm = varRsDtCmStff("hPrc")
+                                            End If
+                                            vTiempoHorasNormales = ElapsedTimeMS(varRsDtCmStff("ntmIni"), varRsDtCmStff("ntmFin"))
+                                            varDblAcumulateMTOAmountForSalesman = ElapsedTimeInSecondsAmount(varRsDtCmStff("ntmIni"), varRsDtCmStff("ntmFin"), varDoubleSlsmnPrcsAm)
+                                            vHorasDelTiempo = ElapsedTimeMS(vTiempoHorasNormales, vHorasDelTiempo)
+                                            varDblAcumulateMTOAmountForSalesmanExtrTime = varDblAcumulateMTOAmountForSalesmanExtrTime - ElapsedTimeInSecondsAmount(varRsDtCmStff("ntmIni"), varRsDtCmStff("ntmFin"), varDoubleSlsmnPrcsL1)
                                         End If
 
                                         varDblTotalMTOAmount = varDblAcumulateMTOAmountForSalesman + varDblAcumulateMTOAmountForSalesmanExtrTime
@@ -886,8 +903,8 @@ Partial Public Class frmCMS
 
                                     varDblTotalMTOAmount = varDblAcumulateMTOAmountForSalesman + varDblAcumulateMTOAmountForSalesmanExtrTime
                                 Else
-                                    ' Any other flag combination prices the whole session as
-                                    ' extra time at hePrc.
+                                    ' Any other flag combination is priced as in the ODBC
+                                    ' branch.
                                     varDoubleSlsmnPrcsAm = 0
                                     ' Searches the salesman Prices from dtCmStff table
                                     If FindIdFieldValueVariant("PymHrSls", 0) = True Then
@@ -938,6 +955,21 @@ Partial Public Class frmCMS
 
                                         vHorasDelTiempo = ElapsedTimeMS(varLoginDialerStartTime, varLoginDialerEndTime)
                                         varDblAcumulateMTOAmountForSalesmanExtrTime = ElapsedTimeInSecondsAmount(varLoginDialerStartTime, varLoginDialerEndTime, varDoubleSlsmnPrcsL1)
+                                    End If
+
+                                    ' A session from before the shift to after it has the
+                                    ' shift's hours as regular time at hPrc, as in the ODBC
+                                    ' branch.
+                                    If varErrorflag1 = 2 And varErrorflag2 = 3 Then
+                                        If FindIdFieldValueVariant("PymHrSls", 0) = True Then
+                                            varDoubleSlsmnPrcsAm = FindSalesmanPrices(Trim(varSalesmanId), "hPrc")
+                                        ElseIf Not String.IsNullOrEmpty(varDtRdr_dtCmStff("hPrc").ToString) Then
+                                            varDoubleSlsmnPrcsAm = varDtRdr_dtCmStff("hPrc")
+                                        End If
+                                        vTiempoHorasNormales = ElapsedTimeMS(varDtRdr_dtCmStff("ntmIni"), varDtRdr_dtCmStff("ntmFin"))
+                                        varDblAcumulateMTOAmountForSalesman = ElapsedTimeInSecondsAmount(varDtRdr_dtCmStff("ntmIni"), varDtRdr_dtCmStff("ntmFin"), varDoubleSlsmnPrcsAm)
+                                        vHorasDelTiempo = ElapsedTimeMS(vTiempoHorasNormales, vHorasDelTiempo)
+                                        varDblAcumulateMTOAmountForSalesmanExtrTime = varDblAcumulateMTOAmountForSalesmanExtrTime - ElapsedTimeInSecondsAmount(varDtRdr_dtCmStff("ntmIni"), varDtRdr_dtCmStff("ntmFin"), varDoubleSlsmnPrcsL1)
                                     End If
 
                                     varDblTotalMTOAmount = varDblAcumulateMTOAmountForSalesman + varDblAcumulateMTOAmountForSalesmanExtrTime

@@ -723,6 +723,10 @@ Public Class SupervisorTests
         rowTime = LoginTime(19, 21)
         Assert.Equal({"", "02:00:00", "02:00:00"}, {rowTime("tmDur").ToString, rowTime("tmeDur").ToString, rowTime("tmtDur").ToString})
         Assert.Equal({0.0, 15.0, 0.0, 30.0, 30.0}, {"hPrc", "hePrc", "hmto", "hemto", "ttMto"}.Select(Function(c) CDbl(rowTime(c))).ToArray)
+        ' From before the shift to after it: the shift's ten hours are regular time.
+        rowTime = LoginTime(7, 19)
+        Assert.Equal({"10:00:00", "02:00:00", "12:00:00"}, {rowTime("tmDur").ToString, rowTime("tmeDur").ToString, rowTime("tmtDur").ToString})
+        Assert.Equal({10.0, 15.0, 100.0, 30.0, 130.0}, {"hPrc", "hePrc", "hmto", "hemto", "ttMto"}.Select(Function(c) CDbl(rowTime(c))).ToArray)
     End Sub
 
     <Fact>
