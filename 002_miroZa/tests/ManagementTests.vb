@@ -263,23 +263,6 @@ Public Class ManagementTests
         End Using
     End Sub
 
-    ''' <summary>Raises the Click of obj, answering the folder dialog it opens with pFolder and OK.</summary>
-    Private Shared Sub ClickChoosingFolder(ByVal obj As Object, ByVal pFolder As String)
-        Using tmrDialogs As New Timer With {.Interval = 100}
-            AddHandler tmrDialogs.Tick, Sub()
-                                            For Each frmDialog As Form In Application.OpenForms.Cast(Of Form).ToList
-                                                Dim fldOwner = frmDialog.GetType.GetField("owner", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
-                                                If fldOwner IsNot Nothing AndAlso TypeOf fldOwner.GetValue(frmDialog) Is FolderBrowserDialog Then
-                                                    CType(fldOwner.GetValue(frmDialog), FolderBrowserDialog).SelectedPath = pFolder
-                                                    frmDialog.DialogResult = DialogResult.OK
-                                                End If
-                                            Next
-                                        End Sub
-            tmrDialogs.Start()
-            Raise(obj)
-        End Using
-    End Sub
-
     ''' <summary>Today's order MG100 of agent MG1 at the Main Store (codeID 1), received.</summary>
     Private Shared Sub AddTodaysOrder()
         Sql("DELETE FROM dtSoRtOh20109 WHERE IdOrd LIKE 'MG%'")
@@ -363,7 +346,9 @@ Public Class ManagementTests
             Assert.Equal(1, frm.dgrdComplains.Rows.Count)
             Dim strExport As String = IO.Path.Combine(IO.Path.GetTempPath(), "cpl" & Guid.NewGuid.ToString("N").Substring(0, 8))
             IO.Directory.CreateDirectory(strExport)
-            ClickChoosingFolder(frm.ToolStripButton4, strExport)
+            Using New SupervisorTests.FolderChoice(strExport)
+                Raise(frm.ToolStripButton4)
+            End Using
             Dim strCells() As String = IO.File.ReadAllLines(IO.Directory.GetFiles(strExport, "cplpt*.xlsx").Single)(1).Split(ControlChars.Tab)
             Assert.Equal({"MG100", "001", "Cold food"}, strCells.Skip(1).Take(3).ToArray)
             frm.dgrdComplains.CurrentCell = frm.dgrdComplains.Rows(0).Cells("IdOrd")

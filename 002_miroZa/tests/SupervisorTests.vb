@@ -122,7 +122,7 @@ Public Class SupervisorTests
     ''' Answers the folder dialogs the code opens with folder pFolder and OK, as the user who picks
     ''' a folder does.
     ''' </summary>
-    Private Class FolderChoice
+    Friend Class FolderChoice
         Implements IDisposable
         Private ReadOnly m_strFolder As String
         Private WithEvents tmrDialogs As New Timer With {.Interval = 100}
