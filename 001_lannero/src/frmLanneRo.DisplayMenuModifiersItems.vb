@@ -401,14 +401,16 @@ Partial Public Class frmLanneRo
 
 
                                 intError = 55
+                                ' These shared values feed the XML written for this row. They
+                                ' take this row's rules whether or not dmoAddRequirement is
+                                ' True, and a rule the row lacks is written as 0.
+                                vlngModifiersMinumum = 0
+                                vlngModifiersMaximum = 0
+                                vlngModifiersFree = 0
                                 If Not String.IsNullOrEmpty(rs.Item("minimum").ToString()) Then
                                     intError = 56
+                                    vlngModifiersMinumum = CLng(rs.Item("minimum"))
                                     If dmoAddRequirement Then
-                                        ' These shared values feed the XML written for this row.
-                                        ' They change only when the column is non-empty and
-                                        ' dmoAddRequirement is True; otherwise the XML carries
-                                        ' whatever value they last held.
-                                        vlngModifiersMinumum = CLng(rs.Item("minimum"))
                                         intError = 57
                                         rowdisplayed = False
                                         Try
@@ -604,8 +606,8 @@ Partial Public Class frmLanneRo
                                 If Not String.IsNullOrEmpty(rs.Item("maximum").ToString()) Then
                                     ' Same append rule for the maximum lists, which run parallel
                                     ' only among themselves.
+                                    vlngModifiersMaximum = CLng(rs.Item("maximum"))
                                     If dmoAddRequirement Then
-                                        vlngModifiersMaximum = CLng(rs.Item("maximum"))
                                         intError = 69
                                         rowdisplayed = False
                                         Try
@@ -775,9 +777,9 @@ Partial Public Class frmLanneRo
                                 intError = 80
                                 If Not String.IsNullOrEmpty(rs.Item("free").ToString()) Then
                                     ' Same append rule for the free-choice lists.
+                                    vlngModifiersFree = CLng(rs.Item("free"))
                                     If dmoAddRequirement Then
                                         intError = 81
-                                        vlngModifiersFree = CLng(rs.Item("free"))
                                         rowdisplayed = False
                                         Try
                                             xUbound = UBound(vlngModifiersFreeItem)
@@ -1064,12 +1066,15 @@ Partial Public Class frmLanneRo
                                 End If
 
 
+                                vlngModifiersMinumum = 0
+                                vlngModifiersMaximum = 0
+                                vlngModifiersFree = 0
                                 If Not String.IsNullOrEmpty(rsOleDB.Item("minimum").ToString()) Then
                                     intError = 109
                                     ' Same append rule and starting values as the ODBC branch; the
                                     ' shared values set here feed the XML for this row.
+                                    vlngModifiersMinumum = CLng(rsOleDB.Item("minimum"))
                                     If dmoAddRequirement Then
-                                        vlngModifiersMinumum = CLng(rsOleDB.Item("minimum"))
                                         intError = 110
                                         rowdisplayed = False
                                         Try
@@ -1246,9 +1251,9 @@ Partial Public Class frmLanneRo
                                 intError = 120
 
                                 If Not String.IsNullOrEmpty(rsOleDB.Item("maximum").ToString()) Then
+                                    vlngModifiersMaximum = CLng(rsOleDB.Item("maximum"))
                                     If dmoAddRequirement Then
 
-                                        vlngModifiersMaximum = CLng(rsOleDB.Item("maximum"))
                                         intError = 121
                                         rowdisplayed = False
                                         Try
@@ -1412,9 +1417,9 @@ Partial Public Class frmLanneRo
                                 intError = 130
 
                                 If Not String.IsNullOrEmpty(rsOleDB.Item("free").ToString()) Then
+                                    vlngModifiersFree = CLng(rsOleDB.Item("free"))
                                     If dmoAddRequirement Then
                                         intError = 131
-                                        vlngModifiersFree = CLng(rsOleDB.Item("free"))
                                         rowdisplayed = False
                                         Try
                                             xUbound = UBound(vlngModifiersFreeItem)

@@ -756,4 +756,29 @@ Public Class OrderingTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub EachModifierGroupGoesToTheModifierFileWithItsOwnLimits()
+        Sql("INSERT INTO dtRtModL75106 (MdId, mdshnm, mdlngnm, grp, IdMnu, mdvsbld, minimum, maximum, free, pages, CpnyID) VALUES ('M2', 'Ice', 'Drink ice', 'MAIN', 0, 1, NULL, 1, NULL, 0, 1)")
+        Sql("INSERT INTO dtRtItMd75107 (itmcd, MdId, mdshnm, CpnyID) VALUES ('D200', 'M2', 'Ice', 1)")
+        Dim Limits = Function()
+                         Dim xmlMods As New Xml.XmlDocument
+                         xmlMods.Load(Path.Combine(Directory.GetCurrentDirectory, "modifier.xml"))
+                         Return String.Join(" ", {"max", "min", "free"}.Select(Function(n) xmlMods.SelectSingleNode("//Modifier1/" & n).InnerText))
+                     End Function
+        Try
+            Using frm As frmLanneRo = NewOrder()
+                PizzaWithPepperoni(frm)
+                Category(frm, "DRINKS")
+                Product(frm, "D200")
+                Assert.Equal("1 0 0", Limits())
+                SelectLine(frm, 0)
+                GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm.grdShoppingCar, {EventArgs.Empty})
+                Assert.Equal("2 1 0", Limits())
+            End Using
+        Finally
+            Sql("DELETE FROM dtRtItMd75107 WHERE MdId = 'M2'")
+            Sql("DELETE FROM dtRtModL75106 WHERE MdId = 'M2'")
+        End Try
+    End Sub
+
 End Class
