@@ -322,13 +322,12 @@ Partial Public Class frmLanneRo
                                     vlngCmboItemsCntr = 26
 
                                     ' Every array append is gated on dmoAddRequirement. When it is
-                                    ' False, nothing is recorded, and vlngModifiersMinumum,
-                                    ' vlngModifiersMaximum and vlngModifiersFree keep whatever an
-                                    ' earlier call left. Those leftovers are what the XML entry
-                                    ' then carries.
+                                    ' False, nothing is recorded, but vlngModifiersMinumum,
+                                    ' vlngModifiersMaximum and vlngModifiersFree are still set for
+                                    ' this group, and the XML entry carries them.
+                                    ' The minimum is fixed at 1 in this branch.
+                                    vlngModifiersMinumum = 1
                                     If dmoAddRequirement = True Then
-                                        ' The minimum is fixed at 1 in this branch.
-                                        vlngModifiersMinumum = 1
                                         vblnFirstTime = False
                                         vlngCmboItemsCntr = 27
                                         Try
@@ -558,10 +557,10 @@ Partial Public Class frmLanneRo
                                     End If
 
                                     vlngCmboItemsCntr = 48
+                                    ' The maximum is fixed at 1 in this branch.
+                                    vlngModifiersMaximum = 1
                                     If dmoAddRequirement = True Then
                                         vlngCmboItemsCntr = 49
-                                        ' The maximum is fixed at 1 in this branch.
-                                        vlngModifiersMaximum = 1
                                         vblnFirstTime = False
 
                                         Try
@@ -768,10 +767,10 @@ Partial Public Class frmLanneRo
                                     End If
 
                                     vlngCmboItemsCntr = 68
+                                    ' No free choices in this branch.
+                                    vlngModifiersFree = 0
                                     If dmoAddRequirement = True Then
                                         vlngCmboItemsCntr = 69
-                                        ' No free choices in this branch.
-                                        vlngModifiersFree = 0
                                         vblnFirstTime = False
                                         Try
                                             vlngposition = UBound(vlngModifiersFreeItem)
@@ -969,10 +968,8 @@ Partial Public Class frmLanneRo
                                         strXMl = strXMl & "<mdid>C" & System.Security.SecurityElement.Escape(vstrModIdDsc2.Trim) & "</mdid>"
                                         strXMl = strXMl & "<idmnu>" & vlngCmboItemsMenuItemId.ToString.Trim & "</idmnu>"
                                         strXMl = strXMl & "<moddsc>" & System.Security.SecurityElement.Escape(vstrstring.Trim) & "</moddsc>"
-                                        ' These three are class-level fields. They hold this
-                                        ' group's values only when dmoAddRequirement is True;
-                                        ' otherwise they hold values from a previous group or
-                                        ' call.
+                                        ' These three are class-level fields, set above for this
+                                        ' group whether or not dmoAddRequirement is True.
                                         strXMl = strXMl & "<max>" & vlngModifiersMaximum.ToString.Trim & "</max>"
                                         strXMl = strXMl & "<min>" & vlngModifiersMinumum.ToString.Trim & "</min>"
                                         strXMl = strXMl & "<free>" & vlngModifiersFree.ToString.Trim & "</free>"
@@ -1152,9 +1149,9 @@ Partial Public Class frmLanneRo
                                 End If
                                 vstrstring = vstrGrpDesc102.Trim
                                 vlngCmboItemsCntr = 26
+                                ' The minimum is fixed at 1 here as well.
+                                vlngModifiersMinumum = 1
                                 If dmoAddRequirement = True Then
-                                    ' The minimum is fixed at 1 here as well.
-                                    vlngModifiersMinumum = 1
                                     vblnFirstTime = False
                                     vlngCmboItemsCntr = 27
                                     Try
@@ -1358,9 +1355,9 @@ Partial Public Class frmLanneRo
                                 End If
 
                                 vlngCmboItemsCntr = 48
+                                vlngModifiersMaximum = 1
                                 If dmoAddRequirement = True Then
                                     vlngCmboItemsCntr = 49
-                                    vlngModifiersMaximum = 1
                                     vblnFirstTime = False
 
                                     Try
@@ -1565,10 +1562,10 @@ Partial Public Class frmLanneRo
                                 End If
 
                                 vlngCmboItemsCntr = 68
+                                ' No free choices in this branch.
+                                vlngModifiersFree = 0
                                 If dmoAddRequirement = True Then
                                     vlngCmboItemsCntr = 69
-                                    ' No free choices in this branch.
-                                    vlngModifiersFree = 0
                                     vblnFirstTime = False
                                     Try
                                         vlngposition = UBound(vlngModifiersFreeItem)
@@ -1985,11 +1982,11 @@ Partial Public Class frmLanneRo
                                 Qty = 1
                             End If
                             vstrstring = vstrGrpDesc102.Trim
+                            ' Only the OLE DB branch uses sdeqty for the limits. Example:
+                            ' sdeqty 3 gives minimum 3, maximum 3 and free 3. A null or 0
+                            ' sdeqty gives 1 for all three.
+                            vlngModifiersMinumum = Qty
                             If dmoAddRequirement = True Then
-                                ' Only the OLE DB branch uses sdeqty for the limits. Example:
-                                ' sdeqty 3 gives minimum 3, maximum 3 and free 3. A null or 0
-                                ' sdeqty gives 1 for all three.
-                                vlngModifiersMinumum = Qty
                                 vblnFirstTime = False
                                 Try
                                     vlngposition = UBound(vlngModifiersMinumumItem)
@@ -2165,10 +2162,10 @@ Partial Public Class frmLanneRo
                             '' end of req
 
                             vlngCmboItemsCntr = 140
+                            ' The maximum equals the same Qty used for the minimum, so minimum
+                            ' and maximum are always equal in this branch.
+                            vlngModifiersMaximum = Qty
                             If dmoAddRequirement = True Then
-                                ' The maximum equals the same Qty used for the minimum, so minimum
-                                ' and maximum are always equal in this branch.
-                                vlngModifiersMaximum = Qty
                                 vblnFirstTime = False
                                 Try
                                     vlngposition = UBound(vlngModifiersMaximumItem)
@@ -2331,10 +2328,10 @@ Partial Public Class frmLanneRo
                                 ReDim Preserve vlngComboModTypeRequiredItemIdMax(vlngposition)
                                 vlngComboModTypeRequiredItemIdMax(vlngposition - 1) = 1
                             End If
+                            ' The free count also equals Qty, so every allowed choice in a
+                            ' group is free in this branch.
+                            vlngModifiersFree = Qty
                             If dmoAddRequirement = True Then
-                                ' The free count also equals Qty, so every allowed choice in a
-                                ' group is free in this branch.
-                                vlngModifiersFree = Qty
 
                                 vblnFirstTime = False
                                 Try
