@@ -357,7 +357,7 @@ Partial Public Class frmLanneRo
 
             Try
                 ' CreateDirectory creates every missing level of the path. If it throws,
-                ' trFileNameToRecord stays empty and recording is not started.
+                ' trFileNameToRecord stays empty, recording is not started and the error is shown.
                 If Not System.IO.Directory.Exists(varPathDir(vsuaoLineNo)) Then
                     System.IO.Directory.CreateDirectory(varPathDir(vsuaoLineNo))
                 End If
@@ -372,6 +372,7 @@ Partial Public Class frmLanneRo
 
             Catch ex As Exception
                 WriteLogFilesCallCenter("Recording folder error: " & ex.Message)
+                MsgBox(Err.Description)
             End Try
 
         End If

@@ -375,6 +375,27 @@ Public Class TelephonyTests
         End Using
     End Sub
 
+    ' A call whose recording folder cannot be made tells the agent that it is not recorded.
+    <Fact>
+    Public Sub CallWhoseRecordingFolderCannotBeMadeTellsTheAgent()
+        Dim strFolder As String = Path.Combine(Path.GetTempPath(), "lannero-recordings-blocked")
+        Using frm As frmLanneRo = CreateOnlineForm()
+            Sql("UPDATE dtSpSrvr92101 SET CallRecPath = ? WHERE AccNm = 'TelAccount'", strFolder)
+            ModuloVariables.vboolExecutingChangeInSIPAccount = True
+            RaiseTick(frm.TimerQuery)
+            ' A file where the station and agent's outbound folder would go.
+            Dim strAgentFolder As String = Path.Combine(strFolder, frm.lblStationInf.Text.Trim, frm.lblUserInf.Text.Trim)
+            Directory.CreateDirectory(strAgentFolder)
+            File.WriteAllText(Path.Combine(strAgentFolder, "OutBoundCall"), "")
+            MessageBoxes.Shown.Clear()
+            frm.cmbNumberToDial.Text = "55501"
+            RaiseClick(frm.DialDirect)
+            Application.DoEvents()
+            RaiseClick(frm.cmdHangupCall)
+            Assert.Contains(MessageBoxes.Shown.ToList(), Function(m) m.Contains("OutBoundCall"))
+        End Using
+    End Sub
+
     ' The Queue Activities tab lists the queued calls of the dates and disposition chosen.
     <Fact>
     Public Sub QueueActivitiesListTheCallsOfTheQueueChosen()
