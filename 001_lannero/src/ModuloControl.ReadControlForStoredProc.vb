@@ -922,7 +922,8 @@ Partial Module ModuloControl
                             If tmpNombreTablaFromTAG.ToUpper = sddNombreTabla.ToUpper And _
                                 tmpNombreCampoFromTAG.ToUpper = sddNombreCampo.ToUpper Then
                                 m_lvStrNombreControlErrorCtrl = sddControlSelected.Name
-                                Dim tmpControl_Selected As TextBox = sddControlSelected
+                                Dim tmpControl_Selected As Control = sddControlSelected
+                                tmpValor = tmpControl_Selected.Text
                                 Return tmpValor
                             End If
                         End If
