@@ -383,11 +383,10 @@ Partial Public Class frmLanneRo
                                     vPeymentType = sqlConsultOdbcEt.Item("PymtTp").ToString.Trim()
 
                                     ' vPeymentType holds the text from PymtTp and is compared with
-                                    ' 0 through implicit conversion. The loop stops at the first
-                                    ' match, so the button order in tstoptPeymentType decides the
-                                    ' result. The "creditcard" button wins only when the type is 0
-                                    ' and it comes before "c.o.d"; "c.o.d" is checked whenever the
-                                    ' loop reaches it, whatever the type.
+                                    ' 0, 1 and 2 through implicit conversion. The "creditcard"
+                                    ' button is checked when the type is 0, "c.o.d" when it is 1 and
+                                    ' "echeck" when it is 2; any other type leaves the buttons as
+                                    ' they are.
                                     For Each vLbl1 As ToolStripItem In tstoptPeymentType.Items
                                         If TypeOf (vLbl1) Is ToolStripButton Then
                                             Dim vBtn31 As ToolStripButton = DirectCast(vLbl1, ToolStripButton)
@@ -402,12 +401,24 @@ Partial Public Class frmLanneRo
                                                 End If
 
                                             ElseIf vBtn31.Text.ToLower().Trim() = "c.o.d" Then
-                                                vBtn31.Checked = True
-                                                tsbCash.Checked = True
-                                                tsbCreditCard.Checked = False
-                                                tsbeCheck.Checked = False
+                                                If vPeymentType = 1 Then
+                                                    vBtn31.Checked = True
+                                                    tsbCash.Checked = True
+                                                    tsbCreditCard.Checked = False
+                                                    tsbeCheck.Checked = False
 
-                                                Exit For
+                                                    Exit For
+                                                End If
+
+                                            ElseIf vBtn31.Text.ToLower().Trim() = "echeck" Then
+                                                If vPeymentType = 2 Then
+                                                    vBtn31.Checked = True
+                                                    tsbeCheck.Checked = True
+                                                    tsbCreditCard.Checked = False
+                                                    tsbCash.Checked = False
+
+                                                    Exit For
+                                                End If
 
                                             End If
                                         End If

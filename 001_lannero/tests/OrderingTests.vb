@@ -311,12 +311,15 @@ Public Class OrderingTests
             ' The meat has a sub-modifier of a group of its own, and the address a second part after a tab.
             Sql("INSERT INTO dtSoRtMd20117 (SOPNUMBR, ITEMNUMBR, ITEMID, QTY, MODGRPID, ITEMMODNAME, ModModId, prc) SELECT SOPNUMBR, ITEMID, 'X1', 1, 'G7-2', 'Extra cheese', ModModId, 0 FROM dtSoRtMd20116 WHERE SOPNUMBR = ?", vstrOrderNo)
             Sql("UPDATE dtCtAddr10105 SET addr = ?, addr2 = '' WHERE ph = ?", "12 Main St" & vbTab & "Apt 4", "8095550130")
+            ' An order paid by eCheck comes back as eCheck, not as cash on delivery.
+            Sql("UPDATE dtSoRtOh20109 SET PymtTp = 2 WHERE IdOrd = ?", vstrOrderNo)
             RaiseClick(frm.cmdFilterCallsQV)
             frm.dgrdMyOrders.CurrentCell = frm.dgrdMyOrders.Rows.Cast(Of DataGridViewRow).First(Function(r) Convert.ToString(r.Cells("IdOrd").Value) = vstrOrderNo).Cells("IdOrd")
             RaiseClick(frm.btnEditOrder)
             Assert.Equal({"Cheese Pizza", "Pepperoni", "Extra cheese"}, Lines(frm))
             Assert.Equal("G7", Cell(frm, 2, 19))
             Assert.Equal("Apt 4", frm.txtAddressClient2.Text)
+            Assert.Equal({False, True}, {frm.tsbCash.Checked, frm.tsbeCheck.Checked})
             Assert.DoesNotContain(bx.Texts, Function(t) t.Contains("6050302"))
         End Using
     End Sub
