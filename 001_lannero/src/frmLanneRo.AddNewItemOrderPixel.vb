@@ -925,9 +925,11 @@ Partial Public Class frmLanneRo
                     End If
                 End If
 
-                ' The text is converted implicitly to Double. Non-numeric text throws, which ends
-                ' the method through the error message below, unlike the Val reads above that give 0.
-                InvQty = txtQtyPizza.Text
+                ' Text that does not parse as a number falls back to Val, as the quantity reads
+                ' above do.
+                If Not Double.TryParse(txtQtyPizza.Text, InvQty) Then
+                    InvQty = Val(txtQtyPizza.Text)
+                End If
                 vstrActivePOS = vstrActiveModifierOpt
 
                 intStep = 32

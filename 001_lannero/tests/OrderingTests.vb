@@ -300,6 +300,22 @@ Public Class OrderingTests
     End Sub
 
     <Fact>
+    Public Sub APixelItemTakesTheLeadingNumberOfAQuantityTypedWithALetterAfterIt()
+        EvviTixVariables.m_gvintPOSOnlineInterfaceInUse = 2
+        Try
+            Using frm As frmLanneRo = NewOrder()
+                frm.txtQtyPizza.Controls.OfType(Of TextBox).First.Text = "2x"
+                Category(frm, "DRINKS")
+                Product(frm, "D200")
+                Assert.Equal({"Soda"}, Lines(frm))
+                Assert.Equal("2", Cell(frm, 0, 0))
+            End Using
+        Finally
+            EvviTixVariables.m_gvintPOSOnlineInterfaceInUse = 0
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub TheMeatOfAnOrderEditedAgainComesBackUnderItsPizzaWhenItsAnswerFlagsAreEmpty()
         Using bx As New AnsweredBoxes, frm As frmLanneRo = NewOrder()
             frm.txtPhoneClient.Text = "8095550130"
