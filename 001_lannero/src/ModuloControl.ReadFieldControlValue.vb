@@ -805,7 +805,8 @@ Partial Module ModuloControl
                             Next
                             If strTabla.ToUpper = sddNombreTabla.ToUpper And strCampo.ToUpper = sddNombreCampo.ToUpper Then
                                 m_lvStrNombreControlErrorCtrl = sddControlSelected.Name
-                                Dim unColorUIControl = CType(sddControlSelected, TextBox)
+                                Dim unColorUIControl = CType(sddControlSelected, Control)
+                                unObjeto = unColorUIControl.Text
                                 Return unObjeto
                             End If
                         End If

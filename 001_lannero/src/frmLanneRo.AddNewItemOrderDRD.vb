@@ -865,9 +865,11 @@ exitTopMayor:
                     End If
                 End If
 
-                ' CDbl throws on non-numeric text, which ends the add through the inner error
-                ' handler.
-                dblQtyPrdOrder = CDbl(txtQtyPizza.Text)
+                ' Text that does not parse as a number falls back to Val, as the quantity reads
+                ' above do.
+                If Not Double.TryParse(txtQtyPizza.Text, dblQtyPrdOrder) Then
+                    dblQtyPrdOrder = Val(txtQtyPizza.Text)
+                End If
                 strModifierGroupCodeSelected = vstrActiveModifierOpt
                 intStep = 32
                 ' The modifier value is chosen by substring tests on the active option name ("no"

@@ -960,10 +960,11 @@ Partial Public Class frmLanneRo
                         End If
                     End If
                 End If
-                ' Assigning the quantity text to a Double converts it implicitly. Unlike Val
-                ' above, non-numeric text throws here and ends in the error message. This value,
-                ' not a price, is what the non-topping add receives.
-                vdbolItemPricePizza = txtQtyPizza.Text
+                ' Text that does not parse as a number falls back to Val, as the quantity reads
+                ' above do. This value, not a price, is what the non-topping add receives.
+                If Not Double.TryParse(txtQtyPizza.Text, vdbolItemPricePizza) Then
+                    vdbolItemPricePizza = Val(txtQtyPizza.Text)
+                End If
                 vstrModifiersMenuOptSelecte = vstrActiveModifierOpt
                 vintPos = 32
 

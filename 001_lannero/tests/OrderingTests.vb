@@ -299,9 +299,11 @@ Public Class OrderingTests
         End Try
     End Sub
 
-    <Fact>
-    Public Sub APixelItemTakesTheLeadingNumberOfAQuantityTypedWithALetterAfterIt()
-        EvviTixVariables.m_gvintPOSOnlineInterfaceInUse = 2
+    <Theory>
+    <InlineData(2)>
+    <InlineData(4)>
+    Public Sub AnItemTakesTheLeadingNumberOfAQuantityTypedWithALetterAfterIt(ByVal vintInterface As Integer)
+        EvviTixVariables.m_gvintPOSOnlineInterfaceInUse = vintInterface
         Try
             Using frm As frmLanneRo = NewOrder()
                 frm.txtQtyPizza.Controls.OfType(Of TextBox).First.Text = "2x"
