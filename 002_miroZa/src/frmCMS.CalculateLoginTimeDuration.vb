@@ -229,7 +229,7 @@ Partial Public Class frmCMS
                                                 ' When PymHrSls is off, the rate comes from the
                                                 ' schedule row itself and an empty value is taken as
                                                 ' 0.
-                                                If Not String.IsNullOrEmpty(varRsDtCmStff("hPrc")) Then
+                                                If Not String.IsNullOrEmpty(varRsDtCmStff("hPrc").ToString) Then
                                                     varDoubleSlsmnPrcsAm = varRsDtCmStff("hPrc")
                                                 Else
                                                     varDoubleSlsmnPrcsAm = 0
@@ -288,7 +288,7 @@ Partial Public Class frmCMS
                                             If FindIdFieldValueVariant("PymHrSls", 0) = True Then
                                                 varDoubleSlsmnPrcsL1 = FindSalesmanPrices(Trim(varSalesmanId), "hePrc")
                                             Else
-                                                If Not String.IsNullOrEmpty(varRsDtCmStff("hePrc")) Then
+                                                If Not String.IsNullOrEmpty(varRsDtCmStff("hePrc").ToString) Then
                                                     varDoubleSlsmnPrcsL1 = varRsDtCmStff("hePrc")
                                                 Else
                                                     varDoubleSlsmnPrcsL1 = 0
@@ -645,7 +645,7 @@ Partial Public Class frmCMS
                                         If FindIdFieldValueVariant("PymHrSls", 0) = True Then
                                             varDoubleSlsmnPrcsAm = FindSalesmanPrices(Trim(varSalesmanId), "hPrc")
                                         Else
-                                            If Not String.IsNullOrEmpty(varDtRdr_dtCmStff("hPrc")) Then
+                                            If Not String.IsNullOrEmpty(varDtRdr_dtCmStff("hPrc").ToString) Then
                                                 varDoubleSlsmnPrcsAm = varDtRdr_dtCmStff("hPrc")
                                             Else
                                                 varDoubleSlsmnPrcsAm = 0
@@ -695,7 +695,7 @@ Partial Public Class frmCMS
                                         If FindIdFieldValueVariant("PymHrSls", 0) = True Then
                                             varDoubleSlsmnPrcsL1 = FindSalesmanPrices(Trim(varSalesmanId), "hePrc")
                                         Else
-                                            If Not String.IsNullOrEmpty(varDtRdr_dtCmStff("hePrc")) Then
+                                            If Not String.IsNullOrEmpty(varDtRdr_dtCmStff("hePrc").ToString) Then
                                                 varDoubleSlsmnPrcsL1 = varDtRdr_dtCmStff("hePrc")
                                             Else
                                                 varDoubleSlsmnPrcsL1 = 0

@@ -691,12 +691,12 @@ Public Class SupervisorTests
 
     ''' <summary>
     ''' The login time of today from pStart to pEnd (hours) of the agent, priced by the staff
-    ''' schedule: 08:00 to 18:00 at 10.00 an hour, extra time at 15.00, and today a holiday of
-    ''' this year when pHoliday; returns the row stored.
+    ''' schedule: 08:00 to 18:00 at 10.00 an hour, extra time at 15.00 (no prices when not
+    ''' pPriced), and today a holiday of this year when pHoliday; returns the row stored.
     ''' </summary>
-    Private Shared Function LoginTime(ByVal pStart As Double, ByVal pEnd As Double, Optional ByVal pHoliday As Boolean = False) As DataRow
+    Private Shared Function LoginTime(ByVal pStart As Double, ByVal pEnd As Double, Optional ByVal pHoliday As Boolean = False, Optional ByVal pPriced As Boolean = True) As DataRow
         Sql("DELETE FROM dtCmStff85125")
-        Sql("INSERT INTO dtCmStff85125 (hPrc, hePrc, ntmIni, ntmFin) VALUES (10, 15, '08:00:00', '18:00:00')")
+        Sql("INSERT INTO dtCmStff85125 (hPrc, hePrc, ntmIni, ntmFin) VALUES (?, ?, '08:00:00', '18:00:00')", If(pPriced, CObj(10), DBNull.Value), If(pPriced, CObj(15), DBNull.Value))
         Sql("DELETE FROM dtCrHlDt60234")
         If pHoliday Then Sql("INSERT INTO dtCrHlDt60234 (yy, mm, dd, Prptl) VALUES (?, ?, ?, 0)", Now.ToString("yyyy"), Now.ToString("MM"), Now.ToString("dd"))
         Sql("DELETE FROM dtLmLgTm70125")
@@ -713,6 +713,9 @@ Public Class SupervisorTests
         Dim rowTime As DataRow = LoginTime(13, 15.5)
         Assert.Equal({"SUP1", "02:30:00", "", "02:30:00"}, {rowTime("SlsmId").ToString, rowTime("tmDur").ToString, rowTime("tmeDur").ToString, rowTime("tmtDur").ToString})
         Assert.Equal({10.0, 0.0, 25.0, 0.0, 25.0}, {"hPrc", "hePrc", "hmto", "hemto", "ttMto"}.Select(Function(c) CDbl(rowTime(c))).ToArray)
+        ' A schedule without prices still books the time, at no pay.
+        rowTime = LoginTime(13, 15.5, pPriced:=False)
+        Assert.Equal({"02:30:00", "02:30:00"}, {rowTime("tmDur").ToString, rowTime("tmtDur").ToString})
     End Sub
 
     <Fact>
@@ -723,6 +726,7 @@ Public Class SupervisorTests
         rowTime = LoginTime(19, 21)
         Assert.Equal({"", "02:00:00", "02:00:00"}, {rowTime("tmDur").ToString, rowTime("tmeDur").ToString, rowTime("tmtDur").ToString})
         Assert.Equal({0.0, 15.0, 0.0, 30.0, 30.0}, {"hPrc", "hePrc", "hmto", "hemto", "ttMto"}.Select(Function(c) CDbl(rowTime(c))).ToArray)
+        Assert.Equal("02:00:00", LoginTime(19, 21, pPriced:=False)("tmeDur").ToString)
         ' From before the shift to after it: the shift's ten hours are regular time.
         rowTime = LoginTime(7, 19)
         Assert.Equal({"10:00:00", "02:00:00", "12:00:00"}, {rowTime("tmDur").ToString, rowTime("tmeDur").ToString, rowTime("tmtDur").ToString})
