@@ -159,7 +159,6 @@ Partial Public Class frmAcdGroupUsers
                     sqlConncnConCallCenterDEx.Close()
                     'write the error
                     Call UpdateLog("Error 640001 " & excInsertData.Message, CurDir().Trim & "\Logfile.txt")
-                    Exit Sub
                 End Try
                 intOleSQLConvID = 450
             Else
@@ -193,7 +192,6 @@ Partial Public Class frmAcdGroupUsers
                     OledbConnEvviTix3.Close()
                     'write the error
                     Call UpdateLog("Error 640001 " & excInsertData.Message, CurDir().Trim & "\Logfile.txt")
-                    Exit Sub
                 End Try
             End If
         Catch ex As Exception
@@ -202,8 +200,9 @@ Partial Public Class frmAcdGroupUsers
         End Try
         'end the try catch 
         If vboolUpdateRemoving = False Then
-            ' Runs only when vboolUpdateRemoving is False. A failed database write and the
-            ' early Exit Sub paths skip it.
+            ' Runs only when vboolUpdateRemoving is False. The early Exit Sub paths skip it. A
+            ' failed write above is only logged: the add handlers have already taken the agent
+            ' out of every queue, so the queue entry is still written.
             Call UpdateUserQueue(uagUsrId.Trim, uagUserGroup.Trim, uagUserName.Trim, uagUserExtension.Trim, Me.txtQueueName.Text.Trim, Me.txtQueueAdd.Text.Trim, Me.txtQueueRemove.Text.Trim, 0)
         End If
     End Sub

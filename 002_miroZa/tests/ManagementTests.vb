@@ -605,6 +605,13 @@ Public Class ManagementTests
                 Assert.Equal(0, Rows("SELECT * FROM dtAgQuLs25101 WHERE SlsmId = 'MGA'").Rows.Count)
                 Assert.Null(FindNode(frmAcd.twAssignedUsers.Nodes, "Mgmt Agent A"))
                 Assert.Equal(1, MessageBoxes.Shown.Count)
+
+                ' When the agent's own record cannot be written (its connection is busy), the agent still gets the
+                ' group's queue entry that the grid shows.
+                sqlConncnConCallCenterDEx.Open()
+                frmAcd.twUsers.SelectedNode = FindNode(frmAcd.twUsers.Nodes, "Mgmt Agent B")
+                Raise(frmAcd.cmdAddAgentGroups)
+                Assert.Equal(1, Rows("SELECT * FROM dtAgQuLs25101 WHERE SlsmId = 'MGB' AND GrpNm = 'MGGRP'").Rows.Count)
             End Using
         End Using
     End Sub
