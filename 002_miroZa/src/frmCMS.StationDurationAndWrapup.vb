@@ -269,8 +269,8 @@ Partial Public Class frmCMS
                 Dim Msql1 = ""
                 Dim Msql2 = ""
                 Dim MsqlUpdate = ""
-                Dim MsqlParams2 As New List(Of String)
-                Dim MsqlParamsUpdate As New List(Of String)
+                Dim MsqlParams2 As New List(Of Object)
+                Dim MsqlParamsUpdate As New List(Of Object)
 
                 ' HostName, Station, display name, login, extension and salesman are written only
                 ' when the row is created. An update leaves them as first stored. Only this path
@@ -300,19 +300,22 @@ Partial Public Class frmCMS
                     MsqlParams2.Add(EvviTixVariables.varSalesmanName.Trim.ToUpper)
                 End If
 
-                ' Only CllDur and the identity columns travel as parameters. Onln, the call times
-                ' and the totals are written into the SQL text through string conversion. A
-                ' Boolean becomes True or False, and a DateTime uses the current culture's date
-                ' format.
+                ' The call times, CllDur and the identity columns travel as parameters. Onln and
+                ' the totals are written into the SQL text through string conversion. A Boolean
+                ' becomes True or False.
                 Msql1 = Msql1 & ",Onln"
                 Msql2 = Msql2 & "," & vboolExtensionHostOnLine
                 MsqlUpdate = MsqlUpdate & ", Onln = " & vboolExtensionHostOnLine
                 Msql1 = Msql1 & ",TmCllSt"
-                Msql2 = Msql2 & ",'" & udcTimeStart & "'"
-                MsqlUpdate = MsqlUpdate & ", TmCllSt = '" & udcTimeStart & "'"
+                Msql2 = Msql2 & ",?"
+                MsqlParams2.Add(udcTimeStart)
+                MsqlUpdate = MsqlUpdate & ", TmCllSt = ?"
+                MsqlParamsUpdate.Add(udcTimeStart)
                 Msql1 = Msql1 & ",TmCllEn"
-                Msql2 = Msql2 & ",'" & udcTimeEnd & "'"
-                MsqlUpdate = MsqlUpdate & ", TmCllEn = '" & udcTimeEnd & "'"
+                Msql2 = Msql2 & ",?"
+                MsqlParams2.Add(udcTimeEnd)
+                MsqlUpdate = MsqlUpdate & ", TmCllEn = ?"
+                MsqlParamsUpdate.Add(udcTimeEnd)
                 Msql1 = Msql1 & ",CllDur"
                 Msql2 = Msql2 & ",?"
                 MsqlParams2.Add(udcDuration.Trim)
@@ -344,11 +347,12 @@ Partial Public Class frmCMS
 
                     Dim cmddtmcnEvviTixPR1_INF1 As New OleDb.OleDbCommand(sSQL, OledbConnEvviTix3)
                     cmddtmcnEvviTixPR1_INF1.CommandType = CommandType.Text
-                    ' OLE DB placeholders are positional. This list holds CllDur first and
-                    ' HostName last, matching the "CllDur = ?" in the SET clause and the "?" in
-                    ' the WHERE clause.
-                    For Each vstrParamValue As String In MsqlParamsUpdate
-                        cmddtmcnEvviTixPR1_INF1.Parameters.AddWithValue("?", vstrParamValue)
+                    ' OLE DB placeholders are positional. This list holds TmCllSt, TmCllEn and
+                    ' CllDur first and HostName last, matching the "?" marks of the SET clause and
+                    ' the "?" in the WHERE clause. The call times go as OLE DB Date values, as
+                    ' Access refuses a timestamp with a fraction of a second.
+                    For Each vobjParamValue As Object In MsqlParamsUpdate
+                        If TypeOf vobjParamValue Is Date Then cmddtmcnEvviTixPR1_INF1.Parameters.Add("?", OleDb.OleDbType.Date).Value = vobjParamValue Else cmddtmcnEvviTixPR1_INF1.Parameters.AddWithValue("?", vobjParamValue)
                     Next
                     Try
                         OledbConnEvviTix3.Open()
@@ -375,10 +379,10 @@ Partial Public Class frmCMS
 
                     Dim cmddtmcnEvviTixPR1_INF1 As New OleDb.OleDbCommand(sSQL, OledbConnEvviTix3)
                     cmddtmcnEvviTixPR1_INF1.CommandType = CommandType.Text
-                    ' The insert list holds the seven identity values first and CllDur last, in
-                    ' the same order as the "?" marks in Msql2.
-                    For Each vstrParamValue As String In MsqlParams2
-                        cmddtmcnEvviTixPR1_INF1.Parameters.AddWithValue("?", vstrParamValue)
+                    ' The insert list holds the seven identity values first and TmCllSt, TmCllEn
+                    ' and CllDur last, in the same order as the "?" marks in Msql2.
+                    For Each vobjParamValue As Object In MsqlParams2
+                        If TypeOf vobjParamValue Is Date Then cmddtmcnEvviTixPR1_INF1.Parameters.Add("?", OleDb.OleDbType.Date).Value = vobjParamValue Else cmddtmcnEvviTixPR1_INF1.Parameters.AddWithValue("?", vobjParamValue)
                     Next
 
                     Try
