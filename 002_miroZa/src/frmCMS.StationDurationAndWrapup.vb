@@ -605,9 +605,9 @@ Partial Public Class frmCMS
             xvcallingStatusClient = varPDStatusClientCallingNow(cboLineSel.SelectedIndex)
             xvcallingGroupClient = varPDGroupClientCallingNow(cboLineSel.SelectedIndex)
 
-            ' In a custom format, "/" is replaced by the current culture's date separator, so the
-            ' stored text follows the machine's culture.
-            SetClientDataField("ph", xvcallingNumber.Trim, "lstdtcll", Now().ToString("MM/dd/yyyy"))
+            ' Stored as yyyyMMdd, the form the dialer compares lstdtcll with to skip a customer
+            ' already called today.
+            SetClientDataField("ph", xvcallingNumber.Trim, "lstdtcll", Now().ToString("yyyyMMdd"))
 
             ' This is reached only after the stamp succeeded, because an exception skips it.
             EvviTixVariables.varStrStatusUserAccionFromDialerAuto = "" 'Tomado la reuuesta
