@@ -108,6 +108,11 @@ Partial Public Class frmLanneRo
     End If
 
     pathXmlAllowedModifiers = "<Submodifiers>"
+    ' The allowed groups carry no minimum, maximum or free rule, so each entry records 0 rather
+    ' than the rule of an earlier group.
+    vlngModifiersMinumum = 0
+    vlngModifiersMaximum = 0
+    vlngModifiersFree = 0
     rowiModDef = 0
 
     strDisplayIdmenuModifierListDoc = " where "
@@ -481,8 +486,8 @@ Partial Public Class frmLanneRo
 
                       'Tag to be changed after the modifier has been purchased, holding the modifier dsc.
                       pathXmlAllowedModifiers = pathXmlAllowedModifiers & "<moddsc>" & System.Security.SecurityElement.Escape(strItmNm.Trim) & "</moddsc>"
-                      ' max, min and free come from form fields, so every entry written by this
-                      ' call gets the same three values.
+                      ' max, min and free come from form fields, set to 0 above for every entry
+                      ' written by this call.
                       pathXmlAllowedModifiers = pathXmlAllowedModifiers & "<max>" & vlngModifiersMaximum.ToString.Trim & "</max>"
                       pathXmlAllowedModifiers = pathXmlAllowedModifiers & "<min>" & vlngModifiersMinumum.ToString.Trim & "</min>"
                       pathXmlAllowedModifiers = pathXmlAllowedModifiers & "<free>" & vlngModifiersFree.ToString.Trim & "</free>"

@@ -760,9 +760,9 @@ Public Class OrderingTests
     Public Sub EachModifierGroupGoesToTheModifierFileWithItsOwnLimits()
         Sql("INSERT INTO dtRtModL75106 (MdId, mdshnm, mdlngnm, grp, IdMnu, mdvsbld, minimum, maximum, free, pages, CpnyID) VALUES ('M2', 'Ice', 'Drink ice', 'MAIN', 0, 1, NULL, 1, NULL, 0, 1)")
         Sql("INSERT INTO dtRtItMd75107 (itmcd, MdId, mdshnm, CpnyID) VALUES ('D200', 'M2', 'Ice', 1)")
-        Dim Limits = Function()
+        Dim Limits = Function(pFile As String)
                          Dim xmlMods As New Xml.XmlDocument
-                         xmlMods.Load(Path.Combine(Directory.GetCurrentDirectory, "modifier.xml"))
+                         xmlMods.Load(Path.Combine(Directory.GetCurrentDirectory, pFile))
                          Return String.Join(" ", {"max", "min", "free"}.Select(Function(n) xmlMods.SelectSingleNode("//Modifier1/" & n).InnerText))
                      End Function
         Try
@@ -770,12 +770,18 @@ Public Class OrderingTests
                 PizzaWithPepperoni(frm)
                 Category(frm, "DRINKS")
                 Product(frm, "D200")
-                Assert.Equal("1 0 0", Limits())
+                Assert.Equal("1 0 0", Limits("modifier.xml"))
                 SelectLine(frm, 0)
                 GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm.grdShoppingCar, {EventArgs.Empty})
-                Assert.Equal("2 1 0", Limits())
+                Assert.Equal("2 1 0", Limits("modifier.xml"))
+                ' The allowed condiments of a Micros item have no limits of their own.
+                EvviTixVariables.m_gvintPOSOnlineInterfaceInUse = 1
+                Category(frm, "PIZZAS")
+                Product(frm, "U800")
+                Assert.Equal("0 0 0", Limits("modallow.xml"))
             End Using
         Finally
+            EvviTixVariables.m_gvintPOSOnlineInterfaceInUse = 0
             Sql("DELETE FROM dtRtItMd75107 WHERE MdId = 'M2'")
             Sql("DELETE FROM dtRtModL75106 WHERE MdId = 'M2'")
         End Try
