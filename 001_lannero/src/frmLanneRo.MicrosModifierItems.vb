@@ -561,15 +561,15 @@ Partial Public Class frmLanneRo
                                                     intReturnStep = 79
 
                                                     ' When dmoAddRequirement is False, this group gets
-                                                    ' no Min entry and vlngModifiersMinumum keeps its
-                                                    ' earlier value.
+                                                    ' no Min entry, but vlngModifiersMinumum is still
+                                                    ' set for its XML entry.
+                                                    ' Every group in this branch gets a minimum of 1,
+                                                    ' because the cached and ODBC rows are not read for
+                                                    ' a minimum value.
+                                                    vlngModifiersMinumum = intNextNumberOrder
                                                     If dmoAddRequirement = True Then
 
 
-                                                        ' Every group in this branch gets a minimum of 1,
-                                                        ' because the cached and ODBC rows are not read for
-                                                        ' a minimum value.
-                                                        vlngModifiersMinumum = intNextNumberOrder
                                                         booNextArrayItem = False
 
                                                         ' Growth pattern used for every requirement array
@@ -810,12 +810,12 @@ Partial Public Class frmLanneRo
 
                                                 If intNextNumberOrder > 0 Then
 
+                                                    ' Every group in this branch gets a maximum of 30.
+                                                    ' The row's own limits are not read here.
+                                                    vlngModifiersMaximum = 30
                                                     If dmoAddRequirement = True Then
 
 
-                                                        ' Every group in this branch gets a maximum of 30.
-                                                        ' The row's own limits are not read here.
-                                                        vlngModifiersMaximum = 30
                                                         booNextArrayItem = False
 
                                                         Try
@@ -1007,11 +1007,11 @@ Partial Public Class frmLanneRo
                                                 intReturnStep = 112
                                                 If intNextNumberOrder > 0 Then
 
+                                                    ' Free side of the same group. Like min and max, the
+                                                    ' value is fixed here.
+                                                    vlngModifiersFree = 1
                                                     If dmoAddRequirement = True Then
 
-                                                        ' Free side of the same group. Like min and max, the
-                                                        ' value is fixed here.
-                                                        vlngModifiersFree = 1
                                                         intReturnStep = 113
 
                                                         booNextArrayItem = False
@@ -1218,10 +1218,8 @@ Partial Public Class frmLanneRo
                                                     ' document.
                                                     strXmlModifiers = strXmlModifiers & "<moddsc>" & System.Security.SecurityElement.Escape(strShortName.Trim) & "</moddsc>"
                                                     ' max, min and free come from the form-level values
-                                                    ' last assigned in the requirement blocks above.
-                                                    ' When dmoAddRequirement is False those blocks do
-                                                    ' not run, and the values left from before this call
-                                                    ' are written.
+                                                    ' assigned for this group above, whether or not
+                                                    ' dmoAddRequirement is True.
                                                     strXmlModifiers = strXmlModifiers & "<max>" & vlngModifiersMaximum.ToString.Trim & "</max>"
                                                     strXmlModifiers = strXmlModifiers & "<min>" & vlngModifiersMinumum.ToString.Trim & "</min>"
                                                     strXmlModifiers = strXmlModifiers & "<free>" & vlngModifiersFree.ToString.Trim & "</free>"
@@ -1352,9 +1350,9 @@ Partial Public Class frmLanneRo
                                             If intNextNumberOrder > 0 Then
 
                                                 intReturnStep = 79
+                                                vlngModifiersMinumum = intNextNumberOrder
                                                 If dmoAddRequirement = True Then
 
-                                                    vlngModifiersMinumum = intNextNumberOrder
                                                     booNextArrayItem = False
                                                     ' An array that has never been allocated starts at
                                                     ' upper bound 1. Otherwise the bound goes up by one,
@@ -1560,12 +1558,12 @@ Partial Public Class frmLanneRo
 
                                             If intNextNumberOrder > 0 Then
 
+                                                ' Fixed maximum of 30 here too. The maximum column
+                                                ' of the row is not read in this branch.
+                                                vlngModifiersMaximum = 30
                                                 If dmoAddRequirement = True Then
 
 
-                                                    ' Fixed maximum of 30 here too. The maximum column
-                                                    ' of the row is not read in this branch.
-                                                    vlngModifiersMaximum = 30
                                                     booNextArrayItem = False
 
                                                     Try
@@ -1749,11 +1747,11 @@ Partial Public Class frmLanneRo
                                             intReturnStep = 112
                                             If intNextNumberOrder > 0 Then
 
+                                                ' Fixed free count of 1. The free item value stored
+                                                ' below is also 1 in this branch.
+                                                vlngModifiersFree = 1
                                                 If dmoAddRequirement = True Then
 
-                                                    ' Fixed free count of 1. The free item value stored
-                                                    ' below is also 1 in this branch.
-                                                    vlngModifiersFree = 1
                                                     intReturnStep = 113
 
                                                     booNextArrayItem = False
@@ -2081,11 +2079,15 @@ Partial Public Class frmLanneRo
 
                                         intReturnStep = 149
 
+                                        ' A rule the row lacks goes to the XML as 0.
+                                        vlngModifiersMinumum = 0
+                                        vlngModifiersMaximum = 0
+                                        vlngModifiersFree = 0
                                         If Not String.IsNullOrEmpty((drMCO_dtRtMdMi75110.Item("minimum").ToString)) Then
                                             intReturnStep = 150
+                                            vlngModifiersMinumum = drMCO_dtRtMdMi75110.Item("minimum")
                                             If dmoAddRequirement = True Then
 
-                                                vlngModifiersMinumum = drMCO_dtRtMdMi75110.Item("minimum")
                                                 booNextArrayItem = False
                                                 Try
                                                     intNextItemArrayModifier = UBound(vlngModifiersMinumumItem, 1)
@@ -2286,10 +2288,10 @@ Partial Public Class frmLanneRo
 
                                         If Not String.IsNullOrEmpty((drMCO_dtRtMdMi75110.Item("maximum").ToString)) Then
 
+                                            vlngModifiersMaximum = drMCO_dtRtMdMi75110.Item("maximum")
                                             If dmoAddRequirement = True Then
 
 
-                                                vlngModifiersMaximum = drMCO_dtRtMdMi75110.Item("maximum")
 
                                                 intReturnStep = 174
                                                 booNextArrayItem = False
@@ -2472,10 +2474,10 @@ Partial Public Class frmLanneRo
 
                                         If Not String.IsNullOrEmpty((drMCO_dtRtMdMi75110.Item("free").ToString)) Then
 
+                                            vlngModifiersFree = drMCO_dtRtMdMi75110.Item("free")
                                             If dmoAddRequirement = True Then
 
 
-                                                vlngModifiersFree = drMCO_dtRtMdMi75110.Item("free")
                                                 intReturnStep = 186
                                                 booNextArrayItem = False
                                                 Try
