@@ -495,6 +495,11 @@ Partial Public Class frmLanneRo
                                                 ' added, completed, displayed and deleted flags,
                                                 ' which start cleared. Growing one of these arrays
                                                 ' without the others breaks that alignment.
+                                                ' vintModifierItem is set to 1 at the start and never
+                                                ' changed, so the minimum kept here, and later written
+                                                ' as <min>, is 1 on this path. The row's own minimum
+                                                ' only sets the repeat count below.
+                                                vlngModifiersMinumum = vintModifierItem
                                                 If dmoAddRequirement Then
 
                                                     ' The row's minimum decides how many identical Min
@@ -503,11 +508,6 @@ Partial Public Class frmLanneRo
                                                     ' appends none. The Max and Free blocks below run
                                                     ' once per group whatever the minimum is.
                                                     For vbinIndex = 0 To mvintRequiredModifierMicQty - 1
-                                                        ' vintModifierItem is set to 1 at the start and
-                                                        ' never changed, so the minimum kept here, and later
-                                                        ' written as <min>, is 1 on this path. The row's own
-                                                        ' minimum only sets the repeat count above.
-                                                        vlngModifiersMinumum = vintModifierItem
 
                                                         vboolErr = False
                                                         Try
@@ -729,15 +729,15 @@ Partial Public Class frmLanneRo
                                             'Maximum
                                             vntPlace = 91
                                             If vintModifierItem > 0 Then
+                                                ' On this path the maximum is fixed at 30 rather
+                                                ' than read from the row, and each group gets one
+                                                ' Max entry. Because the Min arrays may have grown
+                                                ' by several entries per group, index k of a Max
+                                                ' array and index k of a Min array need not refer to
+                                                ' the same group.
+                                                vlngModifiersMaximum = 30
                                                 If dmoAddRequirement Then
 
-                                                    ' On this path the maximum is fixed at 30 rather
-                                                    ' than read from the row, and each group gets one
-                                                    ' Max entry. Because the Min arrays may have grown
-                                                    ' by several entries per group, index k of a Max
-                                                    ' array and index k of a Min array need not refer to
-                                                    ' the same group.
-                                                    vlngModifiersMaximum = 30
 
                                                     vboolErr = False
                                                     Try
@@ -923,10 +923,10 @@ Partial Public Class frmLanneRo
                                             'free
                                             vntPlace = 112
                                             If vintModifierItem > 0 Then
+                                                ' vlngModifiersFree is what goes into <free>, and on
+                                                ' this path it is fixed at 1.
+                                                vlngModifiersFree = 1
                                                 If dmoAddRequirement Then
-                                                    ' vlngModifiersFree is what goes into <free>, and on
-                                                    ' this path it is fixed at 1.
-                                                    vlngModifiersFree = 1
 
                                                     vntPlace = 113
                                                     vboolErr = False
@@ -1135,10 +1135,9 @@ Partial Public Class frmLanneRo
                                                 vstrModifiersItemsResult = vstrModifiersItemsResult + "<mdid>" + System.Security.SecurityElement.Escape(vstrCldItId.Trim) + "</mdid>"
                                                 vstrModifiersItemsResult = vstrModifiersItemsResult + "<idmnu>" + vintMnu.ToString.Trim + "</idmnu>"
                                                 vstrModifiersItemsResult = vstrModifiersItemsResult + "<moddsc>" + System.Security.SecurityElement.Escape(vstrNameToShow.Trim) + "</moddsc>"
-                                                ' <max>, <min> and <free> come from form fields.
-                                                ' When dmoAddRequirement is False they are not set
-                                                ' in this call, and they carry whatever an earlier
-                                                ' call left in them.
+                                                ' <max>, <min> and <free> come from form fields,
+                                                ' set above for this group whether or not
+                                                ' dmoAddRequirement is True.
                                                 vstrModifiersItemsResult = vstrModifiersItemsResult + "<max>" + vlngModifiersMaximum.ToString.Trim + "</max>"
                                                 vstrModifiersItemsResult = vstrModifiersItemsResult + "<min>" + vlngModifiersMinumum.ToString.Trim + "</min>"
                                                 vstrModifiersItemsResult = vstrModifiersItemsResult + "<free>" + vlngModifiersFree.ToString.Trim + "</free>"
@@ -1252,8 +1251,8 @@ Partial Public Class frmLanneRo
                                         ' 1 because vintModifierItem is 1.
                                         If vintModifierItem > 0 Then
                                             vntPlace = 79
+                                            vlngModifiersMinumum = vintModifierItem
                                             If dmoAddRequirement Then
-                                                vlngModifiersMinumum = vintModifierItem
 
                                                 vboolErr = False
                                                 Try
@@ -1455,10 +1454,10 @@ Partial Public Class frmLanneRo
                                         'Maximum
                                         vntPlace = 91
                                         If vintModifierItem > 0 Then
+                                            ' The maximum is fixed at 30 on this path as well,
+                                            ' with one Max entry per row.
+                                            vlngModifiersMaximum = 30
                                             If dmoAddRequirement Then
-                                                ' The maximum is fixed at 30 on this path as well,
-                                                ' with one Max entry per row.
-                                                vlngModifiersMaximum = 30
 
                                                 vboolErr = False
                                                 Try
@@ -1639,10 +1638,10 @@ Partial Public Class frmLanneRo
                                         vntPlace = 112
                                         If vintModifierItem > 0 Then
                                             'free
+                                            ' Free is fixed at 1 here, and vlngModifiersFreeItem
+                                            ' stores the same 1.
+                                            vlngModifiersFree = 1
                                             If dmoAddRequirement Then
-                                                ' Free is fixed at 1 here, and vlngModifiersFreeItem
-                                                ' stores the same 1.
-                                                vlngModifiersFree = 1
 
                                                 vntPlace = 113
                                                 vboolErr = False
@@ -1959,12 +1958,16 @@ Partial Public Class frmLanneRo
                                     End If
 
                                     vntPlace = 149
+                                    ' A rule the row lacks goes into the XML as 0.
+                                    vlngModifiersMinumum = 0
+                                    vlngModifiersMaximum = 0
+                                    vlngModifiersFree = 0
                                     If Not String.IsNullOrEmpty(vrdrOledbNM("minimum").ToString) Then
                                         vntPlace = 150
                                         ' Each row adds one Min entry whatever its minimum. The
                                         ' row's minimum itself only goes into <min>.
+                                        vlngModifiersMinumum = CLng(vrdrOledbNM("minimum"))
                                         If dmoAddRequirement Then
-                                            vlngModifiersMinumum = CLng(vrdrOledbNM("minimum"))
 
                                             vboolErr = False
                                             Try
@@ -2167,10 +2170,10 @@ Partial Public Class frmLanneRo
                                     End If
 
                                     ' The maximum is read from the row. If it is empty, no Max
-                                    ' entry is added and <max> keeps its previous value.
+                                    ' entry is added and <max> is 0.
                                     If Not String.IsNullOrEmpty(vrdrOledbNM("maximum").ToString) Then
+                                        vlngModifiersMaximum = CLng(vrdrOledbNM("maximum"))
                                         If dmoAddRequirement Then
-                                            vlngModifiersMaximum = CLng(vrdrOledbNM("maximum"))
 
                                             vntPlace = 174
 
@@ -2358,11 +2361,11 @@ Partial Public Class frmLanneRo
 
                                     vntPlace = 185
                                     ' Free is read from the row. If it is empty, no Free entry is
-                                    ' added and <free> keeps its previous value.
+                                    ' added and <free> is 0.
                                     If Not String.IsNullOrEmpty(vrdrOledbNM("free").ToString) Then
 
+                                        vlngModifiersFree = CLng(vrdrOledbNM("free"))
                                         If dmoAddRequirement Then
-                                            vlngModifiersFree = CLng(vrdrOledbNM("free"))
 
                                             vntPlace = 186
                                             vboolErr = False
