@@ -815,10 +815,11 @@ Partial Public Class frmLanneRo
                                 ' Minimum, maximum and free are each recorded only when their
                                 ' column is non-empty. In this branch the Min, Max and Free tables
                                 ' can therefore end up with different lengths, and the same index
-                                ' need not mean the same group in all three. A NULL column also
-                                ' leaves the previous group's field in place, so its XML value
-                                ' repeats. For example, a group with maximum 3 followed by one
-                                ' with a NULL maximum writes <max>3</max> for both.
+                                ' need not mean the same group in all three. A NULL column goes
+                                ' into the XML as 0.
+                                vlngModifiersMinumum = 0
+                                vlngModifiersMaximum = 0
+                                vlngModifiersFree = 0
                                 If String.IsNullOrEmpty(bCmdOle.Item("minimum").ToString) = False Then
                                     If dmoAddRequirement = True Then
                                         ' CLng throws on a non-numeric value. The Catch around the

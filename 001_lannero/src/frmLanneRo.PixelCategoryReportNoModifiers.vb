@@ -1032,7 +1032,11 @@ Partial Public Class frmLanneRo
                                 ' value. A row with a minimum but no maximum therefore adds to the
                                 ' ...Min arrays and not to the ...Max arrays, so the Min, Max and
                                 ' Free sets can differ in length. Match entries across sets by the
-                                ' group code in the GroupId arrays, not by index.
+                                ' group code in the GroupId arrays, not by index. An empty column
+                                ' goes into the XML as 0.
+                                vlngModifiersMinumum = 0
+                                vlngModifiersMaximum = 0
+                                vlngModifiersFree = 0
                                 If Not String.IsNullOrEmpty(sqlReader("minimum").ToString()) Then
 
                                     'Entering all modifiers ID and Names for the division by groups of modifiers for each defined item
@@ -1221,10 +1225,9 @@ Partial Public Class frmLanneRo
                                     End If
                                 End If
 
-                                ' If this column is empty, vlngModifiersMaximum is not assigned
-                                ' for this row. The <max> written to the XML for this group then
-                                ' holds the value left by an earlier group or an earlier call. The
-                                ' same applies to minimum and free.
+                                ' If this column is empty, vlngModifiersMaximum keeps the 0 set
+                                ' above for this row, and so does <max> in the XML. The same
+                                ' applies to minimum and free.
                                 If Not String.IsNullOrEmpty(sqlReader("maximum").ToString()) Then
 
                                     If dmoAddRequirement Then
